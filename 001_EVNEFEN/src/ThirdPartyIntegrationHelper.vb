@@ -1,0 +1,53 @@
+Public Class ThirdPartyIntegrationHelper
+    Shared Function GetChildren() As DataTable
+        ' GuardiansId matches the Id returned by GetGuardians.
+        Dim sql As String = "Select ChildrenGuid as Id
+	,FirstName
+	,Surname
+	,Format(DOB,'yyyy-MM-dd') as ChildDOB
+	,Gender
+	,CRN
+	,IndigenousStatus
+	,FamilyGuid as GuardiansId
+From Children Where Visible = True and KindyHubFlag = True "
+
+        Return gblDBConnector.GetDataTable(sql)
+
+    End Function
+    Shared Function GetGuardians() As DataTable
+        ' The inner join yields one row per flagged child, so a family with two such children
+        ' appears twice, and families without a matching suburb classification are left out.
+        Dim sql As String = "Select f.FamilyGuid as Id
+	,f.GuardiansFirstName
+	,f.GuardiansSurname
+	,format(f.GuardiansDOB,'yyyy-MM-dd') as GuardiansDOB
+	,f.CRN
+	,f.Email
+	,f.Email2
+    ,f.GuardiansMobilePhone
+	,f.GuardiansStreet
+	,f.PartnersFirstName
+	,f.PartnersSurname
+	,f.PartnersMobilePhone
+	,Cl.Name As Suburb
+	,Cl.Text1 As State 
+	,Cl.Text2 As PostCode
+	From (Families as f Inner Join Children as c On f.FamilyGuid = c.FamilyGuid) Inner Join Classifications as Cl on f.GuardiansSuburbGuid = Cl.ClassificationsGUID
+	Where c.Visible = True and c.KindyHubFlag = True "
+        Return gblDBConnector.GetDataTable(sql)
+    End Function
+    Shared Function GetBookings(fromYearWeek As String, toYearWeek As String) As DataTable
+        ' Quotes are doubled so each value stays inside its literal, and Nothing becomes an empty
+        ' string. Between includes both ends.
+        Dim sql As String = String.Format("Select t.AccountTransactionsGuid as Id
+	,t.YearWeek
+	,Format(t.TransDate,'yyyy-MM-dd') as BookingDate
+	,Cl.Name as ClassName
+	,Cl.ClassificationsGuid as ClassId
+    ,t.ChildGuid as ChildId
+	From (AccountTransactions as t Inner Join Sessions On t.EntryGuid = Sessions.SessionsGuid)  Inner Join Classifications as Cl On Sessions.ClassGuid = Cl.ClassificationsGuid
+	Where t.EntryType = 2 And t.YearWeek Between  '{0}' and '{1}'", If(fromYearWeek, "").Replace("'", "''"), If(toYearWeek, "").Replace("'", "''"))
+        Return gblDBConnector.GetDataTable(sql)
+    End Function
+
+End Class

@@ -1,0 +1,50 @@
+Partial Class frmMDIParent
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripStatusLoggedOn As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents StatusStrip As System.Windows.Forms.StatusStrip
+    Friend WithEvents tsbEnrolments As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents mnuInformalEnrolment As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFormaliseEnrolment As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UpdateEnrolmentToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CancelEnrolmentToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents QueryEnrolmentToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbSettings As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbEnrolments2 As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents CreateEnrolmentsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CancelEnrolmentsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tlsKM As System.Windows.Forms.ToolStrip
+    Friend WithEvents tlsCCMS As System.Windows.Forms.ToolStrip
+    Friend WithEvents SetDatabaseLocationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TestFormToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CentreDetailsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UpdateEnrolmentsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbPayments As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbVacancies As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ProgramLocation As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents CreateASingleEnrolmentToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsEziPaymentsCCMS As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents CustomersToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UploadPaymentsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DownloadPaymentsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EziPaymentReportToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbQueryAttendance As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButtonCreateAttendance As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ISSToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CreateISSClaimToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents QueryISClaimToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbFamilies As Windows.Forms.ToolStripButton
+    Friend WithEvents tsbChildren As Windows.Forms.ToolStripButton
+    Friend WithEvents tsbGenerate As Windows.Forms.ToolStripButton
+    Friend WithEvents tsbSettings1 As Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents DatabaseLocationToolStripMenuItem As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BuildDatabaseComponentsToolStripMenuItem As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ManageListToolStripMenuItem As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BackgroundColorToolStripMenuItem As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CentreDetailsToolStripMenuItem2 As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StatementMessageToolStripMenuItem As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ClassesSessionsToolStripMenuItem As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ClassificationCodesToolStripMenuItem As Windows.Forms.ToolStripMenuItem
+End Class
