@@ -4,12 +4,13 @@
 # address settings (local.settings) at them in the given config files (default: the built program's).
 # Stop them with: kill $(cat /tmp/evnefen-servers.pids)
 here=$(cd "$(dirname "$0")" && pwd)
+py=/usr/bin/python3; [ -x $py ] || py=python3
 : > /tmp/evnefen-servers.pids
 for s in "$here"/*_server.py; do
   [ -e "$s" ] || continue
-  python3 "$s" >"/tmp/$(basename "$s" .py).log" 2>&1 & echo $! >> /tmp/evnefen-servers.pids
+  $py "$s" >"/tmp/$(basename "$s" .py).log" 2>&1 & echo $! >> /tmp/evnefen-servers.pids
 done
-python3 -m aiosmtpd -n -l 127.0.0.1:2525 >/tmp/smtp-sink.log 2>&1 & echo $! >> /tmp/evnefen-servers.pids
+$py -m aiosmtpd -n -l 127.0.0.1:2525 >/tmp/smtp-sink.log 2>&1 & echo $! >> /tmp/evnefen-servers.pids
 [ $# -gt 0 ] || set -- "$here/../../001_EVNEFEN/src/bin/Release/EVNEFEN.exe.config"
-for cfg in "$@"; do python3 "$here/point_settings.py" "$cfg"; done
+for cfg in "$@"; do $py "$here/point_settings.py" "$cfg"; done
 sleep 1
