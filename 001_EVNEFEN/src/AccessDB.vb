@@ -556,25 +556,25 @@ Public Class AccessDB
 
         Dim colType As DAO.DataTypeEnum
         Select Case vcolType
-            Case ColType.Text : colType = DAO.DataTypeEnum.dbText
-            Case ColType.Currency : colType = DAO.DataTypeEnum.dbCurrency
+            Case EVNEFEN.ColType.Text : colType = DAO.DataTypeEnum.dbText
+            Case EVNEFEN.ColType.Currency : colType = DAO.DataTypeEnum.dbCurrency
 
 
-            Case ColType.Date : colType = DAO.DataTypeEnum.dbDate
+            Case EVNEFEN.ColType.Date : colType = DAO.DataTypeEnum.dbDate
 
 
-            Case ColType.GUID : colType = DAO.DataTypeEnum.dbGUID
+            Case EVNEFEN.ColType.GUID : colType = DAO.DataTypeEnum.dbGUID
 
 
-            Case ColType.Integer : colType = DAO.DataTypeEnum.dbInteger
+            Case EVNEFEN.ColType.Integer : colType = DAO.DataTypeEnum.dbInteger
 
 
-            Case ColType.Long : colType = DAO.DataTypeEnum.dbLong
-            Case ColType.Memo : colType = DAO.DataTypeEnum.dbMemo
+            Case EVNEFEN.ColType.Long : colType = DAO.DataTypeEnum.dbLong
+            Case EVNEFEN.ColType.Memo : colType = DAO.DataTypeEnum.dbMemo
 
 
             ' Yes/No columns are always required with default False, whatever Required says.
-            Case ColType.Boolean : colType = DAO.DataTypeEnum.dbBoolean : Required = True
+            Case EVNEFEN.ColType.Boolean : colType = DAO.DataTypeEnum.dbBoolean : Required = True
         End Select
 
         Dim t As DAO.TableDef = Nothing

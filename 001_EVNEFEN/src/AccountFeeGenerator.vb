@@ -129,7 +129,7 @@ Public Class AccountFeeGenerator
                                     Where EntryType In ({0})
                                         And YearWeek = ?
                                         And ChildGUID = '{1}'   
-                                        Order By TransDate", CInt(clsAccountLineFields.AccountEntryType.Session), ChildGUID)
+                                        Order By TransDate", CInt(EntryTypes.Fees), ChildGUID)
 
         Dim ta As New OleDbDataAdapter(strSQL, gblConnectionString)
         AddTextParameters(ta.SelectCommand, strYearWeek)
@@ -159,7 +159,7 @@ Public Class AccountFeeGenerator
         Dim dtDate As Date = Nothing
 
         For Each dr As DataRow In dt.Rows
-            If Integer.Parse(dr("EntryType")) = clsAccountLineFields.AccountEntryType.Session Then
+            If Integer.Parse(dr("EntryType")) = EntryTypes.Fees Then
 
                 Dim transDate As Date
 
@@ -239,7 +239,7 @@ Public Class AccountFeeGenerator
                         If String.IsNullOrEmpty($"{dr("ExcursionGuid")}") Then dr("Description") = Mid(dr("xSessionDescription"), 1, 70)
                         ' Only OSHC centres take TypeOfCare from the classification. Every other
                         ' centre type stores 0.
-                        If clsCentreDetails.CentreType = clsCentreDetails.CentreTypes.OSHC Then
+                        If clsCentreDetails.CentreType = TypeOfCentre.OSHC Then
                             Dim typeOfCare As Integer = 0
                             Integer.TryParse($"{dr("xTypeOfCare")}", typeOfCare)
                             dr("TypeOfCare") = typeOfCare

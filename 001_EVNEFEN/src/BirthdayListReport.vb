@@ -2,8 +2,8 @@ Imports CrystalDecisions.CrystalReports.Engine
 Imports EVNEFEN.modLibrary
 Imports EVNEFEN.modDateRoutines
 Imports CrystalDecisions.Shared
-Imports MigraDoc.DocumentObjectModel
-Imports MigraDoc.Rendering
+Imports MigraDocCore.DocumentObjectModel
+Imports MigraDocCore.Rendering
 Imports System.IO
 
 Public Class BirthdayListReport
@@ -131,7 +131,7 @@ Public Class BirthdayListReport
     End Property
 
     Public Sub CreateReport(Optional ByVal ExportToExcelSpreadsheet As Boolean = False)
-        AgeGroupDataTable = gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & enmClassifications.ageGroup & " order by Name")
+        AgeGroupDataTable = gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & TypeOfClassification.AgeGroupType & " order by Name")
         AgeGroupDataTable.Columns.Add("intNumberOfMonths", GetType(Integer))
 
         ' The age-group table is loaded and checked on every run, not only when grouping by age
@@ -743,7 +743,7 @@ Public Class BirthdayListReport
                        " And  Transactions.YearWeek = '{0}'" & _
                        " and Transactions.EntryGuid = Sessions.SessionsGuid" & _
                         " and Sessions.ClassGuid = Classifications.ClassificationsGuid" & _
-                       " and Transactions.EntryType = " & enmAccountTransactionEntryType.SessionBooking
+                       " and Transactions.EntryType = " & EntryTypes.Fees
                 SQL = String.Format(SQL, Replace(SelectedWeekNo, "'", "''"))
 
                 ' Here TransDate comes between child and class in the sort order, so grouping
@@ -760,7 +760,7 @@ Public Class BirthdayListReport
                        " And  AccountTransactions.YearWeek = '{0}'" & _
                        " and AccountTransactions.EntryGuid = Sessions.SessionsGuid" & _
                         " and Sessions.ClassGuid = Classifications.ClassificationsGuid" & _
-                       " and AccountTransactions.EntryType = " & enmAccountTransactionEntryType.SessionBooking
+                       " and AccountTransactions.EntryType = " & EntryTypes.Fees
                 SQL = String.Format(SQL, Replace(SelectedWeekNo, "'", "''"))
 
                 SQL = SQL & " order by Children.ChildrenGuid, AccountTransactions.TransDate, Sessions.ClassGuid "

@@ -119,7 +119,7 @@ Public Class BookingManager
         row("TransDate") = currentDate
         row("FamilyGuid") = familyGuid
         row("CentreGuid") = clsCentreDetails.CentreGUID
-        row("EntryType") = EntryType.BOOK.ToString
+        row("EntryType") = CInt(EntryTypes.Fees).ToString
         row("YearWeek") = yearWeek
         row("ThirdPartyGuid") = data("ThirdPartyGuid")
         row("ThirdPartyAmount") = data("ThirdPartyAmount")

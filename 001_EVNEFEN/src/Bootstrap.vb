@@ -6,6 +6,7 @@ Imports KindyManager.Services.Models.Mail
 Imports KindyManager.Services.PaymentGateways
 Imports VALLANOR.CCS.Client
 Imports VALLANOR.CCS.Client.DeviceRegistration
+Imports EVNEFEN.clsCentreDetails
 
 
 ''' <summary>
@@ -32,16 +33,20 @@ Public Class Bootstrap
             .CCMS_UserName = CCMSLoginID,
             .CCMS_Password = CCMSPassword
             }
+        config.UrlCatalog.AccessTokenEndpointUrl = New Uri(My.Settings.KM_CCS_AccessTokenEndpointUrl)
+        config.UrlCatalog.DeviceRegistrationEndpointUrl = New Uri(My.Settings.KM_CCS_DeviceRegistrationEndpointUrl)
+        config.UrlCatalog.CCMSRestEndpointUrl = New Uri(My.Settings.KM_CCS_CCMSRestEndpointUrl)
+        config.UrlCatalog.RestEndpointUrl = New Uri(My.Settings.KM_CCS_RestEndpointUrl)
 
         'Flag for using the test environment, set up in the settings
         If My.Settings.KM_CCS_IsTestEnvironment Then
             ' Test mode swaps all five endpoints together, so no call goes to a mix of test and
             ' live hosts.
             config.UrlCatalog.SOAPEndpointUrl = New Uri("https://test.2.wsp.humanservices.gov.au")
-            config.UrlCatalog.AccessTokenEndpointUrl = New Uri("https://vnd.proda.humanservices.gov.au")
-            config.UrlCatalog.DeviceRegistrationEndpointUrl = New Uri("https://test.5.rsp.humanservices.gov.au")
-            config.UrlCatalog.CCMSRestEndpointUrl = New Uri("https://nst35-gws.dss.gov.au")
-            config.UrlCatalog.RestEndpointUrl = New Uri("https://test.1.rsp.humanservices.gov.au")
+            config.UrlCatalog.AccessTokenEndpointUrl = New Uri(My.Settings.KM_CCS_TestAccessTokenEndpointUrl)
+            config.UrlCatalog.DeviceRegistrationEndpointUrl = New Uri(My.Settings.KM_CCS_TestDeviceRegistrationEndpointUrl)
+            config.UrlCatalog.CCMSRestEndpointUrl = New Uri(My.Settings.KM_CCS_TestCCMSRestEndpointUrl)
+            config.UrlCatalog.RestEndpointUrl = New Uri(My.Settings.KM_CCS_TestRestEndpointUrl)
 
             config.ProcessMode = "R" 'This needs to be R
             config.ClientId = "sample_vendor_app" 'This needs to be the software manufacturer software product
@@ -171,7 +176,7 @@ Public Class Bootstrap
         ' SendGrid is registered only when option 7 holds an API key.
         If Not String.IsNullOrEmpty(sendGrid.propUserOption7) Then
             Dim secret = New Dictionary(Of String, String) From {
-                {"SendGrid:Url", "https://api.sendgrid.com"},
+                {"SendGrid:Url", My.Settings.KM_SendGridUrl},
                 {"SendGrid:ApiKey", sendGrid.propUserOption7}
             }
             EmailServiceInstances("MailService:SendGridApi") = New KindyManager.Services.EmailServices.SendGridMailService(secret, HttpClientFactory.Create())
@@ -180,7 +185,7 @@ Public Class Bootstrap
         'HACK: some reason, instead of attempt to force it to set value in centredetails, we 
         'force it here, maybe M$ messes my default values in UserDefaults.
         Dim kmSendGridApi = New Dictionary(Of String, String) From {
-                 {"SendGrid:Url", "https://api.sendgrid.com"},
+                 {"SendGrid:Url", My.Settings.KM_SendGridUrl},
                  {"SendGrid:ApiKey", "<SENDGRID_API_KEY>"}
              }
         ' This entry is always registered. Its key starts with "MailServices:", and the lookup

@@ -2,7 +2,7 @@ Imports Autofac
 Imports KindyManager.Reports
 Imports KindyManager.Reports.Entities
 Imports VALLANOR.CCS.Client
-Imports MigraDoc.DocumentObjectModel
+Imports MigraDocCore.DocumentObjectModel
 
 Public Class CCSReportHelpers
 

@@ -137,8 +137,8 @@ Public Class CCSStatementMaker
           ' regardless. The dates are written as #MM/dd/yyyy# literals, so the range does not
           ' depend on the culture.
           SQLFamily = " Select * from AccountTransactions Where  " _
-              & "(EntryType <> " & LedgerEntryTypes.fees & " " _
-              & "Or (FeeGenerated=-1 And EntryType= " & LedgerEntryTypes.fees & ") )  " _
+              & "(EntryType <> " & EntryTypes.Fees & " " _
+              & "Or (FeeGenerated=-1 And EntryType= " & EntryTypes.Fees & ") )  " _
               & " And  TransDate between #" & startDate.ToString("MM/dd/yyyy") & "# And #" & endDate.ToString("MM/dd/yyyy") & "# " _
               & "And  ChildGUID  = '" & ChildsID & "'" _
               & " Order By TransDate "
@@ -170,7 +170,7 @@ Public Class CCSStatementMaker
               TimeOutInfo = ""
 
               Select Case NumCheck(drWeekDetail("EntryType"))
-                Case LedgerEntryTypes.fees
+                Case EntryTypes.Fees
                   ' Excursion and third-party amounts get their own rows ahead of the session row.
                   ' Their balances are posted first, so those rows show balances without this
                   ' session's fee.
@@ -215,28 +215,28 @@ Public Class CCSStatementMaker
                   WasAbsent = IIf(BoolCheck(drWeekDetail("Absent")), "(A)", " ")
                 ' Discounts, refunds and fees are added to the balance as stored. Credits,
                 ' payments, third-party amounts and finalisation adjustments are subtracted.
-                Case LedgerEntryTypes.Discount_Given
+                Case EntryTypes.Surcharge
                   Description = drWeekDetail("Description").ToString()
                   Decimal.TryParse(drWeekDetail("Amount").ToString, Fees)
                   RunningBalance += Fees
                   FamilyBalance += Fees
-                Case LedgerEntryTypes.Credit
+                Case EntryTypes.CCB
                   ' The three leading spaces indent credits under the fees they relieve.
                   Description = "   " & drWeekDetail("Description").ToString()
                   Decimal.TryParse(drWeekDetail("Amount").ToString, FeeRelief)
                   RunningBalance -= FeeRelief
                   FamilyBalance -= FeeRelief
-                Case LedgerEntryTypes.Payment
+                Case EntryTypes.Payment
                   Decimal.TryParse(drWeekDetail("Amount").ToString, Payments)
                   RunningBalance -= Payments
                   FamilyBalance -= Payments
                   Description = drWeekDetail("Description").ToString()
-                Case LedgerEntryTypes.Refund_Given
+                Case EntryTypes.PaymentRefund
                   Description = drWeekDetail("Description").ToString()
                   Decimal.TryParse(drWeekDetail("Amount").ToString, Payments)
                   RunningBalance += Payments
                   FamilyBalance += Payments
-                Case LedgerEntryTypes.CCSFinalisationAdjustment
+                Case EntryTypes.SurchargeRefund
                   Description = drWeekDetail("Description").ToString()
                   Decimal.TryParse(drWeekDetail("Amount").ToString, Payments)
                   RunningBalance -= Payments

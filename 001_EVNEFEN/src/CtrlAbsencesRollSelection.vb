@@ -4,6 +4,7 @@ Imports CrystalDecisions
 Imports CrystalDecisions.CrystalReports
 Imports CrystalDecisions.ReportSource
 Imports CrystalDecisions.Shared
+Imports EVNEFEN.clsYearWeekDates
 
 ''' <summary>
 ''' Selection screen for the absences roll; Print builds the rows into dtReportDataTable and shows
@@ -35,7 +36,7 @@ Public Class CtrlAbsencesRollSelection
 
     Private Sub CtrlAbsencesRollSelection_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Load Classes
-        Dim dtClasses As DataTable = gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & CliEnum.Classification.Class_Classification & " order by Name")
+        Dim dtClasses As DataTable = gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & TypeOfClassification.ClassType & " order by Name")
         dtClasses.TableName = "Class"
         dsReportDataSet.Tables.Add(dtClasses)
         ' Binding to the DataTable makes each selected item a DataRowView, which both report

@@ -25,7 +25,7 @@ Public Class CtrlBookingsSelection
 
         ' The table is added to dsReportDataSet and bound to lbClasses. Each selected item is a
         ' DataRowView, so the report queries can read its ID or ClassificationsGUID column.
-        Dim dtClasses As DataTable = gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & CInt(ITemType.Classification) & " order by Name")
+        Dim dtClasses As DataTable = gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & CInt(TypeOfClassification.ClassType) & " order by Name")
         dtClasses.TableName = "Class"
         Me.dsReportDataSet.Tables.Add(dtClasses)
         lbClasses.DataSource = dtClasses

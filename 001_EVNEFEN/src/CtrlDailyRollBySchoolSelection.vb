@@ -42,8 +42,8 @@ Public Class CtrlDailyRollBySchoolSelection : Implements IPrint
         Me.BackColor = Color.LightGreen
 
 
-        lblTypeOfCare.Visible = clsCentreDetails.CentreType = CentreType.VAC
-        cmbTOC.Visible = clsCentreDetails.CentreType = CentreType.VAC
+        lblTypeOfCare.Visible = clsCentreDetails.CentreType = TypeOfCentre.OSHC
+        cmbTOC.Visible = clsCentreDetails.CentreType = TypeOfCentre.OSHC
 
         sSQL = "select * from Classifications where TypeID = " & 9 & " order by Name"
 
@@ -93,7 +93,7 @@ Public Class CtrlDailyRollBySchoolSelection : Implements IPrint
         bSaturdaySelected = chkSaturday.Checked
         bSundaySelected = chkSunday.Checked
 
-        If clsCentreDetails.CentreType = CentreType.VAC Then
+        If clsCentreDetails.CentreType = TypeOfCentre.OSHC Then
 
             If cmbTOC.SelectedIndex = -1 Then
                 MsgBox("No Type of Care Selected", , "OOPS - Type of Care Required")
@@ -222,7 +222,7 @@ Public Class CtrlDailyRollBySchoolSelection : Implements IPrint
             " FROM (((AccountTransactions INNER JOIN Children ON AccountTransactions.ChildGUID = Children.ChildrenGUID) INNER JOIN Sessions ON AccountTransactions.EntryGuid = Sessions.SessionsGUID) INNER JOIN Classifications ON Sessions.ClassGUID = Classifications.ClassificationsGUID) INNER JOIN Classifications AS Classifications_1 ON Children.SchoolGuid = Classifications_1.ClassificationsGUID " &
             " WHERE AccountTransactions.EntryType  = " & 2 & " And AccountTransactions.YearWeek = '" & SelectedWeek & "' And AccountTransactions.TransDate In " & weekdays &
             " And Classifications_1.ClassificationsGUID In " & SelectedSchoolsGuid &
-            IIf(clsCentreDetails.CentreType = CentreType.VAC, " And " & sqlTypeOfCare, "") &
+            IIf(clsCentreDetails.CentreType = TypeOfCentre.OSHC, " And " & sqlTypeOfCare, "") &
             " Order By AccountTransactions.TransDate, Classifications_1.Name, Children.Surname, Children.Firstname "
 
 

@@ -640,7 +640,7 @@ Public Class CtrlDailyRollSelection : Implements IPrint
             Dim myreportSection1 As Section = rptUsed.ReportDefinition.Sections("Section3")
 
             Dim Heading11 As FieldObject = myreportSection.ReportObjects("Heading11")
-            Dim Heading12 As FieldObject = myreportSection.ReportObjects("Heading12")
+            Dim Heading12 As FieldObject = myreportSection1.ReportObjects("Heading12")
             If Width1 = 0 Then
                 Heading11.ObjectFormat.EnableSuppress = True
                 Heading12.ObjectFormat.EnableSuppress = True
@@ -661,7 +661,7 @@ Public Class CtrlDailyRollSelection : Implements IPrint
             End If
 
             Dim Heading21 As FieldObject = myreportSection.ReportObjects("Heading21")
-            Dim Heading22 As FieldObject = myreportSection.ReportObjects("Heading22")
+            Dim Heading22 As FieldObject = myreportSection1.ReportObjects("Heading22")
             If Width2 = 0 Then
                 Heading21.ObjectFormat.EnableSuppress = True
                 Heading22.ObjectFormat.EnableSuppress = True
@@ -684,7 +684,7 @@ Public Class CtrlDailyRollSelection : Implements IPrint
 
 
             Dim Heading31 As FieldObject = myreportSection.ReportObjects("Heading31")
-            Dim Heading32 As FieldObject = myreportSection.ReportObjects("Heading32")
+            Dim Heading32 As FieldObject = myreportSection1.ReportObjects("Heading32")
             If Width3 = 0 Then
                 Heading31.ObjectFormat.EnableSuppress = True
                 Heading32.ObjectFormat.EnableSuppress = True
@@ -704,7 +704,7 @@ Public Class CtrlDailyRollSelection : Implements IPrint
 
 
             Dim Heading41 As FieldObject = myreportSection.ReportObjects("Heading41")
-            Dim Heading42 As FieldObject = myreportSection.ReportObjects("Heading42")
+            Dim Heading42 As FieldObject = myreportSection1.ReportObjects("Heading42")
             If Width4 = 0 Then
                 Heading41.ObjectFormat.EnableSuppress = True
                 Heading42.ObjectFormat.EnableSuppress = True
@@ -723,7 +723,7 @@ Public Class CtrlDailyRollSelection : Implements IPrint
             End If
 
             Dim Heading51 As FieldObject = myreportSection.ReportObjects("Heading51")
-            Dim Heading52 As FieldObject = myreportSection.ReportObjects("Heading52")
+            Dim Heading52 As FieldObject = myreportSection1.ReportObjects("Heading52")
             If Width5 = 0 Then
                 Heading51.ObjectFormat.EnableSuppress = True
                 Heading52.ObjectFormat.EnableSuppress = True
@@ -742,7 +742,7 @@ Public Class CtrlDailyRollSelection : Implements IPrint
             End If
 
             Dim Heading61 As FieldObject = myreportSection.ReportObjects("Heading61")
-            Dim Heading62 As FieldObject = myreportSection.ReportObjects("Heading62")
+            Dim Heading62 As FieldObject = myreportSection1.ReportObjects("Heading62")
             If Width6 = 0 Then
                 Heading61.ObjectFormat.EnableSuppress = True
                 Heading62.ObjectFormat.EnableSuppress = True
@@ -761,7 +761,7 @@ Public Class CtrlDailyRollSelection : Implements IPrint
             End If
 
             Dim Heading71 As FieldObject = myreportSection.ReportObjects("Heading71")
-            Dim Heading72 As FieldObject = myreportSection.ReportObjects("Heading72")
+            Dim Heading72 As FieldObject = myreportSection1.ReportObjects("Heading72")
             If Width7 = 0 Then
                 Heading71.ObjectFormat.EnableSuppress = True
                 Heading72.ObjectFormat.EnableSuppress = True
@@ -780,7 +780,7 @@ Public Class CtrlDailyRollSelection : Implements IPrint
             End If
 
             Dim Heading81 As FieldObject = myreportSection.ReportObjects("Heading81")
-            Dim Heading82 As FieldObject = myreportSection.ReportObjects("Heading82")
+            Dim Heading82 As FieldObject = myreportSection1.ReportObjects("Heading82")
             If Width8 = 0 Then
                 Heading81.ObjectFormat.EnableSuppress = True
                 Heading82.ObjectFormat.EnableSuppress = True

@@ -34,9 +34,9 @@ Public Class CtrlExcursionListingByClass
         If ListType = "By Class" Then
             ' Both lists come from Classifications and differ only in TypeID. Names are sorted for
             ' the list box.
-            dtListOfClasses = gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & ClassificationType.ClassClassification & " order by Name")
+            dtListOfClasses = gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & TypeOfClassification.ClassType & " order by Name")
         Else
-            dtListOfClasses = gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & ClassificationType.Other & " order by Name")
+            dtListOfClasses = gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & TypeOfClassification.ExcursionType & " order by Name")
         End If
 
         dtListOfClasses.TableName = "Class"
@@ -160,7 +160,7 @@ Public Class CtrlExcursionListingByClass
             sqlstring = " Select Classifications.Name & ' (Max-' & Classifications.Maximum & ')   ' & format(Transactions.Transdate,'ddd dd MMM yyyy') as GroupName, Transactions.TransDate, " & _
             "Transactions.BookingAllocation as Allocation, Children.Surname & ' ' & Children.FirstName as ChildsName, Transactions.EntryType  FROM((Transactions" & _
             " INNER JOIN Children ON Transactions.ChildID = Children.ID) INNER JOIN Sessions On Transactions.EntryID = Sessions.ID) " & _
-            "INNER JOIN Classifications On Sessions.ClassID = Classifications.ID  WHERE Transactions.EntryType = " & TransType.BookingTransaction & " And Transactions.YearWeek = '" & Replace(SelectedWeek, "'", "''") & "'" & _
+            "INNER JOIN Classifications On Sessions.ClassID = Classifications.ID  WHERE Transactions.EntryType = " & EntryTypes.Fees & " And Transactions.YearWeek = '" & Replace(SelectedWeek, "'", "''") & "'" & _
             " And Transactions.DayOfWeekNo In " & dayString & "  And " & whereString & " And Children.Visible = -1  ORDER BY Classifications.Name, Transactions.TransDate, Transactions.BookingAllocation, " & _
             "Children.Surname, Children.FirstName "
         Else
@@ -168,7 +168,7 @@ Public Class CtrlExcursionListingByClass
 
             sqlstring = " Select Classifications.Name & ' (Max-' & Classifications.Maximum & ')   ' & format(Transactions.Transdate,'ddd dd MMM yyyy') as GroupName, Transactions.TransDate, " & _
             "Transactions.ExcursionAllocation as Allocation, Children.Surname & ' ' & Children.FirstName as ChildsName, Transactions.EntryType  FROM (Transactions" & _
-            " INNER JOIN Children ON Transactions.ChildID = Children.ID) INNER JOIN Classifications ON Transactions.ExcursionID = Classifications.ID  WHERE Transactions.EntryType = " & TransType.BookingTransaction & " And Transactions.YearWeek = '" & Replace(SelectedWeek, "'", "''") & "'" & _
+            " INNER JOIN Children ON Transactions.ChildID = Children.ID) INNER JOIN Classifications ON Transactions.ExcursionID = Classifications.ID  WHERE Transactions.EntryType = " & EntryTypes.Fees & " And Transactions.YearWeek = '" & Replace(SelectedWeek, "'", "''") & "'" & _
             " And Transactions.DayOfWeekNo In " & dayString & "  And " & whereString & " And Children.Visible = -1  ORDER BY Classifications.Name, Transactions.TransDate, Transactions.BookingAllocation, " & _
             "Children.Surname, Children.FirstName "
         End If
@@ -240,7 +240,7 @@ Public Class CtrlExcursionListingByClass
             sqlstring = " Select Classifications.Name & ' (Max-' & Classifications.Maximum & ')   ' & format(AccountTransactions.Transdate,'ddd dd MMM yyyy') as GroupName, AccountTransactions.TransDate, " & _
             "AccountTransactions.BookingAllocation as Allocation, Children.Surname & ' ' & Children.FirstName as ChildsName, AccountTransactions.EntryType  FROM((AccountTransactions" & _
             " INNER JOIN Children ON AccountTransactions.ChildGuid = Children.ChildrenGuid) INNER JOIN Sessions On AccountTransactions.EntryGuid = Sessions.SessionsGuid) " & _
-            "INNER JOIN Classifications On Sessions.ClassGuid = Classifications.ClassificationsGuid  WHERE AccountTransactions.EntryType = " & TransType.BookingTransaction & " And AccountTransactions.YearWeek = '" & Replace(SelectedWeek, "'", "''") & "'" & _
+            "INNER JOIN Classifications On Sessions.ClassGuid = Classifications.ClassificationsGuid  WHERE AccountTransactions.EntryType = " & EntryTypes.Fees & " And AccountTransactions.YearWeek = '" & Replace(SelectedWeek, "'", "''") & "'" & _
             " and AccountTransactions.TransDate In " & dayString & "  And " & whereString & " And Children.Visible = -1  ORDER BY Classifications.Name, AccountTransactions.TransDate, AccountTransactions.BookingAllocation, " & _
             "Children.Surname, Children.FirstName "
         Else
@@ -248,7 +248,7 @@ Public Class CtrlExcursionListingByClass
 
             sqlstring = " Select Classifications.Name & ' (Max-' & Classifications.Maximum & ')   ' & format(AccountTransactions.Transdate,'ddd dd MMM yyyy') as GroupName, AccountTransactions.TransDate, " & _
             "AccountTransactions.ExcursionAllocation as Allocation, Children.Surname & ' ' & Children.FirstName as ChildsName, AccountTransactions.EntryType  FROM (AccountTransactions" & _
-            " INNER JOIN Children ON AccountTransactions.ChildGuid = Children.ChildrenGuid) INNER JOIN Classifications ON AccountTransactions.ExcursionGuid = Classifications.ClassificationsGuid  WHERE AccountTransactions.EntryType = " & TransType.BookingTransaction & " And AccountTransactions.YearWeek = '" & Replace(SelectedWeek, "'", "''") & "'" & _
+            " INNER JOIN Children ON AccountTransactions.ChildGuid = Children.ChildrenGuid) INNER JOIN Classifications ON AccountTransactions.ExcursionGuid = Classifications.ClassificationsGuid  WHERE AccountTransactions.EntryType = " & EntryTypes.Fees & " And AccountTransactions.YearWeek = '" & Replace(SelectedWeek, "'", "''") & "'" & _
             " and AccountTransactions.TransDate In " & dayString & "  And " & whereString & " And Children.Visible = -1  ORDER BY Classifications.Name, AccountTransactions.TransDate, AccountTransactions.BookingAllocation, " & _
             "Children.Surname, Children.FirstName "
         End If

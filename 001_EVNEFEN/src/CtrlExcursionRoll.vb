@@ -1,4 +1,5 @@
 Imports CrystalDecisions.CrystalReports.Engine
+Imports EVNEFEN.clsYearWeekDates
 
 ''' <summary>
 ''' User control for printing the excursion roll. It lists excursions from the entered week onward

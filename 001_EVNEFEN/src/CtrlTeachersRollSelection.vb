@@ -1,5 +1,6 @@
 Imports System.data.OleDb
 Imports KindyManager.Reports
+Imports EVNEFEN.clsYearWeekDates
 
 Public Class CtrlTeachersRollSelection
     Implements IPrint

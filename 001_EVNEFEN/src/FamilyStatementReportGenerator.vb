@@ -22,7 +22,7 @@ Public MustInherit Class FamilyStatementReportGenerator
     ''' Builds the statement for every visible child of one family over the year-week range. The
     ''' options callback runs after the centre defaults, so it can override any of them.
     ''' </summary>
-    Public Shared Function GeneratePDFDocument(familyGuid As String, yearWeekStart As String, yearWeekEnd As String, reportOptionsCreator As Action(Of SubsidyReportOptions)) As Task(Of MigraDoc.DocumentObjectModel.Document)
+    Public Shared Function GeneratePDFDocument(familyGuid As String, yearWeekStart As String, yearWeekEnd As String, reportOptionsCreator As Action(Of SubsidyReportOptions)) As Task(Of MigraDocCore.DocumentObjectModel.Document)
         ' Distinct keeps each child only once. Hidden children are left out.
         Dim dt = gblDBConnector.GetDataTable($"Select distinct c.childrenGuid 
 	                                                            From Children as c 
@@ -48,8 +48,8 @@ Public MustInherit Class FamilyStatementReportGenerator
     ''' </summary>
     Public Shared Function PreviewMultipleEntitlements(families As IEnumerable(Of FamilyDetails), yearWeekStart As String, yearWeekEnd As String, reportOptionsCreator As Action(Of SubsidyReportOptions)) As Task
         ' The task is created but not started here, so no family is queried until that task runs.
-        frmPdfPreviewDialog.ShowDocumentDialog(New Task(Of MigraDoc.DocumentObjectModel.Document)(
-            Function() As MigraDoc.DocumentObjectModel.Document
+        frmPdfPreviewDialog.ShowDocumentDialog(New Task(Of MigraDocCore.DocumentObjectModel.Document)(
+            Function() As MigraDocCore.DocumentObjectModel.Document
                 Dim entitlements As New List(Of KindyManager.Reports.Entities.SubsidyEntitlement)
                 Dim helpers As New CCSReportHelpers
                 Dim reportOptions = CreateDefaultOptions()
@@ -134,7 +134,7 @@ Public MustInherit Class FamilyStatementReportGenerator
         Dim file = FileManager.Instance.CreateFamilyStatementFile(fileName)
 
         ' Save the document...
-        Dim renderer As New MigraDoc.Rendering.PdfDocumentRenderer With {
+        Dim renderer As New MigraDocCore.Rendering.PdfDocumentRenderer With {
             .Document = doc
         }
         ' Rendering finishes before the file is opened, so a rendering failure does not leave an

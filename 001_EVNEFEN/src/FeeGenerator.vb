@@ -236,7 +236,7 @@ Public Class FeeGenerator
         modCCBCalc.CalculatePaymentDue(SummRow)
         ' Out of school hours centres get fee relief entries for BSC, ASC and VAC. Every other
         ' centre type gets only LDC.
-        If clsCentreDetails.CentreType = clsCentreDetails.Centre.OutofSchoolHours Then
+        If clsCentreDetails.CentreType = TypeOfCentre.OSHC Then
             modCCBCalc.CreateFeeReliefTransactions(SummRow, "BSC")
             modCCBCalc.CreateFeeReliefTransactions(SummRow, "ASC")
             modCCBCalc.CreateFeeReliefTransactions(SummRow, "VAC")
@@ -525,14 +525,14 @@ Public Class FeeGenerator
 
 
             Select Case clsCentreDetails.CentreType
-                Case clsCentreDetails.Centre.LongDayCare
+                Case TypeOfCentre.LongDayCare
                     UpdateTransaction(tr, TypeOfCare.LongDayCare, clsCentreDetails.ServiceCCBApprovalDateLDC)
 
-                Case clsCentreDetails.Centre.Occasional
+                Case TypeOfCentre.Occasional
                     UpdateTransaction(tr, TypeOfCare.OccasionalCare, clsCentreDetails.ServiceCCBApprovalDateLDC)
-                Case clsCentreDetails.Centre.Family
+                Case TypeOfCentre.FamilyDayCare
                     UpdateTransaction(tr, TypeOfCare.FamilyDayCare, clsCentreDetails.ServiceCCBApprovalDateLDC)
-                Case clsCentreDetails.Centre.OutofSchoolHours
+                Case TypeOfCentre.OSHC
 
                     UpdateTransaction(tr, TypeOfCare.BeforeSchoolCare, clsCentreDetails.ServiceCCBApprovalDateBSC)
                     UpdateTransaction(tr, TypeOfCare.AfterSchoolCare, clsCentreDetails.ServiceCCBApprovalDateASC)

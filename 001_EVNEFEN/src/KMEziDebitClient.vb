@@ -11,7 +11,7 @@ Public Class KMEziDebitClient
     Private EziDebitClient As NonPCIService
 
     Public Sub New()
-        EziDebitClient = New NonPCIService("https://api.ezidebit.com.au/v3-5/nonpci")
+        EziDebitClient = New NonPCIService(My.Settings.KM5_EziPaymentsV3_5DemoNonPCI_NonPCIService)
     End Sub
 
     ''' <summary>

@@ -125,6 +125,21 @@ Public Class OasisBookingListProvider
         Return items
     End Function
 
+    Public Async Function UpdateBookingDetails(bookingId As String, Optional newSignInTime As String = Nothing, Optional newSignOutTime As String = Nothing, Optional removeSignIn As Boolean = False, Optional removeSignOut As Boolean = False, Optional removeSignAbsent As Boolean = False) As Task Implements IBookingListFormProvider.UpdateBookingDetails
+        MessageBox.Show("need to be implemented... " & bookingId)
+        Await Task.FromResult(False)
+    End Function
+
+    ''' <summary>
+    ''' Like ShowSignatureAsync: an absolute URL is downloaded, anything else is base64 image data.
+    ''' </summary>
+    Public Async Function DownloadSignatureAsStream(signature As String) As Task(Of Stream) Implements IBookingListFormProvider.DownloadSignatureAsStream
+        If Uri.IsWellFormedUriString(signature, UriKind.Absolute) Then
+            Return Await HttpUtils.LoadImageStream(signature)
+        End If
+        Return New MemoryStream(Convert.FromBase64String(signature))
+    End Function
+
     Public Async Function RemoveSignIn(bookingId As String) As Task(Of Boolean) Implements IBookingListFormProvider.RemoveSignIn
         MessageBox.Show("need to be implemented... " & bookingId)
         Return Await Task.FromResult(False)

@@ -478,7 +478,7 @@ Public Class clsAccountGenerator
                             ,FORMAT(t.SignedTimeIn, 'HH:mm') as SignedTimeIn
                             ,FORMAT(t.SignedTimeOut, 'HH:mm') as SignedTimeOut
                         From AccountTransactions as t")
-        sqlCmd.Append($" Where t.YearWeek = '{Replace(YW, "'", "''")}' And t.EntryType = {CInt(DataEntryType.eAttendance)} ")
+        sqlCmd.Append($" Where t.YearWeek = '{Replace(YW, "'", "''")}' And t.EntryType = {CInt(EntryTypes.Fees)} ")
         sqlCmd.Append($"   And t.ChildGuid = '{childGuid}' ")
         sqlCmd.Append($"   And t.FeeGenerated = {gblDBConnector.GetBool(True)} ")
         If typeOfCare <> 0 Then
@@ -521,7 +521,7 @@ Public Class clsAccountGenerator
                                                         modDateRoutines.GetMondayDateFromYW(YW),
                                                         sessCode)
                 newRow("ChildGuid") = childGuid.ToString()
-                newRow("EntryType") = DataEntryType.eAttendance
+                newRow("EntryType") = EntryTypes.Fees
                 newRow("YearWeek") = YW
                 newRow("absenceDocumentHeld") = False
                 newRow("Absent") = False
@@ -556,7 +556,7 @@ Public Class clsAccountGenerator
              " where Classifications.ClassificationsGUID = Sessions.ClassGUID and" &
              " AccountTransactions.EntryGuid = Sessions.SessionsGUID and" &
              " AccountTransactions.YearWeek = '" & Replace(yw, "'", "''") & "' and" &
-             " AccountTransactions.EntryType = " & EntryType.eAttendance &
+             " AccountTransactions.EntryType = " & EntryTypes.Fees &
              " order by Classifications.Name"
          )
 
@@ -570,7 +570,7 @@ Public Class clsAccountGenerator
                    " where AccountTransactions.EntryGuid = Sessions.SessionsGUID and" &
                    " AccountTransactions.YearWeek = '" & Replace(yw, "'", "''") & "' and" &
                    " Sessions.ClassGUID = '" & drClass("ClassificationsGUID").ToString() & "' and" &
-                   " AccountTransactions.EntryType = " & EntryType.eAttendance
+                   " AccountTransactions.EntryType = " & EntryTypes.Fees
 
             Dim dtClsData As DataTable = gblDBConnector.GetDataTable(sqlCmd)
             dtClsData.Columns.Add("Abs", GetType(Boolean))
@@ -769,7 +769,7 @@ Public Class clsAccountGenerator
 	                                        IIf(trans.FeeGenerated = True Or s.Cost Is Null, trans.Amount, s.Cost) as Amount	
                                         from AccountTransactions as trans
                                         Left Join Sessions as s On trans.EntryGuid = s.SessionsGuid
-                                        where YearWeek between '{Replace(startYearWeek, "'", "''")}' and '{Replace(endYearWeek, "'", "''")}' and ChildGUID = '{childGuid}' and EntryType = {CInt(DataEntryType.eAttendance)} order by TransDate")
+                                        where YearWeek between '{Replace(startYearWeek, "'", "''")}' and '{Replace(endYearWeek, "'", "''")}' and ChildGUID = '{childGuid}' and EntryType = {CInt(EntryTypes.Fees)} order by TransDate")
     End Function
     ''' <summary>
     ''' The inner join drops template rows whose session no longer exists. The class's type of care

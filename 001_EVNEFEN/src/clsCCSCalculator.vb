@@ -279,7 +279,7 @@ RetrieveChildCCSInfoFromSubmittedOOSC:
         Dim isSchoolAge As Boolean = BoolCheck(drc("IsSchoolAge"))
 
         ' Kindergarten centres always use the school-age rate cap, whatever the child's flag says.
-        If clsCentreDetails.CentreType = CentreTypeEnum.KinderGarden Then
+        If clsCentreDetails.CentreType = TypeOfCentre.PreSchool Then
             isSchoolAge = True
         End If
 

@@ -1,5 +1,5 @@
 Imports System.IO
-Imports MigraDoc.DocumentObjectModel
+Imports MigraDocCore.DocumentObjectModel
 Imports KindyManager.Reports
 
 Public Class frmAccountEntryPrintOptions

@@ -6,7 +6,7 @@ Public Class frmAttendanceByAgeGroupReport
     Protected Overrides Sub OnLoad(ByVal e As EventArgs)
         MyBase.OnLoad(e)
 
-        Dim dt As DataTable = gblDBConnector.GetDataTable("Select * from Classifications where TypeID = " & ClassificationTypes.AgeGroup & " order by Name")
+        Dim dt As DataTable = gblDBConnector.GetDataTable("Select * from Classifications where TypeID = " & TypeOfClassification.AgeGroupType & " order by Name")
         dt.TableName = "Ages"
         ds.Tables.Add(dt)
 
@@ -119,7 +119,7 @@ Public Class frmAttendanceByAgeGroupReport
 
         Dim dttemp As DataTable = gblDBConnector.GetDataTable(sSQL)
 
-        Dim dt As DataTable = gblDBConnector.GetDataTable("Select Code, Name From Classifications Where TypeID = " & ClassificationTypes.AgeGroup)
+        Dim dt As DataTable = gblDBConnector.GetDataTable("Select Code, Name From Classifications Where TypeID = " & TypeOfClassification.AgeGroupType)
         dt.Columns.Add("intNumberOfMonths", GetType(Integer))
         For Each dro As DataRow In dt.Rows
             ' Each age group's Code is read as its upper age limit in months. A Code that does not

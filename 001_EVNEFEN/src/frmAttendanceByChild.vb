@@ -15,7 +15,7 @@ Public Class frmAttendanceByChild
         MyBase.OnLoad(e)
 
         Dim DT As DataTable
-        DT = gblDBConnector.GetDataTable("Select * from Classifications where TypeID = " & clsClassifications.ClassTypes.classes & " order by Name")
+        DT = gblDBConnector.GetDataTable("Select * from Classifications where TypeID = " & TypeOfClassification.ClassType & " order by Name")
         DT.TableName = "Class"
         ds.Tables.Add(DT)
         lbClasses.DataSource = DT
@@ -88,7 +88,7 @@ Public Class frmAttendanceByChild
                     & "INNER Join Classifications On Sessions.ClassGuid = Classifications.ClassificationsGuid) ON Children.ChildrenGuid = T.ChildGuid "
 
                 ' Doubling single quotes keeps the typed week inside the SQL string literal.
-                strSQL = strSQL & " WHERE T.YearWeek Between '" & txtStartYW.Text.Replace("'", "''") & "' And '" & txtEndYW.Text.Replace("'", "''") & "' AND T.EntryType = " & clsTransactions.transEntryType.Attendance & " And T.EntryType = " & clsTransactions.transEntryType.Attendance & " And T.FeeGenerated = -1 "
+                strSQL = strSQL & " WHERE T.YearWeek Between '" & txtStartYW.Text.Replace("'", "''") & "' And '" & txtEndYW.Text.Replace("'", "''") & "' AND T.EntryType = " & EntryTypes.Fees & " And T.EntryType = " & EntryTypes.Fees & " And T.FeeGenerated = -1 "
 
                 If chkIncludeABS.Checked = False Then
                     strSQL = strSQL & " and T.Absent = 0 "
@@ -116,7 +116,7 @@ Public Class frmAttendanceByChild
                    & " From Children INNER Join ((Transactions INNER Join Sessions On Transactions.EntryID = Sessions.ID) " _
                    & "INNER Join Classifications On Sessions.ClassID = Classifications.ID) ON Children.ID = Transactions.ChildID "
 
-                strSQL = strSQL & " WHERE Transactions.YearWeek Between '" & txtStartYW.Text.Replace("'", "''") & "' And '" & txtEndYW.Text.Replace("'", "''") & "' AND Transactions.EntryType = " & clsTransactions.transEntryType.Attendance & " And Transactions.EntryType = " & clsTransactions.transEntryType.Attendance & " And Transactions.SessionType <> 'ISS Regular Hrs' and Transactions.SessionType <> 'ISS Absence'  And Transactions.FeeGenerated = -1 "
+                strSQL = strSQL & " WHERE Transactions.YearWeek Between '" & txtStartYW.Text.Replace("'", "''") & "' And '" & txtEndYW.Text.Replace("'", "''") & "' AND Transactions.EntryType = " & EntryTypes.Fees & " And Transactions.EntryType = " & EntryTypes.Fees & " And Transactions.SessionType <> 'ISS Regular Hrs' and Transactions.SessionType <> 'ISS Absence'  And Transactions.FeeGenerated = -1 "
                 If chkIncludeABS.Checked = False Then
                     strSQL = strSQL & " and Transactions.SessionType <> 'Hrs Additional Absence'  and Transactions.SessionType <> 'Hrs Absence'  and Transactions.SessionType <> 'Hrs Additional Absence' "
                 End If

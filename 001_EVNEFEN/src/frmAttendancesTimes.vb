@@ -1,5 +1,6 @@
 Imports System.Threading
 Imports Janus.Windows
+Imports Janus.Windows.GridEX
 Imports EVNEFEN.AttendancesFeeControls
 Imports System.Windows.Threading
 Imports System.Data.SqlClient
@@ -144,7 +145,7 @@ Public Class frmAttendancesTimes
                             End Sub)
     End Sub
 
-    Private Sub grdAttendances_EditingCell(sender As Object, e As GridEX.EditingCellEventArgs) Handles grdAttendances.EditingCell
+    Private Sub grdAttendances_EditingCell(sender As Object, e As EditingCellEventArgs) Handles grdAttendances.EditingCell
         Dim row As GridEXRow = grdAttendances.GetRow()
         Dim isAbsent As Boolean = BoolCheck(row.Cells("IsAbsent").Value)
         ' Clears any earlier row error as soon as editing starts, so the error shows only until
@@ -229,7 +230,7 @@ Public Class frmAttendancesTimes
         End If
     End Sub
 
-    Private Sub grdAttendances_CellEdited(sender As Object, e As GridEX.ColumnActionEventArgs) Handles grdAttendances.CellEdited
+    Private Sub grdAttendances_CellEdited(sender As Object, e As ColumnActionEventArgs) Handles grdAttendances.CellEdited
         Dim row As GridEXRow = grdAttendances.GetRow()
         GridCellEdited(row, e.Column.Key)
     End Sub

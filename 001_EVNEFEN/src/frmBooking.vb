@@ -1,6 +1,8 @@
 Imports System.Data.OleDb
 Imports VALLANOR.CCS.Client
 Imports CCSServiceProxy
+Imports EVNEFEN.clsYearWeekDates
+Imports EVNEFEN.clsCentreDetails
 
 Public Class frmBooking
 

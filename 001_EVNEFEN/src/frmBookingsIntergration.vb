@@ -17,8 +17,8 @@ Public Class frmBookingsIntergration
         trainingModeActivated = My.Settings.KM_KioskTrainingModeActivated
 
         kioskApiClient = New AdminApiClient(If(trainingModeActivated,
-            "https://admin-testing.service.example",
-            "https://admin.service.example"))
+            My.Settings.KM_AdminServiceTestingUrl,
+            My.Settings.KM_AdminServiceUrl))
 
         ' Captured during Load, so it is the form's own UI thread. The worker-thread helpers rely
         ' on this when they marshal control updates.

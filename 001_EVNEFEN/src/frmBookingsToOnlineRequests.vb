@@ -20,7 +20,7 @@ Public Class frmBookingsToOnlineRequests
 
         trainingModeActivated = My.Settings.KM_KioskTrainingModeActivated
         ' Training mode sends requests to the testing service instead of the live one.
-        kioskApiClient = New AdminApiClient(If(trainingModeActivated, "https://admin-testing.childcare.example", "https://admin.childcare.example"))
+        kioskApiClient = New AdminApiClient(If(trainingModeActivated, My.Settings.KM_AdminChildcareTestingUrl, My.Settings.KM_AdminChildcareUrl))
         uiDispatcher = System.Windows.Threading.Dispatcher.CurrentDispatcher
         bookingsManager = New KmApi.OnlineBookingsManager(Nothing)
 

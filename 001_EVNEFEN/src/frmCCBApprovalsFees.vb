@@ -40,7 +40,7 @@ Public Class frmCCBApprovalsFees
         lblDisplayTOC.Left = 130
 
         'check if new statspack layout is different
-        If clsCentreDetails.CentreType = _CentreType.Statspack Then
+        If clsCentreDetails.CentreType = TypeOfCentre.OSHC Then
             lblApprovalType.Visible = True
             cmbApprovalType.Visible = True
             'Enable Type Of Care option 
@@ -49,24 +49,24 @@ Public Class frmCCBApprovalsFees
             ' SelectedApprovalID empty until a choice is made.
             GridFees.RootTable.Columns("RateMax").Visible = False
             GridFees.RootTable.Columns("RateMin").Caption = "Rate $"
-        ElseIf clsCentreDetails.CentreType = _CentreType.LDC Then
+        ElseIf clsCentreDetails.CentreType = TypeOfCentre.LongDayCare Then
             SelectedTypeOfCare = "LDC"
             SelectedApprovalID = clsCentreDetails.ServiceCCBApprovalIDLDC
             lblDisplayTOC.Text = "LDC"
             GridFees.RootTable.Columns("RateMax").Visible = False
-        ElseIf clsCentreDetails.CentreType = _CentreType.OCC Then
+        ElseIf clsCentreDetails.CentreType = TypeOfCentre.Occasional Then
             SelectedTypeOfCare = "OCC"
             SelectedApprovalID = clsCentreDetails.ServiceCCBApprovalIDOCC
             lblDisplayTOC.Text = "OCC"
             GridFees.RootTable.Columns("RateMax").Visible = False
             GridFees.RootTable.Columns("RateMin").Caption = "Rate $"
-        ElseIf clsCentreDetails.CentreType = _CentreType.PS Then
+        ElseIf clsCentreDetails.CentreType = TypeOfCentre.PreSchool Then
             SelectedTypeOfCare = "PS"
             SelectedApprovalID = clsCentreDetails.ServiceCCBApprovalIDPS
             lblDisplayTOC.Text = "PS"
             GridFees.RootTable.Columns("RateMax").Visible = False
             GridFees.RootTable.Columns("RateMin").Caption = "Rate $"
-        ElseIf clsCentreDetails.CentreType = _CentreType.FDC Then
+        ElseIf clsCentreDetails.CentreType = TypeOfCentre.FamilyDayCare Then
             SelectedTypeOfCare = "FDC"
             SelectedApprovalID = clsCentreDetails.ServiceCCBApprovalIDFDC
             lblDisplayTOC.Text = "FDC"
@@ -112,7 +112,7 @@ Public Class frmCCBApprovalsFees
         GridFees.RootTable.Columns("AgeGroup").ValueList.Clear()
         GridFees.RootTable.Columns("Period").ValueList.Clear()
         GridFees.RootTable.Columns("Period").ValueList.Add(New Janus.Windows.GridEX.GridEXValueListItem("", ""))
-        If clsCentreDetails.CentreType = _CentreType.Statspack Then
+        If clsCentreDetails.CentreType = TypeOfCentre.OSHC Then
             GridFees.RootTable.Columns("AgeGroup").ValueList.Add(New Janus.Windows.GridEX.GridEXValueListItem("", ""))
             GridFees.RootTable.Columns("AgeGroup").ValueList.Add(New Janus.Windows.GridEX.GridEXValueListItem("36 Months - Preschool Age", "36 Months - Preschool Age"))
             GridFees.RootTable.Columns("AgeGroup").ValueList.Add(New Janus.Windows.GridEX.GridEXValueListItem("Over Preschool Age", "Over Preschool Age"))
@@ -374,7 +374,7 @@ Public Class frmCCBApprovalsFees
                 ' Only FDC keeps a visible RateMax column, so only FDC uploads a separate maximum.
                 ' An FDC row with an empty RateMax cell still counts as complete, because only
                 ' RateMin is tested above.
-                If clsCentreDetails.CentreType = _CentreType.FDC Then
+                If clsCentreDetails.CentreType = TypeOfCentre.FamilyDayCare Then
                     FeesDetail.RateMax = CDec(DataGridRow.Cells("RateMax").Text.ToString)
                 Else
                     ' Every type except FDC sends the single rate as both minimum and maximum,

@@ -134,7 +134,7 @@ Public Class frmCCSBooking
 
     ' One table feeds both grids' dropdowns. It also serves the ClassificationsGuid lookups in
     ' both CellValueChanged handlers.
-    _dtAdditionalFee = gblDBConnector.GetDataTable(String.Format("Select ClassificationsGuid, Code, Code + ' - ' + Name as Name, SubsidyValue From Classifications Where TypeID = {0} Order By Name", CInt(ClassicType.AdditionalFee)))
+    _dtAdditionalFee = gblDBConnector.GetDataTable(String.Format("Select ClassificationsGuid, Code, Code + ' - ' + Name as Name, SubsidyValue From Classifications Where TypeID = {0} Order By Name", CInt(TypeOfClassification.AdditionalFee)))
     grdBooking.DropDowns("ddAdditionalFee").DataSource = _dtAdditionalFee
     grdTemplate.DropDowns("ddAdditionalFee").DataSource = _dtAdditionalFee
 
@@ -306,7 +306,7 @@ Public Class frmCCSBooking
 
     dtSessions = gblDBConnector.GetDataTable("Select Sessions.Name as SessName,Classifications.Code as ClassName, Hours, Start,Finish,Cost, Sessions.SessionsGuid, Classifications.TypeOfCare from Sessions,Classifications " &
                                                     " where Classifications.ClassificationsGUID = Sessions.ClassGUID and " &
-                                                    "Classifications.TypeID = " & CInt(ClassicType.CareType) & " and Sessions.Visible " &
+                                                    "Classifications.TypeID = " & CInt(TypeOfClassification.ClassType) & " and Sessions.Visible " &
                                                     " Order By Classifications.Name, Sessions.Name ")
     dtSessions.TableName = "SessionsTable"
     ' The display name is "ClassName - SessName". Class "A" with session "B" gives "A - B".
@@ -336,7 +336,7 @@ Public Class frmCCSBooking
 
     Dim dtBusRun As DataTable
     Dim dsBusRun As New DataSet
-    dtBusRun = gblDBConnector.GetDataTable("Select ClassificationsGUID as BusRunGuid, Code, Name from Classifications Where Classifications.TypeID = " & CInt(ClassicType.BusRun))
+    dtBusRun = gblDBConnector.GetDataTable("Select ClassificationsGUID as BusRunGuid, Code, Name from Classifications Where Classifications.TypeID = " & CInt(TypeOfClassification.BusRunType))
     dtBusRun.TableName = "BusRunTable"
 
     dsBusRun.Tables.Add(dtBusRun)
@@ -597,7 +597,7 @@ Public Class frmCCSBooking
 
       dayCheck.Add(ds)
 
-      If String.Format("{0}", dr("DayOfWeekNo")) = CInt(DayOfWeekEnum.Undefined) Then
+      If String.Format("{0}", dr("DayOfWeekNo")) = 0 Then
           dr.SetColumnError("DayOfWeekNo", "Week Day Not Selected - Really?")
       End If
 

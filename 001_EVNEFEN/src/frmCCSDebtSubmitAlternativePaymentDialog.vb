@@ -2,6 +2,7 @@ Imports Autofac
 Imports VALLANOR.CCS.Client
 Imports VALLANOR.CCS.Client.Constants
 Imports VALLANOR.CCS.Client.Entities.Debts
+Imports EVNEFEN.CCS.Extensions
 
 Public Class frmCCSDebtSubmitAlternativePaymentDialog
     Private mServiceId As String

@@ -144,7 +144,7 @@ Partial Public Class frmCCSEnrolmentArrangement
         bookingDataTable = gblDBConnector.GetDataTable(sqlQuery)
     End Sub
 
-    Private Sub btnDeleteEnrolment_Click(sender As Object, e As EventArgs)
+    Private Sub btnDeleteEnrolment_Click(sender As Object, e As EventArgs) Handles btnDeleteEnrolment.Click
         ' Once an enrolment ID exists, only a super user may delete.
         If Not clsCentreDetails.IsSuperUser AndAlso Not String.IsNullOrEmpty(txtEnrolmentID.Text) Then
             Me.ShowErrorMessage("Submitted enrolment can not be deleted. Call us if you need help.", "Unsuccessful")
@@ -159,7 +159,7 @@ Partial Public Class frmCCSEnrolmentArrangement
         End If
     End Sub
 
-    Private Sub btnReenrol_Click(sender As Object, e As EventArgs)
+    Private Sub btnReenrol_Click(sender As Object, e As EventArgs) Handles btnReenrol.Click
         ' Re-enrolling requires the start date to differ from the value held in Tag.
         If txtStartDate.Text = txtStartDate.Tag Then
             Me.ShowErrorMessage("The Start Date should be changed first.", "Unsuccessful")
@@ -170,7 +170,7 @@ Partial Public Class frmCCSEnrolmentArrangement
         SubmitEnrolment(True)
     End Sub
 
-    Private Sub lkUnlockStartDate_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub lkUnlockStartDate_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lkUnlockStartDate.LinkClicked
         MessageBox.Show("If you already upload session reports, changing the start date might affect previous payments for this enrolment.")
         txtStartDate.ReadOnly = False
     End Sub
@@ -199,7 +199,7 @@ Partial Public Class frmCCSEnrolmentArrangement
         End If
     End Sub
 
-    Private Sub lblUpdateGuardianDetails_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub lblUpdateGuardianDetails_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblUpdateGuardianDetails.LinkClicked
         ' Only an exact dd/MM/yyyy date is accepted. On failure nothing is written, but the label
         ' highlights are still cleared.
         Dim dob As Object = DateTimeUtils.ParseFormattedDateOrDefault(txtIndividualDateOfBirth.Text, Date.MinValue, {"dd/MM/yyyy"})
@@ -209,7 +209,7 @@ Partial Public Class frmCCSEnrolmentArrangement
         lblIndividualCRN.BackColor = Color.Transparent
     End Sub
 
-    Private Sub lblUpdateChildDetails_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub lblUpdateChildDetails_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblUpdateChildDetails.LinkClicked
         Dim dob As Object = DateTimeUtils.ParseFormattedDateOrDefault(txtChildDateOfBirth.Text, Date.MinValue, {"dd/MM/yyyy"})
         Dim crn As String = Replace(txtChildCRN.Text, "'", "''")
         If dob <> Date.MinValue Then gblDBConnector.ExecuteNonQuery($"Update Children Set CRN = '{crn}', DOB = #{dob:yyyy-MM-dd}# Where ChildrenGuid = '{childGuid}'")
@@ -217,11 +217,11 @@ Partial Public Class frmCCSEnrolmentArrangement
         lblChildDateOfBirth.BackColor = Color.Transparent
     End Sub
 
-    Private Sub LkUnlockEnrolmentId_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub LkUnlockEnrolmentId_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lkUnlockEnrolmentId.LinkClicked
         txtEnrolmentID.ReadOnly = False
     End Sub
 
-    Private Sub txtStartDate_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtStartDate_TextChanged(sender As Object, e As EventArgs) Handles txtStartDate.TextChanged
         If cboxArrangementType.SelectedValue = "PEA" Then
             ' For "PEA" the end date is the start date plus 90 days, e.g. 01/07 gives 29/09.
             If IsDate(txtStartDate.Text) Then txtEndDate.Text = DateAdd(DateInterval.Day, 90, CDate(txtStartDate.Text))

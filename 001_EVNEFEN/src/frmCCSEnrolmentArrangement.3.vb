@@ -15,10 +15,10 @@ Partial Public Class frmCCSEnrolmentArrangement
         If String.IsNullOrWhiteSpace(enrolment.ArrangementType) Then errors.Add(" - Arrangement Type is required.")
         ' An unset date equals Date's default value and fails here. A start date of today passes,
         ' and any later date fails.
-        If enrolment.StartDate = Nothing Or (enrolment.StartDate > Date.Today) Then errors.Add(" - Invalid Arrangement Start Date, it must be prior or equals the current date.")
-        If enrolment.EndDate.HasValue Then
+        If enrolment.ArrangementStartDate = Nothing Or (enrolment.ArrangementStartDate > Date.Today) Then errors.Add(" - Invalid Arrangement Start Date, it must be prior or equals the current date.")
+        If enrolment.ArrangementEndDate.HasValue Then
             ' The end date must be strictly later, so an end date equal to the start fails.
-            If enrolment.EndDate.Value <= enrolment.StartDate Then errors.Add(" - Invalid Arrangement End Date, it must be greater than the arrangement start date.")
+            If enrolment.ArrangementEndDate.Value <= enrolment.ArrangementStartDate Then errors.Add(" - Invalid Arrangement End Date, it must be greater than the arrangement start date.")
         End If
 
         If enrolment.ArrangementType = "CWA" Then
@@ -29,7 +29,7 @@ Partial Public Class frmCCSEnrolmentArrangement
             End If
             ' A date of birth on the start date passes. Only a later date, or a missing one when a
             ' CRN is given, fails.
-            If Not String.IsNullOrWhiteSpace(enrolment.IndividualCrn) AndAlso (Not enrolment.IndividualDateOfBirth.HasValue OrElse enrolment.IndividualDateOfBirth > enrolment.StartDate) Then errors.Add(" - Individual Date of Birth invalid.")
+            If Not String.IsNullOrWhiteSpace(enrolment.IndividualCrn) AndAlso (Not enrolment.IndividualDateOfBirth.HasValue OrElse enrolment.IndividualDateOfBirth > enrolment.ArrangementStartDate) Then errors.Add(" - Individual Date of Birth invalid.")
         Else
             ' For the rest of the arrangement types, they shouldn't have individual crn and dob
             If Not String.IsNullOrWhiteSpace(enrolment.IndividualFirstName) OrElse Not String.IsNullOrWhiteSpace(enrolment.IndividualLastName) Then errors.Add(" - Individual First and Last Name must be empty for this type of arrangement.")
@@ -39,14 +39,14 @@ Partial Public Class frmCCSEnrolmentArrangement
         If String.IsNullOrWhiteSpace(enrolment.ChildFirstName) OrElse String.IsNullOrWhiteSpace(enrolment.ChildLastName) Then errors.Add(" - Child's name invalid or empty.")
         ' As for the individual: a child's DOB equal to the start date is accepted, and a CRN
         ' without a DOB fails.
-        If Not String.IsNullOrWhiteSpace(enrolment.ChildCrn) AndAlso (Not enrolment.ChildDateOfBirth.HasValue OrElse enrolment.ChildDateOfBirth > enrolment.StartDate) Then errors.Add(" - Child's DOB is invalid.")
+        If Not String.IsNullOrWhiteSpace(enrolment.ChildCrn) AndAlso (Not enrolment.ChildDateOfBirth.HasValue OrElse enrolment.ChildDateOfBirth > enrolment.ArrangementStartDate) Then errors.Add(" - Child's DOB is invalid.")
         ' If the dob was provided then the crn as well
         If enrolment.ChildDateOfBirth.HasValue AndAlso String.IsNullOrWhiteSpace(enrolment.ChildCrn) Then errors.Add(" - Child's CRN is required when provided the child's DOB.")
 
         If enrolment.NoticeType = "200A" And enrolment.DateOfEvent.HasValue Then errors.Add(" - Date of event must be empty for this notice type.")
         ' When DateOfEvent has no value, both comparisons give Nothing and the If treats that as
         ' False, so a 200D notice without a date adds no error here.
-        If enrolment.NoticeType = "200D" AndAlso (enrolment.DateOfEvent < enrolment.StartDate OrElse enrolment.DateOfEvent > Date.Today) Then errors.Add(" - Date of event is invalid.")
+        If enrolment.NoticeType = "200D" AndAlso (enrolment.DateOfEvent < enrolment.ArrangementStartDate OrElse enrolment.DateOfEvent > Date.Today) Then errors.Add(" - Date of event is invalid.")
 
         If enrolment.ArrangementType = "CWA" OrElse enrolment.ArrangementType = "CWA" Then
             If String.IsNullOrWhiteSpace(enrolment.SessionIndicator) Then errors.Add(" - Session Indicator is required.")
@@ -94,15 +94,15 @@ Partial Public Class frmCCSEnrolmentArrangement
             If enrolment.SessionIndicator = "R" AndAlso enrolment.Sessions.Any(Function(s) s.SessionType <> "ROUTIN") Then errors.Add(" - For Session Indicator = Routine, all sessions must be of type Routine also.")
             If enrolment.SessionIndicator = "C" AndAlso enrolment.Sessions.Any(Function(s) s.SessionType <> "CASUAL") Then errors.Add(" - For Session Indicator = Casual, all sessions must be of type Casual also.")
 
-            If enrolment.Sessions.Any(Function(s) s.SessionType = "ROUTIN" AndAlso String.IsNullOrWhiteSpace(s.SessionDayOfWeek)) Then
+            If enrolment.Sessions.Any(Function(s) s.SessionType = "ROUTIN" AndAlso String.IsNullOrWhiteSpace(s.SessionDay)) Then
                 errors.Add(" - Sessions with type Routine must have the session day specified.")
             End If
 
-            If enrolment.Sessions.Any(Function(s) s.SessionType = "ROUTIN" AndAlso s.SessionStartTime Is Nothing) Then
+            If enrolment.Sessions.Any(Function(s) s.SessionType = "ROUTIN" AndAlso s.StartTime = Nothing) Then
                 errors.Add(" - Sessions with type Routine must have the start time specified.")
             End If
 
-            If enrolment.Sessions.Any(Function(s) s.SessionType = "ROUTIN" AndAlso s.SessionEndTime Is Nothing) Then
+            If enrolment.Sessions.Any(Function(s) s.SessionType = "ROUTIN" AndAlso s.EndTime = Nothing) Then
                 errors.Add(" - Sessions with type Routine must have the end time specified.")
             End If
 

@@ -898,4 +898,59 @@ Partial Class frmCCSEnrolmentArrangement
 
     End Sub
 
+    Friend WithEvents lblEnrolmentID As System.Windows.Forms.Label
+    Friend WithEvents txtSigningPartyFirstName As System.Windows.Forms.TextBox
+    Friend WithEvents lblSigningPartyFirstName As System.Windows.Forms.Label
+    Friend WithEvents txtSigningPartyLastName As System.Windows.Forms.TextBox
+    Friend WithEvents lblSigningPartyLastName As System.Windows.Forms.Label
+    Friend WithEvents lblNoticeType As System.Windows.Forms.Label
+    Friend WithEvents lblArrangementType As System.Windows.Forms.Label
+    Friend WithEvents lblEnrolmentDetails As System.Windows.Forms.Label
+    Friend WithEvents txtSigningPartyOrganisation As System.Windows.Forms.TextBox
+    Friend WithEvents lblSigningPartyOrganisationName As System.Windows.Forms.Label
+    Friend WithEvents lblSigningPartyDetails As System.Windows.Forms.Label
+    Friend WithEvents lblChildDetails As System.Windows.Forms.Label
+    Friend WithEvents lblChildLastName As System.Windows.Forms.Label
+    Friend WithEvents lblChildFirstName As System.Windows.Forms.Label
+    Friend WithEvents lblLateSubmissionReason As System.Windows.Forms.Label
+    Friend WithEvents txtLateSubmissionReason As System.Windows.Forms.TextBox
+    Friend WithEvents lblIsChildInStateCare As System.Windows.Forms.Label
+    Friend WithEvents ckbIsChildInStateCare As System.Windows.Forms.CheckBox
+    Friend WithEvents lblNumberOfWeeksCycle As System.Windows.Forms.Label
+    Friend WithEvents lblSessionIndicator As System.Windows.Forms.Label
+    Friend WithEvents grdWeek1 As Janus.Windows.GridEX.GridEX
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents butWeek1DeleteAll As System.Windows.Forms.Button
+    Friend WithEvents butWeek1Insert As System.Windows.Forms.Button
+    Friend WithEvents butWeek1Delete As System.Windows.Forms.Button
+    Friend WithEvents grdWeek2 As Janus.Windows.GridEX.GridEX
+    Friend WithEvents butWeek2DeleteAll As System.Windows.Forms.Button
+    Friend WithEvents butWeek2Insert As System.Windows.Forms.Button
+    Friend WithEvents butWeek2Delete As System.Windows.Forms.Button
+    Friend WithEvents btnSubmit As System.Windows.Forms.Button
+    Friend WithEvents btnBookingsWeek1 As System.Windows.Forms.Button
+    Friend WithEvents btnBookingsWeek2 As System.Windows.Forms.Button
+    Friend WithEvents pnSigningParty As System.Windows.Forms.Panel
+    Friend WithEvents lkCopySigningPartyFromGuardian As System.Windows.Forms.LinkLabel
+    Friend WithEvents pnMain As System.Windows.Forms.Panel
+    Friend WithEvents lkUnlockEnrolmentId As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblUpdateChildDetails As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblUpdateGuardianDetails As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblOccurrenceNumber As System.Windows.Forms.Label
+    Friend WithEvents btnReenrol As System.Windows.Forms.Button
+    Friend WithEvents btnDeleteEnrolment As System.Windows.Forms.Button
+    Friend WithEvents lkUnlockNoticeType As System.Windows.Forms.LinkLabel
+    Friend WithEvents FlowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents btnGeneAutom As System.Windows.Forms.Button
+    Friend WithEvents lblNoTemplateAvailableMessage As System.Windows.Forms.Label
+    Friend WithEvents pnWeeksInCycle As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents lblIndividual As System.Windows.Forms.Label
+    Friend WithEvents pnGuardians As System.Windows.Forms.Panel
+    Friend WithEvents lblIndividualFirstName As System.Windows.Forms.Label
+    Friend WithEvents lblIndividualLastName As System.Windows.Forms.Label
+    Friend WithEvents lblEndDate As System.Windows.Forms.Label
+    Friend WithEvents lblStartDate As System.Windows.Forms.Label
+    Friend WithEvents lblReasonForPEA As System.Windows.Forms.Label
+    Friend WithEvents cBoxReasonForPEA As System.Windows.Forms.ComboBox
+
 End Class

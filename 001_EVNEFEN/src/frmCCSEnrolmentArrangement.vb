@@ -41,7 +41,7 @@ Partial Public Class frmCCSEnrolmentArrangement
 #Region "Action Events"
 
     Private Sub btnBookingsWeek2_Click(sender As Object,
-                                       e As EventArgs)
+                                       e As EventArgs) Handles btnBookingsWeek2.Click
         ' The list is a snapshot because deleting an Added row removes it from the table, which
         ' would break a live enumeration. Rows already marked Deleted are skipped because deleting
         ' them again throws. Other rows stay as Deleted so the next adapter update removes them
@@ -57,7 +57,7 @@ Partial Public Class frmCCSEnrolmentArrangement
     End Sub
 
     Private Sub btnBookingsWeek1_Click(sender As Object,
-                                       e As EventArgs)
+                                       e As EventArgs) Handles btnBookingsWeek1.Click
         For Each row As DataRow In enrolmentSessionsDataset.Tables(Week1TableName).AsEnumerable().ToList()
             If row.RowState <> DataRowState.Deleted Then
                 row.Delete()
@@ -68,7 +68,7 @@ Partial Public Class frmCCSEnrolmentArrangement
 
 
     Private Sub btnGeneAutom_Click(sender As Object,
-                                   e As EventArgs)
+                                   e As EventArgs) Handles btnGeneAutom.Click
         Try
             ' Generation only runs on an empty enrolment, so it never mixes with sessions the user
             ' already entered.
@@ -164,11 +164,11 @@ Partial Public Class frmCCSEnrolmentArrangement
 
 
     Private Sub btnSubmit_Click(sender As Object,
-                                e As EventArgs)
+                                e As EventArgs) Handles btnSubmit.Click
         SubmitEnrolment(False)
     End Sub
 
-    Private Sub grdWeek_CellValueChanged(sender As Object, e As ColumnActionEventArgs)
+    Private Sub grdWeek_CellValueChanged(sender As Object, e As ColumnActionEventArgs) Handles grdWeek1.CellValueChanged, grdWeek2.CellValueChanged
         Dim grid As GridEX = DirectCast(sender, GridEX)
         Dim grdRow As GridEXRow = grid.GetRow()
         Dim sRow As DataRow
@@ -283,13 +283,13 @@ Partial Public Class frmCCSEnrolmentArrangement
         Application.DoEvents()
     End Sub
 
-    Private Sub rbtnWeek1_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub rbtnWeek1_CheckedChanged(sender As Object, e As EventArgs) Handles rbtnWeek1.CheckedChanged
         Week1Visible(True)
         Week2Visible(False)
 
     End Sub
 
-    Private Sub rbtnWeek2_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub rbtnWeek2_CheckedChanged(sender As Object, e As EventArgs) Handles rbtnWeek2.CheckedChanged
         ' A two-week cycle shows both grids. Week 1 is never hidden.
         Week1Visible(True)
         Week2Visible(True)
@@ -304,17 +304,17 @@ Partial Public Class frmCCSEnrolmentArrangement
         Application.DoEvents()
     End Sub
 
-    Private Sub lkCopySigningPartyFromGuardian_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub lkCopySigningPartyFromGuardian_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lkCopySigningPartyFromGuardian.LinkClicked
         txtSigningPartyFirstName.Text = txtIndividualFirstName.Text
         txtSigningPartyLastName.Text = txtIndividualLastName.Text
     End Sub
 
-    Private Sub cboxNoticeType_Click(sender As Object, e As EventArgs)
+    Private Sub cboxNoticeType_Click(sender As Object, e As EventArgs) Handles cboxNoticeType.Click
         ' The flag is set only by a user click, so values assigned in code leave it False.
         IsNoticeTypeChangedByUser = True
     End Sub
 
-    Private Sub lkUnlockNoticeType_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub lkUnlockNoticeType_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lkUnlockNoticeType.LinkClicked
         cboxNoticeType.Enabled = True
     End Sub
 

@@ -1,4 +1,5 @@
 Imports CrystalDecisions.CrystalReports.Engine
+Imports EVNEFEN.clsCentreDetails
 Public Class frmCOVID_19SupplementaryClaim
     Dim dsBCP As New DataSet
     Private Sub frmCOVID_19SupplementaryClaim_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -22,11 +23,11 @@ Public Class frmCOVID_19SupplementaryClaim
 
         Dim dStartDate = lblFromDate.Text
         Dim dEndDate = lblToDate.Text
-        If ValidYearWeek(txtFromWeekNo.Text) = False Then
+        If clsYearWeekDates.ValidateYearWeek(txtFromWeekNo.Text) = False Then
             MsgBox("Not a Valid Starting Week Number", , "Sorry")
             Return
         End If
-        If ValidYearWeek(txtToWeekNo.Text) = False Then
+        If clsYearWeekDates.ValidateYearWeek(txtToWeekNo.Text) = False Then
             MsgBox("Not a Valid Ending Week Number", , "Sorry")
             Return
         End If

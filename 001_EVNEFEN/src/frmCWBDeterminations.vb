@@ -48,14 +48,14 @@ Public Class frmCWBDeterminations
             dbDaRem.Fill(dbDt)
         Catch ex As Exception
             gblDBConnector.CreateTable("CCSReminders")
-            gblDBConnector.AddField("CCSRemindersGuid", "CCSReminders", ColType.Text, False, 50, False)
-            gblDBConnector.AddField("NoticeID", "CCSReminders", ColType.Text, False, 50, False)
-            gblDBConnector.AddField("ChildCRN", "CCSReminders", ColType.Text, False, 10, False)
-            gblDBConnector.AddField("StartDate", "CCSReminders", ColType.Date)
-            gblDBConnector.AddField("WeeksAtRisk", "CCSReminders", ColType.Integer, False, 5, False)
-            gblDBConnector.AddField("NoticeStatus", "CCSReminders", ColType.Text, False, 50, False)
-            gblDBConnector.AddField("NoticeType", "CCSReminders", ColType.Text, False, 50, False)
-            gblDBConnector.AddField("Comments", "CCSReminders", ColType.Text, False, 100, False)
+            gblDBConnector.AddField("CCSRemindersGuid", "CCSReminders", ColType.Text, False, 50, False, False, False)
+            gblDBConnector.AddField("NoticeID", "CCSReminders", ColType.Text, False, 50, False, False, False)
+            gblDBConnector.AddField("ChildCRN", "CCSReminders", ColType.Text, False, 10, False, False, False)
+            gblDBConnector.AddField("StartDate", "CCSReminders", ColType.Date, False, 0, False, False, False)
+            gblDBConnector.AddField("WeeksAtRisk", "CCSReminders", ColType.Integer, False, 5, False, False, False)
+            gblDBConnector.AddField("NoticeStatus", "CCSReminders", ColType.Text, False, 50, False, False, False)
+            gblDBConnector.AddField("NoticeType", "CCSReminders", ColType.Text, False, 50, False, False, False)
+            gblDBConnector.AddField("Comments", "CCSReminders", ColType.Text, False, 100, False, False, False)
             dbDaRem.Fill(dbDt)
         End Try
 

@@ -63,11 +63,11 @@ Partial Public Class frmCentreDetails
             Me.BackColor = Color.OrangeRed
         End If
 
-        chkEnableVerboseLog.Visible = clsCentreDetails.IsSamsonPassword
+        chkEnableVerboseLog.Visible = clsCentreDetails.IsIxririoPassword
         chkTrainingMode.Visible = UCase(clsCentreDetails.KMLoginPassword) = "<SUPPORT_PASSWORD>"
         chkCCSTestEnvironment.Visible = UCase(clsCentreDetails.KMLoginPassword) = "<SUPPORT_PASSWORD>"
         TabControl1.TabPages.Remove(tpKindyFunding)
-        txtSupportExpiryDate.Enabled = clsCentreDetails.IsSamsonPassword
+        txtSupportExpiryDate.Enabled = clsCentreDetails.IsIxririoPassword
 
         butClear.Visible = False
         ' Only this login ID sees passwords in plain text and gets the clear, GUID and online data

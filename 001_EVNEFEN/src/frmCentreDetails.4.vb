@@ -102,7 +102,7 @@ Partial Public Class frmCentreDetails
     ''' </summary>
     Private Function UpdateEziDebitBankDetails() As Boolean
         UpdateEziDebitStatusMessage("Uploading the payment details...")
-        Dim client = New EziPaymentsV3_5Demo.PCIService("https://api.ezidebit.com.au/v3-5/pci")
+        Dim client = New EziPaymentsV3_5Demo.PCIService(My.Settings.KM5_EziPayPaymentsV3_5_PCIService)
 
         If rbBankAccount.Checked Then
             Try
@@ -237,9 +237,9 @@ Partial Public Class frmCentreDetails
         Me.chkSSL.Checked = IIf(MyUserEmailSettingsMailJet.propUserOption3 = "True", True, False)
         Me.txtEmailUserName.Text = MyUserEmailSettingsMailJet.propUserOption4
         Me.txtEmailPassword.Text = MyUserEmailSettingsMailJet.propUserOption5
-        ' The defaults button is revealed only when IsSamsonPassword is set. Nothing here hides it
+        ' The defaults button is revealed only when IsIxririoPassword is set. Nothing here hides it
         ' again.
-        If clsCentreDetails.IsSamsonPassword Then Me.butEmailDefaults.Visible = True
+        If clsCentreDetails.IsIxririoPassword Then Me.butEmailDefaults.Visible = True
     End Sub
 
     Private Sub rbEmailOptionUseSendGrid_Click(sender As Object, e As EventArgs)
@@ -248,7 +248,7 @@ Partial Public Class frmCentreDetails
         Me.chkSSL.Checked = IIf(MyUserEmailSettingsSendGrid.propUserOption3 = "True", True, False)
         Me.txtEmailUserName.Text = MyUserEmailSettingsSendGrid.propUserOption4
         Me.txtEmailPassword.Text = MyUserEmailSettingsSendGrid.propUserOption5
-        If clsCentreDetails.IsSamsonPassword Then Me.butEmailDefaults.Visible = True
+        If clsCentreDetails.IsIxririoPassword Then Me.butEmailDefaults.Visible = True
     End Sub
 
 

@@ -80,7 +80,7 @@ Partial Public Class frmCentreDetails
     End Sub
 
     Private Async Function UpdateEziDebitCustomerDetails() As Task(Of String)
-        Dim service = New EVNEFEN.EziPaymentsV3_5DemoNonPCI.NonPCIService("https://api.ezidebit.com.au/v3-5/nonpci")
+        Dim service = New EVNEFEN.EziPaymentsV3_5DemoNonPCI.NonPCIService(My.Settings.KM5_EziPaymentsV3_5DemoNonPCI_NonPCIService)
         ' Keeps only the last three characters of the account or card number, e.g. account
         ' 123456789 gives "BN=789". Fewer than three characters makes Substring throw, and the
         ' caller shows that in the status label.

@@ -90,7 +90,7 @@ Partial Public Class frmChildren
         cmbFamily.ValueMember = "FamilyGUID"
 
         Dim dtPriorities = gblDBConnector.GetDataTable("Select * From Classifications ")
-        dtPriority = gblDBConnector.GetDataTable("SELECT ClassificationsGuid, Name as PriorityName FROM Classifications WHERE TypeID = " & ClassType.Priority & " ORDER BY Code")
+        dtPriority = gblDBConnector.GetDataTable("SELECT ClassificationsGuid, Name as PriorityName FROM Classifications WHERE TypeID = " & TypeOfClassification.WaitingListPriorityType & " ORDER BY Code")
         dtPriority.TableName = "Priorities"
         ds.Tables.Add(dtPriority)
         rwPriority = dtPriority.NewRow
@@ -102,7 +102,7 @@ Partial Public Class frmChildren
         cmbPriority.DisplayMember = "PriorityName"
         cmbPriority.ValueMember = "ClassificationsGuid"
 
-        dtSchools = gblDBConnector.GetDataTable("SELECT ClassificationsGuid, Name FROM Classifications WHERE TypeID = " & ClassType.School & " ORDER BY Name")
+        dtSchools = gblDBConnector.GetDataTable("SELECT ClassificationsGuid, Name FROM Classifications WHERE TypeID = " & TypeOfClassification.SchoolsType & " ORDER BY Name")
         dtSchools.TableName = "Schools"
         ds.Tables.Add(dtSchools)
         rwSchools = dtSchools.NewRow
@@ -217,7 +217,7 @@ Partial Public Class frmChildren
 
         ' The list is kept until LoadData clears the data set.
         If ds.Tables.Contains("ImmunisationsList") = False Then
-            dtImmsList = gblDBConnector.GetDataTable("SELECT * FROM Classifications WHERE TypeID = " & ClassType.Immunisation & " and Visible = True ORDER BY Code")
+            dtImmsList = gblDBConnector.GetDataTable("SELECT * FROM Classifications WHERE TypeID = " & TypeOfClassification.ImmunisationType & " and Visible = True ORDER BY Code")
             dtImmsList.TableName = "ImmunisationsList"
             ds.Tables.Add(dtImmsList)
 
@@ -319,7 +319,7 @@ Partial Public Class frmChildren
             "FROM WaitingListDays wld, Sessions sess, Classifications cl " &
             "WHERE wld.SessionGuid = sess.SessionsGuid " &
             "AND sess.ClassGuid = cl.ClassificationsGuid " &
-            "AND cl.TypeID = " & ClassType.Room & " AND wld.ExistingChild = True " &
+            "AND cl.TypeID = " & TypeOfClassification.ClassType & " AND wld.ExistingChild = True " &
             "AND wld.ChildGuid = '" & gblChildGuid.ToString & "' ORDER BY wld.DayNumber "
         dtWaitingList = gblDBConnector.GetDataTable(strSQL)
         dtWaitingList.TableName = "WaitingList"
@@ -452,7 +452,7 @@ Partial Public Class frmChildren
 
                             ' Ordered by TransDate, so the earliest fee-generated transfer comes
                             ' first. It runs only for children that already have a guid.
-                            Dim FirstAttendanceDay = gblDBConnector.GetSQLValue($"Select TransDate, ChildGuid  from AccountTransactions where ChildGuid = '{$"{dr("ChildrenGuid")}".Replace("'", "''")}' and EntryType = " & EntryType.KMEDTTransfer & " and FeeGenerated = True order by TransDate")
+                            Dim FirstAttendanceDay = gblDBConnector.GetSQLValue($"Select TransDate, ChildGuid  from AccountTransactions where ChildGuid = '{$"{dr("ChildrenGuid")}".Replace("'", "''")}' and EntryType = " & EntryTypes.Fees & " and FeeGenerated = True order by TransDate")
                             lblFirstDay.Text = FirstAttendanceDay
                             If Not IsNothing(FirstAttendanceDay) Then dr.Item("FirstDay") = FirstAttendanceDay
 

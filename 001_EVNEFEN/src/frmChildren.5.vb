@@ -144,7 +144,7 @@ Partial Public Class frmChildren
 
         ' Crystal formula strings sit in single quotes, so embedded quotes are doubled: Kids'
         ' Place becomes 'Kids'' Place'.
-        oRpt.DataDefinition.FormulaFields("CentreName").Text = "'" & modPublicVars.clsCentreDetails.CentreName.Replace("'", "''") & "'"
+        oRpt.DataDefinition.FormulaFields("CentreName").Text = "'" & clsCentreDetails.CentreName.Replace("'", "''") & "'"
 
         Dim rptViewer As New frmReportsViewer(oRpt, "Immunisation Log")
         rptViewer.ShowDialog()

@@ -48,24 +48,24 @@ Public Class frmCreateAttendance
     Private Sub LoadCombos()
 
         Select Case clsCentreDetails.CentreType
-            Case modPublicVars.ServiceTypes.LDC
+            Case modPublicVars.TypeOfCentre.LongDayCare
                 cbTypeOfCare.Visible = False
                 lblTypeOfCare.Visible = False
                 SelectedTypeOfCare = "LDC"
                 CCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDLDC
-            Case modPublicVars.ServiceTypes.OC
+            Case modPublicVars.TypeOfCentre.Occasional
                 cbTypeOfCare.Visible = False
                 lblTypeOfCare.Visible = False
                 SelectedTypeOfCare = "OCC"
                 CCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDOCC
 
-            Case modPublicVars.ServiceTypes.FDC
+            Case modPublicVars.TypeOfCentre.FamilyDayCare
                 cbTypeOfCare.Visible = False
                 lblTypeOfCare.Visible = False
                 SelectedTypeOfCare = "FDC"
                 CCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDFDC
 
-            Case modPublicVars.ServiceTypes.MultiService
+            Case modPublicVars.TypeOfCentre.OSHC
                 With cbTypeOfCare
 
                     ' The selection is reset before the items are cleared, so nothing is selected
@@ -80,7 +80,7 @@ Public Class frmCreateAttendance
                     Call cbTypeOfCare.Items.Add(New MTGCComboBoxItem("VAC", clsCentreDetails.ServiceCCBApprovalIDVAC))
                 End With
 
-            Case modPublicVars.ServiceTypes.Nanny
+            Case modPublicVars.TypeOfCentre.Nanny
 
                 cbTypeOfCare.Visible = False
                 lblTypeOfCare.Visible = False
@@ -175,7 +175,7 @@ Public Class frmCreateAttendance
 
                 sqlWhere = String.Format(sqlString, attRow.CCBApprovalID.ToString, attRow.ChildID.ToString, attRow.YearWeek, attRow.FaCSIAEnrolmentID)
                 'Absent days
-                Dim dayCountSql As String = String.Concat("[select distinct DAY from Transactions where ", sqlWhere, " AND Transactions.Absent = ", modPublicVars.Boolean.True, "]. as a")
+                Dim dayCountSql As String = String.Concat("[select distinct DAY from Transactions where ", sqlWhere, " AND Transactions.Absent = ", CInt(True), "]. as a")
 
                 stmCount = CInt(GetData("Count(*) ", dayCountSql, ""))
 
@@ -191,15 +191,15 @@ Public Class frmCreateAttendance
 
                 dsStandardHoursJFA = DecCheck(GetData("Sum(Amount)", "Transactions", "EntryType = 6 and (CCB = -1) and " & sqlWhere))
                 dsFeeForStandardHoursJFA = DecCheck(GetData("Sum(Amount)", "Transactions", "EntryType = 7 and (CCB = -1) and " & sqlWhere))
-                dsChargedJFAStandardHours = DecCheck(GetData("Sum(Hours)", "Transactions", "EntryType = 2 and Jet = " & modPublicVars.Boolean.True & " and (MakeUpDay = " & modPublicVars.Boolean.False & " or MakeUpDay is null) and " & sqlWhere))
+                dsChargedJFAStandardHours = DecCheck(GetData("Sum(Hours)", "Transactions", "EntryType = 2 and Jet = " & CInt(True) & " and (MakeUpDay = " & modPublicVars.Boolean.False & " or MakeUpDay is null) and " & sqlWhere))
                 'OSHC Cap
-                dsOSHCCapCharge = DecCheck(GetData("Sum(Amount)", "Transactions", "EntryType = 2 and Jet = " & modPublicVars.Boolean.True & " and " & sqlWhere))
+                dsOSHCCapCharge = DecCheck(GetData("Sum(Amount)", "Transactions", "EntryType = 2 and Jet = " & CInt(True) & " and " & sqlWhere))
                 ' The cap charge and cap fees are always the same sum, so both JFA fee fields
                 ' below receive one value.
                 dsOSHCCapFees = dsOSHCCapCharge
 
                 'Amount of owed for no charging
-                dsTotalJFAFee = DecCheck(GetData("Sum(Amount)", "Transactions", "EntryType = 6 and Jet = " & modPublicVars.Boolean.True & " and " & sqlWhere)) + dsOSHCCapFees
+                dsTotalJFAFee = DecCheck(GetData("Sum(Amount)", "Transactions", "EntryType = 6 and Jet = " & CInt(True) & " and " & sqlWhere)) + dsOSHCCapFees
                 '  Calculate how many children care was used for on a particular day
                 dsMultipleChildCount = NumCheck(GetData(" DISTINCT Count([ChildID]) ", " CCBSummary ", " CCBSummary.BookedHours > 0 AND CCBSummary.FamilyID = " & attRow.FamilyID & " AND CCBSummary.YearWeek = '" & attRow.YearWeek.ToString & "'"))
                 '  Calculate Number of Siblings using Childcare Services - set in CCBCenter Summary - used to record conditions at time of request
@@ -263,17 +263,17 @@ Public Class frmCreateAttendance
         End If
         '' Use base class properties to set Type of Child Care required to display and section of CCS Summary record
         Select Case clsCentreDetails.CentreType
-            Case modPublicVars.ServiceTypes.LDC
+            Case modPublicVars.TypeOfCentre.LongDayCare
                 SelectedTypeOfCare = "LDC"
                 CCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDLDC
 
-            Case modPublicVars.ServiceTypes.OC
+            Case modPublicVars.TypeOfCentre.Occasional
                 SelectedTypeOfCare = "OCC"
                 CCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDOCC
-            Case modPublicVars.ServiceTypes.FDC
+            Case modPublicVars.TypeOfCentre.FamilyDayCare
                 SelectedTypeOfCare = "FDC"
                 CCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDFDC
-            Case modPublicVars.ServiceTypes.MultiService
+            Case modPublicVars.TypeOfCentre.OSHC
                 'prompt user to use correct combo box
                 If cbTypeOfCare.Text = "" Then
                     MsgBox("Please Select a Type Of Care from the drop down list only - Thank You", MsgBoxStyle.OkOnly, "Type of Care")
@@ -282,7 +282,7 @@ Public Class frmCreateAttendance
                 ' Col1 is the care code and Col2 is the approval ID, as added in LoadCombos.
                 SelectedTypeOfCare = cbTypeOfCare.SelectedItem.Col1.ToString
                 CCBApprovalID = cbTypeOfCare.SelectedItem.Col2.ToString
-            Case modPublicVars.ServiceTypes.Nanny
+            Case modPublicVars.TypeOfCentre.Nanny
                 SelectedTypeOfCare = "NANNY"
                 CCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDNAN
 
@@ -525,14 +525,14 @@ Public Class frmCreateAttendance
 
             '' Use base class properties to set Type of Child Care required to display and section of CCS Summary record
             Select Case clsCentreDetails.CentreType
-                Case modPublicVars.ServiceTypes.LDC
+                Case modPublicVars.TypeOfCentre.LongDayCare
                     SelectedTypeOfCare = "LDC"
                     CCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDLDC
 
-                Case modPublicVars.ServiceTypes.OC
+                Case modPublicVars.TypeOfCentre.Occasional
                     SelectedTypeOfCare = "OCC"
                     CCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDOCC
-                Case modPublicVars.ServiceTypes.MultiService
+                Case modPublicVars.TypeOfCentre.OSHC
 
                     If cbTypeOfCare.Text = "" Then
                         MsgBox("Please Select a Type Of Care from the drop down list only - Thank You", MsgBoxStyle.OkOnly, "Type of Care")
@@ -583,17 +583,17 @@ Public Class frmCreateAttendance
 
             '' Use base class properties to set Type of Child Care required to display and section of CCS Summary record
             Select Case clsCentreDetails.CentreType
-                Case modPublicVars.ServiceTypes.LDC
+                Case modPublicVars.TypeOfCentre.LongDayCare
                     SelectedTypeOfCare = "LDC"
                     CCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDLDC
 
-                Case modPublicVars.ServiceTypes.OC
+                Case modPublicVars.TypeOfCentre.Occasional
                     SelectedTypeOfCare = "OCC"
                     CCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDOCC
-                Case modPublicVars.ServiceTypes.FDC
+                Case modPublicVars.TypeOfCentre.FamilyDayCare
                     SelectedTypeOfCare = "FDC"
                     CCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDFDC
-                Case modPublicVars.ServiceTypes.MultiService
+                Case modPublicVars.TypeOfCentre.OSHC
 
                     If cbTypeOfCare.Text = "" Then
                         MsgBox("Please Select a Type Of Care from the drop down list only - Thank You", MsgBoxStyle.OkOnly, "Type of Care")

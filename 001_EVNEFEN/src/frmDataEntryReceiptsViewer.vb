@@ -132,7 +132,7 @@ Public Class frmDataEntryReceiptsViewer
             " FROM (Receipt INNER JOIN Transactions ON Receipt.ID = Transactions.EntryID) INNER JOIN Children ON Transactions.ChildID = Children.ID " & _
             " WHERE Transactions.FamilyID  = " & mCurrFamilyID & _
             " AND Transactions.YearWeek  = '" & mCurrYearWeek & "' " & _
-            " and EntryType = " & Transaction_EntryType.Receipt)
+            " and EntryType = " & EntryTypes.Payment)
 
         ' Use the TRANDATE if incorrect amount
         If mCheckReceiptAmount <> mCheckTransactionAmount Then
@@ -142,7 +142,7 @@ Public Class frmDataEntryReceiptsViewer
                 " FROM Transactions INNER JOIN Children ON Transactions.ChildID = Children.ID " & _
                 " WHERE Transactions.FamilyID  = " & mCurrFamilyID & _
                 " AND Transactions.YearWeek  = '" & mCurrYearWeek & "' " & _
-                " and EntryType = " & Transaction_EntryType.Receipt)
+                " and EntryType = " & EntryTypes.Payment)
         End If
 
         For Each r As DataRow In fTable.Rows
@@ -162,7 +162,7 @@ Public Class frmDataEntryReceiptsViewer
             " FROM (Refunds INNER JOIN Transactions ON Refunds.ID = Transactions.EntryID) INNER JOIN Children ON Transactions.ChildID = Children.ID " & _
             " WHERE Transactions.FamilyID  = " & mCurrFamilyID & _
             " AND Transactions.YearWeek  = '" & mCurrYearWeek & "' " & _
-            " and EntryType = " & Transaction_EntryType.Refund)
+            " and EntryType = " & EntryTypes.PaymentRefund)
 
         For Each r As DataRow In hTable.Rows
             aRow = ReceiptsTransTable.NewRow()
@@ -276,7 +276,7 @@ Public Class frmDataEntryReceiptsViewer
                 ' Lets the "Updating" label paint before the blocking database calls.
                 Application.DoEvents()
 
-                Dim tTable As DataTable = gblDBConnector.GetDataTable("Select * From Transactions Where EntryID = " & SelectedNumber & " and EntryType = " & Transaction_EntryType.Receipt)
+                Dim tTable As DataTable = gblDBConnector.GetDataTable("Select * From Transactions Where EntryID = " & SelectedNumber & " and EntryType = " & EntryTypes.Payment)
 
                 ' Each child's transaction gets its own DeletedReceipts row. Each row carries the
                 ' whole receipt total and that child's share. A 100 receipt split 60/40 logs (100,
@@ -331,7 +331,7 @@ Public Class frmDataEntryReceiptsViewer
                 gblDBConnector.ExecuteNonQuery("Delete From Receipt Where ID = " & SelectedNumber)
                 ' Restricted to receipt entries, so a refund with the same ID keeps its
                 ' transactions.
-                gblDBConnector.ExecuteNonQuery("Delete From Transactions Where EntryID = " & SelectedNumber & " and EntryType = " & Transaction_EntryType.Receipt)
+                gblDBConnector.ExecuteNonQuery("Delete From Transactions Where EntryID = " & SelectedNumber & " and EntryType = " & EntryTypes.Payment)
 
                 'Sync Child Accounts
                 Dim tableCH As DataTable = gblDBConnector.GetDataTable("Select ID from Children Where FamilyID = " & mCurrFamilyID)
@@ -364,7 +364,7 @@ Public Class frmDataEntryReceiptsViewer
 
             lblUpdating.Visible = True
             Application.DoEvents()
-            Dim tTable As DataTable = gblDBConnector.GetDataTable("Select * From Transactions Where EntryID = " & SelectedNumber & " and EntryType = " & Transaction_EntryType.Refund)
+            Dim tTable As DataTable = gblDBConnector.GetDataTable("Select * From Transactions Where EntryID = " & SelectedNumber & " and EntryType = " & EntryTypes.PaymentRefund)
 
             ' As with receipts, one DeletedRefunds row per child transaction, each carrying the
             ' whole refund total.
@@ -414,7 +414,7 @@ Public Class frmDataEntryReceiptsViewer
             'delete refund
             gblDBConnector.ExecuteNonQuery("Delete From Refunds Where ID = " & SelectedNumber)
             ' Restricted to refund entries, so a receipt with the same ID is untouched.
-            gblDBConnector.ExecuteNonQuery("Delete From Transactions Where EntryID = " & SelectedNumber & " and EntryType = " & Transaction_EntryType.Refund)
+            gblDBConnector.ExecuteNonQuery("Delete From Transactions Where EntryID = " & SelectedNumber & " and EntryType = " & EntryTypes.PaymentRefund)
 
             'Sync Child Accounts
             Dim tableCH As DataTable = gblDBConnector.GetDataTable("Select ID from Children Where FamilyID = " & mCurrFamilyID)
@@ -463,7 +463,7 @@ Public Class frmDataEntryReceiptsViewer
 
             lblUpdating.Visible = True
             Application.DoEvents()
-            Dim tTable As DataTable = gblDBConnector.GetDataTable("Select * From Transactions Where EntryID = " & SelectedNumber & " and EntryType = " & Transaction_EntryType.Refund)
+            Dim tTable As DataTable = gblDBConnector.GetDataTable("Select * From Transactions Where EntryID = " & SelectedNumber & " and EntryType = " & EntryTypes.PaymentRefund)
 
             For Each r As DataRow In tTable.Rows
 
@@ -508,7 +508,7 @@ Public Class frmDataEntryReceiptsViewer
 
             'delete refund
             gblDBConnector.ExecuteNonQuery("Delete From Refunds Where ID = " & SelectedNumber)
-            gblDBConnector.ExecuteNonQuery("Delete From Transactions Where EntryID = " & SelectedNumber & " and EntryType = " & Transaction_EntryType.Refund)
+            gblDBConnector.ExecuteNonQuery("Delete From Transactions Where EntryID = " & SelectedNumber & " and EntryType = " & EntryTypes.PaymentRefund)
 
             'Sync Child Accounts
             Dim tableCH As DataTable = gblDBConnector.GetDataTable("Select ID from Children Where FamilyID = " & mCurrFamilyID)
@@ -546,7 +546,7 @@ Public Class frmDataEntryReceiptsViewer
         MakeSql(SQL, "FamilyID", mCurrFamilyID, False, False)
         MakeSql(SQL, "YearWeek", "'" & mCurrYearWeek & "'", False, False)
         MakeSql(SQL, "EntryID", SelectedNumber, False, False)
-        MakeSql(SQL, "EntryType", Transaction_EntryType.Receipt, False, False)
+        MakeSql(SQL, "EntryType", EntryTypes.Payment, False, False)
         MakeSql(SQL, "Amount", AdjustAmount, False, False)
         MakeSql(SQL, "Description", "'" & Replace(FixPaymentDesciption, "'", "''") & "'", False, False)
         MakeSql(SQL, "TransDate", "'" & DateCheck(FixDate) & "'", False, False)
@@ -602,7 +602,7 @@ Public Class frmDataEntryReceiptsViewer
                 MakeSql(SQL, "TotalAmount", Amount, False, False)
                 MakeSql(SQL, "YearWeek", "'" & mCurrYearWeek & "'", False, False)
 
-                MakeSql(SQL, "PaymentType", Payment_Type.Cash, False, False)
+                MakeSql(SQL, "PaymentType", NumCheck(GetData("ID", "Classifications", "Code = 'CASH' and TypeID = " & TypeOfClassification.PaymentType)), False, False)
 
                 CleanSql(SQL)
                 Try

@@ -1,6 +1,7 @@
 Imports Microsoft.VisualBasic
 Imports System
 Imports System.Data
+Imports EVNEFEN.clsYearWeekDates
 
 Public Class frmEOWSelection
     Private Sub txtStartYW_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtStartYW.TextChanged
@@ -89,7 +90,7 @@ Public Class frmEOWSelection
                         Dim dDataRow = ds.Data.NewDataRow
                         ' Opening balance is taken at the week before the start week, because the
                         ' range's own sums are added to it at the Due step.
-                        dDataRow.OpeningBalance = CalculateOpeningBalanceFromSummary(ChildID, sPreviousYW)
+                        dDataRow.OpeningBalance = Calc_OB_FromSummary(ChildID, sPreviousYW)
                         ' The name is the surname in capitals, then the first name.
                         lblProgress.Text = UCase(dr("SurName").ToString) & " " & dr("Firstname").ToString
                         dDataRow.ChildName = UCase(dr("SurName").ToString) & " " & dr("Firstname").ToString

@@ -1,4 +1,5 @@
 Imports EVNEFEN.dsCCSFinancialReports
+Imports EVNEFEN.clsYearWeekDates
 
 Public Class frmEOWSelectionCCS
     Private StartWeek As String

@@ -165,7 +165,7 @@ Public Class frmExcursionPrintOptions
                         & " On Transactions.ExcursionID = Classifications_1.ID) INNER JOIN ((Children INNER JOIN Families" _
                         & " On Children.FamilyID = Families.ID) LEFT JOIN Classifications As Classifications_2" _
                         & " On Families.GuardiansSuburbID = Classifications_2.ID) On Transactions.ChildID = Children.ID " _
-                        & " WHERE Transactions.EntryType = " & clsTransactionEntryTypes.Excursion _
+                        & " WHERE Transactions.EntryType = " & EntryTypes.Fees _
                         & " and Transactions.YearWeek Between  '" & Replace(FromWeekNo, "'", "''") & "'  and '" & Replace(ToWeekNo, "'", "''") & "'" _
                         & " ORDER BY Families.GuardiansSurname, Families.GuardiansFirstName, Children.Surname, Children.FirstName, Transactions.TransDate "
 
@@ -285,7 +285,7 @@ Public Class frmExcursionPrintOptions
                         & " On AccountTransactions.ExcursionGuid = Classifications_1.ClassificationsGuid) INNER JOIN ((Children INNER JOIN Families" _
                         & " On Children.FamilyGuid = Families.FamilyGuid) LEFT JOIN Classifications As Classifications_2" _
                         & " On Families.GuardiansSuburbGuid = Classifications_2.ClassificationsGuid) On AccountTransactions.ChildGuid = Children.ChildrenGuid " _
-                        & " WHERE AccountTransactions.EntryType = " & clsTransactionEntryTypes.Excursion _
+                        & " WHERE AccountTransactions.EntryType = " & EntryTypes.Fees _
                         & " and AccountTransactions.YearWeek Between  '" & Replace(SelectedStartWeek, "'", "''") & "'  and '" & Replace(SelectedEndWeek, "'", "''") & "'" _
                         & " ORDER BY Families.GuardiansSurname, Families.GuardiansFirstName, Children.Surname, Children.FirstName, AccountTransactions.TransDate "
 

@@ -1,3 +1,4 @@
+Imports EVNEFEN.clsCentreDetails
 Public Class frmExcursions
 
     Private ds As DataSet

@@ -72,7 +72,7 @@ Public Class frmExcursionsByChild
         qry = " Select * From Transactions  " _
               & "Where ChildID = " & SelectedChildID _
               & " And YearWeek Between  '" & StartYW & "'  and '" & FinishYW & "'" _
-              & " And EntryType = " & EntryType.Excursion _
+              & " And EntryType = " & EntryTypes.Fees _
               & " Order By TransDate "
 
 
@@ -310,7 +310,7 @@ Public Class frmExcursionsByChild
                         MakeSql(qry, "YearWeek", "'" & Replace(gbrow.Cells("YearWeek").Value & "", "'", "''") & "'", False, False)
                         MakeSql(qry, "TransDate", "'" & TransDate.ToString("yyyy\/MM\/dd HH:mm tt") & "'", False, False)
                         MakeSql(qry, "EntryID", EntryID.ToString, False, False)
-                        MakeSql(qry, "EntryType", EntryType.Excursion, False, False)                               '2 for types of entry
+                        MakeSql(qry, "EntryType", EntryTypes.Fees, False, False)                               '2 for types of entry
                         MakeSql(qry, "Amount", gbrow.Cells("Amount").Value, False, False)                  ' DOLLAR AMOUNT OF ENTRY
                         MakeSql(qry, "Arrival", "'" & Replace(gbrow.Cells("Arrival").Value & "", "'", "''") & "'", False, False)
                         MakeSql(qry, "Departure", "'" & Replace(gbrow.Cells("Departure").Value & "", "'", "''") & "'", False, False)
@@ -380,7 +380,7 @@ Public Class frmExcursionsByChild
                     MakeSql(qry, "ChgDate", "'" & Today.ToString & "'", True, True)
                     MakeSql(qry, "ChgUser", KMLoginUserID, True, False)
                     MakeSql(qry, "EntryID", EntryID.ToString, True, False)
-                    MakeSql(qry, "EntryType", EntryType.Excursion, True, False)
+                    MakeSql(qry, "EntryType", EntryTypes.Fees, True, False)
                     MakeSql(qry, "Amount", gbrow.Cells("Amount").Value, True, False)                  ' DOLLAR AMOUNT OF ENTRY
                     MakeSql(qry, "Arrival", "'" & Replace(gbrow.Cells("Arrival").Value & "", "'", "''") & "'", True, False)
                     MakeSql(qry, "Departure", "'" & Replace(gbrow.Cells("Departure").Value & "", "'", "''") & "'", True, False)
@@ -466,7 +466,7 @@ Public Class frmExcursionsByChild
 
                     Using allocationDA As OleDbDataAdapter = New OleDbDataAdapter _
                         (" Select ID, BookingAllocation,BookingAllocationMax From Transactions  " _
-                        & "Where EntryType = " & EntryType.Excursion _
+                        & "Where EntryType = " & EntryTypes.Fees _
                         & SessionIDs _
                         & " And   TransDate =  #" & EntryTransDate.ToString("MM\/dd\/yyyy") & "#" _
                         & " Order By BookingFormReceivedOn ",
@@ -516,7 +516,7 @@ Public Class frmExcursionsByChild
 
                     Using allocationDA As OleDbDataAdapter = New OleDbDataAdapter _
                         (" Select ID, ExcursionAllocation, ExcursionAllocationMax  From Transactions  " _
-                        & "Where EntryType = " & EntryType.Excursion _
+                        & "Where EntryType = " & EntryTypes.Fees _
                         & SessionIDs _
                         & " And   TransDate =  #" & EntryTransDate.ToString("MM\/dd\/yyyy") & "#" _
                         & " And ExcursionID = " & SessionID _

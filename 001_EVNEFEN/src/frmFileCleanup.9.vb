@@ -1,10 +1,10 @@
 Imports CrystalDecisions.Shared
-Imports MigraDoc.DocumentObjectModel
-Imports MigraDoc.DocumentObjectModel.Tables
-Imports MigraDoc.Rendering
-Imports PdfSharp
-Imports PdfSharp.Drawing
-Imports PdfSharp.Fonts
+Imports MigraDocCore.DocumentObjectModel
+Imports MigraDocCore.DocumentObjectModel.Tables
+Imports MigraDocCore.Rendering
+Imports PdfSharpCore
+Imports PdfSharpCore.Drawing
+Imports PdfSharpCore.Fonts
 Imports EVNEFEN.NSIClient
 Imports Newtonsoft.Json
 Imports KMPlatform.BusinessLogic

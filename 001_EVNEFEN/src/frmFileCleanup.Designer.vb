@@ -9,6 +9,8 @@ Partial Class frmFileCleanup
         Dim GridEX1_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmFileCleanup))
         Me.butStart = New System.Windows.Forms.Button()
+        Me.dgvDuplicated = New System.Windows.Forms.DataGridView()
+        Me.lblDelTransactions = New System.Windows.Forms.Label()
         Me.chkChildren = New System.Windows.Forms.CheckBox()
         Me.pgbChildren = New System.Windows.Forms.ProgressBar()
         Me.lblChildsName = New System.Windows.Forms.Label()
@@ -432,6 +434,7 @@ Partial Class frmFileCleanup
         Me.tpDatabaseCleanupOld.Controls.Add(Me.pgbList)
         Me.tpDatabaseCleanupOld.Controls.Add(Me.chkLists)
         Me.tpDatabaseCleanupOld.Controls.Add(Me.lblEnrolmentsStatus)
+        Me.tpDatabaseCleanupOld.Controls.Add(Me.dgvDuplicated)
         Me.tpDatabaseCleanupOld.Controls.Add(Me.pgbEnrolments)
         Me.tpDatabaseCleanupOld.Controls.Add(Me.chkEnrolments)
         Me.tpDatabaseCleanupOld.Controls.Add(Me.lblBookings)
@@ -584,6 +587,19 @@ Partial Class frmFileCleanup
         Me.lblEnrolmentsStatus.Size = New System.Drawing.Size(65, 13)
         Me.lblEnrolmentsStatus.TabIndex = 53
         Me.lblEnrolmentsStatus.Text = "Enrolments"
+        '
+        'dgvDuplicated
+        '
+        Me.dgvDuplicated.AllowUserToAddRows = False
+        Me.dgvDuplicated.ColumnHeadersVisible = False
+        Me.dgvDuplicated.Columns.Add("Duplicated", "Duplicated")
+        Me.dgvDuplicated.Columns(0).AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.dgvDuplicated.Location = New System.Drawing.Point(600, 120)
+        Me.dgvDuplicated.Name = "dgvDuplicated"
+        Me.dgvDuplicated.ReadOnly = True
+        Me.dgvDuplicated.RowHeadersVisible = False
+        Me.dgvDuplicated.Size = New System.Drawing.Size(195, 180)
+        Me.dgvDuplicated.TabIndex = 60
         '
         'pgbEnrolments
         '
@@ -941,6 +957,7 @@ Partial Class frmFileCleanup
         Me.TabPage3.Controls.Add(Me.txtRemovePaymentForYW)
         Me.TabPage3.Controls.Add(Me.btnDeletePaymentsForSingleWeek)
         Me.TabPage3.Controls.Add(Me.lblDeleteCCSPaymentsStatusReport)
+        Me.TabPage3.Controls.Add(Me.lblDelTransactions)
         Me.TabPage3.Controls.Add(Me.btnDeleteAllThePayments)
         Me.TabPage3.Location = New System.Drawing.Point(4, 22)
         Me.TabPage3.Name = "TabPage3"
@@ -969,6 +986,14 @@ Partial Class frmFileCleanup
         Me.btnDeletePaymentsForSingleWeek.TabIndex = 29
         Me.btnDeletePaymentsForSingleWeek.Text = "Delete CCS Payments For Week No:"
         Me.btnDeletePaymentsForSingleWeek.UseVisualStyleBackColor = False
+        '
+        'lblDelTransactions
+        '
+        Me.lblDelTransactions.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblDelTransactions.Location = New System.Drawing.Point(208, 160)
+        Me.lblDelTransactions.Name = "lblDelTransactions"
+        Me.lblDelTransactions.Size = New System.Drawing.Size(400, 25)
+        Me.lblDelTransactions.TabIndex = 31
         '
         'lblDeleteCCSPaymentsStatusReport
         '
@@ -1093,5 +1118,8 @@ Partial Class frmFileCleanup
         Me.ResumeLayout(False)
 
     End Sub
+
+    Friend WithEvents dgvDuplicated As System.Windows.Forms.DataGridView
+    Friend WithEvents lblDelTransactions As System.Windows.Forms.Label
 
 End Class

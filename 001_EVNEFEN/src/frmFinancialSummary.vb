@@ -1,3 +1,4 @@
+Imports EVNEFEN.clsYearWeekDates
 ''' <summary>
 ''' Lets staff pick a start and end year week and prints one summary line per week in that range
 ''' that has any non-zero amount.

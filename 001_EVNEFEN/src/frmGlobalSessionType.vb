@@ -141,7 +141,7 @@ Public Class frmGlobalSessionType
         ' Transactions.ID is aliased TransID because the update reads that column.
         SQL = " SELECT Children.Surname, Children.FirstName, Transactions.ID as TransID, Transactions.TransDate, Transactions.AttendanceID, Transactions.EnrolmentID, Classifications.Code as ClassName, Transactions.SessionName, Transactions.TOC, Transactions.SessionType " &
               " FROM ((Children INNER JOIN Transactions ON Children.ID = Transactions.ChildID) INNER JOIN Sessions ON Transactions.EntryID = Sessions.ID) INNER JOIN Classifications ON Sessions.ClassID = Classifications.ID " &
-              " WHERE Transactions.TransDate  = " & SqlDate(dtpSessionDate.Value) & SQLTOC & " AND Transactions.EntryType = " & CInt(EntryTypeEnum.est_AttendanceSheet) & " And Transactions.FeeGenerated  ORDER BY Children.Surname, Children.FirstName "
+              " WHERE Transactions.TransDate  = " & SqlDate(dtpSessionDate.Value) & SQLTOC & " AND Transactions.EntryType = " & CInt(EntryTypes.Fees) & " And Transactions.FeeGenerated  ORDER BY Children.Surname, Children.FirstName "
         mData = Vars.gblDBConnector.GetDataTable(SQL)
 
         ' Rows come back without a tick-box column, so one is added here. Each row is set to False

@@ -231,14 +231,17 @@ Public Class frmKindyManagerCCSActivation
             .ProviderId = transitionPayload.ProviderId,
             .RSAPrivateKeyXml = If(transitionPayload.DeviceRegistration?.PrivateRSAKeysXml, Nothing)
         }
+        service.UrlCatalog.AccessTokenEndpointUrl = New Uri(My.Settings.KM_CCS_AccessTokenEndpointUrl)
+        service.UrlCatalog.DeviceRegistrationEndpointUrl = New Uri(My.Settings.KM_CCS_DeviceRegistrationEndpointUrl)
+        service.UrlCatalog.RestEndpointUrl = New Uri(My.Settings.KM_CCS_RestEndpointUrl)
 
         ' The test flag overrides every endpoint, the process mode and the client id. Otherwise
-        ' the catalog is left as constructed.
+        ' the catalog keeps the addresses from the settings.
         If My.Settings.KM_CCS_IsTestEnvironment Then
             service.UrlCatalog.SOAPEndpointUrl = New Uri("https://test.2.wsp.humanservices.gov.au")
-            service.UrlCatalog.AccessTokenEndpointUrl = New Uri("https://vnd.proda.humanservices.gov.au")
-            service.UrlCatalog.DeviceRegistrationEndpointUrl = New Uri("https://test.5.rsp.humanservices.gov.au")
-            service.UrlCatalog.RestEndpointUrl = New Uri("https://test.1.rsp.humanservices.gov.au")
+            service.UrlCatalog.AccessTokenEndpointUrl = New Uri(My.Settings.KM_CCS_TestAccessTokenEndpointUrl)
+            service.UrlCatalog.DeviceRegistrationEndpointUrl = New Uri(My.Settings.KM_CCS_TestDeviceRegistrationEndpointUrl)
+            service.UrlCatalog.RestEndpointUrl = New Uri(My.Settings.KM_CCS_TestRestEndpointUrl)
 
             service.ProcessMode = "R"
             service.ClientId = "YOUR_CLIENT_ID"

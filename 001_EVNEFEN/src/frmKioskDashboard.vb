@@ -18,9 +18,9 @@ Public Class frmKioskDashboard
 
         ' This setting is read only when the form loads.
         If trainingModeActivated Then
-            kioskClient = New AdminApiClient("https://admin-testing.kiosk.example")
+            kioskClient = New AdminApiClient(My.Settings.KM_AdminKioskTestingUrl)
         Else
-            kioskClient = New AdminApiClient("https://admin.kiosk.example")
+            kioskClient = New AdminApiClient(My.Settings.KM_AdminKioskUrl)
         End If
     End Sub
 

@@ -34,7 +34,7 @@ Public Class frmKioskSingleUpdate
 
     Private Sub frmKioskSingleUpdate_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         trainingModeActivated = My.Settings.KM_KioskTrainingModeActivated
-        adminClient = New AdminApiClient(If(trainingModeActivated, "https://admin-testing.kiosk-admin.example", "https://admin.kiosk-admin.example"))
+        adminClient = New AdminApiClient(If(trainingModeActivated, My.Settings.KM_AdminKioskAdminTestingUrl, My.Settings.KM_AdminKioskAdminUrl))
         ' Captured here, on the UI thread, so code running in Task.Run can marshal control updates
         ' back with Invoke.
         uiDispatcher = System.Windows.Threading.Dispatcher.CurrentDispatcher

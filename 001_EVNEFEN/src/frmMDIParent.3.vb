@@ -136,6 +136,14 @@ Partial Public Class frmMDIParent
 
 #End Region
 
+    ''' <summary>
+    ''' The centre's chosen background colour (ARGB), as Centre Details saved it; 0 when none.
+    ''' </summary>
+    Private ReadOnly Property gblBackGroundColour As Integer
+        Get
+            Return CInt(clsCentreDetails.BackGroundColour)
+        End Get
+    End Property
 
     Public Sub SetBackColor()
         Try

@@ -93,7 +93,7 @@ Partial Public Class frmMDIParent
     Private Sub ListBookingsToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ListBookingsToolStripMenuItem1.Click
         ' Creates a new form on every click, so several Oasis booking lists can be open at once.
         ' Most other commands reuse the form's default instance.
-        Dim form As New frmWeekAttendanceFromServer(New KinderManager.BLL.Kiosk.BookingResults.OasisBookingListProvider)
+        Dim form As New frmWeekAttendanceFromServer(New OasisBookingListProvider)
         form.Text = "Booking List from Oasis Server"
         form.MdiParent = Me
         form.Show()
@@ -328,7 +328,7 @@ Partial Public Class frmMDIParent
 
         ' Centres of type CentreType3 get frmFamilyStatements; all others get the CCS family
         ' statements form.
-        If clsCentreDetails.CentreType = CWADataEnums.CentreTypeEnum.CentreType3 Then
+        If clsCentreDetails.CentreType = TypeOfCentre.PreSchool Then
             frmFamilyStatements.MdiParent = Me
             frmFamilyStatements.Show()
         Else

@@ -294,7 +294,7 @@ Partial Public Class frmMDIParent
         Await Task.Run(
             Async Function() As Task
                 Try
-                    Dim apiKmAdminV2 As AdminApiClient = New AdminApiClient(If(My.Settings.KM_KioskTrainingModeActivated, "https://admin-testing.centreportal.example", "https://admin.centreportal.example"))
+                    Dim apiKmAdminV2 As AdminApiClient = New AdminApiClient(If(My.Settings.KM_KioskTrainingModeActivated, My.Settings.KM_AdminCentrePortalTestingUrl, My.Settings.KM_AdminCentrePortalUrl))
                     Dim lastKmMessage = (Await apiKmAdminV2.FetchCentreMessage(clsCentreDetails.CentreGUID, 0))
 
                     For Each message As AdminMessagePayloadDownload In lastKmMessage

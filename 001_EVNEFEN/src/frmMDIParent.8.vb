@@ -16,7 +16,7 @@ Partial Public Class frmMDIParent
     Private Delegate Sub [Lock]()
     Private Async Function UpdateCentreToKioskServer() As Task
         ' Training mode sends the upload to the testing server.
-        Dim api = New AdminApiClient(If(My.Settings.KM_KioskTrainingModeActivated, "https://admin-testing.example", "https://admin.example"))
+        Dim api = New AdminApiClient(If(My.Settings.KM_KioskTrainingModeActivated, My.Settings.KM_AdminTestingUrl, My.Settings.KM_AdminUrl))
         Try
             Dim count = Vars.gblDBConnector.GetDataTable("select * from CentreDetails")
             ' No centre row means there is nothing to send.
@@ -58,7 +58,7 @@ Partial Public Class frmMDIParent
     End Function
 
     Private Async Function FetchCentreDetailsFromAdminServer() As Task
-        Dim api = New AdminApiClient(If(My.Settings.KM_KioskTrainingModeActivated, "https://admin-testing.example", "https://admin.example"))
+        Dim api = New AdminApiClient(If(My.Settings.KM_KioskTrainingModeActivated, My.Settings.KM_AdminTestingUrl, My.Settings.KM_AdminUrl))
         Try
             Dim result = Await api.FetchCentreDetails(clsCentreDetails.CentreGUID)
             If result IsNot Nothing Then

@@ -1,3 +1,4 @@
+Imports EVNEFEN.clsYearWeekDates
 Public Class frmNSWQueries
     Dim StartWeek As String
     Dim EndWeek As String

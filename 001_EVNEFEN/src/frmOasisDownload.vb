@@ -200,7 +200,7 @@ Public Class frmOasisDownload
                 currentTransactionRow.Item("YearWeek") = oasisBooking("period_week_year")
                 currentTransactionRow.Item("TransDate") = DateTimeUtils.ParseFormattedDateOrDefault($"{oasisBooking("attendance_date")}", Date.Today, "yyyyMMdd")
                 currentTransactionRow.Item("EntryGuid") = currentSessionRow("SessionsGuid")
-                currentTransactionRow.Item("EntryType") = EnumBookingTypes.Session
+                currentTransactionRow.Item("EntryType") = EntryTypes.Fees
                 currentTransactionRow.Item("Amount") = currentSessionRow("SessionAmount")
                 currentTransactionRow.Item("SessionHours") = currentSessionRow("SessionHours")
                 currentTransactionRow.Item("SessionTimeIn") = currentSessionRow("SessionTimeIn")

@@ -1,4 +1,5 @@
 Imports System.Data.OleDb
+Imports EVNEFEN.clsYearWeekDates
 
 Public Class frmOasisImport
 
@@ -103,7 +104,7 @@ Public Class frmOasisImport
 
         ' Only Session-type classifications are offered, sorted by name. ID becomes the selected
         ' value.
-        Dim KMClasses As DataTable = gblDBConnector.GetDataTable("select ID, Name from Classifications where TypeID = " & CInt(Classifications.ClassType.Session) & " order by Name")
+        Dim KMClasses As DataTable = gblDBConnector.GetDataTable("select ID, Name from Classifications where TypeID = " & CInt(TypeOfClassification.ClassType) & " order by Name")
 
         cmbClasses.DataSource = KMClasses
         cmbClasses.DisplayMember = "Name"
@@ -210,7 +211,7 @@ Public Class frmOasisImport
                                                                                  " INNER JOIN Classifications ON Sessions.ClassID = Classifications.ID) " &
                                                                                  " INNER JOIN Children ON Transactions.ChildID = Children.ID " &
                                                                                  " WHERE " & _
-                                                                                    "Transactions.EntryType = " & CInt(clsTransactions.EntryType.Session) & _
+                                                                                    "Transactions.EntryType = " & CInt(EntryTypes.Fees) & _
                                                                                     " And Transactions.YearWeek = '" & ImportForYearWeek.Replace("'", "''") & "' " &
                                                                                     " and ClassID = " & CStr(SelectedClassID) & _
                                                                                  " ORDER BY Children.Surname, Children.FirstName ")
@@ -732,7 +733,7 @@ Public Class frmOasisImport
                                                                            " INNER JOIN Classifications ON Sessions.ClassID = Classifications.ID) " &
                                                                            " INNER JOIN Children ON Transactions.ChildID = Children.ID " &
                                                                            " WHERE " & _
-                                                                              "Transactions.EntryType = " & CInt(clsTransactions.EntryType.Session) & _
+                                                                              "Transactions.EntryType = " & CInt(EntryTypes.Fees) & _
                                                                               " And Transactions.YearWeek = '" & ImportForYearWeek.Replace("'", "''") & "' " &
                                                                               " and ClassID = " & CStr(SelectedClassID) & _
                                                                            " ORDER BY Children.Surname, Children.FirstName ")

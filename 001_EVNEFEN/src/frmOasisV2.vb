@@ -26,7 +26,7 @@ Public Class frmOasisV2
         txtStartYW.Text = clsYearWeekDates.GetYWFromDate(dtToday)
         lblStartDate.Text = GetMondayDateFromYW(txtStartYW.Text)
 
-        Dim dtbClasses As DataTable = gblDBConnector.GetDataTable("Select * from Classifications where TypeID = " & EntityType.Sessions & " order by Name")
+        Dim dtbClasses As DataTable = gblDBConnector.GetDataTable("Select * from Classifications where TypeID = " & TypeOfClassification.ClassType & " order by Name")
         dtbClasses.TableName = "Class"
         ds.Tables.Add(dtbClasses)
         lbClasses.DataSource = dtbClasses

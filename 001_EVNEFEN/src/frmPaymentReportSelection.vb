@@ -1,5 +1,6 @@
 Imports System.io
 Imports VALLANOR.CCS.Client
+Imports EVNEFEN.clsYearWeekDates
 
 ''' <summary>
 ''' Dialog that collects the report options, loads the matching receipts and refunds into

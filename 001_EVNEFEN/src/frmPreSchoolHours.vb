@@ -1,3 +1,4 @@
+Imports EVNEFEN.clsYearWeekDates
 ''' <summary>
 ''' Lets staff pick a start and end year-week and prints the preschool hours report for that range.
 ''' </summary>

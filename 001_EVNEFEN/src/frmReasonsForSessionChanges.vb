@@ -1,3 +1,4 @@
+Imports EVNEFEN.clsCentreDetails
 Public Class frmReasonsForSessionChanges
 
     Private ds As DataSet

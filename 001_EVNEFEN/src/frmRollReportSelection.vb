@@ -132,7 +132,7 @@ Public Class frmRollReportSelection
     Private Sub frmRollReportSelection_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The number of school classifications decides whether the school-based reports are
         ' offered.
-        Dim mTemp As Integer = gblDBConnector.GetSQLValue("Select Count(ID) as CountSchools From Classifications Where TypeID = " & CLng(clsss.eTypes.Schools))
+        Dim mTemp As Integer = gblDBConnector.GetSQLValue("Select Count(ID) as CountSchools From Classifications Where TypeID = " & CLng(TypeOfClassification.SchoolsType))
 
         ' Replaces the list set in the designer, so the runtime entries below are the ones the
         ' selection handler must match.
@@ -149,7 +149,7 @@ Public Class frmRollReportSelection
         If mTemp > 0 Then lbClassificationType.Items.Add("Weekly by School")
         If mTemp > 0 Then lbClassificationType.Items.Add("Daily     by School")
         ' Excursion reports are listed only when at least one excursion classification exists.
-        If gblDBConnector.GetSQLValue("Select Count(ID) as CountSchools From Classifications Where TypeID = " & CLng(clsss.eTypes.Excursion)) > 0 Then
+        If gblDBConnector.GetSQLValue("Select Count(ID) as CountSchools From Classifications Where TypeID = " & CLng(TypeOfClassification.ExcursionType)) > 0 Then
             lbClassificationType.Items.Add("Excursion - Confirmations")
             lbClassificationType.Items.Add("Excursion - Prority By Class")
             lbClassificationType.Items.Add("Excursion - Prority By Excursion")

@@ -277,7 +277,7 @@ Public Class frmSessionSubsidyFamilySelector
         ' The report task is handed over unstarted, and GetResult blocks inside it until the async
         ' report completes. Start and end are read before the task is built, so the task uses the
         ' week text as it was at click time.
-        frmPdfPreviewDialog.ShowDocumentDialog(New Task(Of MigraDoc.DocumentObjectModel.Document)(
+        frmPdfPreviewDialog.ShowDocumentDialog(New Task(Of MigraDocCore.DocumentObjectModel.Document)(
             Function() rh.GenerateReportDocument(selectedEnrolments, periodStart, periodEnd).GetAwaiter().GetResult()))
     End Sub
 

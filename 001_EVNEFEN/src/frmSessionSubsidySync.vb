@@ -3,7 +3,7 @@ Imports System.Threading.Tasks
 Imports Ascii85
 Imports CommonControls
 Imports KindyManager.Data
-Imports MigraDoc.DocumentObjectModel
+Imports MigraDocCore.DocumentObjectModel
 Public Class frmSessionSubsidySync
 
     Dim ReportHelper as CCSReportHelpers

@@ -50,7 +50,7 @@ Public Class frmSurchargeCreditCodes
         If selectedRow Is Nothing Then
             selectedRow = Table.NewRow
             selectedRow("ClassificationsGuid") = Guid.NewGuid.ToString
-            selectedRow("CentreGuid") = modPublicVars.clsCentreDetails.CentreGUID
+            selectedRow("CentreGuid") = clsCentreDetails.CentreGUID
             selectedRow("Visible") = True
             Table.Rows.Add(selectedRow)
         End If

@@ -1,6 +1,7 @@
 #Region "Option Explicit"
 Option Explicit On
 #End Region
+Imports EVNEFEN.clsYearWeekDates
 
 ''' <summary>
 ''' Selection form for the surcharges and credits report. Rows from the newer period are read from

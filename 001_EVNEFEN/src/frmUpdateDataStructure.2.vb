@@ -265,7 +265,7 @@ Partial Public Class frmUpdateDataStructure
             ' Bookings is never created by this method. Only an existing Bookings table in a kindy
             ' centre gets these three columns. AndAlso skips the TablesExists query for every
             ' other centre type.
-            If clsCentreDetails.CentreType = gblTypeOfCentre.TypeKindy AndAlso .TablesExists("Bookings") Then
+            If clsCentreDetails.CentreType = TypeOfCentre.PreSchool AndAlso .TablesExists("Bookings") Then
                 .AddField("ChildGUID", "Bookings", ColType.Text, False, 50, False, False, False)
                 .AddField("FamilyGUID", "Bookings", ColType.Text, False, 50, False, False, False)
                 .AddField("ModifiedOnUtc", "Bookings", ColType.Date, False, 0, False, False, False)

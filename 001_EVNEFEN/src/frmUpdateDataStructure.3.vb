@@ -252,7 +252,7 @@ Partial Public Class frmUpdateDataStructure
     Private Sub UpdateDefaultSchoolAge()
         ' The Boolean is written into the SQL as True or False. Every child gets the same
         ' value, and existing flags are overwritten.
-        gblDBConnector.ExecuteNonQuery(String.Format("Update Children Set IsSchoolAge = {0} ", clsCentreDetails.CentreType = CentreTypeEnum.OutsideSchoolHours))
+        gblDBConnector.ExecuteNonQuery(String.Format("Update Children Set IsSchoolAge = {0} ", clsCentreDetails.CentreType = TypeOfCentre.OSHC))
     End Sub
 
     ''' <summary>
@@ -326,7 +326,7 @@ Partial Public Class frmUpdateDataStructure
             '7.07
             txtUpdateMessage.Text += vbCrLf & "Setting Session Visible Default Value"
             gblDBConnector.ExecuteNonQuery("Update Sessions Set Visible = True")
-            gblDBConnector.ExecuteNonQuery("Update Classifications Set Visible = True Where TypeID = " & ClassificationTypeEnum.Disability)
+            gblDBConnector.ExecuteNonQuery("Update Classifications Set Visible = True Where TypeID = " & TypeOfClassification.ClassType)
         End If
         If currentVersion < FIX_INVALID_CCS_PAYMENTS Then
             '7.06

@@ -1,3 +1,4 @@
+Imports EVNEFEN.clsDAC
 Public Class frmUpdateEnrolments
 
     Private SelectedFamilyID As Long
@@ -24,7 +25,7 @@ Public Class frmUpdateEnrolments
         cbTypeOfRegistration.Items.Add("Service SCCB")
 
         Select Case clsCentreDetails.CentreType
-            Case eCentreTypes.eChild_Care_Centre
+            Case TypeOfCentre.LongDayCare
 
                 txtCCBApprovalID.Text = clsCentreDetails.ServiceCCBApprovalIDLDC
                 txtServiceApprovalDate.Text = clsCentreDetails.ServiceCCBApprovalDateLDC
@@ -32,7 +33,7 @@ Public Class frmUpdateEnrolments
                 cbTypeOfCare.Visible = False
                 lblTypeOfCare.Visible = False
 
-            Case eCentreTypes.eOut_Of_School_Hours_Care
+            Case TypeOfCentre.Occasional
 
                 txtCCBApprovalID.Text = clsCentreDetails.ServiceCCBApprovalIDOCC
                 txtServiceApprovalDate.Text = clsCentreDetails.ServiceCCBApprovalDateOCC
@@ -40,14 +41,14 @@ Public Class frmUpdateEnrolments
                 cbTypeOfCare.Visible = False
                 lblTypeOfCare.Visible = False
 
-            Case eCentreTypes.eFamilyDayCare
+            Case TypeOfCentre.FamilyDayCare
                 txtCCBApprovalID.Text = clsCentreDetails.ServiceCCBApprovalIDFDC
                 txtServiceApprovalDate.Text = clsCentreDetails.ServiceCCBApprovalDateFDC
 
                 cbTypeOfCare.Visible = False
                 lblTypeOfCare.Visible = False
 
-            Case eCentreTypes.ePreSchool
+            Case TypeOfCentre.OSHC
 
                 ' The index is reset before clearing so no selection is left pointing at a removed
                 ' item.
@@ -81,16 +82,16 @@ Public Class frmUpdateEnrolments
         ' Centre types not listed keep the previous value; a Nothing value is sent as an empty
         ' string.
         Select Case clsCentreDetails.CentreType
-            Case eCentreTypes.eChild_Care_Centre
+            Case TypeOfCentre.LongDayCare
                 SelctedTypeOfCare = "LDC"
 
-            Case eCentreTypes.eOut_Of_School_Hours_Care
+            Case TypeOfCentre.Occasional
                 SelctedTypeOfCare = "OCC"
 
-            Case eCentreTypes.eFamilyDayCare
+            Case TypeOfCentre.FamilyDayCare
                 SelctedTypeOfCare = "FDC"
 
-            Case eCentreTypes.ePreSchool
+            Case TypeOfCentre.OSHC
                 If cbTypeOfCare.SelectedIndex = -1 Then
                     MsgBox("Please Select a Type Of Care from the drop down list only", , "Not a Valid Type Of Care")
                     Exit Sub
@@ -359,16 +360,16 @@ Public Class frmUpdateEnrolments
 
 
         Select Case clsCentreDetails.CentreType
-            Case eCentreTypes.eChild_Care_Centre
+            Case TypeOfCentre.LongDayCare
                 lblTypeOfCare.Visible = False
                 cbTypeOfCare.Visible = False
 
 
-            Case eCentreTypes.eOut_Of_School_Hours_Care
+            Case TypeOfCentre.Occasional
                 lblTypeOfCare.Visible = False
                 cbTypeOfCare.Visible = False
 
-            Case eCentreTypes.ePreSchool
+            Case TypeOfCentre.OSHC
                 lblTypeOfCare.Visible = True
                 cbTypeOfCare.Visible = True
 
@@ -385,35 +386,35 @@ Public Class frmUpdateEnrolments
     ''' </summary>
     Private Sub butRefresh_Click(sender As Object, e As EventArgs) Handles butRefresh.Click
         Select Case clsCentreDetails.CentreType
-            Case eCentreTypes.ePreSchool
+            Case TypeOfCentre.OSHC
                 If Not cbTypeOfCare.Text = String.Empty Then
                 Else
                     Exit Sub
                 End If
 
-            Case eCentreTypes.eChild_Care_Centre
+            Case TypeOfCentre.LongDayCare
 
-            Case eCentreTypes.eOut_Of_School_Hours_Care
+            Case TypeOfCentre.Occasional
         End Select
 
 
         Select Case clsCentreDetails.CentreType
-            Case eCentreTypes.ePreSchool
+            Case TypeOfCentre.OSHC
                 SelectedApprovalId = cbTypeOfCare.SelectedItem.Col2
                 SelectedTypeOfCare = cbTypeOfCare.SelectedItem.Col1
 
-            Case eCentreTypes.eOut_Of_School_Hours_Care
+            Case TypeOfCentre.Occasional
                 SelectedTypeOfCare = "OCC"
                 SelectedApprovalId = clsCentreDetails.ServiceCCBApprovalDateOCC
 
-            Case eCentreTypes.eChild_Care_Centre
+            Case TypeOfCentre.LongDayCare
                 SelectedTypeOfCare = "LDC"
                 SelectedApprovalId = clsCentreDetails.ServiceCCBApprovalDateLDC
 
-            Case eCentreTypes.eOut_Of_School_Hours_Vacation_Care
+            Case TypeOfCentre.PreSchool
                 SelectedTypeOfCare = "PSC"
 
-            Case eCentreTypes.eFamilyDayCare
+            Case TypeOfCentre.FamilyDayCare
                 SelectedTypeOfCare = "FDC"
                 SelectedApprovalId = clsCentreDetails.ServiceCCBApprovalIDFDC
 

@@ -507,13 +507,13 @@ Partial Public Class frmUsers
         UpdatePersonnel.Address = myAddress
 
         Try
-            Dim devMode As Boolean = RunInDebugMode()
+            Dim devMode As Boolean = RunInDebugMode
 
             CCBApprovalInput.ListOfUpdateAllPersonnel = CType(arrayUpdatePersonnel.ToArray(GetType(CCBApprovalInterface.UpdateAllPersonnel)), CCBApprovalInterface.UpdateAllPersonnel())
 
             CCBApprovalOutput = CCBApprovalService.UpdatePersonnel(CCBApprovalInput)
 
-            Dim devMode2 As Boolean = RunInDebugMode()
+            Dim devMode2 As Boolean = RunInDebugMode
 
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -120,7 +120,7 @@ Partial Public Class frmUsers
         gpbCarerAddress.Visible = False
 
         Select Case CentreType
-            Case clsCentreDetails.cType.FDC     ''' Family day Care
+            Case TypeOfCentre.FamilyDayCare     ''' Family day Care
                 butTypeOfCare1.Visible = True
                 butTypeOfCare1.Text = "FDC"
                 lblDisplayTOC.Text = "FDC"
@@ -128,14 +128,14 @@ Partial Public Class frmUsers
                 txtCCBApprovalID.Text = SelectedCCBApprovalID
                 gpbCarerAddress.Visible = True
 
-            Case clsCentreDetails.cType.LDC
+            Case TypeOfCentre.LongDayCare
                 butTypeOfCare1.Visible = True
                 butTypeOfCare1.Text = "LDC"
                 lblDisplayTOC.Text = "LDC"
                 SelectedCCBApprovalID = ServiceCCBApprovalIDLDC
                 txtCCBApprovalID.Text = SelectedCCBApprovalID
 
-            Case clsCentreDetails.cType.OCC     ''' Occaisional Care
+            Case TypeOfCentre.Occasional     ''' Occaisional Care
                 butTypeOfCare1.Visible = True
                 lblDisplayTOC.Text = "OCC"
                 butTypeOfCare1.Text = "OCC"
@@ -144,7 +144,7 @@ Partial Public Class frmUsers
 
             ' OSHC never sets SelectedCCBApprovalID or the approval ID text box, so the lookup
             ' below gets an empty ID. Each button is enabled only when its own approval ID is set.
-            Case clsCentreDetails.cType.OSHC ''' OSHC
+            Case TypeOfCentre.OSHC ''' OSHC
                 butTypeOfCare1.Visible = True
                 butTypeOfCare1.Text = "BSC"
                 ' In Visual Basic, a Nothing string compares equal to "", so a Nothing or empty ID
@@ -157,7 +157,7 @@ Partial Public Class frmUsers
                 butTypeOfCare3.Text = "VAC"
                 butTypeOfCare3.Enabled = If(ServiceCCBApprovalIDVAC > "", True, False)
 
-            Case clsCentreDetails.cType.BDC     ''' Preschool Care
+            Case TypeOfCentre.PreSchool     ''' Preschool Care
                 ' This removes the tab by position, not by name. Reordering the tabs in the
                 ' designer changes which tab goes, and the call throws if there are fewer than two
                 ' tabs.
@@ -168,7 +168,7 @@ Partial Public Class frmUsers
                 SelectedCCBApprovalID = ServiceCCBApprovalIDPS
                 txtCCBApprovalID.Text = SelectedCCBApprovalID
 
-            Case clsCentreDetails.cType.NAN
+            Case TypeOfCentre.Nanny
                 butTypeOfCare1.Visible = True
                 butTypeOfCare1.Text = "NAN"
                 lblDisplayTOC.Text = "NAN"

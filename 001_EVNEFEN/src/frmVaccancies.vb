@@ -44,19 +44,19 @@ Public Class frmVaccancies
 
         'allow the user to select ccb approval number
         Select Case clsCentreDetails.CentreType
-            Case CentreTypeEnum.Child_Care
+            Case TypeOfCentre.LongDayCare
                 lblTypeOfCare.Visible = False
                 cbTypeOfCare.Visible = False
 
-            Case CentreTypeEnum.FamilyDayCare
+            Case TypeOfCentre.FamilyDayCare
                 lblTypeOfCare.Visible = False
                 cbTypeOfCare.Visible = False
 
-            Case CentreTypeEnum.FamilySupport
+            Case TypeOfCentre.Occasional
                 lblTypeOfCare.Visible = False
                 cbTypeOfCare.Visible = False
 
-            Case CentreTypeEnum.OSHC
+            Case TypeOfCentre.OSHC
                 lblTypeOfCare.Visible = True
                 cbTypeOfCare.Visible = True
 
@@ -215,21 +215,21 @@ Public Class frmVaccancies
     ''' </summary>
     Private Sub LoadCombos()
         Select Case clsCentreDetails.CentreType
-            Case CentreTypeEnum.Child_Care
+            Case TypeOfCentre.LongDayCare
                 cbTypeOfCare.Visible = False
                 SelectedTypeOfCare = "LDC"
                 CCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDLDC
                 SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDLDC
                 lblApprovalNo.Text = SelectedCCBApprovalID
 
-            Case CentreTypeEnum.FamilyDayCare
+            Case TypeOfCentre.FamilyDayCare
                 cbTypeOfCare.Visible = False
                 SelectedTypeOfCare = "FDC"
                 CCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDFDC
                 SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDFDC
                 lblApprovalNo.Text = SelectedCCBApprovalID
 
-            Case CentreTypeEnum.FamilySupport
+            Case TypeOfCentre.Occasional
                 cbTypeOfCare.Visible = False
                 SelectedTypeOfCare = "OCC"
                 CCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDOCC
@@ -239,7 +239,7 @@ Public Class frmVaccancies
                 chkPermanent.Checked = False
                 chkPermanent.Enabled = False
 
-            Case CentreTypeEnum.OSHC
+            Case TypeOfCentre.OSHC
 
 
                 cbTypeOfCare.SelectedIndex = -1
@@ -263,20 +263,20 @@ Public Class frmVaccancies
     ''' </summary>
     Private Function SelectApprovalID() As Boolean
         Select Case clsCentreDetails.CentreType
-            Case CentreTypeEnum.Child_Care
+            Case TypeOfCentre.LongDayCare
                 SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDLDC
                 Return True
 
-            Case CentreTypeEnum.FamilyDayCare
+            Case TypeOfCentre.FamilyDayCare
                 SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDFDC
                 Return True
 
-            Case CentreTypeEnum.FamilySupport
+            Case TypeOfCentre.Occasional
                 SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDOCC
                 Return True
 
 
-            Case CentreTypeEnum.OSHC
+            Case TypeOfCentre.OSHC
 
                 If cbTypeOfCare.Text = "" Then
                     MsgBox("Please Select a Valid Type of Care - Thank You", MsgBoxStyle.OkOnly, "Type of Care")
@@ -496,7 +496,7 @@ Public Class frmVaccancies
                             v.VacancyDate = CDate(dr("VDate"))
                             v.VacancyDateSpecified = True
                             v.VacancyNumberofVacancies = CStr(NumCheck(dr("Vacancy")))
-                            If clsCentreDetails.CentreType = CentreTypeEnum.FamilyDayCare Then
+                            If clsCentreDetails.CentreType = TypeOfCentre.FamilyDayCare Then
                                 ' Postcode is sent only for family day care.
                                 v.VacancyPostcode = clsCentreDetails.PostCode
                             End If

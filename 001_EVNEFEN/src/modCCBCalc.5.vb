@@ -11,7 +11,7 @@ Partial Module modCCBCalc
             ' single columns. Every listed column must be zero before the row counts as empty. A
             ' new amount column left out of these lists would let a row holding that amount be
             ' deleted.
-            If clsCentreDetails.CentreType <> CentreDetails.enuCentreType.Family_ASC Then
+            If clsCentreDetails.CentreType <> TypeOfCentre.OSHC Then
                 If DecCheck(drwRow("AmountPaid")) = 0 AndAlso
                     DecCheck(drwRow("RefundGiven")) = 0 AndAlso
                     DecCheck(drwRow("WeeklyHours")) = 0 AndAlso
@@ -100,7 +100,7 @@ Partial Module modCCBCalc
         ' Single quotes in the year-week are doubled so the value stays inside its SQL string
         ' literal.
         decShift = DecCheck(gblDBConnector.GetSQLValue("select sum(Hours) from Transactions where YearWeek = '" & Replace(inYearWeek, "'", "''") & "' and ChildID = " & inChildID _
-                                                       & " and EntryType = " & Transaction.enuEntryType.Session &
+                                                       & " and EntryType = " & EntryTypes.Fees &
                                                        IIf(inTOC = 99, "", " and TOC = " & inTOC) &
                                                       " and SessionType <> " & "'" & "Make Up Day" & "'" &
                                                       " and SessionType <> " & "'" & "ISS T1 Hrs" & "'" &
@@ -125,7 +125,7 @@ Partial Module modCCBCalc
 
         booISSHoursPresent = NumCheck(gblDBConnector.GetSQLValue("select Count(ID) from Transactions where " _
                                                                       & "     YearWeek = '" & Replace(inYearWeek, "'", "''") & "' and ChildID = " & inChildID _
-                                                                      & " and EntryType = " & Transaction.enuEntryType.Session &
+                                                                      & " and EntryType = " & EntryTypes.Fees &
                                                                        IIf(inTOC = 99, "", " and TOC = " & inTOC) &
                                                                       " and ISCaseID > " & "'" & "" & "'")) > 0
         Return booISSHoursPresent

@@ -185,7 +185,8 @@ Module modDateRoutines
         Dim LResult As DateTime
         Dim LWk As Integer
 
-        ' A year prefix outside 07 to 22 leaves the start at the default DateTime value.
+        ' Each year's week 1 starts on its first Monday; years without an entry here take it from
+        ' clsYearWeekDates. A non-numeric prefix leaves the start at the default DateTime value.
         Select Case Mid(inYearWeek, 1, 2)
             Case "07"
                 LResult = #1/1/2007#
@@ -219,6 +220,8 @@ Module modDateRoutines
                 LResult = #1/4/2021#
             Case "22"
                 LResult = #1/3/2022#
+            Case Else
+                If IsNumeric(Mid(inYearWeek, 1, 2)) Then LResult = clsYearWeekDates.GetFirstMondayOfYear(2000 + CInt(Mid(inYearWeek, 1, 2)))
         End Select
 
         Try
@@ -270,7 +273,7 @@ Module modDateRoutines
         Try
             ' DateSerial rolls an invalid date forward, so a 29 Feb birthday falls on 1 Mar in a
             ' non-leap year.
-            dtmBirthDayThisYear = DateSerial(Year(Now), Month(DOB), Day(DOB))
+            dtmBirthDayThisYear = DateSerial(Year(Now), Month(DOB), DateAndTime.Day(DOB))
             ' VB converts True to -1 in arithmetic, so adding the comparison takes one year off
             ' while this year's birthday is still ahead. For DOB 15 Mar 2020 on 10 Jan 2024 that
             ' gives 3 years.
@@ -278,13 +281,13 @@ Module modDateRoutines
             ' Subtracting -12 adds 12 months when the birthday is still ahead. In the same example
             ' that is 1 - 3 + 12 = 10 months, then 9 once days borrow.
             intMonths = Month(Now) - Month(DOB) - (12 * (dtmBirthDayThisYear > Now))
-            intDays = Day(Now) - Day(DOB)
+            intDays = DateAndTime.Day(Now) - DateAndTime.Day(DOB)
 
             If intDays < 0 Then
                 intMonths -= 1
                 ' DateSerial with day 0 gives the last day of the previous month. On 10 Jan, DOB
                 ' day 15 gives 31 + (10 - 15) = 26 days.
-                intDays = Day(DateSerial(Year(Now), Month(Now), 0)) + intDays
+                intDays = DateAndTime.Day(DateSerial(Year(Now), Month(Now), 0)) + intDays
             End If
 
 

@@ -708,7 +708,7 @@ Module modLibrary
 
     ' When update = True - then we are assuming that Sql starts with an Update Clause
     ' If it is False - then we are assuming that Sql starts with an Insert SQL
-    Public Sub MakeSql(ByRef currSql As String, fieldName As String, value As String, update As Boolean, first As Boolean)
+    Public Sub MakeSql(ByRef currSql As String, fieldName As String, value As String, Optional update As Boolean = False, Optional first As Boolean = False)
         If update = True Then
             currSql = String.Format(currSql, IIf(first, "", ", ") & fieldName & " = " & value & "{0}")
         Else
@@ -913,19 +913,19 @@ Module modLibrary
     Public Function GetVBDayNo(dt As Date) As Integer
         Select Case dt.DayOfWeek
             Case DayOfWeek.Friday
-                Return VBDayNo.Friday
+                Return FirstDayOfWeek.Friday
             Case DayOfWeek.Monday
-                Return VBDayNo.Monday
+                Return FirstDayOfWeek.Monday
             Case DayOfWeek.Saturday
-                Return VBDayNo.Saturday
+                Return FirstDayOfWeek.Saturday
             Case DayOfWeek.Sunday
-                Return VBDayNo.Sunday
+                Return FirstDayOfWeek.Sunday
             Case DayOfWeek.Thursday
-                Return VBDayNo.Thursday
+                Return FirstDayOfWeek.Thursday
             Case DayOfWeek.Tuesday
-                Return VBDayNo.Tuesday
+                Return FirstDayOfWeek.Tuesday
             Case DayOfWeek.Wednesday
-                Return VBDayNo.Wednesday
+                Return FirstDayOfWeek.Wednesday
         End Select
         Return Nothing
     End Function

@@ -172,6 +172,26 @@ Public Module modPublicVars
         BondCredit
         Transport
         ThirdPartyPayment
+        ' Older names still used in queries: each equals the type above it stands for.
+        Fee = Fees
+        Inhours = Fees
+        PaymentFromParent = Payment
+        PaymentReceipt = Payment
+        PaymentAllocation = Payment
+        PaymentReversal = PaymentRefund
+        PaymentToStaffStore = ThirdPartyPayment
+        Fund = CCB
+        KeyNanny = CCB
+        FundCareSupport = CCBSpecial
+        Reimburse = CCBSpecial
+        FinanceComponentReduction = CCBJet
+        KeyNannyInKind = CCBJet
+        ReimburseInKind = CCR
+        ' Types of the pre-2010 ledger that no transaction written by this version carries.
+        FinanceAdditionalComponentReduction = 17
+        CCBAmountPaidToCentre = 18
+        AbsenceDueToBCM = 19
+        SubsidyIncome = 20
     End Enum
 
     Public Const CCBStandard = 1
@@ -247,7 +267,7 @@ Public Module modPublicVars
             If UseSWTSystem Then
                 strTemp = "https://nst35-ccms.dss.gov.au/spinterface/provider.interface"
             Else
-                strTemp = "https://ccms.dss.gov.au/SPInterface/provider.interface"
+                strTemp = My.Settings.KM_FaCSIA_URL
             End If
             Return strTemp
         End Get
@@ -269,6 +289,8 @@ Public Module modPublicVars
         PreSchool = 3
         FamilyDayCare = 4
         Nanny = 5
+        GroupFamilyDayCare = FamilyDayCare
+        Kindergarten = PreSchool
     End Enum
 
     Public Enum TypeOfCare
@@ -286,6 +308,9 @@ Public Module modPublicVars
         PreSchoolCare = 7
         FamilyDayCare = 8
         Nanny = 9
+        BSC = BeforeSchoolCare
+        ASC = AfterSchoolCare
+        VAC = VacationalCare
     End Enum
 
     Public Enum TypeOfClassification
@@ -310,6 +335,16 @@ Public Module modPublicVars
         BusRunType = 19
         ReasonsForSessionChanges = 20
         AdditionalFee = 21
+        ssn = ClassType
+        excursions = ExcursionType
+    End Enum
+
+    ''' <summary>
+    ''' How many attendances go to CCMS in one batch.
+    ''' </summary>
+    Public Enum SendMode
+        RealTime = 1
+        Periodical = 100
     End Enum
 
 End Module

@@ -46,7 +46,7 @@ Module modReceipts
                     "Classifications.Name AS PaymentDescription, AccountTransactions.Amount as ChildAmount, " &
                     "AccountTransactions.Comments  " &
                     "FROM Families INNER JOIN (Classifications INNER JOIN ((AccountTransactions INNER JOIN Receipt ON AccountTransactions.EntryGuid = Receipt.ReceiptGUID) INNER JOIN Children ON AccountTransactions.ChildGuid = Children.ChildrenGuid) ON Classifications.ClassificationsGuid = Receipt.PaymentTypeGuid) ON Families.FamilyGuid = AccountTransactions.FamilyGuid  " &
-                      "WHERE AccountTransactions.EntryType  = " & ECCMSEvents.Transaction & " and " & "[GuardiansSurname]+' '+[GuardiansFirstName] Between '" & SqlText(StartFamily) & "' and '" & SqlText(EndFamily) & "' " &
+                      "WHERE AccountTransactions.EntryType  = " & EntryTypes.Payment & " and " & "[GuardiansSurname]+' '+[GuardiansFirstName] Between '" & SqlText(StartFamily) & "' and '" & SqlText(EndFamily) & "' " &
                       "and ReceiptNo  Between " & Val(StartValue) & "  and " & Val(EndValue) & " ORDER BY Receipt.ReceiptNo "
 
             ' CDate throws on text that is not a date, before any query runs.
@@ -58,7 +58,7 @@ Module modReceipts
                     "Classifications.Name AS PaymentDescription, AccountTransactions.Amount as ChildAmount, " &
                     "AccountTransactions.Comments  " &
                     "FROM Families INNER JOIN (Classifications INNER JOIN ((AccountTransactions INNER JOIN Receipt ON AccountTransactions.EntryGuid = Receipt.ReceiptGUID) INNER JOIN Children ON AccountTransactions.ChildGuid = Children.ChildrenGuid) ON Classifications.ClassificationsGuid = Receipt.PaymentTypeGuid) ON Families.FamilyGuid = AccountTransactions.FamilyGuid  " &
-                      "WHERE AccountTransactions.EntryType  = " & ECCMSEvents.Transaction & " and " & "[GuardiansSurname]+' '+[GuardiansFirstName] Between '" & SqlText(StartFamily) & "' and '" & SqlText(EndFamily) & "' " &
+                      "WHERE AccountTransactions.EntryType  = " & EntryTypes.Payment & " and " & "[GuardiansSurname]+' '+[GuardiansFirstName] Between '" & SqlText(StartFamily) & "' and '" & SqlText(EndFamily) & "' " &
                       "and ReceiptDate  Between " & SqlDate(CDate(StartValue)) & " and " & SqlDate(CDate(EndValue)) & " ORDER BY Receipt.ReceiptDate "
 
             ' YearWeek is compared as quoted text, character by character. Both ends need the same
@@ -70,7 +70,7 @@ Module modReceipts
                           "[Surname]+'  '+[Firstname] AS ChildsName, " &
                     "Classifications.Name AS PaymentDescription, AccountTransactions.Amount as ChildAmount, AccountTransactions.Comments  " &
                     "FROM Families INNER JOIN (Classifications INNER JOIN ((AccountTransactions INNER JOIN Receipt ON AccountTransactions.EntryGuid = Receipt.ReceiptGUID) INNER JOIN Children ON AccountTransactions.ChildGuid = Children.ChildrenGuid) ON Classifications.ClassificationsGuid = Receipt.PaymentTypeGuid) ON Families.FamilyGuid = AccountTransactions.FamilyGuid  " &
-                    "WHERE AccountTransactions.EntryType  = " & ECCMSEvents.Transaction & " and " & "[GuardiansSurname]+' '+[GuardiansFirstName] Between '" & SqlText(StartFamily) & "' and '" & SqlText(EndFamily) & "' " &
+                    "WHERE AccountTransactions.EntryType  = " & EntryTypes.Payment & " and " & "[GuardiansSurname]+' '+[GuardiansFirstName] Between '" & SqlText(StartFamily) & "' and '" & SqlText(EndFamily) & "' " &
                     "and Receipt.YearWeek  Between '" & SqlText(StartValue) & "' and '" & SqlText(EndValue) & "' ORDER BY Receipt.YearWeek "
 
             ' RefundNo and RefundDate are renamed to ReceiptNo and ReceiptDate so refunds fill the
@@ -82,7 +82,7 @@ Module modReceipts
                           "[Surname]+'  '+[Firstname] AS ChildsName, " &
                     "Classifications.Name AS PaymentDescription, AccountTransactions.Amount as ChildAmount, AccountTransactions.Comments  " &
                     "FROM Families INNER JOIN (Classifications INNER JOIN ((AccountTransactions INNER JOIN Refunds ON AccountTransactions.EntryGuid = Refunds.RefundsGuid) INNER JOIN Children ON AccountTransactions.ChildGuid = Children.ChildrenGuid) ON Classifications.ClassificationsGuid = Refunds.RefundTypeGuid) ON Families.FamilyGuid = AccountTransactions.FamilyGuid  " &
-                      "WHERE AccountTransactions.EntryType  = " & ECCMSEvents.Refund & " and " & "[GuardiansSurname]+' '+[GuardiansFirstName] Between '" & SqlText(StartFamily) & "' and '" & SqlText(EndFamily) & "' " &
+                      "WHERE AccountTransactions.EntryType  = " & EntryTypes.PaymentRefund & " and " & "[GuardiansSurname]+' '+[GuardiansFirstName] Between '" & SqlText(StartFamily) & "' and '" & SqlText(EndFamily) & "' " &
                       "and Refunds.RefundNo  Between " & Val(StartValue) & "  and " & Val(EndValue) & " ORDER BY Refunds.RefundNo "
 
                 rptTitle = "Refund"
@@ -94,7 +94,7 @@ Module modReceipts
                           "[Surname]+'  '+[Firstname] AS ChildsName, " &
                     "Classifications.Name AS PaymentDescription, AccountTransactions.Amount as ChildAmount, AccountTransactions.Comments  " &
                     "FROM Families INNER JOIN (Classifications INNER JOIN ((AccountTransactions INNER JOIN Refunds ON AccountTransactions.EntryGuid = Refunds.RefundsGuid) INNER JOIN Children ON AccountTransactions.ChildGuid = Children.ChildrenGuid) ON Classifications.ClassificationsGuid = Refunds.RefundTypeGuid) ON Families.FamilyGuid = AccountTransactions.FamilyGuid  " &
-                      "WHERE AccountTransactions.EntryType  = " & ECCMSEvents.Refund & " and " & "[GuardiansSurname]+' '+[GuardiansFirstName] Between '" & SqlText(StartFamily) & "' and '" & SqlText(EndFamily) & "' " &
+                      "WHERE AccountTransactions.EntryType  = " & EntryTypes.PaymentRefund & " and " & "[GuardiansSurname]+' '+[GuardiansFirstName] Between '" & SqlText(StartFamily) & "' and '" & SqlText(EndFamily) & "' " &
                       "and Refunds.RefundDate  Between " & SqlDate(CDate(StartValue)) & " and " & SqlDate(CDate(EndValue)) & " ORDER BY Refunds.RefundDate "
 
                 rptTitle = "Refund"
@@ -107,7 +107,7 @@ Module modReceipts
                           "[Surname]+'  '+[Firstname] AS ChildsName, " &
                     "Classifications.Name AS PaymentDescription, AccountTransactions.Amount as ChildAmount, AccountTransactions.Comments  " &
                     "FROM Families INNER JOIN (Classifications INNER JOIN ((AccountTransactions INNER JOIN Refunds ON AccountTransactions.EntryGuid = Refunds.RefundsGuid) INNER JOIN Children ON AccountTransactions.ChildGuid = Children.ChildrenGuid) ON Classifications.ClassificationsGuid = Refunds.RefundTypeGuid) ON Families.FamilyGuid = AccountTransactions.FamilyGuid  " &
-                    "WHERE AccountTransactions.EntryType  = " & ECCMSEvents.Refund & " and " & "[GuardiansSurname]+' '+[GuardiansFirstName] Between '" & SqlText(StartFamily) & "' and '" & SqlText(EndFamily) & "' " &
+                    "WHERE AccountTransactions.EntryType  = " & EntryTypes.PaymentRefund & " and " & "[GuardiansSurname]+' '+[GuardiansFirstName] Between '" & SqlText(StartFamily) & "' and '" & SqlText(EndFamily) & "' " &
                     "and Refunds.YearWeek  Between '" & SqlText(StartValue) & "' and '" & SqlText(EndValue) & "' ORDER BY Refunds.RefundNo "
 
                 rptTitle = "Refund"
@@ -193,7 +193,7 @@ Module modReceipts
                     "Classifications.Name AS PaymentDescription, Transactions.Amount as ChildAmount, " &
                     "Transactions.Comments  " &
                     "FROM Families INNER JOIN (Classifications INNER JOIN ((Transactions INNER JOIN Receipt ON Transactions.EntryID = Receipt.ID) INNER JOIN Children ON Transactions.ChildID = Children.ID) ON Classifications.ID = Receipt.PaymentType) ON Families.ID = Transactions.FamilyID  " &
-                      "WHERE Transactions.EntryType  = " & ECCMSEvents.Transaction & " and " & "[GuardiansSurname]+' '+[GuardiansFirstName] Between '" & SqlText(StartFamily) & "' and '" & SqlText(EndFamily) & "' " &
+                      "WHERE Transactions.EntryType  = " & EntryTypes.Payment & " and " & "[GuardiansSurname]+' '+[GuardiansFirstName] Between '" & SqlText(StartFamily) & "' and '" & SqlText(EndFamily) & "' " &
                       "and ReceiptNo  Between " & Val(StartValue) & "  and " & Val(EndValue) & " ORDER BY Receipt.ReceiptNo "
 
             Case "ReceiptByDate"
@@ -204,7 +204,7 @@ Module modReceipts
                     "Classifications.Name AS PaymentDescription, Transactions.Amount as ChildAmount, " &
                     "Transactions.Comments   " &
                     "FROM Families INNER JOIN (Classifications INNER JOIN ((Transactions INNER JOIN Receipt ON Transactions.EntryID = Receipt.ID) INNER JOIN Children ON Transactions.ChildID = Children.ID) ON Classifications.ID = Receipt.PaymentType) ON Families.ID = Transactions.FamilyID  " &
-                      "WHERE Transactions.EntryType  = " & ECCMSEvents.Transaction & " and " & "[GuardiansSurname]+' '+[GuardiansFirstName] Between '" & SqlText(StartFamily) & "' and '" & SqlText(EndFamily) & "' " &
+                      "WHERE Transactions.EntryType  = " & EntryTypes.Payment & " and " & "[GuardiansSurname]+' '+[GuardiansFirstName] Between '" & SqlText(StartFamily) & "' and '" & SqlText(EndFamily) & "' " &
                       "and ReceiptDate  Between " & SqlDate(CDate(StartValue)) & " and " & SqlDate(CDate(EndValue)) & " ORDER BY Receipt.ReceiptDate "
 
             Case "ReceiptByWeek"
@@ -215,7 +215,7 @@ Module modReceipts
                     "Classifications.Name AS PaymentDescription, Transactions.Amount as ChildAmount, " &
                     "Transactions.Comments   " &
                     "FROM Families INNER JOIN (Classifications INNER JOIN ((Transactions INNER JOIN Receipt ON Transactions.EntryID = Receipt.ID) INNER JOIN Children ON Transactions.ChildID = Children.ID) ON Classifications.ID = Receipt.PaymentType) ON Families.ID = Transactions.FamilyID  " &
-                    "WHERE Transactions.EntryType  = " & ECCMSEvents.Transaction & " and " & "[GuardiansSurname]+' '+[GuardiansFirstName] Between '" & SqlText(StartFamily) & "' and '" & SqlText(EndFamily) & "' " &
+                    "WHERE Transactions.EntryType  = " & EntryTypes.Payment & " and " & "[GuardiansSurname]+' '+[GuardiansFirstName] Between '" & SqlText(StartFamily) & "' and '" & SqlText(EndFamily) & "' " &
                     "and Receipt.YearWeek  Between '" & SqlText(StartValue) & "' and '" & SqlText(EndValue) & "' ORDER BY Receipt.YearWeek "
 
             Case "RefundByRefund"
@@ -226,7 +226,7 @@ Module modReceipts
                     "Classifications.Name AS PaymentDescription, Transactions.Amount as ChildAmount, " &
                     "Transactions.Comments   " &
                     "FROM Families INNER JOIN (Classifications INNER JOIN ((Transactions INNER JOIN Refunds ON Transactions.EntryID = Refunds.ID) INNER JOIN Children ON Transactions.ChildID = Children.ID) ON Classifications.ID = Refunds.RefundType) ON Families.ID = Transactions.FamilyID  " &
-                      "WHERE Transactions.EntryType  = " & ECCMSEvents.Refund & " and " & "[GuardiansSurname]+' '+[GuardiansFirstName] Between '" & SqlText(StartFamily) & "' and '" & SqlText(EndFamily) & "' " &
+                      "WHERE Transactions.EntryType  = " & EntryTypes.PaymentRefund & " and " & "[GuardiansSurname]+' '+[GuardiansFirstName] Between '" & SqlText(StartFamily) & "' and '" & SqlText(EndFamily) & "' " &
                       "and Refunds.RefundNo  Between " & Val(StartValue) & "  and " & Val(EndValue) & " ORDER BY Refunds.RefundNo "
 
                 rptTitle = "Refund"
@@ -239,7 +239,7 @@ Module modReceipts
                     "Classifications.Name AS PaymentDescription, Transactions.Amount as ChildAmount, " &
                     "Transactions.Comments   " &
                     "FROM Families INNER JOIN (Classifications INNER JOIN ((Transactions INNER JOIN Refunds ON Transactions.EntryID = Refunds.ID) INNER JOIN Children ON Transactions.ChildID = Children.ID) ON Classifications.ID = Refunds.RefundType) ON Families.ID = Transactions.FamilyID  " &
-                      "WHERE Transactions.EntryType  = " & ECCMSEvents.Refund & " and " & "[GuardiansSurname]+' '+[GuardiansFirstName] Between '" & SqlText(StartFamily) & "' and '" & SqlText(EndFamily) & "' " &
+                      "WHERE Transactions.EntryType  = " & EntryTypes.PaymentRefund & " and " & "[GuardiansSurname]+' '+[GuardiansFirstName] Between '" & SqlText(StartFamily) & "' and '" & SqlText(EndFamily) & "' " &
                       "and Refunds.RefundDate  Between " & SqlDate(CDate(StartValue)) & " and " & SqlDate(CDate(EndValue)) & " ORDER BY Refunds.RefundDate "
 
                 rptTitle = "Refund"
@@ -252,7 +252,7 @@ Module modReceipts
                     "Classifications.Name AS PaymentDescription, Transactions.Amount as ChildAmount, " &
                     "Transactions.Comments   " &
                     "FROM Families INNER JOIN (Classifications INNER JOIN ((Transactions INNER JOIN Refunds ON Transactions.EntryID = Refunds.ID) INNER JOIN Children ON Transactions.ChildID = Children.ID) ON Classifications.ID = Refunds.RefundType) ON Families.ID = Transactions.FamilyID  " &
-                    "WHERE Transactions.EntryType  = " & ECCMSEvents.Refund & " and " & "[GuardiansSurname]+' '+[GuardiansFirstName] Between '" & SqlText(StartFamily) & "' and '" & SqlText(EndFamily) & "' " &
+                    "WHERE Transactions.EntryType  = " & EntryTypes.PaymentRefund & " and " & "[GuardiansSurname]+' '+[GuardiansFirstName] Between '" & SqlText(StartFamily) & "' and '" & SqlText(EndFamily) & "' " &
                     "and Refunds.YearWeek  Between '" & SqlText(StartValue) & "' and '" & SqlText(EndValue) & "' ORDER BY Refunds.RefundNo "
 
                 rptTitle = "Refund"
@@ -289,15 +289,15 @@ Module modReceipts
         ' Most types fill one AppID/Approval pair, and BSC fills three. A type not listed here
         ' leaves these fields as the report defines them.
         Select Case clsCentreDetails.CentreType
-            Case CentreTypes.FDC
+            Case TypeOfCentre.FamilyDayCare
                 cryRpt.DataDefinition.FormulaFields("AppID1").Text = "'FDC'"
                 cryRpt.DataDefinition.FormulaFields("Approval1").Text = "'" & clsCentreDetails.ServiceCCBApprovalIDFDC & "'"
 
-            Case CentreTypes.LDC
+            Case TypeOfCentre.LongDayCare
                 cryRpt.DataDefinition.FormulaFields("AppID1").Text = "'LDC'"
                 cryRpt.DataDefinition.FormulaFields("Approval1").Text = "'" & clsCentreDetails.ServiceCCBApprovalIDLDC & "'"
 
-            Case CentreTypes.OSHC
+            Case TypeOfCentre.Occasional
                 cryRpt.DataDefinition.FormulaFields("AppID1").Text = "'OCC'"
                 cryRpt.DataDefinition.FormulaFields("Approval1").Text = "'" & clsCentreDetails.ServiceCCBApprovalIDOCC & "'"
                 ' For this one OCC approval ID, the ID is printed on the RegCareNo line and
@@ -309,7 +309,7 @@ Module modReceipts
                     cryRpt.DataDefinition.FormulaFields("Approval1").Text = "''"
                 End If
 
-            Case CentreTypes.BSC
+            Case TypeOfCentre.OSHC
                 cryRpt.DataDefinition.FormulaFields("AppID1").Text = "'BSC'"
                 cryRpt.DataDefinition.FormulaFields("Approval1").Text = "'" & clsCentreDetails.ServiceCCBApprovalIDBSC & "'"
                 cryRpt.DataDefinition.FormulaFields("AppID2").Text = "'ASC'"
@@ -317,7 +317,7 @@ Module modReceipts
                 cryRpt.DataDefinition.FormulaFields("AppID3").Text = "'VAC'"
                 cryRpt.DataDefinition.FormulaFields("Approval3").Text = "'" & clsCentreDetails.ServiceCCBApprovalIDVAC & "'"
 
-            Case CentreTypes.PreSchool
+            Case TypeOfCentre.PreSchool
                 cryRpt.DataDefinition.FormulaFields("AppID1").Text = "'PS'"
                 cryRpt.DataDefinition.FormulaFields("Approval1").Text = "'" & clsCentreDetails.ServiceCCBApprovalIDPS & "'"
 
@@ -364,7 +364,7 @@ Module modReceipts
 
         ' ToDelete entries are loaded as well, so their names still resolve rather than showing as
         ' a deleted description.
-        gblDBConnector.FillDataTable(ds.Classification, "select ID, Name as Description from Classifications where (TypeID = " & ClassificationEnum.PaymentMethod & " or TypeID = " & ClassificationEnum.BankAccount & " or TypeID = " & ClassificationEnum.ToDelete & ")")
+        gblDBConnector.FillDataTable(ds.Classification, "select ID, Name as Description from Classifications where (TypeID = " & TypeOfClassification.PaymentType & " or TypeID = " & TypeOfClassification.BankNameType & " or TypeID = " & TypeOfClassification.PaymentRefundType & ")")
 
 
     End Sub

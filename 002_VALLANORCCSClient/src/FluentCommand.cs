@@ -139,7 +139,7 @@ namespace VALLANOR.CCS.Client
   public IFluentCommand<TEntity> Expand(FluentExpandOptions expandOptions)
   {
    // These parts are not trimmed here, unlike the string overload.
-   _expandAssociations.AddRange(expandOptions.ToString().Split(','));
+   _expandAssociations.AddRange(expandOptions?.ToString().Split(',') ?? Enumerable.Empty<string>());
    return this;
   }
  }

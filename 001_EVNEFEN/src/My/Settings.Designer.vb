@@ -305,6 +305,258 @@ Namespace My
                 Me("KM_EnableVerboseLog") = value
             End Set
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://api.sendgrid.com")>  _
+        Public ReadOnly Property KM_SendGridUrl() As String
+            Get
+                Return CType(Me("KM_SendGridUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://admin.example")>  _
+        Public ReadOnly Property KM_AdminUrl() As String
+            Get
+                Return CType(Me("KM_AdminUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://admin-testing.example")>  _
+        Public ReadOnly Property KM_AdminTestingUrl() As String
+            Get
+                Return CType(Me("KM_AdminTestingUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://admin.centreportal.example")>  _
+        Public ReadOnly Property KM_AdminCentrePortalUrl() As String
+            Get
+                Return CType(Me("KM_AdminCentrePortalUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://admin-testing.centreportal.example")>  _
+        Public ReadOnly Property KM_AdminCentrePortalTestingUrl() As String
+            Get
+                Return CType(Me("KM_AdminCentrePortalTestingUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://admin.service.example")>  _
+        Public ReadOnly Property KM_AdminServiceUrl() As String
+            Get
+                Return CType(Me("KM_AdminServiceUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://admin-testing.service.example")>  _
+        Public ReadOnly Property KM_AdminServiceTestingUrl() As String
+            Get
+                Return CType(Me("KM_AdminServiceTestingUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://admin.kiosk.example")>  _
+        Public ReadOnly Property KM_AdminKioskUrl() As String
+            Get
+                Return CType(Me("KM_AdminKioskUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://admin-testing.kiosk.example")>  _
+        Public ReadOnly Property KM_AdminKioskTestingUrl() As String
+            Get
+                Return CType(Me("KM_AdminKioskTestingUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://admin.kiosk-admin.example")>  _
+        Public ReadOnly Property KM_AdminKioskAdminUrl() As String
+            Get
+                Return CType(Me("KM_AdminKioskAdminUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://admin-testing.kiosk-admin.example")>  _
+        Public ReadOnly Property KM_AdminKioskAdminTestingUrl() As String
+            Get
+                Return CType(Me("KM_AdminKioskAdminTestingUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://admin.childcare.example")>  _
+        Public ReadOnly Property KM_AdminChildcareUrl() As String
+            Get
+                Return CType(Me("KM_AdminChildcareUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://admin-testing.childcare.example")>  _
+        Public ReadOnly Property KM_AdminChildcareTestingUrl() As String
+            Get
+                Return CType(Me("KM_AdminChildcareTestingUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://api-global.ezypay.com")>  _
+        Public ReadOnly Property KM_EzyPayApiUrl() As String
+            Get
+                Return CType(Me("KM_EzyPayApiUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://api-sandbox.ezypay.com")>  _
+        Public ReadOnly Property KM_EzyPaySandboxApiUrl() As String
+            Get
+                Return CType(Me("KM_EzyPaySandboxApiUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://identity.ezypay.com")>  _
+        Public ReadOnly Property KM_EzyPayIdentityUrl() As String
+            Get
+                Return CType(Me("KM_EzyPayIdentityUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://identity-sandbox.ezypay.com")>  _
+        Public ReadOnly Property KM_EzyPaySandboxIdentityUrl() As String
+            Get
+                Return CType(Me("KM_EzyPaySandboxIdentityUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://api.childcareeasypay.com.au")>  _
+        Public ReadOnly Property KM_ChildcareEasyPayApiUrl() As String
+            Get
+                Return CType(Me("KM_ChildcareEasyPayApiUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://sandbox-api.childcareeasypay.com.au")>  _
+        Public ReadOnly Property KM_ChildcareEasyPaySandboxApiUrl() As String
+            Get
+                Return CType(Me("KM_ChildcareEasyPaySandboxApiUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://proda.humanservices.gov.au")>  _
+        Public ReadOnly Property KM_CCS_AccessTokenEndpointUrl() As String
+            Get
+                Return CType(Me("KM_CCS_AccessTokenEndpointUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://5.rsp.humanservices.gov.au")>  _
+        Public ReadOnly Property KM_CCS_DeviceRegistrationEndpointUrl() As String
+            Get
+                Return CType(Me("KM_CCS_DeviceRegistrationEndpointUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://gws.dss.gov.au")>  _
+        Public ReadOnly Property KM_CCS_CCMSRestEndpointUrl() As String
+            Get
+                Return CType(Me("KM_CCS_CCMSRestEndpointUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://2.rsp.humanservices.gov.au")>  _
+        Public ReadOnly Property KM_CCS_RestEndpointUrl() As String
+            Get
+                Return CType(Me("KM_CCS_RestEndpointUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://vnd.proda.humanservices.gov.au")>  _
+        Public ReadOnly Property KM_CCS_TestAccessTokenEndpointUrl() As String
+            Get
+                Return CType(Me("KM_CCS_TestAccessTokenEndpointUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://test.5.rsp.humanservices.gov.au")>  _
+        Public ReadOnly Property KM_CCS_TestDeviceRegistrationEndpointUrl() As String
+            Get
+                Return CType(Me("KM_CCS_TestDeviceRegistrationEndpointUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://nst35-gws.dss.gov.au")>  _
+        Public ReadOnly Property KM_CCS_TestCCMSRestEndpointUrl() As String
+            Get
+                Return CType(Me("KM_CCS_TestCCMSRestEndpointUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://test.1.rsp.humanservices.gov.au")>  _
+        Public ReadOnly Property KM_CCS_TestRestEndpointUrl() As String
+            Get
+                Return CType(Me("KM_CCS_TestRestEndpointUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://ccms.dss.gov.au/SPInterface/provider.interface")>  _
+        Public ReadOnly Property KM_FaCSIA_URL() As String
+            Get
+                Return CType(Me("KM_FaCSIA_URL"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 

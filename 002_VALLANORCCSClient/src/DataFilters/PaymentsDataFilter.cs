@@ -1,0 +1,9 @@
+namespace VALLANOR.CCS.Client.DataFilters
+{
+    /// <summary>
+    /// Payments made to a provider or service.
+    /// </summary>
+    public class PaymentsDataFilter : DataFilter
+    {
+    }
+}

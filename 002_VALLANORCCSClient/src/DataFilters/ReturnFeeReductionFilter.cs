@@ -1,0 +1,13 @@
+namespace VALLANOR.CCS.Client.DataFilters
+{
+    /// <summary>
+    /// Fee reductions of a service.
+    /// </summary>
+    public class ReturnFeeReductionFilter : DataFilter
+    {
+        public static ReturnFeeReductionFilter Create()
+        {
+            return new ReturnFeeReductionFilter();
+        }
+    }
+}

@@ -1,0 +1,85 @@
+''' <summary>
+''' The program's grid forms as a user drives them: the form fills its grid from the database and
+''' acts on what is typed or picked in it. The grid is worked through its cells, as a user would.
+''' </summary>
+Public Class UiTests
+
+    Public Sub New()
+        TestDatabase.Create()
+    End Sub
+
+    Private Shared Function Cells(grid As Control) As DataGridView
+        Return grid.Controls.OfType(Of DataGridView)().Single()
+    End Function
+
+    Private Shared Sub Type(view As DataGridView, row As Integer, column As String, text As String)
+        view.CurrentCell = view.Rows(row).Cells(column)
+        view.BeginEdit(True)
+        view.EditingControl.Text = text
+        view.EndEdit()
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Function AddFamily(ParamArray children() As String) As Guid
+        Dim familyGuid = Guid.NewGuid()
+        gblDBConnector.ExecuteNonQuery($"Insert Into Families (FamilyGuid, GuardiansSurname, GuardiansFirstName, Visible) Values ('{familyGuid}', 'Ash', 'Ann', True)")
+        For Each name In children
+            gblDBConnector.ExecuteNonQuery($"Insert Into Children (ChildrenGuid, FamilyGuid, Firstname, Surname, Visible) Values ('{Guid.NewGuid()}', '{familyGuid}', '{name}', 'Ash', True)")
+        Next
+        Return familyGuid
+    End Function
+
+    <Fact>
+    Public Sub ReceiptGridListsEachChildAndTotalsWhatIsTyped()
+        Dim familyGuid = AddFamily("Bea", "Cal")
+        Using form As New frmAccountEntryReceiptsAddNew(Guid.Empty, clsYearWeekDates.GetYWFromDate(Date.Today), familyGuid)
+            form.Show()
+            Application.DoEvents()
+            Dim view = Cells(form.grdReceipts)
+            Assert.Equal({"Bea", "Cal", "   Total"}, form.grdReceipts.GetRows().Select(Function(r) CStr(r.Cells("Child").Value)).ToArray())
+
+            Type(view, 0, "AmountPaid", "12.50")
+            Type(view, 1, "AmountPaid", "7.25")
+            Assert.Equal(19.75D, CDec(form.txtReceiptTotal.Text))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WaitingListDayPickedInTheGridIsSaved()
+        Dim familyGuid = AddFamily("Dee")
+        Dim child = gblDBConnector.GetDataTable($"Select * From Children Where FamilyGuid = '{familyGuid}'").Rows(0)
+        Dim classGuid = Guid.NewGuid().ToString(), sessionGuid = Guid.NewGuid().ToString()
+        gblDBConnector.ExecuteNonQuery($"Insert Into Classifications (ClassificationsGuid, Code, Name, TypeID, Visible) Values ('{classGuid}', 'PRE', 'Preschool', 1, True)")
+        gblDBConnector.ExecuteNonQuery($"Insert Into Sessions (SessionsGuid, ClassGuid, Name, Hours, Cost, Visible) Values ('{sessionGuid}', '{classGuid}', 'Morning', 5, 60, True)")
+
+        Dim result As DialogResult
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick,
+            Sub()
+                Dim form = Application.OpenForms.OfType(Of frmWaitingListEntry)().FirstOrDefault()
+                If form Is Nothing OrElse Not form.Visible Then Return
+                timer.Stop()
+                form.butInsert.PerformClick()
+                Dim view = Cells(form.grdDaysRequired)
+                For Each pick In {("DayNumber", "Tuesday"), ("SessionGuid", "PRE - Morning")}
+                    view.CurrentCell = view.Rows(0).Cells(pick.Item1)
+                    view.BeginEdit(True)
+                    Application.DoEvents()
+                    Dim list = view.Controls.OfType(Of ComboBox)().Single(Function(c) c.Visible)
+                    list.DroppedDown = False
+                    list.SelectedIndex = list.FindStringExact(pick.Item2)
+                    Application.DoEvents()
+                Next
+                form.butSave.PerformClick()
+            End Sub
+        timer.Start()
+        result = frmWaitingListEntry.ShowWaitingListDialog(child, "CalledFromChildren", "Modify")
+        timer.Dispose()
+
+        Assert.Equal(DialogResult.OK, result)
+        Dim saved = gblDBConnector.GetDataTable($"Select DayNumber, SessionGuid From WaitingListDays Where ChildGuid = '{child("ChildrenGuid")}'")
+        Assert.Equal(1, saved.Rows.Count)
+        Assert.Equal(2, CInt(saved.Rows(0)("DayNumber")))
+        Assert.Equal(sessionGuid, CStr(saved.Rows(0)("SessionGuid")))
+    End Sub
+End Class
