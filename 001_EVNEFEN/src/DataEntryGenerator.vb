@@ -191,22 +191,21 @@ Public Class DataEntryGenerator
 
     ''' <summary>
     ''' The child's enrolment under the centre's approval for the type of care that covers the
-    ''' date (the latest starting one), not cancelled or disabled; Nothing when there is none.
+    ''' date (the latest starting one), not cancelled or disabled; a blank row when there is none.
     ''' </summary>
     Public Shared Function GetEnrolmentDetails(childID As Integer, onDate As Date, careType As TypeOfCare) As DataRow
         Dim table As DataTable = QueryTable("Select * From CCMSEnrolments Where ChildID = ? And CCBApprovalID = ? And StartDate <= ? " &
                                             "And (EndDate Is Null Or EndDate = 0 Or EndDate >= ?) And Status <> 'Cancelled' And DisabledByUser = False " &
                                             "Order By StartDate Desc",
                                             childID, If(GetApprovalID(careType), ""), onDate.Date, onDate.Date)
-        Return If(table.Rows.Count > 0, table.Rows(0), Nothing)
+        Return If(table.Rows.Count > 0, table.Rows(0), table.NewRow())
     End Function
 
     ''' <summary>
     ''' The FaCSIA enrolment ID of GetEnrolmentDetails, or "".
     ''' </summary>
     Public Shared Function GetEnrolmentID(childID As Integer, onDate As Date, careType As TypeOfCare) As String
-        Dim enrolment As DataRow = GetEnrolmentDetails(childID, onDate, careType)
-        Return If(enrolment Is Nothing, "", dbNullCheck(enrolment("FaCSIAEnrolmentID")))
+        Return dbNullCheck(GetEnrolmentDetails(childID, onDate, careType)("FaCSIAEnrolmentID"))
     End Function
 
     ''' <summary>

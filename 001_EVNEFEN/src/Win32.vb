@@ -1,4 +1,4 @@
-Module Win32
+NotInheritable Class Win32
     ''' <summary>
     ''' Keep the HookProc delegate referenced until UnhookWindowsHookEx is called, or the garbage
     ''' collector may free it while Windows still calls it.
@@ -38,4 +38,4 @@ Module Win32
         Public dwExtraInfo As Integer
     End Structure
 
-End Module
+End Class

@@ -145,6 +145,15 @@ Partial Public Class frmMDIParent
         End Get
     End Property
 
+    ''' <summary>
+    ''' The CCMS sample data is imported from its Excel sheet on the Database Location screen.
+    ''' </summary>
+    Private Sub ImportSampleDataForCCS()
+        Using frm As New frmDatabaseLocation
+            frm.ShowDialog(Me)
+        End Using
+    End Sub
+
     Public Sub SetBackColor()
         Try
             ' Set Backcolor to the color you choose.

@@ -182,7 +182,8 @@ Namespace Microsoft.Office.Interop.Excel
             For Each ws As Worksheet In Worksheets
                 sheets(ws.Name) = ws.RowValues()
             Next
-            MiniExcel.SaveAs(target, sheets, False, "Sheet1", ExcelType.XLSX)
+            Dim plain As New OpenXml.OpenXmlConfiguration With {.TableStyles = OpenXml.TableStyles.None, .FreezeRowCount = 0, .AutoFilter = False}
+            MiniExcel.SaveAs(target, sheets, False, "Sheet1", ExcelType.XLSX, plain)
             m_fullName = target
             Saved = True
         End Sub

@@ -520,8 +520,10 @@ Namespace Janus.Windows.GridEX
                 Next
                 Return
             End If
+            Dim props = Bound.GetItemProperties(Nothing)
+            If f IsNot Nothing AndAlso f.Column IsNot Nothing AndAlso props.Find(f.Column.Field, True) Is Nothing Then f = Nothing
             If Bound.SupportsSorting Then
-                Dim keys = m_root.SortKeys.Where(Function(k) k.Column IsNot Nothing).Select(
+                Dim keys = m_root.SortKeys.Where(Function(k) k.Column IsNot Nothing AndAlso props.Find(k.Column.Field, True) IsNot Nothing).Select(
                     Function(k) "[" & k.Column.Field & "]" & If(k.SortOrder = SortOrder.Descending, " DESC", " ASC"))
                 If keys.Any() Then
                     Bound.Sort = String.Join(", ", keys)
@@ -613,21 +615,28 @@ Namespace Janus.Windows.GridEX
             Return m_root.Columns.Item(CInt(column))
         End Function
 
+        ''' <summary>The current row; before the grid has set one, the bound list's current item.</summary>
+        Private Function CurrentView() As DataGridViewRow
+            If m_view.CurrentRow IsNot Nothing Then Return m_view.CurrentRow
+            If Bound IsNot Nothing AndAlso Bound.Position >= 0 AndAlso Bound.Position < m_view.Rows.Count Then Return m_view.Rows(Bound.Position)
+            Return Nothing
+        End Function
+
         Public Function GetValue(column As Object) As Object
-            Dim r = m_view.CurrentRow
+            Dim r = CurrentView()
             If r Is Nothing Then Return Nothing
             Return ReadCell(r, ResolveColumn(column))
         End Function
 
         Public Sub SetValue(column As Object, value As Object)
-            Dim r = m_view.CurrentRow
+            Dim r = CurrentView()
             If r Is Nothing Then Return
             WriteCell(r, ResolveColumn(column), value)
         End Sub
 
         ''' <summary>The current row, or the row at a position.</summary>
         Public Function GetRow() As GridEXRow
-            Dim r = m_view.CurrentRow
+            Dim r = CurrentView()
             Return If(r Is Nothing, Nothing, New GridEXRow(Me, r))
         End Function
 
@@ -659,7 +668,8 @@ Namespace Janus.Windows.GridEX
         ''' <summary>The position of the current row.</summary>
         Public Property Row As Integer
             Get
-                Return If(m_view.CurrentRow Is Nothing, -1, m_view.CurrentRow.Index)
+                Dim r = CurrentView()
+                Return If(r Is Nothing, -1, r.Index)
             End Get
             Set(value As Integer)
                 MoveTo(value)
@@ -692,6 +702,7 @@ Namespace Janus.Windows.GridEX
             If first Is Nothing OrElse Not m_view.Rows(position).Visible Then Return
             Dim colIndex = If(m_view.CurrentCell IsNot Nothing AndAlso m_view.Columns(m_view.CurrentCell.ColumnIndex).Visible, m_view.CurrentCell.ColumnIndex, first.Index)
             Dim cell = m_view.Rows(position).Cells(colIndex)
+            If Bound IsNot Nothing AndAlso Not m_inEditingCell AndAlso position < Bound.Count Then Bound.Position = position
             If m_inEditingCell Then
                 m_pendingMove = Sub() m_view.CurrentCell = cell
             Else
@@ -1132,7 +1143,7 @@ Namespace Janus.Windows.GridEX
                                                If e.KeyCode = Keys.Escape Then HideList()
                                                If e.KeyCode = Keys.Enter Then CommitList()
                                            End Sub
-                AddHandler m_list.Leave, Sub(s, e) CommitList()
+                AddHandler m_list.Leave, Sub(s, e) CommitList(False)
                 m_view.Controls.Add(m_list)
             End If
             m_listFilling = True
@@ -1158,10 +1169,16 @@ Namespace Janus.Windows.GridEX
         End Sub
 
         Private Sub CommitList()
+            CommitList(True)
+        End Sub
+
+        ''' <summary>Writes the picked item to the cell and hides the list (giving the focus back to
+        ''' the grid unless it is moving elsewhere).</summary>
+        Private Sub CommitList(refocus As Boolean)
             If m_list Is Nothing OrElse m_listRow Is Nothing OrElse m_listFilling Then Return
             Dim item = TryCast(m_list.SelectedItem, GridEXValueListItem)
             Dim row = m_listRow, col = m_listCol
-            HideList()
+            HideList(refocus)
             If item Is Nothing OrElse row.DataGridView Is Nothing Then Return
             Dim old = ReadCell(row, col)
             If SameValue(old, item.Value) Then Return
@@ -1171,12 +1188,12 @@ Namespace Janus.Windows.GridEX
             RaiseEvent CellEdited(Me, New ColumnActionEventArgs(col))
         End Sub
 
-        Private Sub HideList()
+        Private Sub HideList(Optional refocus As Boolean = True)
             If m_list Is Nothing OrElse m_listRow Is Nothing Then Return
             m_listRow = Nothing
             m_listCol = Nothing
             m_list.Visible = False
-            If m_view.CanFocus Then m_view.Focus()
+            If refocus AndAlso m_view.CanFocus Then m_view.Focus()
         End Sub
 
 #End Region

@@ -8,6 +8,8 @@ Public Class DataSetsTests
 
     Public Sub New()
         TestDatabase.Create()
+        clsCentreDetails.CentreName = "Centre"
+        clsCentreDetails.CentreYearWeek = "2110"
     End Sub
 
     ''' <summary>Runs an action that opens modal windows (the report viewer), closing each as it shows.</summary>
@@ -43,6 +45,22 @@ Public Class DataSetsTests
                                        $"Values ('{childGuid}', '{familyGuid}', {familyId}, '{firstName}', 'Kid', #1/2/2019#, True)")
         Return childGuid
     End Function
+
+    ' J07: a list added in the grid is saved with the chosen list type and a GUID.
+    <Fact>
+    Public Sub FamilyListSavesANewListWithItsType()
+        Using form As New frmFamilyList()
+            form.Show()
+            form.cmbListType.SelectedItem = "Email"
+            Dim list = form.DsReports.List.NewListRow()
+            list.Name = "Newsletter"
+            form.DsReports.List.AddListRow(list)
+            form.btnSave.PerformClick()
+            Assert.True(form.DsReports.List.Single().ID > 0)
+        End Using
+        Assert.Equal(3, CInt(gblDBConnector.GetSQLValue("Select Type From List Where Name = 'Newsletter'")))
+        Assert.Equal(36, gblDBConnector.GetSQLValue("Select ListGUID From List Where Name = 'Newsletter'").ToString().Length)
+    End Sub
 
     ' J85: payments and refunds of a week range, named by their type and totalled per type.
     <Fact>

@@ -39,7 +39,7 @@ Public Class SoapTests
         Assert.StartsWith("E", enrolmentId)
 
         ' The service reports the new enrolment in its messages, which the program stores.
-        Assert.True(ClosingDialogs(Function() RetrieveMessages(approvalId, "Messages")))
+        Assert.True(ClosingDialogs(Function() RetrieveMessagesByDate(approvalId, Today.AddDays(-7), Today)))
         Assert.Equal(enrolmentId, $"{gblDBConnector.GetSQLValue($"Select SourceID From CCMSMessages Where CCBApprovalID = '{approvalId}'")}")
     End Sub
 

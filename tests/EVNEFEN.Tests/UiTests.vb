@@ -9,7 +9,7 @@ Public Class UiTests
     End Sub
 
     Private Shared Function Cells(grid As Control) As DataGridView
-        Return grid.Controls.OfType(Of DataGridView)().Single()
+        Return grid.Controls.OfType(Of DataGridView)().First(Function(v) v.Visible)
     End Function
 
     Private Shared Sub Type(view As DataGridView, row As Integer, column As String, text As String)
@@ -47,8 +47,10 @@ Public Class UiTests
     <Fact>
     Public Sub WaitingListDayPickedInTheGridIsSaved()
         Dim familyGuid = AddFamily("Dee")
+        Dim classGuid = Guid.NewGuid().ToString(), sessionGuid = Guid.NewGuid().ToString(), priorityGuid = Guid.NewGuid().ToString()
+        gblDBConnector.ExecuteNonQuery($"Insert Into Classifications (ClassificationsGuid, Code, Name, TypeID, Visible) Values ('{priorityGuid}', '1', 'Sibling', 10, True)")
+        gblDBConnector.ExecuteNonQuery($"Update Children Set WaitListDateApplied = #03/01/2024#, WaitListDateRequired = #07/01/2024#, WaitListPriorityGuid = '{priorityGuid}' Where FamilyGuid = '{familyGuid}'")
         Dim child = gblDBConnector.GetDataTable($"Select * From Children Where FamilyGuid = '{familyGuid}'").Rows(0)
-        Dim classGuid = Guid.NewGuid().ToString(), sessionGuid = Guid.NewGuid().ToString()
         gblDBConnector.ExecuteNonQuery($"Insert Into Classifications (ClassificationsGuid, Code, Name, TypeID, Visible) Values ('{classGuid}', 'PRE', 'Preschool', 1, True)")
         gblDBConnector.ExecuteNonQuery($"Insert Into Sessions (SessionsGuid, ClassGuid, Name, Hours, Cost, Visible) Values ('{sessionGuid}', '{classGuid}', 'Morning', 5, 60, True)")
 

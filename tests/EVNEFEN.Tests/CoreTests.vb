@@ -1,0 +1,89 @@
+''' <summary>
+''' The year-week calendar the whole program counts in, and the weekly CCB account sums.
+''' </summary>
+Public Class CoreTests
+
+    <Fact>
+    Public Sub WeekRunsMondayToSundayFromTheYearsFirstMonday()
+        ' The CCS started on Monday 2 July 2018, week 27 of 2018.
+        Assert.Equal("02/07/2018 - 08/07/2018", clsYearWeekDates.GetStartEndDatesForYearWeek("1827", "dd/MM/yyyy", False))
+        ' The screens' own GetMondayDateFromYW agrees, in its listed years and after them.
+        Assert.Equal(#1/7/2019#, modDateRoutines.GetMondayDateFromYW("1901"))
+        Assert.Equal(#1/6/2025#, modDateRoutines.GetMondayDateFromYW("2501"))
+        Assert.Equal(#12/7/2026#, modDateRoutines.GetMondayDateFromYW("2649"))
+    End Sub
+
+    <Fact>
+    Public Sub NextAndPreviousWeekCrossTheYearEnd()
+        ' 2024 has 53 weeks (its last Monday is 30 December), 2025 has 52.
+        Assert.Equal("2453", clsYearWeekDates.AddToYearWeek("2452", 1))
+        Assert.Equal("2501", DataEntryGenerator.GetNextYearWeek("2453"))
+        Assert.Equal("2453", clsYearWeekDates.GetPreviousYW("2501"))
+        Assert.Equal("2601", clsYearWeekDates.AddToYearWeek("2552", 1))
+        Assert.Equal(5, clsYearWeekDates.CountNumberOfWeeks("2451", "2503"))
+    End Sub
+
+    <Fact>
+    Public Sub DateBelongsToTheWeekOfItsMonday()
+        ' Sunday 5 January 2025 still belongs to the last week of 2024.
+        Assert.Equal("2453", clsYearWeekDates.GetYWFromDate(#1/5/2025#))
+        Assert.Equal("2501", clsYearWeekDates.GetYWFromDate(#1/6/2025#))
+        Assert.Equal("2453", clsYearWeekDates.getYearWeekNumber(#1/12/2025#, -1))
+    End Sub
+
+    <Fact>
+    Public Sub OnlyWeeksTheYearHasAreValid()
+        Assert.True(clsYearWeekDates.ValidateYearWeek("2453"))
+        Assert.False(clsYearWeekDates.ValidateYearWeek("2553"))
+        Assert.False(clsYearWeekDates.ValidateYearWeek("2500"))
+        Assert.False(clsYearWeekDates.ValidateYearWeek("25011"))
+        Assert.False(clsYearWeekDates.ValidateYearWeek({"2501", "25x1"}))
+    End Sub
+
+    <Fact>
+    Public Sub PaymentDueIsFeesLessFeeReliefPerTypeOfCare()
+        Dim summary As New DataTable
+        For Each care In {"", "BSC", "ASC", "VAC"}
+            For Each column In {"WeeklyFee", "SurchargesCCBYes", "SurchargesCCBNo", "ExcursionsCCBYes", "ExcursionsCCBNo", "CreditsCCBYes",
+                                "CreditsCCBNo", "CCBAmount", "CCBSpecial", "JetAmount", "CCRAmount", "AmountDue"}
+                summary.Columns.Add(column & care, GetType(Decimal))
+            Next
+        Next
+        Dim row As DataRow = summary.NewRow()
+        row("WeeklyFee") = 100D : row("SurchargesCCBYes") = 10D : row("CreditsCCBNo") = 5D
+        row("CCBAmount") = 60D : row("CCRAmount") = 10D
+        row("WeeklyFeeASC") = 40D : row("ExcursionsCCBYesASC") = 12D : row("JetAmountASC") = 20D
+        modCCBCalc.CalculatePaymentDue(row)
+        Assert.Equal(35D, row("AmountDue"))
+        Assert.Equal(32D, row("AmountDueASC"))
+        Assert.Equal(0D, row("AmountDueBSC"))
+    End Sub
+
+    <Fact>
+    Public Sub EstimatedFeeReliefIsWrittenAsTheWeeksTransactionsOnce()
+        TestDatabase.Create()
+        ' The pre-CCS columns of Transactions that a converted database holds.
+        For Each col In {("ChildID", ColType.Long), ("FamilyID", ColType.Long), ("EntryType", ColType.Long), ("TOC", ColType.Long),
+                         ("Amount", ColType.Currency), ("TransDate", ColType.Date), ("ChgDate", ColType.Date),
+                         ("Description", ColType.Text), ("CCBApprovalID", ColType.Text), ("AttendanceID", ColType.Text)}
+            gblDBConnector.AddField(col.Item1, "Transactions", col.Item2, False, If(col.Item2 = ColType.Text, 50, 0), False, False, False)
+        Next
+        clsCentreDetails.ServiceCCBApprovalIDLDC = "LDC-1"
+        Dim summary As New DataTable
+        For Each column In {"YearWeek", "ChildID", "FamilyID", "AttendanceID", "CCBAmount", "JetAmount", "CCRAmount"}
+            summary.Columns.Add(column)
+        Next
+        Dim week As DataRow = summary.Rows.Add("2649", 7, 3, "", 60D, 0D, 10D)
+        modCCBCalc.CreateFeeReliefTransactions(week, "LDC")
+        week("CCBAmount") = 50D
+        modCCBCalc.CreateFeeReliefTransactions(week, "LDC")
+        ' Once CCMS has paid the week its payments stand; the estimate is left alone.
+        week("AttendanceID") = "A-1" : week("CCBAmount") = 99D
+        modCCBCalc.CreateFeeReliefTransactions(week, "LDC")
+
+        Dim rows = gblDBConnector.GetDataTable("Select EntryType, Amount, TransDate, CCBApprovalID, TOC From Transactions Where ChildID = 7 And YearWeek = '2649' Order By EntryType")
+        Assert.Equal({"4:50:13/12/2026:LDC-1:0", "9:10:13/12/2026:LDC-1:0"},
+                     rows.AsEnumerable().Select(Function(r) $"{r("EntryType")}:{CDec(r("Amount")):0.##}:{CDate(r("TransDate")):dd/MM/yyyy}:{r("CCBApprovalID")}:{r("TOC")}").ToArray())
+    End Sub
+
+End Class
