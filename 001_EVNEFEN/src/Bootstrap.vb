@@ -70,7 +70,7 @@ Public Class Bootstrap
         Dim builder = New ContainerBuilder()
         ' Every resolve of HttpClient runs the factory and gets a new client, since this
         ' registration sets no lifetime.
-        builder.Register(Function(c) HttpClientFactory.Create()).[As](Of HttpClient)()
+        builder.Register(Function(c As IComponentContext) HttpClientFactory.Create()).[As](Of HttpClient)()
         builder.RegisterModule(New CCSRestClientModule() With {
             .ConfigurationCreator = AddressOf LoadConfiguration
             })

@@ -63,8 +63,8 @@ Public Class DataEntryGenerator
     ''' <summary>
     ''' The child's weekly booking template.
     ''' </summary>
-    Public Function GetTemplateData(childGuid As Guid) As DataTable
-        Return QueryTable("Select * From Bookings Where ChildGuid = ? Order By DayOfWeekNo", childGuid.ToString())
+    Public Function GetTemplateData(childGuid As String) As DataTable
+        Return QueryTable("Select * From Bookings Where ChildGuid = ? Order By DayOfWeekNo", childGuid)
     End Function
 
     ''' <summary>

@@ -2,7 +2,8 @@ Imports System.Data.OleDb
 
 ''' <summary>
 ''' Typed DataSet of the summary family statement: the statement's transactions, one heading row per
-''' child (address, opening balance, bond, absences) and one summary row per child and week.
+''' child (address, opening balance, bond, absences), one summary row per child and week, and the
+''' centre's details.
 ''' </summary>
 Partial Public Class FamilyStatementSummary
     Inherits TypedDataSetBase

@@ -21,6 +21,6 @@ Public Class SerilogLogModule
             .CreateLogger()
 
         builder.RegisterInstance(Log.Logger).As(Of Serilog.ILogger)()
-        builder.Register(Function(c) New SerilogLoggerFactory(Log.Logger)).As(Of ILoggerFactory)().SingleInstance()
+        builder.Register(Function(c As IComponentContext) New SerilogLoggerFactory(Log.Logger)).As(Of ILoggerFactory)().SingleInstance()
     End Sub
 End Class

@@ -976,7 +976,9 @@ Public Class frmCCSBooking
 
     ' The remembered range defaults to the centre's current week through four weeks later.
     If strStartYWForBookingTemplate = "" Then strStartYWForBookingTemplate = clsCentreDetails.CentreYearWeek
+    txtStartWeek.Text = strStartYWForBookingTemplate
     If strEndYWForBookingTemplate = "" Then strEndYWForBookingTemplate = clsYearWeekDates.AddToYearWeek(strStartYWForBookingTemplate, 4)
+    txtEndWeek.Text = strEndYWForBookingTemplate
     If chkUseWeeklyRange.CheckState = CheckState.Unchecked Then
       btnUpdateBookingsFromTemplate.Text = "Update Select Week/s From Template"
       chkAltWeeks.Visible = False

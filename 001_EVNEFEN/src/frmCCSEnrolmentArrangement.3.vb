@@ -115,10 +115,6 @@ Partial Public Class frmCCSEnrolmentArrangement
                 errors.Add(" - Sessions with type Casual must have the Session Description specified.")
             End If
 
-            If enrolment.Sessions.Any(Function(s) String.IsNullOrEmpty(s.CasualSessionDescription)) Then
-                errors.Add(" - Sessions with type Casual must have the Session Description specified.")
-            End If
-
         Else
 
             ' An indicator with no sessions fails, because the session checks above never ran.

@@ -231,7 +231,7 @@ Partial Public Class frmChildren
     ''' The first grid row is used as the new-record row. Declining the save prompt discards the
     ''' pending changes, because the status is set to Unchanged either way.
     ''' </summary>
-    Private Sub btnAddNew_Click(sender As Object, e As EventArgs)
+    Private Sub btnAddNew_Click(sender As Object, e As EventArgs) Handles btnAddNew.Click
         CancelRow = -1
         If FormStatus = "Changed" Then 'save current data first
             CancelRow = -1
@@ -278,7 +278,7 @@ Partial Public Class frmChildren
     ''' hidden by setting Visible to False and saving. Deletion is allowed when there are no active
     ''' enrolments, or when IsIxririoPassword is set.
     ''' </summary>
-    Private Sub btnDelete_Click(sender As Object, e As EventArgs)
+    Private Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
         If Not String.IsNullOrEmpty(String.Format("{0}", dr?.Item("ChildrenGuid"))) Then
             If (Not clsRubishBinRoutines.CheckForChildrenWithActiveCCSEnrolments("", dr.Item("ChildrenGuid"))) OrElse clsCentreDetails.IsIxririoPassword Then
                 If MsgBox("Are you sure you want to delete " & dr.Item("Firstname") & " " & dr.Item("Surname") & "?", MsgBoxStyle.YesNo, "Confirm") = MsgBoxResult.Yes Then
@@ -313,7 +313,7 @@ Partial Public Class frmChildren
         End If
     End Sub
 
-    Private Sub btnClose_Click(sender As Object, e As EventArgs)
+    Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub
 
@@ -335,7 +335,7 @@ Partial Public Class frmChildren
         dsReligionList = Nothing
     End Sub
 
-    Private Sub btnSave_Click(sender As Object, e As EventArgs)
+    Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
         If DataGridView1.CurrentRow Is Nothing Then Exit Sub
 
         FormStatus = "Validating"
@@ -354,7 +354,7 @@ Partial Public Class frmChildren
 
     End Sub
 
-    Private Sub btnWaitListAdd_Click(sender As Object, e As EventArgs)
+    Private Sub btnWaitListAdd_Click(sender As Object, e As EventArgs) Handles btnWaitListAdd.Click
         If Not dr.IsNull("ChildrenGuid") Then
             ' Both dates must parse to something later than Date.MinValue, and a priority must be
             ' chosen, before the dialog opens.
@@ -472,7 +472,7 @@ Partial Public Class frmChildren
         Return AgeInYears
     End Function
 
-    Private Sub TabControl1_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub TabControl1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TabControl1.SelectedIndexChanged
         If TabControl1.SelectedTab Is TabImm Then
             blnDisplayImmunisation = True
             Dim CurrAge As Integer
@@ -574,7 +574,7 @@ Partial Public Class frmChildren
         txtDateRequired.Text = dtpWaitingListRequired.Value.ToShortDateString
     End Sub
 
-    Private Sub DataGridView1_SelectionChanged(sender As Object, e As EventArgs)
+    Private Sub DataGridView1_SelectionChanged(sender As Object, e As EventArgs) Handles DataGridView1.SelectionChanged
 
         ' Selection changes caused by loading or saving are ignored so SelectRow is not
         ' re-entered.
@@ -618,7 +618,7 @@ Partial Public Class frmChildren
         FormStatus = "Changed"
 
     End Sub
-    Private Sub RadioButton_Changes(sender As Object, e As EventArgs)
+    Private Sub RadioButton_Changes(sender As Object, e As EventArgs) Handles rdoMale.CheckedChanged, rdoFemale.CheckedChanged
 
         If FormStatus = "Loading" Then Exit Sub
         FormStatus = "Changed"
@@ -643,7 +643,7 @@ Partial Public Class frmChildren
         If FormStatus = "Loading" Then Exit Sub
         FormStatus = "Changed"
     End Sub
-    Private Sub gdxImmunisations_MouseClick(sender As Object, e As MouseEventArgs)
+    Private Sub gdxImmunisations_MouseClick(sender As Object, e As MouseEventArgs) Handles gdxImmunisations.MouseClick
         If FormStatus = "Loading" Then Exit Sub
         FormStatus = "Changed"
     End Sub

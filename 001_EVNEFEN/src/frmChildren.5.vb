@@ -14,14 +14,14 @@ Partial Public Class frmChildren
     ''' While FormStatus is "Loading", programmatic fills don't mark the form as changed; any later
     ''' edit sets it to "Changed".
     ''' </summary>
-    Private Sub gdxImmunisations_TextChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub gdxImmunisations_TextChanged(sender As System.Object, e As System.EventArgs) Handles gdxImmunisations.TextChanged
         If FormStatus = "Loading" Then
         Else
             FormStatus = "Changed"
         End If
     End Sub
 
-    Private Sub txtCRN_TextChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub txtCRN_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtCRN.TextChanged
         Try
 
             ' Surrounding spaces are trimmed so they don't make an otherwise valid number fail the
@@ -45,7 +45,7 @@ Partial Public Class frmChildren
 
     End Sub
 
-    Private Sub txtDOB_TextChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub txtDOB_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtDOB.TextChanged
 
         Try
 

@@ -63,7 +63,7 @@ Public Class frmDatabaseLocation
         ' The saved link comes from gblConnectionString, not from the text box, so typing in the
         ' box alone does not change what is saved.
         gblXMLDB.mainconnectionString = gblConnectionString
-        gblXMLDB.DatabaseLocation = gblXMLDB.DatabaseLocation
+        gblXMLDB.DatabaseLocation = dbLocation
         gblXMLDB.DatabaseType = "ACCDB"
         ' Save stays enabled when the file write fails, so the user can try again.
         If WriteCompanyXMLFile() Then

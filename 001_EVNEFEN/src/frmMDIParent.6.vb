@@ -305,7 +305,7 @@ Partial Public Class frmMDIParent
     Public Sub UpdateStripStatusMessage(ByVal message As String)
         ' Routing through the dispatcher lets this method be called from background threads, such
         ' as the Task continuation in ShowStatusMessage.
-        uiDispatcher.Invoke(Sub() Me.ssrEngineStatus.Text = message)
+        uiDispatcher.Invoke(Sub() Me.StripStatusLabel.Text = message)
     End Sub
 
     ''' <summary>

@@ -1246,7 +1246,7 @@ Partial Class frmUsers
     ''' True until the form is first shown, so binding the user list while loading does not
     ''' refresh the details before the centre's approval is known.
     ''' </summary>
-    Private frmUsersFormOpeningForFirstTime As Boolean = True
+    Friend frmUsersFormOpeningForFirstTime As Boolean = True
 
     Private Sub frmUsers_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         frmUsersFormOpeningForFirstTime = False

@@ -265,7 +265,7 @@ Namespace Janus.Windows.GridEX
         Friend ReadOnly Property IsList As Boolean
             Get
                 If m_editType = EditType.NoEdit OrElse m_editType = EditType.CheckBox OrElse m_editType = EditType.TextBox Then Return False
-                Return m_hasValueList OrElse ValueList.Count > 0 OrElse Not String.IsNullOrEmpty(m_dropDown)
+                Return m_hasValueList OrElse ValueList.Count > 0 OrElse Not String.IsNullOrEmpty(m_dropDown) OrElse m_editType = EditType.DropDownList
             End Get
         End Property
 

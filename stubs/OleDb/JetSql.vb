@@ -603,7 +603,8 @@ Namespace Global.System.Data.OleDb
 
         ''' <summary>
         ''' Jet names result columns that share a name after their table as written in the query
-        ''' ("t.SignedTimeIn" beside "FORMAT(…) AS SignedTimeIn"); SQLite would repeat the name.
+        ''' ("t.SignedTimeIn" beside "FORMAT(…) AS SignedTimeIn"); SQLite would repeat the name. A column
+        ''' written with its table keeps its own name.
         ''' </summary>
         Private Sub JetColumnNames(toks As List(Of Tok))
             Dim start = If(toks.Count > 1 AndAlso toks(1).IsWord("DISTINCT", "ALL"), 2, 1)
@@ -638,14 +639,19 @@ Namespace Global.System.Data.OleDb
             Next
             Dim dup = cols.SelectMany(Function(l) l).GroupBy(Function(x) x.Key, StringComparer.OrdinalIgnoreCase).
                 Where(Function(g) g.Count() > 1).Select(Function(g) g.Key).ToList()
-            If dup.Count = 0 Then Return
             Dim isDup = Function(n As String) dup.Contains(n, StringComparer.OrdinalIgnoreCase)
             Dim result As New List(Of List(Of Tok))
             For i = 0 To items.Count - 1
                 Dim it = items(i)
                 Dim list = cols(i)
                 If Not list.Any(Function(x) x.Value IsNot Nothing AndAlso isDup(x.Key)) Then
-                    result.Add(it)
+                    ' SQLite names a column taken through a bracketed join after that join's own columns
+                    ' ("Comments:1" where two of its tables have Comments); Jet gives the column's name.
+                    If it.Count = 3 AndAlso it(1).IsOp(".") AndAlso Not it(2).IsOp("*") Then
+                        result.Add(it.Concat({New Tok(JetTok.Word, "AS"), New Tok(JetTok.Quoted, "[" & it(2).Name & "]")}).ToList())
+                    Else
+                        result.Add(it)
+                    End If
                 ElseIf list.Count = 1 AndAlso Not it(it.Count - 1).IsOp("*") Then
                     result.Add(it.Concat({New Tok(JetTok.Word, "AS"), New Tok(JetTok.Quoted, "[" & list(0).Value & "." & list(0).Key & "]")}).ToList())
                 Else

@@ -188,6 +188,16 @@ Namespace Global.System.Data.OleDb
                 If _types(i) Is GetType(Short) Then row("ColumnSize") = 2
                 If _types(i) Is GetType(Boolean) Then row("ColumnSize") = 2
             Next
+            ' As Jet does, a column read through a scalar subquery is an expression, not a column of
+            ' the subquery's table (SQLite names that table and adds its key as a hidden column).
+            Dim mainTable = _schema.AsEnumerable().Select(Function(r) $"{r("BaseTableName")}").FirstOrDefault(Function(t) t <> "")
+            For Each row In _schema.AsEnumerable().Where(Function(r) $"{r("BaseTableName")}" <> "" AndAlso $"{r("BaseTableName")}" <> mainTable AndAlso CInt(r("ColumnOrdinal")) < _types.Length).ToList()
+                row("BaseTableName") = DBNull.Value
+                row("IsExpression") = True
+            Next
+            For Each row In _schema.AsEnumerable().Where(Function(r) CInt(r("ColumnOrdinal")) >= _types.Length AndAlso $"{r("BaseTableName")}" <> mainTable).ToList()
+                _schema.Rows.Remove(row)
+            Next
         End Sub
 
         Public Overrides Function GetSchemaTable() As DataTable

@@ -219,8 +219,9 @@ def UpdateFees(req):
     h = req.get('UpdateFeeHeader') or {}
     for old in a['ListOfFeeHeaders']:
         old['Current'] = 'N'
-    header = {k: v for k, v in h.items() if k not in ('ListOfUpdateFees', 'AdditionalComments', 'Phone')}
-    header.update(Current='Y', FeeStatus='Current', MyChildContactPhone=h.get('Phone', ''),
+    header = {k: v for k, v in h.items() if k != 'ListOfUpdateFees'}
+    header.update(FeeHeaderRowId=new_id('H'), Current='Y', FeeStatus='Current', LastUpdatedOn=today(),
+                  MyChildContactPhone=h.get('Phone', ''),
                   AdditionalCommentsForPublication=h.get('AdditionalComments', ''),
                   UpdateAuthorisedPersonId=req.get('AuthorisedPersonId', ''),
                   UpdateAuthorisedPersonFirstName=req.get('AuthorisedPersonFirstName', ''),

@@ -9,13 +9,14 @@ It keeps in memory what it is sent and answers from it:
   refresh must carry such a token. Activation codes are single use.
 - CCS REST (/rest/ccs/<version>/...): every call needs a token issued here. Enrolments, session
   reports (single, $batch, withdrawal by PATCH), child wellbeing certificates and determinations,
-  personnel, alternative payment arrangements, fee reductions and documents are kept as sent; the
+  personnel (with their documents), alternative payment arrangements, fee reductions, documents and
+  the vacancies and details a service publishes (services/vacancies, services/details) are kept as sent; the
   service's own side is worked out from them: each confirmed enrolment has an entitlement, each
   session report that stands (not withdrawn) a session subsidy, each week of subsidies a payment;
   notifications record what happened. Lists answer as {"d":{"results":[...]}}, with navigation lists
   as {"results":[...]}; $filter (eq/ge/le/... joined by and), $top and $skip as the client pages
   ($skip is the first row, counted from 1, and $top the last row).
-- The government's own records (providers, services, personnel, debts) start from SEED below and
+- The government's own records (providers, services, personnel, debts, correspondence) start from SEED below and
   can be added to with POST /standin/<collection> (a JSON object or list).
 """
 import base64, hashlib, http.client, json, re, secrets, threading
@@ -34,7 +35,7 @@ SEED = {
 }
 # Records of these collections belong to the calling service and provider (dhs-auditId, dhs-subjectId).
 OWNED = {'enrolments', 'sessionreports', 'certificates', 'determinations', 'childnolongeratrisk',
-         'alternativearrangements', 'returnfeereductions', 'supportingdocuments'}
+         'alternativearrangements', 'returnfeereductions', 'supportingdocuments', 'vacancies', 'servicedetails'}
 IGNORED_FILTERS = {'date', 'includeHistory'}
 PATHS = {'enrolments': 'enrolments', 'sessionreports': 'sessionreports', 'sessionsubsidies': 'sessionsubsidies',
          'entitlements': 'entitlements', 'payments': 'payments', 'messages/notifications': 'notifications',
@@ -43,7 +44,8 @@ PATHS = {'enrolments': 'enrolments', 'sessionreports': 'sessionreports', 'sessio
          'debts/alternativearrangements': 'alternativearrangements', 'debts/supportingdocuments': 'supportingdocuments',
          'accs/certificates': 'certificates', 'accs/determinations': 'determinations', 'accs/percentage': 'percentage',
          'accs/childnolongeratrisk': 'childnolongeratrisk', 'accs/supportingdocuments': 'supportingdocuments',
-         'personnel': 'personnel', 'providers': 'providers', 'services': 'services'}
+         'personnel': 'personnel', 'providers': 'providers', 'services': 'services',
+         'services/vacancies': 'vacancies', 'services/details': 'servicedetails'}
 
 lock = threading.RLock()
 store = {name: [dict(r) for r in SEED.get(name, [])] for name in set(PATHS.values()) | {'personnel'}}
@@ -266,7 +268,8 @@ def post(collection, record, headers):
     return {'enrolments': post_enrolment, 'sessionreports': post_session_report, 'certificates': post_certificate,
             'determinations': post_determination, 'childnolongeratrisk': post_no_longer_at_risk, 'personnel': post_personnel,
             'alternativearrangements': post_arrangement, 'returnfeereductions': post_fee_reduction,
-            'supportingdocuments': post_document}.get(collection, post_unsupported)(record)
+            'supportingdocuments': post_document, 'vacancies': lambda r: publish('vacancies', r),
+            'servicedetails': lambda r: publish('servicedetails', r)}.get(collection, post_unsupported)(record)
 
 
 def post_unsupported(record):
@@ -353,7 +356,8 @@ def post_determination(record):
 
 
 def post_no_longer_at_risk(record):
-    certificate = find('certificates', certificateID=record.get('certificateID'))
+    # A determination is named by its ID in the same field.
+    certificate = find('certificates', certificateID=record.get('certificateID')) or find('determinations', determinationID=record.get('certificateID'))
     if certificate is None:
         fail(404, 'CWB404', f"Certificate {record.get('certificateID')} was not found.")
     certificate['dateNoLongerAtRisk'] = record.get('dateNoLongerAtRisk')
@@ -365,6 +369,13 @@ def post_personnel(record):
     person_id = record.get('personID') or next_id('40', 8)
     person = {k: record[k] for k in ('personID', 'firstName', 'middleName', 'lastName', 'dateOfBirth') if k in record}
     person['personID'] = person_id
+    documents = record.get('SupportingDocuments') or []
+    if any(not d.get('fileContent') for d in documents):
+        fail(400, 'DOC001', 'A document needs its content.')
+    for document in documents:
+        store['supportingdocuments'].append(dict(document, ID=person_id, providerID=record.get('providerID')))
+        notify('PERSON', 'INFO', {'providerID': record.get('providerID')},
+               f"Supporting document {document.get('fileName')} received for person {person_id}")
     if record.get('removalReason'):
         store['personnel'][:] = [p for p in store['personnel'] if p['personID'] != person_id]
         return 200, person
@@ -386,6 +397,14 @@ def post_personnel(record):
             if card.get('action') != '03':
                 held['WWCC'].append({k: v for k, v in card.items() if k != 'action'})
     return 200, find('personnel', personID=person_id, providerID=record.get('providerID')) or person
+
+
+def publish(kind, record):
+    """The vacancies, or the contacts, opening hours and fees, a service publishes: each upload
+    replaces the service's last one of that kind."""
+    store[kind][:] = [r for r in store[kind] if r.get('serviceID') != record.get('serviceID')] + [record]
+    notify('SERVIC', 'INFO', record, f"Service {record.get('serviceID')} {kind} published")
+    return 201, record
 
 
 def post_arrangement(record):

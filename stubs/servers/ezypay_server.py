@@ -1,7 +1,8 @@
 #!/usr/bin/env python3
 """Stand-in for EzyPay's identity and billing API as KindyManager.Services.PaymentGateways.
 EzyPayPaymentGatewayService calls it: POST /token (password grant), POST /v2/billing/invoices,
-GET /v2/billing/invoices/{id}, POST /v2/billing/reports/outstanding (PDF or CSV of the unpaid invoices).
+GET /v2/billing/invoices/{id}, POST /v2/billing/reports/outstanding (PDF or CSV of the unpaid invoices),
+POST /v2/billing/reports/settlement (PDF or CSV of the invoices paid in a date range).
 Port 8708 on 127.0.0.1. Calls need the bearer token and the merchant header. It is a billing service: an
 invoice stays PROCESSING (unpaid) until a test's own call settles it.
 Test hook (not part of EzyPay's API): POST /v2/billing/invoices/{id}/settle {"paid": true|false}."""
@@ -90,9 +91,12 @@ class Handler(BaseHTTPRequestHandler):
             m = re.fullmatch(r'/v2/billing/invoices/([^/]+)/settle', path)
             if m and m.group(1) in invoices and invoices[m.group(1)]['merchant'] == merchant:
                 invoices[m.group(1)]['status'] = 'PAID' if body.get('paid') else 'FAILED'
+                invoices[m.group(1)]['settledOn'] = datetime.date.today().isoformat() if body.get('paid') else None
                 return self.send(200, invoices[m.group(1)])
             if path == '/v2/billing/reports/outstanding':
                 return self.report(merchant, body)
+            if path == '/v2/billing/reports/settlement':
+                return self.settlement(merchant, body)
         self.send(404, {'code': 'NOT_FOUND', 'message': 'Not found.'})
 
     def do_GET(self):
@@ -130,6 +134,23 @@ class Handler(BaseHTTPRequestHandler):
             csv.writer(out).writerows([header] + table)
             return self.send(200, out.getvalue().encode(), 'text/csv')
         lines = ['Outstanding Collections Report', f'Generated {today.isoformat()}', ''] + [' | '.join(r) for r in [header] + table]
+        return self.send(200, pdf(lines), 'application/pdf')
+
+    def settlement(self, merchant, body):
+        """The paid invoices whose settlement date is in fromDate..toDate (yyyy-MM-dd), as PDF or CSV."""
+        fmt, first, last = body.get('reportFormat'), body.get('fromDate') or '', body.get('toDate') or ''
+        if fmt not in ('PDF', 'CSV') or not re.fullmatch(r'\d{4}-\d{2}-\d{2}', first) or not re.fullmatch(r'\d{4}-\d{2}-\d{2}', last) or last < first:
+            return self.send(400, {'code': 'INVALID_REPORT_OPTIONS', 'message': 'Invalid report options.'})
+        rows = sorted((i for i in invoices.values() if i['merchant'] == merchant and i['status'] == 'PAID'
+                       and first <= (i.get('settledOn') or '') <= last), key=lambda i: (i['settledOn'], i['customerId']))
+        header = ['Settled', 'Customer', 'Reference', 'Amount']
+        table = [[r['settledOn'], r['customerId'], r.get('reference') or '', f"{r['amount']['value']:.2f}"] for r in rows]
+        total = ['', '', 'Total', f"{sum(r['amount']['value'] for r in rows):.2f}"]
+        if fmt == 'CSV':
+            out = io.StringIO()
+            csv.writer(out).writerows([header] + table + [total])
+            return self.send(200, out.getvalue().encode(), 'text/csv')
+        lines = ['Settlement Report', f'{first} to {last}', ''] + [' | '.join(r) for r in [header] + table + [total]]
         return self.send(200, pdf(lines), 'application/pdf')
 
 

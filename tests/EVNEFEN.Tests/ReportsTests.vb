@@ -38,7 +38,8 @@ Public Class ReportsTests
         Insert("Receipt", "ReceiptNo", 8, "ReceiptDate", #3/11/2024#, "TotalAmount", 20D, "ReceiptGUID", receipt2, "PaymentTypeGuid", cash, "FamilyGuid", family)
         Insert("AccountTransactions", "EntryGuid", receipt1, "ChildGuid", child, "FamilyGuid", family, "EntryType", CInt(EntryTypes.Payment), "Amount", 55D, "Comments", "March fees")
         Insert("AccountTransactions", "EntryGuid", receipt2, "ChildGuid", child, "FamilyGuid", family, "EntryType", CInt(EntryTypes.Payment), "Amount", 20D, "Comments", "Excursion")
-        clsCentreDetails.RefreshCentreDetails()
+        ' What the sign-in reads from CentreDetails: no signature file.
+        clsCentreDetails.SigPath = ""
 
         Dim printer = Path.Combine(Path.GetTempPath(), "evnefen-tests", Guid.NewGuid().ToString("N"))
         Environment.SetEnvironmentVariable("PRINTER_FOLDER", printer)

@@ -29,7 +29,10 @@ Namespace CCBApprovalInterface
      System.SerializableAttribute(),  _
      System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://facsia.gov.au/interfaces")>  _
     Public Class FeeHeader
+        Public Property FeeHeaderRowId() As String
         Public Property Current() As String
+        <System.Xml.Serialization.XmlElementAttribute(DataType:="date")>  _
+        Public Property LastUpdatedOn() As Date
         Public Property FeeStatus() As String
         <System.Xml.Serialization.XmlElementAttribute(DataType:="date")>  _
         Public Property DoE() As Date
@@ -38,12 +41,17 @@ Namespace CCBApprovalInterface
         Public Property TransportService() As String
         Public Property EducationalPrograms() As String
         Public Property ExcursionIncursion() As String
+        Public Property AdditionalLevy() As String
         Public Property LevyAmount() As Decimal
+        Public Property MyChildContactPersonnelId() As String
         Public Property MyChildContactFirstName() As String
         Public Property MyChildContactLastName() As String
         Public Property MyChildContactPhone() As String
+        Public Property MyChildContactEmail() As String
+        Public Property Phone() As String
         Public Property Email() As String
         Public Property Website() As String
+        Public Property AdditionalComments() As String
         Public Property AdditionalCommentsForPublication() As String
         Public Property UpdateAuthorisedPersonId() As String
         Public Property UpdateAuthorisedPersonFirstName() As String
@@ -113,7 +121,8 @@ Namespace CCBApprovalInterface
         Public Property AuthorisationStatus() As String
         Public Property AuthorisedPersonFirstName() As String
         Public Property AuthorisedPersonLastName() As String
-        Public Property Address() As Address
+        <System.Xml.Serialization.XmlElementAttribute("Address")>  _
+        Public Property Address() As Address()
     End Class
 
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.6.1064.2"),  _

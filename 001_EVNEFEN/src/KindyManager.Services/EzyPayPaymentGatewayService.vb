@@ -24,6 +24,18 @@ Namespace Global.KindyManager.Services.PaymentGateways.Gateways.EzyPay.Models
         Public Property ReportFilters As String()
     End Class
 
+    ''' <summary>
+    ''' The options of EzyPay's settlement report: the settlement dates (yyyy-MM-dd) and PDF or CSV.
+    ''' </summary>
+    Public Class SettlementReportPayload
+        <JsonProperty("fromDate")>
+        Public Property FromDate As String
+        <JsonProperty("toDate")>
+        Public Property ToDate As String
+        <JsonProperty("reportFormat")>
+        Public Property ReportFormat As String
+    End Class
+
 End Namespace
 
 Namespace Global.KindyManager.Services.PaymentGateways
@@ -117,6 +129,13 @@ Namespace Global.KindyManager.Services.PaymentGateways
         ''' </summary>
         Public Function GenerateOutstandingReport(payload As OutstandingReportPayload) As Task(Of GatewayResponse(Of Byte()))
             Return SendAsync(HttpMethod.Post, "/v2/billing/reports/outstanding", payload)
+        End Function
+
+        ''' <summary>
+        ''' Has EzyPay build the report of the payments it settled in a date range; the result is the file.
+        ''' </summary>
+        Public Function GenerateSettlementReport(payload As SettlementReportPayload) As Task(Of GatewayResponse(Of Byte()))
+            Return SendAsync(HttpMethod.Post, "/v2/billing/reports/settlement", payload)
         End Function
 
         Public Async Function AddPaymentAsync(customerId As String, paymentReference As String, debitDate As Date, amount As Decimal) As Task(Of GatewayResponse(Of String)) Implements IPaymentGatewayService.AddPaymentAsync

@@ -47,6 +47,7 @@ Namespace My
                         If Result = "OK" Then CreateDefaultClassications()
 
                         gblDatabaseConnectionSuccessful = True
+                        DBConnectionString = "Yes"
 
                         My.Settings("KMConnection") = gblConnectionString
 

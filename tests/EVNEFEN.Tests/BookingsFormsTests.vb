@@ -1,0 +1,268 @@
+''' <summary>
+''' The bookings jobs through their forms as a user works them: the weekly bookings form, the global
+''' updates of bookings, absences, excursions, additional fees and surcharges, and transport runs;
+''' and what the booking and account screens' classes then show.
+''' </summary>
+Public Class BookingsFormsTests
+
+    ' The bookings form books template ranges up to week 2252 only.
+    Private Const Week As String = "2210"
+    Private ReadOnly Monday As Date = clsYearWeekDates.GetMondayDateFromYW(Week)
+    Private ReadOnly sessionGuid As String = Guid.NewGuid().ToString()
+    Private ReadOnly familyGuid As String = Guid.NewGuid().ToString()
+    Private ReadOnly children As String() = {Guid.NewGuid().ToString(), Guid.NewGuid().ToString()}
+
+    Public Sub New()
+        TestDatabase.Create()
+        clsCentreDetails.CentreGUID = Guid.NewGuid().ToString()
+        clsCentreDetails.CentreYearWeek = Week
+        clsCentreDetails.KMLoginFirstName = "Ann"
+        Dim classGuid = Guid.NewGuid().ToString()
+        Sql($"Insert Into Classifications (ClassificationsGuid, Code, Name, TypeID, TypeOfCare, Visible) Values ('{classGuid}', 'PRE', 'Preschool', 1, 0, True)")
+        Sql($"Insert Into Sessions (SessionsGuid, ClassGuid, Name, Hours, Cost, Start, Finish, Visible) Values ('{sessionGuid}', '{classGuid}', 'Morning', 5, 60, #08:00:00#, #13:00:00#, True)")
+        Sql($"Insert Into Families (FamilyGuid, GuardiansSurname, GuardiansFirstName, Visible) Values ('{familyGuid}', 'Ash', 'Ann', True)")
+        Sql($"Insert Into Children (ChildrenGuid, FamilyGuid, Firstname, Surname, Visible) Values ('{children(0)}', '{familyGuid}', 'Bea', 'Ash', True)")
+        Sql($"Insert Into Children (ChildrenGuid, FamilyGuid, Firstname, Surname, Visible) Values ('{children(1)}', '{familyGuid}', 'Cal', 'Ash', True)")
+    End Sub
+
+    Private Shared Sub Sql(text As String)
+        gblDBConnector.ExecuteNonQuery(text)
+    End Sub
+
+    Private Shared Function Classification(typeId As Integer, name As String, value As Decimal) As String
+        Dim g = Guid.NewGuid().ToString()
+        Sql($"Insert Into Classifications (ClassificationsGuid, Code, Name, TypeID, SubsidyValue, CCSEligible, Visible) Values ('{g}', '{name.Substring(0, 3).ToUpper()}', '{name}', {typeId}, {value}, False, True)")
+        Return g
+    End Function
+
+    ''' <summary>Each child gets a Monday template and is booked from it for the week.</summary>
+    Private Sub BookBothChildrenOnMonday()
+        For Each child In children
+            Sql($"Insert Into BookingsTemplate (BookingsTemplateGuid, ChildGuid, SessionGuid, DayOfWeekNo) Values ('{Guid.NewGuid()}', '{child}', '{sessionGuid}', 1)")
+            Call New BookingManager().GenerateBookingsFromTemplate(child, familyGuid, Week)
+        Next
+    End Sub
+
+    Private Function Bookings(Optional where As String = "") As DataTable
+        Return gblDBConnector.GetDataTable($"Select * From AccountTransactions Where EntryType = 2 {where} Order By ChildGuid, TransDate")
+    End Function
+
+    Private Function WeekSummary(child As String) As DataRow
+        Dim generator As New clsAccountGenerator
+        Dim data = generator.GetBookingsData(Week, Week, Guid.Parse(child))
+        Return generator.GetBookingSummary(Week, Week, Guid.Parse(child), data).Rows(0)
+    End Function
+
+    Private Shared Function Cells(grid As Control) As DataGridView
+        Return grid.Controls.OfType(Of DataGridView)().First(Function(v) v.Visible)
+    End Function
+
+    Private Shared Sub Pick(view As DataGridView, row As Integer, column As String, text As String)
+        view.CurrentCell = view.Rows(row).Cells(column)
+        view.BeginEdit(True)
+        Application.DoEvents()
+        Dim list = view.Controls.OfType(Of ComboBox)().Single(Function(c) c.Visible)
+        list.DroppedDown = False
+        list.SelectedIndex = list.FindStringExact(text)
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Sub TickAll(form As Form)
+        CType(form.Controls("butSelectAll"), Button).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub WeeklyBookingsAndTemplatesAreBookedThroughTheBookingsForm()
+        gblChildGuid = Guid.Parse(children(0))
+        Using form As New frmCCSBooking
+            form.Show()
+            Application.DoEvents()
+            Assert.Equal("Ash, Bea", form.txtChildName.Text)
+
+            ' Bea: a Monday template applied to the week picked in the summary, then a Friday
+            ' session typed into that week.
+            form.btnTemplateInsert.PerformClick()
+            Pick(Cells(form.grdTemplate), 0, "DayOfWeekNo", "Monday")
+            Pick(Cells(form.grdTemplate), 0, "SessionGuid", "PRE - Morning")
+            form.butSaveTemplate.PerformClick()
+            form.grdSummary.SelectedItems.Clear()
+            form.grdSummary.SelectedItems.Add(2)
+            Assert.Equal(Week, CStr(form.grdSummary.SelectedItems(0).GetRow().Cells("YearWeek").Value))
+            form.btnUpdateBookingsFromTemplate.PerformClick()
+            form.btnBookingInsert.PerformClick()
+            Dim row = form.grdBooking.GetRows().Single(Function(r) IsDBNull(r.Cells("EntryGuid").Value)).Position
+            Pick(Cells(form.grdBooking), row, "EntryGuid", "PRE - Morning")
+            Pick(Cells(form.grdBooking), row, "TransDate", Monday.AddDays(4).ToString("dd/MM/yyyy (ddd)"))
+            form.butSaveBookings.PerformClick()
+
+            ' Cal: a Wednesday template applied to this week and the next.
+            form.btn_Down.PerformClick()
+            Assert.Equal("Ash, Cal", form.txtChildName.Text)
+            form.btnTemplateInsert.PerformClick()
+            Pick(Cells(form.grdTemplate), 0, "DayOfWeekNo", "Wednesday")
+            Pick(Cells(form.grdTemplate), 0, "SessionGuid", "PRE - Morning")
+            form.butSaveTemplate.PerformClick()
+            form.chkUseWeeklyRange.Checked = True
+            Assert.Equal(Week, form.txtStartWeek.Text)
+            form.txtEndWeek.Text = clsYearWeekDates.AddToYW(Week, 1)
+            form.btnUpdateBookingsFromTemplate.PerformClick()
+
+            ' The centre summary counts both children's bookings of the week.
+            Dim summary As DataTable = Nothing
+            Dim timer As New Timer With {.Interval = 50}
+            AddHandler timer.Tick, Sub()
+                                       Dim f = Application.OpenForms.OfType(Of frmCCSCentreSummary)().FirstOrDefault()
+                                       If f Is Nothing OrElse Not f.Visible Then Return
+                                       timer.Stop()
+                                       summary = CType(f.grdSummary.DataSource, DataTable)
+                                       f.btnClose.PerformClick()
+                                   End Sub
+            timer.Start()
+            form.btnBookingSummary.PerformClick()
+            timer.Dispose()
+            Assert.Equal("Preschool", CStr(summary.Rows(0)("Class")))
+            Assert.Equal({1, 1, 1}, {CInt(summary.Rows(0)("Mon")), CInt(summary.Rows(0)("Wed")), CInt(summary.Rows(0)("Fri"))})
+            form.Close()
+        End Using
+
+        Dim saved = Bookings()
+        Dim bea = saved.Select($"ChildGuid = '{children(0)}'")
+        Assert.Equal({Monday, Monday.AddDays(4)}, bea.Select(Function(r) CDate(r("TransDate")).Date).ToArray())
+        Assert.Equal(5D, CDec(bea(1)("SessionHours")))
+        Assert.Equal({Monday.AddDays(2), Monday.AddDays(9)}, saved.Select($"ChildGuid = '{children(1)}'").Select(Function(r) CDate(r("TransDate")).Date).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub GlobalBookingsUpdateBooksEveryTickedChildFromItsTemplateOverTwoWeeks()
+        For Each child In children
+            Sql($"Insert Into BookingsTemplate (BookingsTemplateGuid, ChildGuid, SessionGuid, DayOfWeekNo) Values ('{Guid.NewGuid()}', '{child}', '{sessionGuid}', 2)")
+        Next
+        Using form As New frmGlobalBookingsUpdateCCS
+            form.Show()
+            Application.DoEvents()
+            Assert.Equal(5D, CDec(form.grdChildren.GetRow(0).Cells("TueHours").Value))
+            form.txtToWeek.Text = clsYearWeekDates.AddToYW(Week, 1)
+            TickAll(form)
+            form.butUpdate.PerformClick()
+            Assert.Equal({"Updated", "Updated"}, form.grdChildren.GetRows().Select(Function(r) CStr(r.Cells("Comments").Value)).ToArray())
+        End Using
+
+        Assert.Equal(4, Bookings().Rows.Count)
+        Assert.Equal(5D, CDec(WeekSummary(children(1))("Tue")))
+    End Sub
+
+    <Fact>
+    Public Sub GlobalMarkAbsencesMarksEveryTickedBookingOfTheDayAbsent()
+        BookBothChildrenOnMonday()
+        Using form As New frmGlobalMarkAbsencesCCS
+            form.Show()
+            form.dtpAbsentDate.Value = Monday
+            Application.DoEvents()
+            Assert.Equal(2, form.GridEX1.RowCount)
+            TickAll(form)
+            form.cmbAbsenceReason.SelectedValue = "PUPHOL"
+            form.btnUpdate.PerformClick()
+        End Using
+
+        Assert.All(Bookings().Rows.Cast(Of DataRow), Sub(r) Assert.Equal({"True", "PUPHOL"}, {CStr(CBool(r("Absent"))), CStr(r("AbsenceReason"))}))
+        Assert.True(CBool(WeekSummary(children(0))("MonHasAbsence")))
+    End Sub
+
+    <Fact>
+    Public Sub GlobalExcursionIsAddedToAndRemovedFromTheTickedBookings()
+        BookBothChildrenOnMonday()
+        Dim excursionGuid = Classification(CInt(TypeOfClassification.ExcursionType), "Zoo", 15D)
+        Using form As New frmGlobalExcursionsAdd
+            form.Show()
+            form.dtpExcursionDate.Value = Monday
+            TickAll(form)
+            form.btnUpdate.PerformClick()
+            Assert.Equal({"Zoo", "Zoo"}, form.GridEX1.GetRows().Select(Function(r) CStr(r.Cells("ExcursionName").Value)).ToArray())
+        End Using
+        Assert.All(Bookings().Rows.Cast(Of DataRow), Sub(r) Assert.Equal(15D, CDec(r("ExcursionCost"))))
+        Assert.True(CBool(WeekSummary(children(1))("MonExcursion")))
+
+        Using form As New frmGlobalExcursionsRemove
+            form.Show()
+            form.dtpExcursionDate.Value = Monday
+            Assert.Equal(2, form.GridEX1.RowCount)
+            TickAll(form)
+            form.btnUpdate.PerformClick()
+            Assert.Equal(0, form.GridEX1.RowCount)
+        End Using
+        Assert.Equal(0, Bookings("And ExcursionGuid Is Not Null").Rows.Count)
+        Assert.False(CBool(WeekSummary(children(1))("MonExcursion")))
+    End Sub
+
+    <Fact>
+    Public Sub GlobalAdditionalFeeIsAddedToAndRemovedFromTheTickedBookings()
+        BookBothChildrenOnMonday()
+        Dim feeGuid = Classification(CInt(TypeOfClassification.AdditionalFee), "Meals", 7.5D)
+        Using form As New frmGlobalAdditionalFeesAdd
+            form.Show()
+            form.dtpFromDate.Value = Monday
+            form.dtpToDate.Value = Monday.AddDays(6)
+            Assert.Equal("7.50", form.txtAmount.Text)
+            TickAll(form)
+            form.btnUpdate.PerformClick()
+        End Using
+        Dim shown = New clsAccountGenerator().GetBookingsData(Week, Week, Guid.Parse(children(0))).Rows(0)
+        Assert.Equal({feeGuid, "7.5"}, {CStr(shown("AdditionalFeeGuid")), CDec(shown("AdditionalFeeAmount")).ToString()})
+        Assert.Equal(2, Bookings($"And AdditionalFeeGuid = '{feeGuid}'").Rows.Count)
+
+        Using form As New frmGlobalAdditionalFeesRemove
+            form.Show()
+            form.dtpFromDate.Value = Monday
+            form.dtpToDate.Value = Monday.AddDays(6)
+            TickAll(form)
+            form.btnUpdate.PerformClick()
+        End Using
+        Assert.Equal(0, Bookings("And (AdditionalFeeGuid Is Not Null Or AdditionalFeeAmount Is Not Null)").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub GlobalSurchargeIsChargedToTheTickedChildrenAndRemoved()
+        Dim surchargeGuid = Classification(CInt(TypeOfClassification.SurchargeType), "Late Pickup", 20D)
+        Using form As New frmGlobalSurchargesCCS
+            form.Show()
+            form.dtpSurchargeDate.Value = Monday.AddDays(1)
+            TickAll(form)
+            form.btnUpdate.PerformClick()
+            Assert.Equal({"Added", "Added"}, form.GridEX1.GetRows().Select(Function(r) CStr(r.Cells("Result").Value)).ToArray())
+        End Using
+        Dim account = New clsAccountGenerator().GetDataEntry(Week, clsYearWeekDates.AddToYW(Week, 1), Guid.Parse(children(0))).Tables("AccountDataEntry").Rows(0)
+        Assert.Equal(20D, CDec(account("TotalSurchargeCredit")))
+        Assert.Equal(2, gblDBConnector.GetDataTable($"Select * From AccountTransactions Where EntryType = 6 And EntryGuid = '{surchargeGuid}'").Rows.Count)
+
+        Using form As New frmGlobalSurchargesRemoveCCS
+            form.Show()
+            form.dtpSurchargeDate.Value = Monday.AddDays(1)
+            Assert.Equal(2, form.GridEX1.RowCount)
+            TickAll(form)
+            form.btnUpdate.PerformClick()
+        End Using
+        account = New clsAccountGenerator().GetDataEntry(Week, clsYearWeekDates.AddToYW(Week, 1), Guid.Parse(children(0))).Tables("AccountDataEntry").Rows(0)
+        Assert.True(IsDBNull(account("TotalSurchargeCredit")))
+        Assert.Equal(0, gblDBConnector.GetDataTable("Select * From AccountTransactions Where EntryType = 6").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub TransportRunIsBookedForTheTickedBookingsOfTheWeek()
+        BookBothChildrenOnMonday()
+        Dim busRunGuid = Classification(CInt(TypeOfClassification.BusRunType), "North Run", 4D)
+        Using form As New frmTransportBookings
+            form.Show()
+            Application.DoEvents()
+            Assert.Equal(Week, form.txtYearWeek.Text)
+            form.GridEX1.GetRow(1).BeginEdit()
+            form.GridEX1.GetRow(1).Cells("Selected").Value = True
+            form.GridEX1.GetRow(1).EndEdit()
+            form.btnBook.PerformClick()
+            Assert.Equal({"", "North Run"}, form.GridEX1.GetRows().Select(Function(r) $"{r.Cells("BusRun").Value}").ToArray())
+        End Using
+        Dim shown = New clsAccountGenerator().GetBookingsData(Week, Week, Guid.Parse(children(1))).Rows(0)
+        Assert.Equal(busRunGuid, CStr(shown("BusRunGuid")))
+        Assert.True(IsDBNull(New clsAccountGenerator().GetBookingsData(Week, Week, Guid.Parse(children(0))).Rows(0)("BusRunGuid")))
+    End Sub
+
+End Class

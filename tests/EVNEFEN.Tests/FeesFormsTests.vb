@@ -1,0 +1,340 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Threading
+
+''' <summary>
+''' Fees and payments as the centre works them through the forms: generating a week's fees, a
+''' child's account with its receipts and refunds, family statements, third-party payments, the
+''' payment gateway and the receipts report.
+''' </summary>
+Public Class FeesFormsTests
+
+    Private ReadOnly week As String = clsYearWeekDates.GetYWFromDate(Date.Today)
+
+    Public Sub New()
+        TestDatabase.Create()
+        clsCentreDetails.CentreType = TypeOfCentre.LongDayCare
+        clsCentreDetails.CentreYearWeek = week
+        clsCentreDetails.EstimateCCS = True
+    End Sub
+
+    Private Shared Sub Insert(table As String, ParamArray values As Object())
+        Dim cmd = gblDBConnector.GetCommand()
+        Dim names = Enumerable.Range(0, values.Length \ 2).Select(Function(i) CStr(values(2 * i))).ToArray()
+        cmd.CommandText = "Insert Into " & table & " (" & String.Join(", ", names) & ") Values (" & String.Join(", ", names.Select(Function(n) "?")) & ")"
+        For i = 0 To names.Length - 1
+            cmd.Parameters.Add(gblDBConnector.GetParameter(names(i), values(2 * i + 1)))
+        Next
+        gblDBConnector.ExecuteNonQuery(cmd, Nothing)
+    End Sub
+
+    Private Shared Function Value(sql As String) As Object
+        Return gblDBConnector.GetSQLValue(sql)
+    End Function
+
+    ''' <summary>
+    ''' A family (Ann Smith) with a child (Tom) booked on Mondays in a 10 hour, $100 session, with
+    ''' a 50% CCS estimate; the week's booking is made from the template as the bookings screen does.
+    ''' </summary>
+    Private Function BookChild(Optional thirdParty As String = Nothing, Optional thirdPartyAmount As Decimal = 0D) As (Family As String, Child As String)
+        Dim family = Guid.NewGuid().ToString(), child = Guid.NewGuid().ToString(), room = Guid.NewGuid().ToString(), session = Guid.NewGuid().ToString()
+        Insert("Families", "FamilyGuid", family, "GuardiansSurname", "Smith", "GuardiansFirstName", "Ann", "EMail", "ann@smith.test", "Visible", True)
+        Insert("Children", "ChildrenGuid", child, "FamilyGuid", family, "Surname", "Smith", "FirstName", "Tom", "Visible", True,
+               "ChildEstimatedPercentage", 50D, "ChildEstimatedHours", 100D)
+        Insert("Classifications", "ClassificationsGuid", room, "TypeID", CInt(TypeOfClassification.ClassType), "Code", "NUR", "Name", "Nursery", "Visible", True, "TypeOfCare", 0)
+        Insert("Sessions", "SessionsGuid", session, "ClassGuid", room, "Name", "Full Day", "Hours", 10D, "Cost", 100D, "Visible", True)
+        Insert("BookingsTemplate", "BookingsTemplateGuid", Guid.NewGuid().ToString(), "ChildGuid", child, "DayOfWeekNo", 1, "SessionGuid", session, "TypeOfCare", 0,
+               "ThirdPartyGuid", If(thirdParty, CObj(DBNull.Value)), "ThirdPartyAmount", thirdPartyAmount)
+        Call New BookingManager().GenerateBookingsFromTemplate(child, family, week)
+        Return (family, child)
+    End Function
+
+    Private Function GenerateFees() As (Family As String, Child As String)
+        Dim booked = BookChild()
+        Call New AccountFeeGenerator With {.Monday = True}.GenerateFeesForYearWeek(week)
+        Return booked
+    End Function
+
+    Private Shared Sub Pump(done As Func(Of Boolean), Optional seconds As Integer = 30)
+        Dim until = Date.Now.AddSeconds(seconds)
+        Do Until done() OrElse Date.Now > until
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop
+        Assert.True(done(), "timed out")
+    End Sub
+
+    ''' <summary>
+    ''' Runs the action on the first open form of the type once it is shown, while the caller waits
+    ''' in a modal dialog; a failure is kept and thrown by Check.
+    ''' </summary>
+    Private Class WhenShown(Of T As Form)
+        Implements IDisposable
+        Private ReadOnly timer As New System.Windows.Forms.Timer With {.Interval = 100}
+        Private failure As Exception
+
+        Public Sub New(action As Action(Of T))
+            AddHandler timer.Tick, Sub()
+                                       Dim shown = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                                       If shown Is Nothing Then Return
+                                       timer.Stop()
+                                       Try
+                                           action(shown)
+                                       Catch ex As Exception
+                                           failure = ex
+                                           shown.Close()
+                                       End Try
+                                   End Sub
+            timer.Start()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            timer.Dispose()
+            If failure IsNot Nothing Then Throw New Exception("in " & GetType(T).Name, failure)
+        End Sub
+    End Class
+
+    Private Shared Function Cells(grid As Control) As DataGridView
+        Return grid.Controls.OfType(Of DataGridView)().First(Function(v) v.Visible)
+    End Function
+
+    Private Shared Sub Type(view As DataGridView, row As Integer, column As String, text As String)
+        view.CurrentCell = view.Rows(row).Cells(column)
+        view.BeginEdit(True)
+        view.EditingControl.Text = text
+        view.EndEdit()
+        Application.DoEvents()
+    End Sub
+
+    Private Function WeekRow(form As frmAccountEntry) As DataRow
+        Return DirectCast(form.grdWeeks.DataSource, DataTable).Select($"YearWeek = '{week}'").Single()
+    End Function
+
+    <Fact>
+    Public Sub GeneratesTheWeeksFeesForBookedChildrenAndRemovesThem()
+        Dim booked = BookChild()
+        Using form As New frmGenerateFeeCCS
+            form.Show()
+            form.txtYearWeek.Text = week
+            form.chkMonday.Checked = True
+            form.btnGenerate.PerformClick()
+            Assert.Equal("Finished", form.btnGenerate.Text)
+            Assert.Equal("Fees Generated  " & Format(100D, "C2"), form.lblFeesGenerated.Text)
+        End Using
+        Dim fee = gblDBConnector.GetDataTable($"Select Amount, SessionName, FeeGenerated From AccountTransactions Where EntryType = 2 And ChildGuid = '{booked.Child}'").Rows.Cast(Of DataRow).Single()
+        Assert.Equal({"100", "Full Day", "True"}, {$"{CDec(fee("Amount")):0.##}", $"{fee("SessionName")}", $"{BoolCheck(fee("FeeGenerated"))}"})
+        Assert.Equal(100D, DecCheck(Value($"Select WeeklyFee From AccountSummary Where ChildGuid = '{booked.Child}' And YearWeek = '{week}'")))
+        Assert.Equal(clsYearWeekDates.AddToYW(week, 1), clsCentreDetails.CentreYearWeek)
+
+        Using form As New frmGenerateFeeCCS
+            form.Show()
+            form.txtYearWeek.Text = week
+            form.chkMonday.Checked = True
+            form.butRemove.PerformClick()
+            Assert.Equal("Finished", form.butRemove.Text)
+        End Using
+        Assert.False(BoolCheck(Value($"Select FeeGenerated From AccountTransactions Where EntryType = 2 And ChildGuid = '{booked.Child}'")))
+        Assert.Equal(0D, DecCheck(Value($"Select WeeklyFee From AccountSummary Where ChildGuid = '{booked.Child}' And YearWeek = '{week}'")))
+    End Sub
+
+    <Fact>
+    Public Sub AccountShowsTheWeeksFeesAndSubsidyAndReceiptsAndRefundsChangeTheBalance()
+        GenerateFees()
+        Insert("Classifications", "ClassificationsGuid", Guid.NewGuid().ToString(), "TypeID", CInt(TypeOfClassification.PaymentType), "Code", "CASH", "Name", "Cash", "Visible", True)
+        Insert("Classifications", "ClassificationsGuid", Guid.NewGuid().ToString(), "TypeID", CInt(TypeOfClassification.PaymentRefundType), "Code", "REF", "Name", "Refund", "Visible", True)
+        Using form As New frmAccountEntry
+            form.Show()
+            Application.DoEvents()
+            Assert.Equal("Smith Ann", form.txtFamilyName.Text)
+            Dim row = WeekRow(form)
+            Assert.Equal({100D, 10D, 50D, 50D}, {row("WeeklyFees"), row("WeeklySessionHoursCBC"), row("CCSAmount"), row("Balance")})
+
+            Using New WhenShown(Of frmAccountEntryReceiptsAddNew)(
+                Sub(dialog)
+                    dialog.cmbPaymentType.SelectedIndex = dialog.cmbPaymentType.FindStringExact("Cash")
+                    Type(Cells(dialog.grdReceipts), 0, "AmountPaid", "30")
+                    dialog.btnSave.PerformClick()
+                End Sub)
+                form.btnAddReceipt.PerformClick()
+            End Using
+            Assert.Equal(20D, WeekRow(form)("Balance"))
+
+            Using New WhenShown(Of frmAccountEntryReceiptsAddNew)(
+                Sub(dialog)
+                    dialog.TabControl1.SelectedTab = dialog.tbRefunds
+                    dialog.cmbRefundType.SelectedIndex = dialog.cmbRefundType.FindStringExact("Refund")
+                    Type(Cells(dialog.grdRefunds), 0, "AmountPaid", "5")
+                    dialog.btnSave.PerformClick()
+                End Sub)
+                form.btnAddReceipt.PerformClick()
+            End Using
+            Assert.Equal(25D, WeekRow(form)("Balance"))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A one-message SMTP server: the text of the message it was sent.
+    ''' </summary>
+    Private Shared Function ReceiveOneMail(listener As TcpListener) As Task(Of String)
+        Return Task.Run(Function()
+                            Using client = listener.AcceptTcpClient(), stream = client.GetStream(),
+                                  reader As New IO.StreamReader(stream), writer As New IO.StreamWriter(stream) With {.AutoFlush = True, .NewLine = vbCrLf}
+                                writer.WriteLine("220 test")
+                                Dim data As New Text.StringBuilder
+                                Do
+                                    Dim line = reader.ReadLine()
+                                    If line Is Nothing Then Exit Do
+                                    Select Case line.Split(" "c)(0).ToUpperInvariant()
+                                        Case "DATA"
+                                            writer.WriteLine("354 go on")
+                                            Do
+                                                line = reader.ReadLine()
+                                                If line = "." Then Exit Do
+                                                data.AppendLine(line)
+                                            Loop
+                                            writer.WriteLine("250 queued")
+                                        Case "QUIT"
+                                            writer.WriteLine("221 bye")
+                                            Exit Do
+                                        Case Else
+                                            writer.WriteLine("250 ok")
+                                    End Select
+                                Loop
+                                Return data.ToString()
+                            End Using
+                        End Function)
+    End Function
+
+    <Fact>
+    Public Sub FamilyStatementIsPreviewedAsPdfAndEmailed()
+        GenerateFees()
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        Try
+            Dim smtp As New clsUserDefaults("MailService:Smtp")
+            smtp.propUserOption1 = "127.0.0.1"
+            smtp.propUserOption2 = $"{CType(listener.LocalEndpoint, IPEndPoint).Port}"
+            smtp.UpdateDefault()
+            clsCentreDetails.EmailDefaultSettings = "MailService:Smtp"
+            clsCentreDetails.EmailAddress = "centre@centre.test"
+            Bootstrap.RegisterEmailServices()
+            Dim mail = ReceiveOneMail(listener)
+
+            Dim previewed As String = Nothing, pdf As Byte() = Nothing
+            Using form As New frmAccountEntry
+                form.Show()
+                Using New WhenShown(Of frmAccountEntryPrintOptions)(
+                    Sub(options)
+                        Using New WhenShown(Of frmPdfPreviewDialog)(
+                            Sub(preview)
+                                Pump(Function() preview.PdfPath IsNot Nothing)
+                                previewed = preview.txtPreview.Text
+                                pdf = IO.File.ReadAllBytes(preview.PdfPath)
+                                preview.Close()
+                            End Sub)
+                            options.butPrint.PerformClick()
+                        End Using
+                    End Sub)
+                    form.btnPrint.PerformClick()
+                End Using
+                Using New WhenShown(Of frmAccountEntryPrintOptions)(Sub(options) options.butEmail.PerformClick())
+                    form.btnPrint.PerformClick()
+                End Using
+            End Using
+            Assert.Contains("Tom", previewed)
+            Assert.Equal("%PDF", Text.Encoding.ASCII.GetString(pdf, 0, 4))
+            Assert.True(mail.Wait(30000), "no mail reached the SMTP listener")
+            Assert.Contains("ann@smith.test", mail.Result)
+            Assert.Contains("Family Statement", mail.Result)
+            Assert.Contains(".pdf", mail.Result)
+        Finally
+            listener.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ThirdPartyPaymentClearsWhatTheThirdPartyOwes()
+        Dim payer = Guid.NewGuid().ToString()
+        Insert("ThirdParties", "ThirdPartiesGuid", payer, "Organisation", "Council", "FirstName", "Ben", "Surname", "Lee", "Visible", True)
+        Insert("Classifications", "ClassificationsGuid", Guid.NewGuid().ToString(), "TypeID", CInt(TypeOfClassification.PaymentType), "Code", "EFT", "Name", "EFT", "Visible", True)
+        Dim booked = BookChild(payer, 40D)
+        Call New AccountFeeGenerator With {.Monday = True}.GenerateFeesForYearWeek(week)
+        Using form As New frmThirdPartyPayments
+            form.Show()
+            Dim view = form.grdChildren
+            Assert.Equal("Smith Tom", view.Rows(0).Cells("Child").Value)
+            Assert.Equal(40D, view.Rows(0).Cells("Owing").Value)
+            Type(view, 0, "Amount", "40")
+            form.btnSave.PerformClick()
+            Assert.Equal(0D, view.Rows(0).Cells("Owing").Value)
+        End Using
+        Assert.Equal(40D, DecCheck(Value($"Select Amount From AccountTransactions Where EntryType = {CInt(EntryTypes.ThirdPartyPayment)} And ThirdPartyGuid = '{payer}' And ChildGuid = '{booked.Child}'")))
+    End Sub
+
+    <Fact>
+    Public Sub FamilyRegisteredWithTheGatewayHasItsPaymentUploadedAndStillUnpaidWhenDownloaded()
+        Dim booked = GenerateFees()
+        Insert("PaymentGatewaySettings", "PaymentGatewaySettingsGuid", Guid.NewGuid().ToString(), "GatewayType", "ezidebit", "SettingKey", "digitalkey", "SettingValue", "fees-" & Guid.NewGuid().ToString("N"))
+        clsCentreDetails.PaymentGatewayType = "ezidebit"
+        Try
+            Bootstrap.RegisterPaymentGateways()
+        Catch ex As Exception
+            ' Only the main window's menu refresh, which needs the main window, fails here.
+        End Try
+
+        Using form As New frmEziDebitCustomers
+            form.Show()
+            form.grdFamilies.CurrentCell = form.grdFamilies.Rows(0).Cells("FamilyName")
+            form.btnRegister.PerformClick()
+        End Using
+        Dim customerId = $"{Value($"Select CustomerId From FamilyPaymentGateway Where FamilyGuid = '{booked.Family}' And GatewayType = 'ezidebit'")}"
+        Assert.NotEqual("", customerId)
+
+        Using form As New frmEziDebitUpload
+            form.Show()
+            form.txtYearWeek.Text = week
+            form.btnCalculate.PerformClick()
+            Assert.Equal(50D, form.grdFamilies.Rows(0).Cells("Amount").Value)
+            Dim upload = form.UploadSelected()
+            Pump(Function() upload.IsCompleted)
+            Assert.Equal("Uploaded", form.grdFamilies.Rows(0).Cells("Status").Value)
+        End Using
+
+        Using form As New frmEziDebitPayments
+            form.Show()
+            Dim download = form.DownloadPayments()
+            Pump(Function() download.IsCompleted)
+            Assert.Contains("Smith Ann: payment not yet paid (Pending)", form.lbxProgress.Items.Cast(Of String))
+            Assert.Equal("Uploaded", form.grdPayments.Rows(0).Cells("KMStatus").Value)
+        End Using
+        Assert.Equal(50D, DecCheck(Value($"Select UploadedAmount From EziDebitTransactions Where ChildGuid = '{booked.Child}' And FamilyEziReference = '{customerId}'")))
+        Assert.Equal(0, NumCheck(Value("Select Count(*) From Receipt")))
+    End Sub
+
+    <Fact>
+    Public Sub ReceiptIsListedAndPrintedInTheReceiptsReport()
+        Dim booked = GenerateFees()
+        Dim cash = Guid.NewGuid().ToString(), receipt = Guid.NewGuid().ToString()
+        Insert("CentreDetails", "Name", "Test Centre")
+        Insert("Classifications", "ClassificationsGuid", cash, "TypeID", CInt(TypeOfClassification.PaymentType), "Code", "CASH", "Name", "Cash", "Visible", True)
+        Insert("Receipt", "ReceiptNo", 1, "ReceiptDate", Date.Today, "YearWeek", week, "TotalAmount", 30D, "ReceiptGUID", receipt, "PaymentTypeGuid", cash, "FamilyGuid", booked.Family)
+        Insert("AccountTransactions", "AccountTransactionsGuid", Guid.NewGuid().ToString(), "EntryGuid", receipt, "ChildGuid", booked.Child, "FamilyGuid", booked.Family,
+               "EntryType", CInt(EntryTypes.Payment), "Amount", 30D, "YearWeek", week, "TransDate", Date.Today, "Comments", "Fees")
+        clsCentreDetails.SigPath = ""
+        Using form As New frmReceipts
+            form.Show()
+            form.btnList.PerformClick()
+            Dim listed = form.grdReceipts.Rows(0)
+            Assert.Equal({"1", "Smith Ann", "30"}, {$"{listed.Cells("Number").Value}", $"{listed.Cells("FamilyName").Value}", $"{CDec(listed.Cells("TotalAmount").Value):0.##}"})
+            Dim shown As String = Nothing
+            Using New WhenShown(Of frmReportsViewer)(Sub(viewer)
+                                                         shown = viewer.Text
+                                                         viewer.Close()
+                                                     End Sub)
+                form.butPrint.PerformClick()
+            End Using
+            Assert.Equal("Receipt Report", shown)
+        End Using
+    End Sub
+
+End Class

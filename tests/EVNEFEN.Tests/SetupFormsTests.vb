@@ -1,0 +1,415 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports Janus.Windows.GridEX
+
+''' <summary>
+''' The settings, lookup-list, family, children, waiting-list and recycle-bin screens as a user
+''' works them: fields typed, buttons pressed, dialogs answered.
+''' </summary>
+Public Class SetupFormsTests
+
+    Public Sub New()
+        TestDatabase.Create()
+    End Sub
+
+    ''' <summary>
+    ''' Runs action; each dialog it opens is answered: a message box by Yes or OK, a form of the
+    ''' program by the next of answers (which fills it in and presses its button).
+    ''' </summary>
+    Private Shared Sub Answering(action As Action, ParamArray answers() As Action(Of Form))
+        Dim pending As New Queue(Of Action(Of Form))(answers)
+        Dim answered As New HashSet(Of Form)
+        Dim answer As EventHandler =
+            Sub(s, e)
+                For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso x.Visible AndAlso Not answered.Contains(x)).ToList()
+                    answered.Add(f)
+                    If f.GetType().Assembly Is GetType(frmParent).Assembly Then
+                        pending.Dequeue()(f)
+                    Else
+                        Dim button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) {"Yes", "OK"}.Contains(b.Text.Replace("&", "")))
+                        If button IsNot Nothing Then button.PerformClick() Else f.Close()
+                    End If
+                Next
+            End Sub
+        AddHandler Application.Idle, answer
+        Try
+            action()
+        Finally
+            RemoveHandler Application.Idle, answer
+        End Try
+        Assert.Empty(pending)
+    End Sub
+
+    ''' <summary>
+    ''' The centre, entered on the Centre Details screen (a new database has none).
+    ''' </summary>
+    Private Shared Sub AddCentre()
+        Using f As New frmCentreMaint
+            f.Show()
+            f.txtCentreName.Text = "Little Gums"
+            f.txtStreet.Text = "1 Gum St"
+            f.txtSuburb.Text = "Springwood" : f.txtState.Text = "QLD" : f.txtPostCode.Text = "4127"
+            f.txtEmailAddress.Text = "centre@example.com"
+            f.txtCurrentWeek.Text = "2503"
+            Answering(Sub() f.btnSave.PerformClick())
+        End Using
+    End Sub
+
+    Private Shared Function AddFamily(surname As String, ParamArray children() As String) As String
+        Dim familyGuid = Guid.NewGuid().ToString()
+        gblDBConnector.ExecuteNonQuery($"Insert Into Families (FamilyGuid, GuardiansSurname, GuardiansFirstName, Visible) Values ('{familyGuid}', '{surname}', 'Ann', True)")
+        For Each name In children
+            gblDBConnector.ExecuteNonQuery($"Insert Into Children (ChildrenGuid, FamilyGuid, Firstname, Surname, DOB, Visible) Values ('{Guid.NewGuid()}', '{familyGuid}', '{name}', '{surname}', #03/04/2021#, True)")
+        Next
+        Return familyGuid
+    End Function
+
+    Private Shared Function Value(sql As String) As String
+        Return $"{gblDBConnector.GetSQLValue(sql)}"
+    End Function
+
+    Private Shared Sub Tick(grid As GridEX, column As String, ParamArray names() As String)
+        For Each row In grid.GetRows()
+            If names.Contains(CStr(row.Cells(column).Value)) Then row.Cells("Selected").Value = True
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' A one-message SMTP server on a free local port; Received completes with the message.
+    ''' </summary>
+    Private NotInheritable Class SmtpSink
+        Implements IDisposable
+        Private ReadOnly listener As New TcpListener(IPAddress.Loopback, 0)
+        Public ReadOnly Received As Task(Of String)
+
+        Public Sub New()
+            listener.Start()
+            Dim settings As New clsUserDefaults("MailService:Smtp")
+            settings.propUserOption1 = "127.0.0.1"
+            settings.propUserOption2 = CStr(DirectCast(listener.LocalEndpoint, IPEndPoint).Port)
+            settings.propUserOption3 = "False"
+            settings.UpdateDefault()
+            clsCentreDetails.EmailDefaultSettings = "MailService:Smtp"
+            Bootstrap.RegisterEmailServices()
+            Received = Task.Run(
+                Function()
+                    Dim data As New Text.StringBuilder()
+                    Using client = listener.AcceptTcpClient(), stream = client.GetStream(), reader As New StreamReader(stream),
+                          writer As New StreamWriter(stream) With {.AutoFlush = True, .NewLine = vbCrLf}
+                        writer.WriteLine("220 test")
+                        Dim line = reader.ReadLine()
+                        While line IsNot Nothing AndAlso Not line.StartsWith("QUIT")
+                            If line = "DATA" Then
+                                writer.WriteLine("354 go on")
+                                line = reader.ReadLine()
+                                While line <> "."
+                                    data.AppendLine(line)
+                                    line = reader.ReadLine()
+                                End While
+                            End If
+                            writer.WriteLine("250 OK")
+                            line = reader.ReadLine()
+                        End While
+                        writer.WriteLine("221 bye")
+                    End Using
+                    Return data.ToString()
+                End Function)
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            listener.Stop()
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub CentreDetailsAreSavedAndATestMailSent()
+        AddCentre()
+        Assert.Equal("Little Gums", Value("Select Name From CentreDetails"))
+        Assert.Equal("Little Gums", clsCentreDetails.CentreName)
+        Assert.Equal("4127", Value("Select Text2 From Classifications Where ClassificationsGuid = (Select SuburbGuid From CentreDetails)"))
+
+        Using smtp As New SmtpSink(), f As New frmTestMail
+            f.Show()
+            f.txtTo.Text = "parent@example.com"
+            Answering(Sub() f.btnSend.PerformClick())
+            Dim message = smtp.Received.Result
+            Assert.Contains("Subject: Test e-mail from Little Gums", message)
+            Assert.Contains("parent@example.com", message)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StatementMessageIsKeptForTheStatements()
+        AddCentre()
+        Using f As New frmStatementMessage
+            f.Show()
+            f.txtStatementMessage.Text = "Fees are due each Monday."
+            f.btnSave.PerformClick()
+        End Using
+        Assert.Equal("Fees are due each Monday.", Value("Select StatementMessage From CentreDetails"))
+        Assert.Equal("Fees are due each Monday.", clsCentreDetails.StatementMessage)
+    End Sub
+
+    <Fact>
+    Public Sub ClassGetsTwoSessionsAndOneIsDeleted()
+        AddCentre()
+        Using f As New frmClassList
+            f.Show()
+            Answering(Sub() f.btnAddClass.PerformClick(),
+                      Sub(d)
+                          Dim dialog = DirectCast(d, frmClasses)
+                          dialog.txtShortCode.Text = "JOE" : dialog.txtDescription.Text = "Joeys" : dialog.txtMaximum.Text = "20"
+                          dialog.btnSave.PerformClick()
+                      End Sub)
+            For Each name In {"Morning", "Afternoon"}
+                Answering(Sub() f.btnAddSession.PerformClick(),
+                          Sub(d)
+                              Dim dialog = DirectCast(d, frmSession)
+                              dialog.txtName.Text = name : dialog.txtCost.Text = "55"
+                              dialog.btnSave.PerformClick()
+                          End Sub)
+            Next
+            Assert.Equal("Joeys", CStr(f.dgvClasses.CurrentRow.Cells("colClassName").Value))
+            Assert.Equal({"Afternoon", "Morning"}, f.dgvSessions.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colSessionName").Value)).ToArray())
+
+            f.dgvSessions.CurrentCell = f.dgvSessions.Rows(0).Cells(0)
+            Answering(Sub() f.btnDeleteSession.PerformClick())
+            Assert.Equal(1, f.dgvSessions.Rows.Count)
+        End Using
+        Assert.Equal("Afternoon", Value("Select Name From Sessions Where Visible = False"))
+        Assert.Equal("Joeys", Value("Select Classifications.Name From Sessions Inner Join Classifications On Sessions.ClassGuid = Classifications.ClassificationsGuid Where Sessions.Name = 'Morning'"))
+    End Sub
+
+    <Fact>
+    Public Sub EachLookupListTakesANewCode()
+        AddCentre()
+        Dim lists = {"Absence Codes", "Age Groups", "Bank Details", "Bonds", "Bond Refunds", "Bus Runs", "Immunisations", "Payments", "Payment Refunds", "Religion", "Waiting List Priorities"}
+        Using f As New frmClassificationCodes
+            f.Show()
+            For Each list In lists
+                f.lbClassificationType.SelectedItem = list
+                Answering(Sub() f.btnAddClass.PerformClick(),
+                          Sub(d)
+                              d.Controls("txtShortCode").Text = "ZZ"
+                              d.Controls("txtDescription").Text = "New " & list
+                              DirectCast(d.Controls("btnSave"), Button).PerformClick()
+                          End Sub)
+                Assert.Contains("New " & list, f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Description").Value)))
+            Next
+        End Using
+        Dim saved = gblDBConnector.GetDataTable("Select Name, TypeID From Classifications Where Code = 'ZZ' Order By TypeID")
+        Assert.Equal({8, 16, 7, 17, 18, 19, 15, 3, 13, 2, 10}.OrderBy(Function(t) t), saved.AsEnumerable().Select(Function(r) CInt(r("TypeID"))))
+    End Sub
+
+    <Fact>
+    Public Sub ThirdPartyIsAdded()
+        Using f As New frmThirdPartyDetails
+            f.Show()
+            f.btnAddNew.PerformClick()
+            f.txtFirstName.Text = "Tom" : f.txtSurname.Text = "Payer" : f.txtOrganisation.Text = "Acme Pty Ltd"
+            f.txtSuburb.Text = "Logan" : f.txtState.Text = "QLD" : f.txtPostCode.Text = "4114"
+            f.btnSave.PerformClick()
+            Assert.Equal("Payer Tom", CStr(f.dgvList.CurrentRow.Cells("colName").Value))
+        End Using
+        Assert.Equal("Acme Pty Ltd", Value("Select Organisation From ThirdParties Where Surname = 'Payer' And Visible = True"))
+        Assert.Equal("LOGAN", Value("Select Ucase(Name) From Classifications Where ClassificationsGuid = (Select SuburbGuid From ThirdParties)"))
+    End Sub
+
+    <Fact>
+    Public Sub CcmsApprovalIsSynchronised()
+        Dim approvalId = "AP" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        clsCentreDetails.ServiceCCBApprovalIDLDC = approvalId
+        ' What CCMS holds for the approval.
+        Dim service As New CCBApprovalInterface.FaCSIACCBApprovalInterface With {.Url = gblFaCSIA_URL}
+        service.UpdatePersonnel(New CCBApprovalInterface.UpdatePersonnel_Input With {
+            .TransactionId = Guid.NewGuid().ToString(), .CCBApprovalId = approvalId,
+            .ListOfUpdateAllPersonnel = {New CCBApprovalInterface.UpdateAllPersonnel With {.SPPersonnelId = "1", .FirstName = "Kim", .LastName = "Lee", .PositionTitle = "Director"}}})
+
+        Using f As New frmCCMSApprovalCentre
+            f.Show()
+            Assert.Equal(approvalId, f.cmbApprovalID.Text)
+            Answering(Sub() f.btnSync.PerformClick())
+            Assert.Equal("Kim Lee Director", String.Join(" ", {"colFirstName", "colLastName", "colPositionTitle"}.Select(Function(c) CStr(f.dgvPersonnel.Rows(0).Cells(c).Value))))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FamiliesAreAddedEditedAndDeleted()
+        AddCentre()
+        Using f As New frmParent
+            f.Show()
+            f.SyncWithFamilyID()
+            For Each name In {"Ash", "Birch"}
+                f.btnAddNew.PerformClick()
+                f.txtGuardiansFirstName.Text = "Ann" : f.txtGuardiansSurname.Text = name
+                f.txtGuardiansSuburb.Text = "Springwood" : f.txtGuardiansState.Text = "QLD" : f.txtGuardiansPostCode.Text = "4127"
+                f.txtEmail.Text = name.ToLower & "@example.com"
+                f.btnSave.PerformClick()
+                AddFamilyChild(name)
+            Next
+            Assert.Equal({"Ash Ann", "Birch Ann"}, f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colGuardianName").Value)).ToArray())
+
+            f.DataGridView1.CurrentCell = f.DataGridView1.Rows(0).Cells(0)
+            f.txtGuardiansMobilePhone.Text = "0400 000 001"
+            f.txtEmergenceyContact1.Text = "Gran"
+            f.TabControl1.SelectedTab = f.tpBilling
+            f.btnAssignBPay.PerformClick()
+            f.btnSave.PerformClick()
+
+            f.DataGridView1.CurrentCell = f.DataGridView1.Rows(1).Cells(0)
+            Answering(Sub() f.btnDelete.PerformClick())
+            Assert.Equal(1, f.DataGridView1.Rows.Count)
+        End Using
+        Dim ash = gblDBConnector.GetDataTable("Select * From Families Where GuardiansSurname = 'Ash'").Rows(0)
+        Assert.Equal("0400 000 001 Gran ash@example.com", $"{ash("GuardiansMobilePhone")} {ash("EmergenceyContact1")} {ash("EMail")}")
+        Assert.Equal(AssignBPayNumber(CLng(ash("ID"))), ash("BPayReferenceNumber"))
+        Assert.Equal("Springwood", Value($"Select Name From Classifications Where ClassificationsGuid = '{ash("GuardiansSuburbGuid")}'"))
+        ' The deleted family and its child are in the recycle bin.
+        Assert.Equal("False False", Value("Select Visible From Families Where GuardiansSurname = 'Birch'") & " " & Value("Select Visible From Children Where Surname = 'Birch'"))
+    End Sub
+
+    Private Shared Sub AddFamilyChild(surname As String)
+        gblDBConnector.ExecuteNonQuery($"Insert Into Children (ChildrenGuid, FamilyGuid, Firstname, Surname, Visible) Select '{Guid.NewGuid()}', FamilyGuid, 'Kid', GuardiansSurname, True From Families Where GuardiansSurname = '{surname}'")
+    End Sub
+
+    <Fact>
+    Public Sub ChildIsAddedPickedFromTheLookupAndItsImmunisationRecordEmailed()
+        AddCentre()
+        Dim familyGuid = AddFamily("Cole", "Bea")
+        gblDBConnector.ExecuteNonQuery($"Update Families Set EMail = 'cole@example.com' Where FamilyGuid = '{familyGuid}'")
+        Using f As New frmChildren
+            f.Show()
+            f.btnAddNew.PerformClick()
+            f.cmbFamily.SelectedValue = familyGuid
+            f.txtChildFirstname.Text = "Ben" : f.txtChildSurname.Text = "Cole" : f.txtDOB.Text = "05/06/2022"
+            Answering(Sub() f.btnSave.PerformClick())
+        End Using
+        Dim children = gblDBConnector.GetDataTable("Select * From Children Order By Surname, FirstName")
+
+        Dim picked As DataRow = Nothing
+        Using f As New frmLookupSingle("Children Lookup", children, "FirstName", "FirstName", "ChildrenGuid", Guid.Empty)
+            AddHandler f.Closed, Sub(s, e) picked = f.SelectedRow
+            Answering(Sub() f.ShowDialog(),
+                      Sub(d)
+                          f.txtSearch.Text = "Ben"
+                          Assert.Equal(1, f.DataGridView1.Rows.Count)
+                          f.btnSelect.PerformClick()
+                      End Sub)
+        End Using
+        Assert.Equal("Ben", picked("Firstname"))
+
+        Using smtp As New SmtpSink(), f As New frmChildrenImmPrintOptions
+            f.SingleFamilyGuid = familyGuid
+            f.SingleChildGuid = picked("ChildrenGuid").ToString()
+            f.ChildsFullName = "Ben Cole"
+            Dim result As DialogResult
+            Answering(Sub() result = f.ShowDialog(),
+                      Sub(d)
+                          f.rbEmail.Checked = True
+                          f.btnPrint.PerformClick()
+                      End Sub)
+            Assert.Equal(DialogResult.OK, result)
+            Assert.Contains("Subject: Immunisation Record for Ben Cole", smtp.Received.Result)
+        End Using
+        Assert.Equal("cole@example.com", Value($"Select EmailAddress1 From ImmunisationLog Where ChildrenGuid = '{picked("ChildrenGuid")}'"))
+    End Sub
+
+    <Fact>
+    Public Sub PendingFamilyAndChildAreWaitListedAndEnrolled()
+        AddCentre()
+        Using f As New frmWaitingListFamilies
+            f.Show()
+            f.btnAddNew.PerformClick()
+            f.txtParentFirstName.Text = "Dot" : f.txtParentLastName.Text = "Eve" : f.txtParentEmail.Text = "dot@example.com"
+            f.btnSave.PerformClick()
+        End Using
+        Dim familyGuid = Value("Select WaitingListPendingFamiliesGuid From WaitingListPendingFamilies")
+        Using f As New frmWaitingListChildren
+            f.Show()
+            f.cmbFamily.SelectedValue = familyGuid
+            f.txtChildFirstname.Text = "Fay" : f.txtChildSurname.Text = "Eve"
+            f.btnSave.PerformClick()
+        End Using
+        Dim childGuid = Value("Select WaitingListPendingChildrenGuid From WaitingListPendingChildren Where PendingFamilyGuid = '" & familyGuid & "'")
+        ' The days it asks for, as the waiting-list entry dialog saves them.
+        gblDBConnector.ExecuteNonQuery($"Insert Into WaitingListDays (WaitingListDaysGuid, ChildGuid, DayNumber, ExistingChild) Values ('{Guid.NewGuid()}', '{childGuid}', 2, False)")
+
+        Using f As New frmWaitingList
+            f.Show()
+            Assert.Equal("Pending Eve Fay 1", String.Join(" ", {"colList", "colChildsName", "colDays"}.Select(Function(c) CStr(f.dgvWaitingList.Rows(0).Cells(c).FormattedValue))))
+            Answering(Sub() f.btnEnrol.PerformClick())
+            Assert.Equal("Existing Eve Fay", CStr(f.dgvWaitingList.Rows(0).Cells("colList").Value) & " " & CStr(f.dgvWaitingList.Rows(0).Cells("colChildsName").Value))
+        End Using
+        Assert.Equal("Eve dot@example.com", Value($"Select GuardiansSurname & ' ' & EMail From Families Where FamilyGuid = '{familyGuid}'"))
+        Assert.Equal(familyGuid, Value($"Select FamilyGuid From Children Where ChildrenGuid = '{childGuid}'"))
+        Assert.Equal("0 0", Value("Select Count(*) From WaitingListPendingChildren") & " " & Value("Select Count(*) From WaitingListPendingFamilies"))
+    End Sub
+
+    <Fact>
+    Public Sub ChildrenGoToTheRecycleBinAreRestoredAndTheBinEmptied()
+        AddFamily("Gale", "Bea", "Cal")
+        Using f As New frmGlobalDeleteChildren
+            f.Show()
+            Tick(f.GridEX1, "Firstname", "Bea", "Cal")
+            Answering(Sub() f.butDelete.PerformClick())
+        End Using
+        Assert.Equal("0", Value("Select Count(*) From Children Where Visible = True"))
+
+        Using f As New frmGlobalRestoreChildren
+            f.Show()
+            Tick(f.GridEX1, "Firstname", "Bea")
+            Answering(Sub() f.butRestore.PerformClick())
+            For Each row In f.GridEX1.GetRows()
+                row.Cells("Selected").Value = CStr(row.Cells("Firstname").Value) = "Cal"
+            Next
+            f.butEmptyRecycleBin.PerformClick()
+            Dim confirm = Application.OpenForms.OfType(Of frmEmptyBinConfirmation)().Single()
+            confirm.txtConfirm.Text = "remove"
+            confirm.btnOK.PerformClick()
+        End Using
+        Assert.Equal("Bea", Value("Select FirstName From Children Where Visible = True"))
+        Assert.Equal("1", Value("Select Count(*) From Children"))
+    End Sub
+
+    <Fact>
+    Public Sub DeletedSessionIsRestoredAndAnUnusedClassRemoved()
+        Dim joeys = Guid.NewGuid().ToString(), kindy = Guid.NewGuid().ToString()
+        gblDBConnector.ExecuteNonQuery($"Insert Into Classifications (ClassificationsGuid, Code, Name, TypeID, Visible) Values ('{joeys}', 'JOE', 'Joeys', 1, False)")
+        gblDBConnector.ExecuteNonQuery($"Insert Into Classifications (ClassificationsGuid, Code, Name, TypeID, Visible) Values ('{kindy}', 'KIN', 'Kindy', 1, False)")
+        gblDBConnector.ExecuteNonQuery($"Insert Into Sessions (SessionsGuid, ClassGuid, Name, Hours, Visible) Values ('{Guid.NewGuid()}', '{kindy}', 'Morning', 4, False)")
+
+        Using f As New frmRestoreDeletedSessions
+            f.Show()
+            Tick(f.GridEX1, "SessionName", "Morning")
+            Answering(Sub() f.butRestore.PerformClick())
+        End Using
+        Using f As New frmRestoreClassifications
+            f.Show()
+            Assert.Equal({"Classes"}, f.GridEX1.GetRows().Select(Function(r) CStr(r.Cells("ListName").Value)).Distinct())
+            Tick(f.GridEX1, "Name", "Joeys", "Kindy")
+            f.butEmptyRecycleBin.PerformClick()
+            Dim confirm = Application.OpenForms.OfType(Of frmEmptyBinConfirmation)().Single()
+            confirm.txtConfirm.Text = "REMOVE"
+            confirm.btnOK.PerformClick()
+        End Using
+        Assert.Equal("True", Value("Select Visible From Sessions"))
+        ' Kindy still has its session, so only Joeys goes.
+        Assert.Equal("Kindy", Value("Select Name From Classifications Where TypeID = 1"))
+        Assert.Equal("1", Value("Select Count(*) From Classifications Where TypeID = 1"))
+    End Sub
+
+    <Fact>
+    Public Sub ImmunisationRecordsOfTickedChildrenAreReset()
+        AddFamily("Hale", "Ida", "Joe")
+        For Each child In {"Ida", "Joe"}
+            gblDBConnector.ExecuteNonQuery($"Insert Into Child_Immunisations (Child_ImmunisationsGuid, ChildGuid, ImmunisationStatus) Select '{Guid.NewGuid()}', ChildrenGuid, 'Yes' From Children Where FirstName = '{child}'")
+        Next
+        Using f As New frmGlobalImmunisationReset
+            f.Show()
+            Tick(f.GridEX1, "Firstname", "Ida")
+            Answering(Sub() f.butReset.PerformClick())
+        End Using
+        Assert.Equal("Joe", Value("Select FirstName From Children Inner Join Child_Immunisations On Children.ChildrenGuid = Child_Immunisations.ChildGuid"))
+    End Sub
+
+End Class
