@@ -10,13 +10,15 @@ Public Class CtrlBookingsSelection
     Private SelectedWeek As String
     Private isNewTransactionsTable As Boolean
     Private MondaysDate As Date
+    Private AutoRun As Boolean
 
     ''' <summary>
-    ''' SelectedWeek starts as AutoYearWeek, but any change to txtWeekNo clears or replaces it.
+    ''' In auto mode Load puts AutoYearWeek in the week box and picks every class.
     ''' </summary>
     Sub New(Optional ByVal RunInAutoMode As Boolean = False, Optional ByVal AutoYearWeek As String = "")
         InitializeComponent()
         Me.SelectedWeek = AutoYearWeek
+        AutoRun = RunInAutoMode
 
     End Sub
 
@@ -30,6 +32,10 @@ Public Class CtrlBookingsSelection
         Me.dsReportDataSet.Tables.Add(dtClasses)
         lbClasses.DataSource = dtClasses
         lbClasses.DisplayMember = "Name"
+        If AutoRun Then
+            txtWeekNo.Text = SelectedWeek
+            butSelectAll_Click(butSelectAll, EventArgs.Empty)
+        End If
 
     End Sub
 

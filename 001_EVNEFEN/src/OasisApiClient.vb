@@ -9,7 +9,11 @@ Imports System.IO
 ''' clsCentreDetails.OasisDigitalKey.
 ''' </summary>
 Public Class OasisApiClient
-    Private Const API_BASE_URL As String = "https://www.onlineattendance.com.au/api/v2/"
+    Private Shared ReadOnly Property API_BASE_URL As String
+        Get
+            Return My.Settings.KM_OasisApiUrl
+        End Get
+    End Property
     Private Const API_FETCH_WEEKLY_ATTENDANCE As String = "?x=getAttendanceWeeklyForKM&key={0}&weekno={1}"
     Private Const API_UPLOAD_NEXT_WEEK_ATTENDANCE As String = "?x=ExportNextWeekBookingsIntoOasis"
     Private Const API_UPLOAD_NEXT_WEEK_ATTENDANCE_V3 As String = "?x=ExportNextWeekBookingsIntoOasisV3"

@@ -597,7 +597,7 @@ Public Class frmCCSBooking
 
       dayCheck.Add(ds)
 
-      If String.Format("{0}", dr("DayOfWeekNo")) = 0 Then
+      If String.Format("{0}", dr("DayOfWeekNo")) = CInt(DayOfWeekEnum.Undefined) Then
           dr.SetColumnError("DayOfWeekNo", "Week Day Not Selected - Really?")
       End If
 

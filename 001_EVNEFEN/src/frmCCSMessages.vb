@@ -1,3 +1,4 @@
+Imports Autofac
 Imports System.Data.Common
 Imports VALLANOR.CCS.Client
 Imports VALLANOR.CCS.Client.DataFilters

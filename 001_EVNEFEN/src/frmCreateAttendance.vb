@@ -191,7 +191,7 @@ Public Class frmCreateAttendance
 
                 dsStandardHoursJFA = DecCheck(GetData("Sum(Amount)", "Transactions", "EntryType = 6 and (CCB = -1) and " & sqlWhere))
                 dsFeeForStandardHoursJFA = DecCheck(GetData("Sum(Amount)", "Transactions", "EntryType = 7 and (CCB = -1) and " & sqlWhere))
-                dsChargedJFAStandardHours = DecCheck(GetData("Sum(Hours)", "Transactions", "EntryType = 2 and Jet = " & CInt(True) & " and (MakeUpDay = " & modPublicVars.Boolean.False & " or MakeUpDay is null) and " & sqlWhere))
+                dsChargedJFAStandardHours = DecCheck(GetData("Sum(Hours)", "Transactions", "EntryType = 2 and Jet = " & CInt(True) & " and (MakeUpDay = " & CInt(False) & " or MakeUpDay is null) and " & sqlWhere))
                 'OSHC Cap
                 dsOSHCCapCharge = DecCheck(GetData("Sum(Amount)", "Transactions", "EntryType = 2 and Jet = " & CInt(True) & " and " & sqlWhere))
                 ' The cap charge and cap fees are always the same sum, so both JFA fee fields

@@ -148,8 +148,8 @@ Public Class frmCreateClaimv2
                     row("Result") = output.ReturnMessage
                     Continue For
                 End If
-                For Each hour In hours
-                    Execute("Update AccountTransactions Set ISHoursUploadedDate = ? Where AccountTransactionsGUID = ?", Date.Now, $"{hour("AccountTransactionsGUID")}")
+                For Each claimed In hours
+                    Execute("Update AccountTransactions Set ISHoursUploadedDate = ? Where AccountTransactionsGUID = ?", Date.Now, $"{claimed("AccountTransactionsGUID")}")
                 Next
 
                 ' The claim made is read back, kept, and its ID given to the sessions it claims.
@@ -162,8 +162,8 @@ Public Class frmCreateClaimv2
                 DatabaseUtils.UpdateTableData(claims, "ISCaseClaim", {"ISCaseClaimID"})
                 Dim made = claims.AsEnumerable().FirstOrDefault(Function(r) $"{r("ServiceProviderISCaseClaimReference")}" = reference AndAlso $"{r("ISCaseClaimStatus")}" <> "Cancelled")
                 If made IsNot Nothing Then
-                    For Each hour In hours
-                        Execute("Update AccountTransactions Set ISCaseClaimId = ? Where AccountTransactionsGUID = ?", $"{made("ISCaseClaimID")}", $"{hour("AccountTransactionsGUID")}")
+                    For Each claimed In hours
+                        Execute("Update AccountTransactions Set ISCaseClaimId = ? Where AccountTransactionsGUID = ?", $"{made("ISCaseClaimID")}", $"{claimed("AccountTransactionsGUID")}")
                     Next
                 End If
                 row("Result") = If(made Is Nothing, $"Claimed; {message}", $"Claimed as {made("ISCaseClaimID")}")

@@ -455,7 +455,7 @@ Public Class frmExcursionsByChildCCS
 
             For Each Item As String In ListOfAllocations
                 clsCCSCalculator.CalculateFeeRelief(SelectedChildGuid.ToString, Item)
-                mAccountGenerator.SummariseAccount(SelectedChildGuid.ToString, SelectedEntryGuid.ToString, Item)
+                mAccountGenerator.SummariseAccount(SelectedChildGuid.ToString, SelectedFamilyGuid.ToString, Item)
             Next
 
         Catch ex As Exception

@@ -11,6 +11,7 @@ Partial Class frmFileCleanup
         Me.butStart = New System.Windows.Forms.Button()
         Me.dgvDuplicated = New System.Windows.Forms.DataGridView()
         Me.lblDelTransactions = New System.Windows.Forms.Label()
+        Me.lblReSummAccount = New System.Windows.Forms.Label()
         Me.chkChildren = New System.Windows.Forms.CheckBox()
         Me.pgbChildren = New System.Windows.Forms.ProgressBar()
         Me.lblChildsName = New System.Windows.Forms.Label()
@@ -958,6 +959,7 @@ Partial Class frmFileCleanup
         Me.TabPage3.Controls.Add(Me.btnDeletePaymentsForSingleWeek)
         Me.TabPage3.Controls.Add(Me.lblDeleteCCSPaymentsStatusReport)
         Me.TabPage3.Controls.Add(Me.lblDelTransactions)
+        Me.TabPage3.Controls.Add(Me.lblReSummAccount)
         Me.TabPage3.Controls.Add(Me.btnDeleteAllThePayments)
         Me.TabPage3.Location = New System.Drawing.Point(4, 22)
         Me.TabPage3.Name = "TabPage3"
@@ -994,6 +996,14 @@ Partial Class frmFileCleanup
         Me.lblDelTransactions.Name = "lblDelTransactions"
         Me.lblDelTransactions.Size = New System.Drawing.Size(400, 25)
         Me.lblDelTransactions.TabIndex = 31
+        '
+        'lblReSummAccount
+        '
+        Me.lblReSummAccount.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblReSummAccount.Location = New System.Drawing.Point(208, 190)
+        Me.lblReSummAccount.Name = "lblReSummAccount"
+        Me.lblReSummAccount.Size = New System.Drawing.Size(400, 25)
+        Me.lblReSummAccount.TabIndex = 32
         '
         'lblDeleteCCSPaymentsStatusReport
         '
@@ -1121,5 +1131,6 @@ Partial Class frmFileCleanup
 
     Friend WithEvents dgvDuplicated As System.Windows.Forms.DataGridView
     Friend WithEvents lblDelTransactions As System.Windows.Forms.Label
+    Friend WithEvents lblReSummAccount As System.Windows.Forms.Label
 
 End Class

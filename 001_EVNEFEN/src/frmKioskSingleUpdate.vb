@@ -216,7 +216,7 @@ Public Class frmKioskSingleUpdate
             ' DoEvents in BeginLongTask lets the disabled panels and wait cursor paint before the
             ' await; Finally re-enables them even when the upload throws.
             BeginLongTask()
-            Await Task.Run(Async Function() Await StartUploadBookings(selectedRowsToUpload.Select(Function(t) DirectCast(t.DataRow, DataRowView))))
+            Await Task.Run(Function() StartUploadBookings(selectedRowsToUpload.Select(Function(t) DirectCast(t.DataRow, DataRowView))))
         Catch ex As Exception
             MessageBox.Show($"Fail to upload the bookings. {ex.Message}", "Something wrong happends", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
@@ -358,7 +358,7 @@ Public Class frmKioskSingleUpdate
 
         Try
             BeginLongTask()
-            Await Task.Run(Async Function() Await StartDeleteBookings(selectedRowsToDelete.Select(Function(t) DirectCast(t.DataRow, DataRowView))))
+            Await Task.Run(Function() StartDeleteBookings(selectedRowsToDelete.Select(Function(t) DirectCast(t.DataRow, DataRowView))))
         Catch ex As Exception
             MessageBox.Show($"Fail to delete the bookings. {ex.Message}", "Something wrong happends", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally

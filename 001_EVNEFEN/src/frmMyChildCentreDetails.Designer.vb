@@ -163,7 +163,7 @@ Partial Class frmMyChildCentreDetails
         '
         Me.grdOperationalDetails.AllowUserToAddRows = False
         Me.grdOperationalDetails.AllowUserToDeleteRows = False
-        Me.grdOperationalDetails.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
+        Me.grdOperationalDetails.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.None
         Me.grdOperationalDetails.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.grdOperationalDetails.Dock = System.Windows.Forms.DockStyle.Fill
         Me.grdOperationalDetails.ReadOnly = False
@@ -186,7 +186,7 @@ Partial Class frmMyChildCentreDetails
         '
         Me.grdFees.AllowUserToAddRows = False
         Me.grdFees.AllowUserToDeleteRows = False
-        Me.grdFees.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
+        Me.grdFees.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.None
         Me.grdFees.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.grdFees.Dock = System.Windows.Forms.DockStyle.Fill
         Me.grdFees.ReadOnly = False

@@ -124,9 +124,11 @@ Public Class frmMyChildCentreDetails
         DatabaseUtils.UpdateTableData(details, "MyChildDetails", {"MyChildDetailsGuid"})
         details.AcceptChanges()
 
+        frmMyChildVacancies.DropBlankLines(operationalDetails, "OperationDay", "ServiceKey")
         DatabaseUtils.UpdateTableData(operationalDetails, "MyChildOperationalDetails", {"MyChildOperationalDetailsGuid"})
         operationalDetails.AcceptChanges()
 
+        frmMyChildVacancies.DropBlankLines(fees, "SessionType", "AgeGroup")
         For Each fee As DataRow In fees.Rows
             If fee.RowState <> DataRowState.Deleted Then fee("FeeKey") = $"{fee("SessionType")}-{fee("AgeGroup")}"
         Next

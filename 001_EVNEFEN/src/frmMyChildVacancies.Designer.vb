@@ -35,7 +35,7 @@ Partial Class frmMyChildVacancies
         '
         Me.grdVacancies.AllowUserToAddRows = False
         Me.grdVacancies.AllowUserToDeleteRows = False
-        Me.grdVacancies.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
+        Me.grdVacancies.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.None
         Me.grdVacancies.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.grdVacancies.Dock = System.Windows.Forms.DockStyle.Fill
         Me.grdVacancies.ReadOnly = False

@@ -56,6 +56,15 @@ Public Class frmMyChildVacancies
                                                     .ValueMember = "Key", .DisplayMember = "Value", .Width = 150}
     End Function
 
+    ''' <summary>
+    ''' Lines left without one of the columns named (such as the grid's new line) are not kept.
+    ''' </summary>
+    Friend Shared Sub DropBlankLines(table As DataTable, ParamArray columns As String())
+        For Each row In table.Rows.Cast(Of DataRow)().Where(Function(r) r.RowState <> DataRowState.Deleted AndAlso columns.Any(Function(c) $"{r(c)}" = "")).ToList()
+            row.Delete()
+        Next
+    End Sub
+
     Private Sub frmMyChildVacancies_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         vacancies = gblDBConnector.GetDataTable("Select * From MyChildVacancies Order By DayOfWeek, SessionType, AgeGroups")
         AddHandler vacancies.TableNewRow, Sub(s, args)
@@ -77,6 +86,7 @@ Public Class frmMyChildVacancies
     Private Sub SaveVacancies()
         grdVacancies.EndEdit()
         BindingContext(vacancies).EndCurrentEdit()
+        DropBlankLines(vacancies, "DayOfWeek", "SessionType")
         DatabaseUtils.UpdateTableData(vacancies, "MyChildVacancies", {"MyChildVacanciesGuid"})
         vacancies.AcceptChanges()
     End Sub

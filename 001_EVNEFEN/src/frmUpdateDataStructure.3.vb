@@ -326,7 +326,7 @@ Partial Public Class frmUpdateDataStructure
             '7.07
             txtUpdateMessage.Text += vbCrLf & "Setting Session Visible Default Value"
             gblDBConnector.ExecuteNonQuery("Update Sessions Set Visible = True")
-            gblDBConnector.ExecuteNonQuery("Update Classifications Set Visible = True Where TypeID = " & TypeOfClassification.ClassType)
+            gblDBConnector.ExecuteNonQuery("Update Classifications Set Visible = True Where TypeID = " & ClassificationTypeEnum.Disability)
         End If
         If currentVersion < FIX_INVALID_CCS_PAYMENTS Then
             '7.06

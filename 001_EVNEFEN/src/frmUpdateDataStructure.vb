@@ -361,6 +361,8 @@ Partial Public Class frmUpdateDataStructure
         gblDBConnector.AddField("SettingsKey", "CentreSettings", ColType.Text, False, 250, False, False, False)
         gblDBConnector.AddField("SettingsValue", "CentreSettings", ColType.Text, False, 250, False, False, False)
 
+        UpdateCCMSTables()
+
     End Sub
 
 

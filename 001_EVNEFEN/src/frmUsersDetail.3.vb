@@ -78,7 +78,7 @@ Partial Public Class frmUsersDetail
         rolesTable.AcceptChanges()
     End Sub
 
-    Private Sub dgvUsers_SelectionChanged(sender As Object, e As EventArgs)
+    Private Sub dgvUsers_SelectionChanged(sender As Object, e As EventArgs) Handles dgvUsers.SelectionChanged
         FormUtils.ResetControls(tpCCSDetails)
         FormUtils.ResetControls(tpKMDetails)
         FormUtils.ResetControls(tpGeneralDetails)
@@ -111,7 +111,7 @@ Partial Public Class frmUsersDetail
         End If
     End Sub
 
-    Private Sub btnCCSLinkExistingUser_Click(sender As Object, e As EventArgs)
+    Private Sub btnCCSLinkExistingUser_Click(sender As Object, e As EventArgs) Handles btnCCSLinkExistingUser.Click
         Using dialog = New frmLocateCCSPersonnelDialog()
             If dialog.ShowDialog() = DialogResult.OK Then
                 currentFormState = FormState.LinkUser
@@ -122,7 +122,7 @@ Partial Public Class frmUsersDetail
         End Using
     End Sub
 
-    Private Sub btnCCSLinkNewUser_Click(sender As Object, e As EventArgs)
+    Private Sub btnCCSLinkNewUser_Click(sender As Object, e As EventArgs) Handles btnCCSLinkNewUser.Click
         ShowCCSTabs()
         currentFormState = FormState.NewCCSUser
         FormUtils.ResetControls(tpCCSDetails)
@@ -130,7 +130,7 @@ Partial Public Class frmUsersDetail
         tcUserDetails.SelectTab(tpCCSDetails)
     End Sub
 
-    Private Sub btnNewUser_Click(sender As Object, e As EventArgs)
+    Private Sub btnNewUser_Click(sender As Object, e As EventArgs) Handles btnNewUser.Click
         currentFormState = FormState.NewUser
         HideCCSTabs()
         FormUtils.ResetControls(tpCCSDetails)

@@ -18,7 +18,7 @@ Imports System.Windows.Threading
 Partial Public Class frmUsersDetail
     Inherits Form
 
-    Private Async Sub ctrlSupportingDocuments_UploadDocumentsRequested()
+    Private Async Sub ctrlSupportingDocuments_UploadDocumentsRequested() Handles ctrlSupportingDocuments.UploadDocumentsRequested
         Try
             BeginLongTask()
             Dim updatedPersonnel As CCSPersonnelUpdate = CreateTopLevelPersonnelPayload()

@@ -347,4 +347,28 @@ Public Module modPublicVars
         Periodical = 100
     End Enum
 
+    ''' <summary>
+    ''' A Yes/No value as the database writes it in SQL text.
+    ''' </summary>
+    Public Enum [Boolean]
+        [False] = 0
+        [True] = -1
+    End Enum
+
+    ''' <summary>
+    ''' Booking template days run 1 (Monday) to 7 (Sunday), as Weekday(date, vbMonday) gives them; a
+    ''' new template row has no day yet, which the grid shows as "(Select)".
+    ''' </summary>
+    Public Enum DayOfWeekEnum
+        Undefined = 9
+    End Enum
+
+    ''' <summary>
+    ''' A type of classification that this version keeps no list of (TypeOfClassification runs 1 to
+    ''' 21; a child's disability is a Yes/No on Children), so no Classifications row carries it.
+    ''' </summary>
+    Public Enum ClassificationTypeEnum
+        Disability = 22
+    End Enum
+
 End Module

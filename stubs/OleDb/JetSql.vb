@@ -63,6 +63,8 @@ Namespace Global.System.Data.OleDb
         Public ReadOnly ParamSources As New List(Of Integer)
         ''' <summary>For each ? of Text in order, the class of the column it is compared with or written to.</summary>
         Public ReadOnly ParamClasses As New List(Of String)
+        ''' <summary>For a SELECT: the class of each computed column (by name) that its operands' columns give.</summary>
+        Public ReadOnly ResultClasses As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
         Public AlterTable, AlterColumn, AlterType As String
         Public IsQuery As Boolean
 
@@ -122,7 +124,10 @@ Namespace Global.System.Data.OleDb
             End If
             IsQuery = toks.Count > 0 AndAlso (toks(0).IsWord("SELECT") OrElse toks(0).Kind = JetTok.Group)
             toks = Rewrite(toks)
-            If toks.Count > 0 AndAlso toks(0).IsWord("SELECT") Then JetColumnNames(toks)
+            If toks.Count > 0 AndAlso toks(0).IsWord("SELECT") Then
+                ExpressionClasses(toks)
+                JetColumnNames(toks)
+            End If
             Dim sb As New StringBuilder()
             Render(toks, sb)
             Text = sb.ToString()
@@ -665,6 +670,37 @@ Namespace Global.System.Data.OleDb
             toks.RemoveRange(start, from - start)
             toks.InsertRange(start, Join(result, ","))
         End Sub
+
+        ''' <summary>
+        ''' Jet types a computed column from its operands (IIf(…, a, b) as a and b), with or without rows;
+        ''' SQLite declares no type for it. Each named expression whose value columns agree keeps their class.
+        ''' </summary>
+        Private Sub ExpressionClasses(toks As List(Of Tok))
+            Dim start = If(toks.Count > 1 AndAlso toks(1).IsWord("DISTINCT", "ALL"), 2, 1)
+            Dim from = toks.FindIndex(start, Function(t) t.IsWord("FROM"))
+            If from < 0 Then Return
+            Dim sources As New List(Of KeyValuePair(Of String, String))
+            CollectSources(toks.Skip(from + 1).ToList(), sources)
+            For Each it In SplitTop(toks.GetRange(start, from - start), Function(t) t.IsOp(","))
+                If it.Count < 3 OrElse Not it(it.Count - 2).IsWord("AS") Then Continue For
+                Dim cls = ValueClass(it.GetRange(0, it.Count - 2), sources)
+                If cls <> "" Then ResultClasses(it(it.Count - 1).Name) = cls
+            Next
+        End Sub
+
+        Private Function ValueClass(toks As List(Of Tok), sources As List(Of KeyValuePair(Of String, String))) As String
+            Dim q As String = Nothing, c As String = Nothing
+            If ColumnRef(toks, q, c) Then
+                Dim table = sources.FirstOrDefault(Function(x) String.Equals(x.Key, q, StringComparison.OrdinalIgnoreCase)).Value
+                Return _schema.ColumnClass(If(table, q), c, _tables)
+            End If
+            If toks.Count = 1 AndAlso toks(0).Kind = JetTok.Group Then Return ValueClass(toks(0).Kids, sources)
+            If toks.Count <> 2 OrElse Not toks(0).IsWord("IIF") OrElse toks(1).Kind <> JetTok.Group Then Return ""
+            Dim args = SplitTop(toks(1).Kids, Function(t) t.IsOp(","))
+            If args.Count <> 3 Then Return ""
+            Dim classes = args.Skip(1).Where(Function(a) Not (a.Count = 1 AndAlso a(0).IsWord("NULL"))).Select(Function(a) ValueClass(a, sources)).Distinct().ToList()
+            Return If(classes.Count = 1, classes(0), "")
+        End Function
 
         ''' <summary>The tables of a FROM clause (joins and brackets included) with the name each is written under.</summary>
         Private Sub CollectSources(toks As List(Of Tok), sources As List(Of KeyValuePair(Of String, String)))

@@ -1,7 +1,8 @@
 ' Stand-in for the Jet/ACE OLE DB provider (System.Data.OleDb) over SQLite (Mono.Data.Sqlite).
 ' OleDbDataReader: the rows are read at once (so no statement keeps the file locked) and each value
 ' comes back with the .NET type Jet gives: Long → Int32, Integer → Int16, Currency → Decimal,
-' Yes/No → Boolean, Date/Time → DateTime; computed columns take the type of their values.
+' Yes/No → Boolean, Date/Time → DateTime; computed columns take the type of their operands' columns
+' where the statement tells (JetSql.ResultClasses), else of their values.
 Imports System.Data.Common
 Imports System.Globalization
 Imports Mono.Data.Sqlite
@@ -31,7 +32,7 @@ Namespace Global.System.Data.OleDb
             _affected = affected
         End Sub
 
-        Friend Sub New(src As SqliteDataReader, behavior As CommandBehavior, connection As OleDbConnection)
+        Friend Sub New(src As SqliteDataReader, behavior As CommandBehavior, connection As OleDbConnection, resultClasses As Dictionary(Of String, String))
             _connection = connection
             _closeConnection = (behavior And CommandBehavior.CloseConnection) <> 0
             Dim n = src.FieldCount
@@ -42,6 +43,7 @@ Namespace Global.System.Data.OleDb
             For i = 0 To n - 1
                 _names(i) = src.GetName(i)
                 _classes(i) = JetSchema.ClassOf(src.GetDataTypeName(i))
+                If _classes(i) = "" AndAlso resultClasses.ContainsKey(_names(i)) Then _classes(i) = resultClasses(_names(i))
             Next
             If (behavior And (CommandBehavior.KeyInfo Or CommandBehavior.SchemaOnly)) <> 0 Then _schema = src.GetSchemaTable()
             If (behavior And CommandBehavior.SchemaOnly) = 0 Then

@@ -4,8 +4,8 @@ namespace http://facsia.gov.au/interfaces) on 127.0.0.1:8703. One address serves
 (enrolments, attendances, remittance, CCB approval, entitlement adjustments, IS case claims,
 messages, vacancies, diagnostic); calls are routed by SOAPAction (or the body element), and the
 WS-Security header is ignored. It keeps what it is sent and answers from it: created enrolments and
-attendances are returned by the queries, each attendance is paid in a remittance line, and every
-change leaves a message for RetrieveMessages."""
+attendances are returned by the queries, each attendance and IS case claim is paid in a remittance
+line, and every change leaves a message for RetrieveMessages."""
 import datetime, itertools, threading, uuid
 import xml.etree.ElementTree as ET
 from http.server import BaseHTTPRequestHandler, ThreadingHTTPServer
@@ -283,7 +283,31 @@ def CancelEntlAdjust(req):
     return ok()
 
 
-# ---- IS case claims (the legacy interface only queries and cancels)
+# ---- IS case claims: a claim created is processed and paid at once, its hours at IS_HOURLY_RATE
+IS_HOURLY_RATE = 23.44
+
+
+def CreateISCaseClaim(req):
+    new = req.get('NewISCaseClaim') or {}
+    if not new.get('ISCaseId') or not new.get('WeekEnding'):
+        return failed('IS case and week ending are required')
+    claim_id = new_id('C')
+    hours, _, minutes = (new.get('HoursClaimed') or '0').partition(':')
+    amount = '%.2f' % (round((int(hours or 0) + int(minutes or 0) / 60) * IS_HOURLY_RATE, 2))
+    payment = {'PaymentLineItemId': new_id('P'), 'ClearingNumber': 'C' + today().replace('-', ''), 'PayeeId': 'PAYEE',
+               'CCBApprovalId': new.get('CCBApprovalId'), 'CaseId': new.get('ISCaseId'), 'CaseClaimId': claim_id,
+               'DatePaid': today(), 'FinancialYear': str(datetime.date.today().year), 'PaymentType': 'ISS',
+               'RemittanceDescription': 'IS case claim %s' % claim_id, 'ProcessingDate': today(),
+               'GSTExclusiveAmount': amount, 'GSTInclusiveAmount': amount, 'PaymentOrRefund': 'Payment', 'OffsetIndicator': 'N'}
+    payments.append(payment)
+    case_claims[claim_id] = dict({k: new[k] for k in ('CCBApprovalId', 'ISCaseId', 'ServiceProviderISCaseClaimReference', 'WeekEnding',
+                                                     'ISPaymentType', 'ServiceProvision', 'HoursClaimed') if new.get(k)},
+                                 ISCaseClaimId=claim_id, HoursPaid=new.get('HoursClaimed') or '0', GSTExclusiveAmount=amount,
+                                 ISCaseClaimStatus='Processed', CreateDate=now(), ListOfPayments=[payment])
+    note(new.get('CCBApprovalId'), 'ISCaseClaim', claim_id, 'IS Case Claim Created', 'IS case claim created')
+    return ok(ISCaseClaimId=claim_id)
+
+
 def QueryISCaseClaim(req):
     rows = [c for c in case_claims.values()
             if matches(c, req, 'CCBApprovalId', 'ISCaseId', 'ISCaseClaimId', 'ISCaseClaimStatus', 'WeekEnding')]
@@ -330,7 +354,7 @@ def Ping(req):
 OPERATIONS = {f.__name__: f for f in (CreateEnrolment, FormaliseEnrolment, UpdateEnrolment, CancelEnrolment, QueryEnrolments,
                               CreateAttendances, QueryAttendances, CancelAttendance, QueryPayments, QueryCCBApproval,
                               UpdateFees, UpdatePersonnel, UpdateProfile, CreateEntlAdjust, QueryEntlAdjust,
-                              CancelEntlAdjust, QueryISCaseClaim, QueryISInnovativeSolutionsCaseClaim,
+                              CancelEntlAdjust, CreateISCaseClaim, QueryISCaseClaim, QueryISInnovativeSolutionsCaseClaim,
                               CancelISCaseClaim, RetrieveMessages, UpdateCareProvidedandVacancies, Ping)}
 OPERATIONS['QueryRemittance'] = QueryPayments
 

@@ -15,36 +15,11 @@ Public Class CcsFormsTests
     Private childGuid, familyGuid As String
 
     Public Sub New()
-        UseStandInAddresses()
         TestDatabase.Create()
         AddHandler closer.Tick, AddressOf AnswerMessages
         closer.Start()
-        Using centre As New frmNewCentreDetails
-            centre.Show()
-            centre.txtCentreName.Text = "Wattle Early Learning"
-            centre.txtFirstName.Text = "Sam"
-            centre.txtSurname.Text = "Lee"
-            centre.txtLogin.Text = "sam"
-            centre.txtPassword.Text = "pw"
-            centre.btnSave.PerformClick()
-        End Using
-        Call New DataStructure().UpdateDBVersion()
-        clsCentreDetails.RefreshCentreDetails()
+        TestDatabase.CreateCentre()
         Bootstrap.RegisterDependencyInjection()
-    End Sub
-
-    ''' <summary>
-    ''' Mono reads no application settings from the test config, so its stand-in addresses are
-    ''' applied here.
-    ''' </summary>
-    Private Shared Sub UseStandInAddresses()
-        Dim config As New Xml.XmlDocument()
-        config.Load(AppDomain.CurrentDomain.SetupInformation.ConfigurationFile)
-        For Each setting As Xml.XmlElement In config.SelectNodes("/configuration/applicationSettings/EVNEFEN.My.MySettings/setting")
-            If Global.EVNEFEN.My.MySettings.Default.Properties(setting.GetAttribute("name")) IsNot Nothing Then
-                Global.EVNEFEN.My.MySettings.Default(setting.GetAttribute("name")) = setting.SelectSingleNode("value").InnerText
-            End If
-        Next
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -67,7 +42,7 @@ Public Class CcsFormsTests
         Next
     End Sub
 
-    Private Shared Sub WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 60)
+    Private Shared Sub WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 30)
         Dim until = Date.Now.AddSeconds(seconds)
         While Not condition()
             If Date.Now > until Then Throw New TimeoutException()
@@ -94,7 +69,7 @@ Public Class CcsFormsTests
         wizard.txtDeviceName.Text = "Device" & Guid.NewGuid().ToString("N").Substring(0, 8)
         wizard.txtActivationCode.Text = Guid.NewGuid().ToString("N").Substring(0, 10)
         wizard.btnRegisterDevice.PerformClick()
-        WaitFor(Function() wizard.btnRegisterDevice.Enabled)
+        WaitFor(Function() Not wizard.pnTransparentPanel.Visible AndAlso (wizard.pnStep2.Visible OrElse wizard.lblStep1Status.Text <> ""))
         Assert.True(wizard.lblStep1Status.Text = "", wizard.lblStep1Status.Text)
         DirectCast(wizard.pnServiceOptions.Controls(0), RadioButton).Checked = True
         DirectCast(wizard.pnUserOptions.Controls(0), RadioButton).Checked = True
@@ -339,6 +314,25 @@ Public Class CcsFormsTests
         Assert.Contains($"Enrolment ID: {enrolmentId}", preview)
         Assert.Contains($"Child: Bea Ash   CRN: {childCrn}", preview)
         Assert.Contains("1 | ROUTIN | Full Day | 1 | 08:00-18:00 | 10 | $120.00", preview)
+    End Sub
+
+    <Fact>
+    Public Sub SessionSubsidiesOfTheWeekAreSynced()
+        Activate().Dispose()
+        AddChild()
+        Dim enrolmentId = SubmitEnrolment()
+        Dim yearWeek = GenerateWeek(3)
+        UploadWeek(yearWeek).Dispose()
+        Using sync As New frmSessionSubsidySync
+            sync.Show()
+            sync.txtStartWeek.Text = yearWeek
+            sync.txtEndWeek.Text = yearWeek
+            sync.btnSync.PerformClick()
+            WaitFor(Function() sync.lblProgress.Text = "Sync Completed" OrElse messages.Any(Function(m) m.StartsWith("Unsuccessful")))
+        End Using
+        ' 85% of the week's 360.00, to the service and the part withheld for the family.
+        Assert.Equal(306D, CDec(gblDBConnector.GetSQLValue($"Select TotalCCSAmount From CCSSessionSubsidies Where EnrolmentId = '{enrolmentId}' And YearWeek = '{yearWeek}'")))
+        Assert.Equal(3, CInt(gblDBConnector.GetSQLValue($"Select Count(*) From CCSSessionCareSummary Where EnrolmentId = '{enrolmentId}'")))
     End Sub
 
 End Class

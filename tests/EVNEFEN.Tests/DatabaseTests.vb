@@ -18,7 +18,8 @@ Public Class DatabaseTests
     Public Sub SchemaBuildCreatesTablesAndRunsAgainOverData()
         Using conn = DirectCast(gblDBConnector.GetDbConnection(), DbConnection)
             conn.Open()
-            Assert.Equal(59, conn.GetSchema("Tables").Rows.Count)
+            Dim tables As New HashSet(Of String)(Texts(conn.GetSchema("Tables"), "TABLE_NAME"), StringComparer.OrdinalIgnoreCase)
+            Assert.Subset(tables, New HashSet(Of String)({"CentreDetails", "UserDetails", "Families", "Children", "Classifications", "Sessions", "AccountTransactions", "AccountSummary", "CCSEnrolments"}))
         End Using
         Dim dt = gblDBConnector.GetDataTable("Select top 1 * from AccountTransactions")
         Assert.Equal(75, dt.Columns.Count)

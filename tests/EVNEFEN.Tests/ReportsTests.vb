@@ -28,9 +28,9 @@ Public Class ReportsTests
     <Fact>
     Public Sub ReceiptReportPrintsTheReceiptRows()
         TestDatabase.Create()
+        TestDatabase.CreateCentre()
         Dim family = Guid.NewGuid().ToString(), child = Guid.NewGuid().ToString(), cash = Guid.NewGuid().ToString()
         Dim receipt1 = Guid.NewGuid().ToString(), receipt2 = Guid.NewGuid().ToString()
-        Insert("CentreDetails", "Name", "Test Centre", "ABN", "12 345")
         Insert("Families", "FamilyGuid", family, "GuardiansSurname", "Smith", "GuardiansFirstName", "Ann", "Visible", True)
         Insert("Children", "ChildrenGuid", child, "Surname", "Smith", "Firstname", "Tom", "Visible", True)
         Insert("Classifications", "ClassificationsGuid", cash, "Name", "Cash", "TypeID", CInt(TypeOfClassification.PaymentType))
@@ -38,8 +38,6 @@ Public Class ReportsTests
         Insert("Receipt", "ReceiptNo", 8, "ReceiptDate", #3/11/2024#, "TotalAmount", 20D, "ReceiptGUID", receipt2, "PaymentTypeGuid", cash, "FamilyGuid", family)
         Insert("AccountTransactions", "EntryGuid", receipt1, "ChildGuid", child, "FamilyGuid", family, "EntryType", CInt(EntryTypes.Payment), "Amount", 55D, "Comments", "March fees")
         Insert("AccountTransactions", "EntryGuid", receipt2, "ChildGuid", child, "FamilyGuid", family, "EntryType", CInt(EntryTypes.Payment), "Amount", 20D, "Comments", "Excursion")
-        ' What the sign-in reads from CentreDetails: no signature file.
-        clsCentreDetails.SigPath = ""
 
         Dim printer = Path.Combine(Path.GetTempPath(), "evnefen-tests", Guid.NewGuid().ToString("N"))
         Environment.SetEnvironmentVariable("PRINTER_FOLDER", printer)

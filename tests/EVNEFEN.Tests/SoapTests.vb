@@ -9,24 +9,9 @@ Imports CCSServiceProxy.CCMS.Entities.ISCaseClaim
 Public Class SoapTests
 
     Public Sub New()
-        UseStandInAddresses()
         TestDatabase.Create()
         clsCentreDetails.CCMSLoginID = "ccmsuser"
         clsCentreDetails.CCMSPassword = "secret"
-    End Sub
-
-    ''' <summary>
-    ''' Mono's settings provider looks for the application settings next to the calling assembly, not
-    ''' in this test config, so the stand-in addresses the test config holds are applied here.
-    ''' </summary>
-    Private Shared Sub UseStandInAddresses()
-        Dim config As New Xml.XmlDocument()
-        config.Load(AppDomain.CurrentDomain.SetupInformation.ConfigurationFile)
-        For Each setting As Xml.XmlElement In config.SelectNodes("/configuration/applicationSettings/EVNEFEN.My.MySettings/setting")
-            If Global.EVNEFEN.My.MySettings.Default.Properties(setting.GetAttribute("name")) IsNot Nothing Then
-                Global.EVNEFEN.My.MySettings.Default(setting.GetAttribute("name")) = setting.SelectSingleNode("value").InnerText
-            End If
-        Next
     End Sub
 
     ''' <summary>Runs an action that ends with a message box, closing each dialog as it shows.</summary>

@@ -12,6 +12,21 @@ Imports System.Reflection
 Public NotInheritable Class TestDatabase
     Private Shared _template As String
 
+    ''' <summary>
+    ''' Mono's settings provider reads the settings of the running program (the test runner), not
+    ''' this test config, so the stand-in addresses of stubs/servers/local.settings are applied here,
+    ''' once, before the first database.
+    ''' </summary>
+    Shared Sub New()
+        Dim dir = AppDomain.CurrentDomain.BaseDirectory
+        Do Until File.Exists(Path.Combine(dir, "stubs", "servers", "local.settings"))
+            dir = Path.GetDirectoryName(dir)
+        Loop
+        For Each pair In File.ReadAllLines(Path.Combine(dir, "stubs", "servers", "local.settings")).Where(Function(l) Not l.StartsWith("#")).Select(Function(l) l.Split({"="c}, 2))
+            If pair.Length = 2 AndAlso Global.EVNEFEN.My.MySettings.Default.Properties(pair(0)) IsNot Nothing Then Global.EVNEFEN.My.MySettings.Default(pair(0)) = pair(1)
+        Next
+    End Sub
+
     Public Shared Function Create() As String
         Dim dir = Path.Combine(Path.GetTempPath(), "evnefen-tests-" & Diagnostics.Process.GetCurrentProcess().Id)
         If Not Directory.Exists(dir) Then
@@ -43,6 +58,24 @@ Public NotInheritable Class TestDatabase
         IO.File.Copy(file, _template)
         Return file
     End Function
+
+    ''' <summary>
+    ''' A centre on the current database as the program's new-centre path makes it (frmNewCentreDetails
+    ''' with its first user, then the structure version), its details loaded into clsCentreDetails.
+    ''' </summary>
+    Public Shared Sub CreateCentre(Optional name As String = "Wattle Early Learning")
+        Using centre As New frmNewCentreDetails
+            centre.Show()
+            centre.txtCentreName.Text = name
+            centre.txtFirstName.Text = "Sam"
+            centre.txtSurname.Text = "Lee"
+            centre.txtLogin.Text = "sam"
+            centre.txtPassword.Text = "pw"
+            centre.btnSave.PerformClick()
+        End Using
+        Call New DataStructure().UpdateDBVersion()
+        Assert.True(clsCentreDetails.RefreshCentreDetails())
+    End Sub
 
     Private Shared Sub Point(file As String)
         gblXMLDB = New XMLDBNEW With {.DatabaseType = "ACCDB", .DatabaseLocation = file, .DatabaseName = Path.GetFileName(file)}

@@ -28,6 +28,12 @@ Namespace CCMSISSCaseClaimInterface
             Return CType(results(0),QueryISInnovativeSolutionsCaseClaim_Output)
         End Function
 
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("document/http://facsia.gov.au/interfaces:CreateISCaseClaim", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
+        Public Function CreateISCaseClaim(<System.Xml.Serialization.XmlElementAttribute([Namespace]:="http://facsia.gov.au/interfaces")> ByVal CreateISCaseClaim_Input As CreateISCaseClaim_Input) As <System.Xml.Serialization.XmlElementAttribute("CreateISCaseClaim_Output", [Namespace]:="http://facsia.gov.au/interfaces")> CreateISCaseClaim_Output
+            Dim results() As Object = Me.Invoke("CreateISCaseClaim", New Object() {CreateISCaseClaim_Input})
+            Return CType(results(0),CreateISCaseClaim_Output)
+        End Function
+
         <System.Web.Services.Protocols.SoapDocumentMethodAttribute("document/http://facsia.gov.au/interfaces:CancelISCaseClaim", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
         Public Function CancelISCaseClaim(<System.Xml.Serialization.XmlElementAttribute([Namespace]:="http://facsia.gov.au/interfaces")> ByVal CancelISCaseClaim_Input As CancelISCaseClaim_Input) As <System.Xml.Serialization.XmlElementAttribute("CancelISCaseClaim_Output", [Namespace]:="http://facsia.gov.au/interfaces")> CancelISCaseClaim_Output
             Dim results() As Object = Me.Invoke("CancelISCaseClaim", New Object() {CancelISCaseClaim_Input})
@@ -111,6 +117,42 @@ Namespace CCMSISSCaseClaimInterface
         <System.Xml.Serialization.XmlElementAttribute(DataType:="integer")>  _
         Public Property ReturnCode() As String
         Public Property ReturnMessage() As String
+    End Class
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.6.1064.2"),  _
+     System.SerializableAttribute(),  _
+     System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=true, [Namespace]:="http://facsia.gov.au/interfaces")>  _
+    Public Class CreateISCaseClaim_Input
+        Public Property TransactionId() As String
+        Public Property SourceSystemCode() As String
+        Public Property NewISCaseClaim() As NewISCaseClaim
+    End Class
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.6.1064.2"),  _
+     System.SerializableAttribute(),  _
+     System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=true, [Namespace]:="http://facsia.gov.au/interfaces")>  _
+    Public Class CreateISCaseClaim_Output
+        <System.Xml.Serialization.XmlElementAttribute(DataType:="integer")>  _
+        Public Property ReturnCode() As String
+        Public Property ReturnMessage() As String
+        Public Property ISCaseClaimId() As String
+    End Class
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.6.1064.2"),  _
+     System.SerializableAttribute(),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://facsia.gov.au/interfaces")>  _
+    Public Class NewISCaseClaim
+        Public Property CCBApprovalId() As String
+        Public Property ISCaseId() As String
+        Public Property ServiceProviderISCaseClaimReference() As String
+        <System.Xml.Serialization.XmlElementAttribute(DataType:="date")>  _
+        Public Property WeekEnding() As Date
+        Public Property ISPaymentType() As String
+        Public Property ServiceProvision() As String
+        Public Property HoursClaimed() As String
+        Public Property AuthorisedPersonId() As String
+        Public Property AuthorisedPersonFirstName() As String
+        Public Property AuthorisedPersonLastName() As String
     End Class
 
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.6.1064.2"),  _

@@ -139,13 +139,13 @@ Namespace Global.KinderManager.BLL.Kiosk
         End Function
 
         Public Sub OpenDownloadDialog(yearWeek As String, autoStartAndClose As Boolean) Implements IBookingListFormProvider.OpenDownloadDialog
-            frmKioskDownload.Show()
-            frmKioskDownload.BringToFront()
+            EVNEFEN.My.MyProject.Forms.frmKioskDownload.Show()
+            EVNEFEN.My.MyProject.Forms.frmKioskDownload.BringToFront()
         End Sub
 
         Public Sub OpenUploadDialog(yearWeek As String, autoStartAndClose As Boolean) Implements IBookingListFormProvider.OpenUploadDialog
-            frmKioskUpload.Show()
-            frmKioskUpload.BringToFront()
+            EVNEFEN.My.MyProject.Forms.frmKioskUpload.Show()
+            EVNEFEN.My.MyProject.Forms.frmKioskUpload.BringToFront()
         End Sub
     End Class
 

@@ -557,6 +557,15 @@ Namespace My
                 Return CType(Me("KM_FaCSIA_URL"),String)
             End Get
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://www.onlineattendance.com.au/api/v2/")>  _
+        Public ReadOnly Property KM_OasisApiUrl() As String
+            Get
+                Return CType(Me("KM_OasisApiUrl"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 

@@ -1,0 +1,34 @@
+Imports System.ComponentModel
+
+Public Class crtCCMSEnrolmentsContactDet
+    Inherits CrystalDecisions.CrystalReports.Engine.ReportClass
+
+    Public Sub New()
+        MyBase.New()
+    End Sub
+
+    Public Overrides Property ResourceName() As String
+        Get
+            Return "crtCCMSEnrolmentsContactDet.rpt"
+        End Get
+        Set(ByVal value As String)
+        End Set
+    End Property
+
+    Public Overrides Property NewGenerator() As Boolean
+        Get
+            Return True
+        End Get
+        Set(ByVal value As Boolean)
+        End Set
+    End Property
+
+    Public Overrides Property FullResourceName() As String
+        Get
+            Return "EVNEFEN.crtCCMSEnrolmentsContactDet.rpt"
+        End Get
+        Set(ByVal value As String)
+        End Set
+    End Property
+
+End Class

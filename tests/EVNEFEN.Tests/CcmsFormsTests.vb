@@ -1,0 +1,175 @@
+Imports System.Reflection
+Imports System.Threading
+
+''' <summary>
+''' The CCMS (legacy) jobs through their forms, against the CCMS SOAP stand-in: each test starts on
+''' a new database with a long day care centre that has a CCB approval, CCMS and payee sign-ins, and
+''' one family with a child.
+''' </summary>
+Public Class CcmsFormsTests
+    Implements IDisposable
+
+    Private ReadOnly approvalId As String = "AP" & Guid.NewGuid().ToString("N").Substring(0, 8)
+    Private ReadOnly messages As New List(Of String)
+    Private ReadOnly closer As New Windows.Forms.Timer With {.Interval = 100}
+    Private childId, familyId As Integer
+
+    Public Sub New()
+        TestDatabase.Create()
+        TestDatabase.CreateCentre()
+        Dim cmd = gblDBConnector.GetCommand()
+        cmd.CommandText = "Update CentreDetails Set TypeOfCentre = 0, ShowCCMSToolBar = True, CCBApprovalIDLDC = ?, CCMSLogonID = 'ccmsuser', CCMSPassword = 'secret', " &
+                          "CCMSPayeeUsername = 'payee', CCMSPayeePassword = 'secret'"
+        cmd.Parameters.Add(gblDBConnector.GetParameter("CCBApprovalIDLDC", approvalId))
+        gblDBConnector.ExecuteNonQuery(cmd, Nothing)
+        Assert.True(clsCentreDetails.RefreshCentreDetails())
+        Assert.Equal(approvalId, clsCentreDetails.ServiceCCBApprovalIDLDC)
+        gblDBConnector.ExecuteNonQuery("Insert Into Families (FamilyGuid, GuardiansSurname, GuardiansFirstName, CRN, GuardiansDOB, Visible) Values ('" & Guid.NewGuid().ToString() & "', 'Ash', 'Ann', '201234567K', #1985-06-05#, True)")
+        familyId = CInt(gblDBConnector.GetSQLValue("Select Max(ID) From Families"))
+        gblDBConnector.ExecuteNonQuery("Insert Into Children (ChildrenGuid, FamilyID, FirstName, Surname, CRN, DOB, Visible) Values ('" & Guid.NewGuid().ToString() & "', " & familyId & ", 'Bea', 'Ash', '301234567K', #2016-03-04#, True)")
+        childId = CInt(gblDBConnector.GetSQLValue("Select Max(ID) From Children"))
+        AddHandler closer.Tick, AddressOf AnswerMessages
+        closer.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        closer.Dispose()
+        For Each form In Application.OpenForms.Cast(Of Form)().ToList()
+            form.Close()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Answers each message box Yes (or OK) and keeps its text.
+    ''' </summary>
+    Private Sub AnswerMessages(sender As Object, e As EventArgs)
+        For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+            Dim text = box.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) CStr(f.GetValue(box)))
+            messages.Add(box.Text & ": " & String.Join(" ", text))
+            Dim buttons = box.Controls.OfType(Of Button)().ToList()
+            Dim answer = If(buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes"), If(buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "OK"), buttons.First()))
+            answer.PerformClick()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Clicks a report form's Print button and prints the report it shows; gives the printed text.
+    ''' </summary>
+    Private Shared Function Printed(print As Button) As String
+        Dim printer = Path.Combine(Path.GetTempPath(), "evnefen-tests", Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("PRINTER_FOLDER", printer)
+        Try
+            print.PerformClick()
+            Dim shown = Application.OpenForms.OfType(Of frmReportsViewer)().Last()
+            shown.crViewer.Controls.OfType(Of ToolStrip)().Single().Items.Cast(Of ToolStripItem)().Single(Function(i) i.Text = "Print").PerformClick()
+            shown.Close()
+        Finally
+            Environment.SetEnvironmentVariable("PRINTER_FOLDER", Nothing)
+        End Try
+        Return File.ReadAllText(Directory.GetFiles(Path.Combine(printer, "Default")).Single())
+    End Function
+
+    ''' <summary>
+    ''' An IS case of the child's enrolment with a payment type, and 7.5 hours of its support in
+    ''' the child's sessions of the week.
+    ''' </summary>
+    Private Sub AddISCase(caseId As String, yearWeek As String)
+        gblDBConnector.ExecuteNonQuery($"Insert Into ISCase (ISCaseID, EnrolmentID, Status, CareProvision, CCBApprovalID) Values ('{caseId}', 'E1', 'Active', 'Face-to-Face', '{approvalId}')")
+        gblDBConnector.ExecuteNonQuery($"Insert Into ISCasePaymentType (ISCaseID, FACSIAEnrolmentID, PaymentType, Period, Hours) Values ('{caseId}', 'E1', 'IDF Subsidy-Centre Based Care', 'Weekly', '010:00')")
+        gblDBConnector.ExecuteNonQuery($"Insert Into Transactions (ChildID, FamilyID, YearWeek, EntryType, ISCaseID, Hours) Values ({childId}, {familyId}, '{yearWeek}', {CInt(EntryTypes.Fees)}, '{caseId}', 7.5)")
+    End Sub
+
+    ''' <summary>
+    ''' Creates the claim of the case's hours of the week through the Create ISS Claim form.
+    ''' </summary>
+    Private Shared Sub CreateClaim(caseId As String, yearWeek As String)
+        Using create As New frmCreateClaim
+            create.Show()
+            create.cmbCase.SelectedItem = caseId
+            create.txtYearWeek.Text = yearWeek
+            Assert.Equal("007:30", create.txtHoursClaimed.Text)
+            create.butCreate.PerformClick()
+            Assert.StartsWith("Claim C", create.lblStatus.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CcbEstimateIsTheSubsidyOnTheNominatedHours()
+        Using estimator As New frmCCBEstimator
+            estimator.Show()
+            estimator.txtYearWeek.Text = "1810"
+            estimator.txtCCBPercentage.Text = "50"
+            estimator.txtNominatedHours.Text = "50"
+            estimator.txtWeeklyHours.Text = "50"
+            estimator.txtWeeklyFee.Text = "400"
+            estimator.butEstimate.PerformClick()
+            ' 4.30 an hour for 50 hours at 50 per cent, no part-time loading from 38 hours.
+            Assert.Equal("107.50", estimator.txtCCBAmount.Text)
+            Assert.Equal("292.50", estimator.txtGapFee.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub IssClaimIsCreatedQueriedAndCancelled()
+        Dim caseId = "IS" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        AddISCase(caseId, "1810")
+        CreateClaim(caseId, "1810")
+        Assert.Equal("Processed", gblDBConnector.GetSQLValue($"Select ISCaseClaimStatus From ISCaseClaim Where ISCaseID = '{caseId}'"))
+
+        Using query As New frmQryISS
+            query.Show()
+            query.txtCaseID.Text = caseId
+            query.txtYearWeek.Text = "1810"
+            query.butQuery.PerformClick()
+            Dim claim = CType(query.dgvClaims.Rows.Cast(Of DataGridViewRow)().Single().DataBoundItem, DataRowView)
+            Assert.Equal("007:30", claim("HoursClaimed"))
+            query.butCancelClaim.PerformClick()
+            Assert.Equal("Cancelled", CType(query.dgvClaims.Rows(0).DataBoundItem, DataRowView)("ISCaseClaimStatus"))
+        End Using
+        Assert.Equal("Cancelled", gblDBConnector.GetSQLValue($"Select ISCaseClaimStatus From ISCaseClaim Where ISCaseID = '{caseId}'"))
+    End Sub
+
+    <Fact>
+    Public Sub RemittanceListsThePaymentsOfTheClearingNumber()
+        Dim caseId = "IS" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        AddISCase(caseId, "1811")
+        CreateClaim(caseId, "1811")
+        Using remittance As New frmRemittance
+            remittance.Show()
+            remittance.cmbClearingNumber.Text = "C" & Today.ToString("yyyyMMdd")
+            remittance.butQuery.PerformClick()
+            Dim payments = CType(remittance.dgvPayments.DataSource, DataTable).Rows.Cast(Of DataRow)().Where(Function(r) $"{r("CaseId")}" = caseId).ToList()
+            ' 7.5 hours at the stand-in's IS hourly rate of 23.44.
+            Assert.Equal(175.8D, CDec(Assert.Single(payments)("GSTExclusiveAmount")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CcmsReportsPrintTheEnrolmentsAndIssPayments()
+        Assert.True(EnrolmentsCreate_Informal("Informal", #3/4/2016#, #6/5/1985#, #1/8/2018#, approvalId, "LDC", "N", childId,
+                                              "KM-" & childId, "KM-" & familyId, "04", False, Nothing, False, Nothing), gblEnrolmentReturnMessage)
+        Dim enrolmentId = CStr(gblDBConnector.GetSQLValue($"Select FaCSIAEnrolmentID From CCMSEnrolments Where ChildID = {childId}"))
+        Using report As New frmCCMSEnrollments
+            report.Show()
+            Dim text = Printed(report.btnReport)
+            Assert.Contains(enrolmentId, text)
+            Assert.Contains("Ash Bea", text)
+        End Using
+        Using report As New frmCCMSEnrolmentsContactDet
+            report.Show()
+            Assert.Contains("Ann Ash", Printed(report.btnReport))
+        End Using
+
+        Dim caseId = "IS" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        AddISCase(caseId, "1812")
+        CreateClaim(caseId, "1812")
+        Using report As New frmISSReportSelection
+            report.Show()
+            report.txtYearWeek.Text = "1812"
+            Dim text = Printed(report.btnReport)
+            Assert.Contains(caseId, text)
+            Assert.Contains("175.8", text)
+        End Using
+    End Sub
+
+End Class

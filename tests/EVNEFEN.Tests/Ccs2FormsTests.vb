@@ -1,0 +1,438 @@
+Imports System.Net.Http
+Imports System.Reflection
+Imports System.Text
+Imports System.Threading
+Imports Autofac
+Imports VALLANOR.CCS.Client
+Imports VALLANOR.CCS.Client.DataFilters
+Imports VALLANOR.CCS.Client.Entities.Enrolments
+Imports VALLANOR.CCS.Client.Entities.Messages
+Imports VALLANOR.CCS.Client.Entities.ReturnFeeReduction
+Imports VALLANOR.CCS.Client.Entities.SessionReports
+
+''' <summary>
+''' The CCS jobs of inclusion support, vacancies, fee reductions, debts, estimates, the session
+''' report importer, the bulk session update, correspondence, provider, service and personnel,
+''' through their forms against the CCS (PRODA, REST) and CCMS v2 stand-ins, each on a new database
+''' with a new centre.
+''' </summary>
+Public Class Ccs2FormsTests
+    Implements IDisposable
+
+    Private Const ProviderId = "190-00000001", ServiceId = "190-00000002", PersonId = "4000000001"
+    Private ReadOnly messages As New List(Of String)
+    Private ReadOnly closer As New Windows.Forms.Timer With {.Interval = 100}
+    ''' <summary>What to do with a dialog of a type the first time it shows.</summary>
+    Private ReadOnly dialogSteps As New Dictionary(Of Type, Action(Of Form))
+    Private ReadOnly childCrn As String = CStr(New Random().Next(100000000, 999999999)) & "K"
+    Private childGuid, familyGuid, sessionGuid, enrolmentGuid As String
+
+    Public Sub New()
+        TestDatabase.Create()
+        AddHandler closer.Tick, AddressOf AnswerDialogs
+        closer.Start()
+        Using centre As New frmNewCentreDetails
+            centre.Show()
+            centre.txtCentreName.Text = "Wattle Early Learning"
+            centre.txtFirstName.Text = "Sam"
+            centre.txtSurname.Text = "Lee"
+            centre.txtLogin.Text = "sam"
+            centre.txtPassword.Text = "pw"
+            centre.btnSave.PerformClick()
+        End Using
+        Call New DataStructure().UpdateDBVersion()
+        clsCentreDetails.RefreshCentreDetails()
+        clsCentreDetails.CCMSLoginID = "ccmsuser"
+        clsCentreDetails.CCMSPassword = "secret"
+        Bootstrap.RegisterDependencyInjection()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        closer.Dispose()
+        For Each form In Application.OpenForms.Cast(Of Form)().ToList()
+            form.Close()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Answers each message box Yes (or OK) and keeps its text; runs the step waiting for a dialog.
+    ''' </summary>
+    Private Sub AnswerDialogs(sender As Object, e As EventArgs)
+        For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+            Dim text = box.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) CStr(f.GetValue(box)))
+            messages.Add(box.Text & ": " & String.Join(" ", text))
+            Dim buttons = box.Controls.OfType(Of Button)().ToList()
+            Dim answer = If(buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes"), If(buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "OK"), buttons.First()))
+            answer.PerformClick()
+        Next
+        For Each dialog In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso dialogSteps.ContainsKey(f.GetType())).ToList()
+            Dim stepToTake = dialogSteps(dialog.GetType())
+            dialogSteps.Remove(dialog.GetType())
+            stepToTake(dialog)
+        Next
+    End Sub
+
+    Private Shared Sub WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 60)
+        Dim until = Date.Now.AddSeconds(seconds)
+        While Not condition()
+            If Date.Now > until Then Throw New TimeoutException()
+            Application.DoEvents()
+            Thread.Sleep(20)
+        End While
+    End Sub
+
+    Private Shared Function Completed(Of T)(work As Task(Of T)) As T
+        WaitFor(Function() work.IsCompleted)
+        Return work.Result
+    End Function
+
+    Private Shared Function Monday(weeksAgo As Integer) As Date
+        Return clsYearWeekDates.GetMondayDateFromDate(Date.Today).AddDays(-7 * weeksAgo)
+    End Function
+
+    Private Shared Function Table(grid As DataGridView) As DataTable
+        Return If(TryCast(grid.DataSource, DataTable), TryCast(grid.DataSource, DataView)?.Table)
+    End Function
+
+    ''' <summary>
+    ''' The device is activated for the provider's service through the activation wizard; what its
+    ''' confirmation saves is saved and the centre details read again.
+    ''' </summary>
+    Private Sub Activate()
+        Using wizard As New frmKindyManagerCCSActivation
+            wizard.Show()
+            wizard.txtProviderId.Text = ProviderId
+            wizard.txtPersonnelId.Text = PersonId
+            wizard.txtProdaOrgId.Text = "2244668800"
+            wizard.txtDeviceName.Text = "Device" & Guid.NewGuid().ToString("N").Substring(0, 8)
+            wizard.txtActivationCode.Text = Guid.NewGuid().ToString("N").Substring(0, 10)
+            wizard.btnRegisterDevice.PerformClick()
+            WaitFor(Function() wizard.pnUserOptions.Controls.Count > 0 OrElse wizard.lblStep1Status.Text <> "")
+            DirectCast(wizard.pnServiceOptions.Controls(0), RadioButton).Checked = True
+            DirectCast(wizard.pnUserOptions.Controls(0), RadioButton).Checked = True
+            For Each stepName In {"UpdateUserDetails", "UpdateCentreDetails"}
+                Dim saving = DirectCast(GetType(frmKindyManagerCCSActivation).GetMethod(stepName, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(wizard, Nothing), Task)
+                WaitFor(Function() saving.IsCompleted)
+                saving.Wait()
+            Next
+        End Using
+        clsCentreDetails.RefreshCentreDetails()
+        clsCentreDetails.CCSLoginPersonnelId = PersonId
+        Bootstrap.RegisterDependencyInjection()
+    End Sub
+
+    ''' <summary>
+    ''' A family, a child with its CRN and a session costing the amount given.
+    ''' </summary>
+    Private Sub AddChild(Optional sessionCost As Decimal = 120)
+        familyGuid = Guid.NewGuid().ToString() : childGuid = Guid.NewGuid().ToString() : sessionGuid = Guid.NewGuid().ToString()
+        gblDBConnector.ExecuteNonQuery($"Insert Into Families (FamilyGuid, GuardiansSurname, GuardiansFirstName, CRN, GuardiansDOB, Visible) Values ('{familyGuid}', 'Ash', 'Ann', '2{childCrn.Substring(1)}', #1990-05-01#, True)")
+        gblDBConnector.ExecuteNonQuery($"Insert Into Children (ChildrenGuid, FamilyGuid, FirstName, Surname, CRN, DOB, Visible) Values ('{childGuid}', '{familyGuid}', 'Bea', 'Ash', '{childCrn}', #2021-03-04#, True)")
+        gblDBConnector.ExecuteNonQuery($"Insert Into Sessions (SessionsGuid, Name, Start, Finish, Hours, Cost, Visible) Values ('{sessionGuid}', 'Full Day', #08:00:00#, #18:00:00#, 10, {sessionCost}, True)")
+    End Sub
+
+    ''' <summary>
+    ''' The child's enrolment (Mondays 08:00-18:00 at 100.00) as the enrolments job leaves it: sent
+    ''' to CCS and kept here with its session; gives the enrolment ID.
+    ''' </summary>
+    Private Function AddEnrolment() As String
+        Dim session As New EnrolmentSession With {.SessionType = "ROUTIN", .CycleWeekNumber = 1, .SessionUnitOfMeasure = "SESSIO", .SessionDay = "MON",
+                                                  .StartTime = New TimeSpan(8, 0, 0), .EndTime = New TimeSpan(18, 0, 0), .StandardAmount = 100}
+        Dim response = Completed(Bootstrap.Container.Resolve(Of EnrolmentsClient)().SubmitEnrolmentAsync(New Enrolment With {
+            .ServiceId = ServiceId, .ArrangementType = "CWA", .ArrangementStartDate = Monday(5), .ChildCrn = childCrn, .ChildFirstName = "Bea", .ChildLastName = "Ash",
+            .ChildDateOfBirth = #3/4/2021#, .SessionIndicator = "R", .NumberOfWeeksCycle = 1, .Sessions = New List(Of EnrolmentSession) From {session}}))
+        Assert.True(response.Success, String.Join(" ", response.Errors.Select(Function(er) er.Message)))
+        enrolmentGuid = Guid.NewGuid().ToString()
+        Dim enrolmentId = response.Result.EnrolmentId
+        gblDBConnector.ExecuteNonQuery($"Insert Into CCSEnrolments (CCSEnrolmentsGuid, EnrolmentGuid, childGuid, enrolmentID, arrangementType, sessionIndicator, OccurrenceNumber) Values ('{Guid.NewGuid()}', '{enrolmentGuid}', '{childGuid}', '{enrolmentId}', 'CWA', 'R', 1)")
+        gblDBConnector.ExecuteNonQuery($"Insert Into CCSEnrolmentSessions (CCSEnrolmentSessionsGuid, enrolmentGuid, childGuid, enrolmentID, cycleWeekNumber, sessionType, sessionDay, startTime, endTime, standardAmount, sessionUnitOfMeasure, SessionsGuid) Values ('{Guid.NewGuid()}', '{enrolmentGuid}', '{childGuid}', '{enrolmentId}', '1', 'ROUTIN', 'MON', #08:00:00#, #18:00:00#, 100, 'SESSIO', '{sessionGuid}')")
+        Return enrolmentId
+    End Function
+
+    ''' <summary>
+    ''' A fee transaction of the child's session on the day, with the IS hours and educator given.
+    ''' </summary>
+    Private Sub AddSession(day As Date, Optional isHours As Decimal = 0, Optional educatorId As String = Nothing)
+        gblDBConnector.ExecuteNonQuery($"Insert Into AccountTransactions (AccountTransactionsGUID, ChildGUID, FamilyGUID, YearWeek, TransDate, EntryType, Amount, SessionHours, SessionName, TypeOfCare, EnrolmentGuid, ISHours, ISEducatorId, ISEducatorName)
+                                         Values ('{Guid.NewGuid()}', '{childGuid}', '{familyGuid}', '{clsYearWeekDates.GetYWFromDate(day)}', #{day:yyyy-MM-dd}#, 2, 100, 10, 'Full Day', 0, '{enrolmentGuid}', {isHours}, {If(educatorId Is Nothing, "Null", $"'{educatorId}'")}, 'Kim Helper')")
+    End Sub
+
+    ''' <summary>
+    ''' Adds a record the government holds to the CCS stand-in (its test entry point).
+    ''' </summary>
+    Private Shared Sub AddGovernmentRecord(collection As String, json As String)
+        Using http As New HttpClient(), body As New StringContent(json, Encoding.UTF8, "application/json")
+            Completed(http.PostAsync(New Uri(New Uri(Global.EVNEFEN.My.MySettings.Default.KM_CCS_RestEndpointUrl), "/standin/" & collection), body)).EnsureSuccessStatusCode()
+        End Using
+    End Sub
+
+    Private Shared Function ProviderNotifications() As List(Of Notification)
+        Return Completed(Bootstrap.Container.Resolve(Of GenericCCSClient)().For(Of Notification)().FilterBy(DataFilter.Create(Of NotificationDataFilter).WithProviderId(ProviderId)).QueryAsync()).ToList()
+    End Function
+
+    <Fact>
+    Public Sub InclusionSupportHoursAreValidatedClaimedAndQueried()
+        clsCentreDetails.CCSServiceID = ServiceId
+        Bootstrap.RegisterDependencyInjection()
+        AddChild()
+        enrolmentGuid = Guid.NewGuid().ToString()
+        Dim caseId = "IS" & Guid.NewGuid().ToString("N").Substring(0, 8), enrolmentId = "E9" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        gblDBConnector.ExecuteNonQuery($"Insert Into CCSEnrolments (CCSEnrolmentsGuid, EnrolmentGuid, childGuid, enrolmentID) Values ('{Guid.NewGuid()}', '{enrolmentGuid}', '{childGuid}', '{enrolmentId}')")
+        gblDBConnector.ExecuteNonQuery($"Insert Into ISCase (ServiceID, ISCaseID, EnrolmentID, ISCaseStartDate, ISCaseEndDate, Status, ISCaseType, CareProvision) Values ('{ServiceId}', '{caseId}', '{enrolmentId}', #{Monday(10):yyyy-MM-dd}#, #{Monday(-10):yyyy-MM-dd}#, 'Approved', 'CBDC', 'Shared')")
+        gblDBConnector.ExecuteNonQuery($"Insert Into ISCaseHours (ISCaseID, DayOfCare, PaymentType, DayHours, ServiceId) Values ('{caseId}', 'Monday', 'Standard', '5', '{ServiceId}')")
+        AddSession(Monday(1), 4, "4000000099")
+        AddSession(Monday(1).AddDays(1), 6)
+        Dim yearWeek = clsYearWeekDates.GetYWFromDate(Monday(1))
+
+        Using validation As New frmCCMSInclusionSupportValidation
+            validation.Show()
+            validation.txtYearWeek.Text = yearWeek
+            validation.btnValidate.PerformClick()
+            Assert.Equal("1 of 2 session(s) with IS hours are valid.", validation.lblStatus.Text)
+            Assert.Equal("No IS educator is named.", Table(validation.grdHours).Rows(1)("Errors"))
+        End Using
+        Using upload As New frmCreateClaimv2
+            upload.Show()
+            upload.txtYearWeek.Text = yearWeek
+            upload.btnList.PerformClick()
+            Assert.Equal(4D, CDec(Table(upload.grdClaims).Rows.Cast(Of DataRow).Single()("Hours")))
+            upload.btnUpload.PerformClick()
+            WaitFor(Function() upload.pnTop.Enabled)
+            Assert.Equal("1 of 1 claim(s) made.", upload.lblStatus.Text)
+        End Using
+        Dim claimId = CStr(gblDBConnector.GetSQLValue($"Select ISCaseClaimId From AccountTransactions Where ISCaseID = '{caseId}' And ISHoursUploadedDate Is Not Null"))
+        Assert.Equal("004:00", gblDBConnector.GetSQLValue($"Select HoursClaimed From ISCaseClaim Where ISCaseClaimID = '{claimId}'"))
+
+        Using query As New frmQryISSv2
+            query.Show()
+            query.cboCaseId.Text = caseId
+            query.dtpWeekEnding.Value = Monday(1).AddDays(6)
+            query.btnQuery.PerformClick()
+            WaitFor(Function() query.pnTop.Enabled AndAlso query.grdClaims.DataSource IsNot Nothing)
+            Assert.Equal("Submitted", Table(query.grdClaims).Rows.Cast(Of DataRow).Single()("ISCaseClaimStatus"))
+            query.btnCancelClaim.PerformClick()
+            WaitFor(Function() query.pnTop.Enabled AndAlso messages.Any(Function(m) m.StartsWith("Successful")))
+            WaitFor(Function() $"{Table(query.grdClaims).Rows(0)("ISCaseClaimStatus")}" = "Cancelled")
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub VacanciesAndServiceDetailsAreSavedAndUploaded()
+        Activate()
+        Using vacancies As New frmMyChildVacancies
+            vacancies.Show()
+            Dim rows = Table(vacancies.grdVacancies)
+            For Each day In {1, 3}
+                Dim row = rows.NewRow()
+                row("DayOfWeek") = day
+                row("SessionType") = "FULLDY"
+                row("AgeGroups") = "0012MN"
+                row("VacancyType") = "PRMNT"
+                rows.Rows.Add(row)
+            Next
+            vacancies.btnUpload.PerformClick()
+            WaitFor(Function() vacancies.pnTop.Enabled)
+            Assert.Equal("2 vacancy line(s) uploaded.", vacancies.lblStatus.Text)
+        End Using
+        Assert.Equal(2, CInt(gblDBConnector.GetSQLValue("Select Count(*) From MyChildVacancies Where VacancyAvailable = 'Y'")))
+
+        Using details As New frmMyChildCentreDetails
+            details.Show()
+            details.txtContactEmail.Text = "office@wattle.test"
+            Dim hours = Table(details.grdOperationalDetails).NewRow()
+            hours("OperationDay") = 1 : hours("ServiceKey") = "NONOSH" : hours("OpenTime") = "07:00" : hours("CloseTime") = "18:00"
+            Table(details.grdOperationalDetails).Rows.Add(hours)
+            For Each inclusion In {"LUNCH", "NAPPIE"}
+                Dim fee = Table(details.grdFees).NewRow()
+                fee("SessionType") = "FULLDY" : fee("AgeGroup") = "0012MN" : fee("FeeAmount") = 120 : fee("InclusionKey") = inclusion
+                Table(details.grdFees).Rows.Add(fee)
+            Next
+            details.btnUpload.PerformClick()
+            WaitFor(Function() details.pnTop.Enabled)
+            Assert.Equal("The details were uploaded.", details.lblStatus.Text)
+        End Using
+        Assert.Equal("office@wattle.test", gblDBConnector.GetSQLValue("Select ContactEmail From MyChildDetails"))
+        Dim published = ProviderNotifications().Select(Function(n) n.Subject).ToList()
+        Assert.Contains($"Service {ServiceId} vacancies published", published)
+        Assert.Contains($"Service {ServiceId} servicedetails published", published)
+    End Sub
+
+    <Fact>
+    Public Sub FeeReductionIsListedAndCancelled()
+        Activate()
+        AddChild()
+        Dim enrolmentId = AddEnrolment()
+        Dim created = Completed(Bootstrap.Container.Resolve(Of ReturnFeeReductionClient)().CreateAsync(New ReturnFeeReduction With {
+            .EnrolmentId = enrolmentId, .SessionReportStartDate = Monday(2), .TotalFeeReductionAmount = 100, .AmountPassedOn = 60, .AmountNotPassedOn = 40, .Reason = "Overcharged"}))
+        Assert.True(created.Success)
+        Using list As New frmCCSFeeReductionList
+            list.Show()
+            WaitFor(Function() list.pnTop.Enabled AndAlso list.grdFeeReductions.DataSource IsNot Nothing)
+            list.txtEnrolmentId.Text = enrolmentId
+            list.btnList.PerformClick()
+            WaitFor(Function() list.pnTop.Enabled)
+            Dim listed = Table(list.grdFeeReductions).Rows.Cast(Of DataRow).Single()
+            Assert.Equal("Ash, Bea", listed("ChildName"))
+            Assert.Equal(100D, CDec(listed("TotalFeeReduction")))
+            list.txtCancelReason.Text = "Entered in error"
+            list.btnCancelFeeReduction.PerformClick()
+            WaitFor(Function() messages.Any(Function(m) m.StartsWith("Successful")) AndAlso list.pnTop.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DebtIsListedAndAnArrangementSubmitted()
+        Activate()
+        Dim debtId = "D" & Guid.NewGuid().ToString("N").Substring(0, 8), outstanding As String = Nothing
+        AddGovernmentRecord("debts", $"{{""debtID"":""{debtId}"",""providerID"":""{ProviderId}"",""serviceID"":""{ServiceId}"",""status"":""OUTSTA"",""totalAmount"":""1500.00"",""outstandingBalance"":""1200.00"",""dueDate"":""{Date.Today.AddDays(28):yyyy-MM-dd}""}}")
+        dialogSteps(GetType(frmCCSDebtSubmitAlternativePaymentDialog)) =
+            Sub(form)
+                Dim dialog = DirectCast(form, frmCCSDebtSubmitAlternativePaymentDialog)
+                outstanding = dialog.txtOutstandingBalance.Text
+                dialog.cboxArrangementType.SelectedValue = "P2P"
+                dialog.cboxPaymentPeriod.SelectedIndex = 0
+                dialog.btnSubmit.PerformClick()
+            End Sub
+        Using debts As New frmDebtManagement
+            debts.Show()
+            WaitFor(Function() debts.pnTop.Enabled AndAlso debts.grdDebts.DataSource IsNot Nothing)
+            Dim row = debts.grdDebts.Rows.Cast(Of DataGridViewRow).Single(Function(r) $"{r.Cells("DebtId").Value}" = debtId)
+            debts.grdDebts.CurrentCell = row.Cells(0)
+            debts.btnSubmitArrangement.PerformClick()
+            WaitFor(Function() debts.pnTop.Enabled AndAlso Table(debts.grdArrangements).Rows.Count > 0)
+            Assert.Equal("PENDIN", Table(debts.grdArrangements).Rows(0)("Status"))
+            Assert.Equal("P2P", Table(debts.grdArrangements).Rows(0)("ArrangementType"))
+        End Using
+        Assert.Equal("$ 1,200.00", outstanding)
+        Assert.Contains(messages, Function(m) m.StartsWith("Arrangement Submitted"))
+    End Sub
+
+    <Fact>
+    Public Sub EstimatesAreRemovedForAWeek()
+        AddChild()
+        Dim yearWeek = clsYearWeekDates.GetYWFromDate(Monday(3))
+        gblDBConnector.ExecuteNonQuery($"Insert Into AccountTransactions (AccountTransactionsGUID, ChildGUID, FamilyGUID, YearWeek, TransDate, EntryType, Amount, IsEstimatedFeeRelief, Description)
+                                         Values ('{Guid.NewGuid()}', '{childGuid}', '{familyGuid}', '{yearWeek}', #{Monday(3).AddDays(6):yyyy-MM-dd}#, 4, -85, True, 'Estimated fee relief')")
+        Using estimates As New frmCCSFeeReliefEstimate
+            estimates.Show()
+            estimates.txtYearWeek.Text = yearWeek
+            estimates.btnList.PerformClick()
+            Assert.Equal(-85D, CDec(Table(estimates.grdEstimates).Rows.Cast(Of DataRow).Single()("EstimatedAmount")))
+            estimates.btnRemoveEstimates.PerformClick()
+            Assert.Equal("The estimates of 1 child(ren) were removed.", estimates.lblStatus.Text)
+            Assert.Empty(Table(estimates.grdEstimates).Rows)
+        End Using
+        Assert.Equal("(Do Not Estimate Fee Relief)", gblDBConnector.GetSQLValue($"Select GeneralReference From AccountTransactions Where EntryType = 4 And YearWeek = '{yearWeek}' And ChildGuid = '{childGuid}'"))
+    End Sub
+
+    <Fact>
+    Public Sub SessionReportsLodgedElsewhereAreImported()
+        Activate()
+        AddChild()
+        Dim enrolmentId = AddEnrolment()
+        AddSession(Monday(2))
+        AddSession(Monday(3))
+        ' The other system lodged the report of the week two weeks ago only.
+        Dim report As New SessionReport With {.ServiceId = ServiceId, .EnrolmentId = enrolmentId, .SessionReportStartDate = Monday(2), .Action = VALLANOR.CCS.Client.Constants.CCSConstants.SessionReportActions.Initial}
+        report.SessionOfCares.Add(New SessionReportCareDate With {.Date = Monday(2), .StartTime = New TimeSpan(8, 0, 0), .EndTime = New TimeSpan(18, 0, 0), .AmountCharged = 100})
+        Assert.True(Completed(Bootstrap.Container.Resolve(Of SessionReportsClient)().SubmitReportAsync(report)).Success)
+
+        Using importer As New frmCCSSessionReportImporter
+            importer.Show()
+            importer.txtStartWeek.Text = clsYearWeekDates.GetYWFromDate(Monday(4))
+            importer.txtEndWeek.Text = clsYearWeekDates.GetYWFromDate(Monday(1))
+            importer.btnImport.PerformClick()
+            WaitFor(Function() importer.pnTop.Enabled)
+            Assert.Equal("1 session report(s) found, 1 week(s) imported.", importer.lblStatus.Text)
+        End Using
+        Assert.Equal(clsYearWeekDates.GetYWFromDate(Monday(2)), gblDBConnector.GetSQLValue("Select YearWeek From AccountTransactions Where LatestAttendanceUploadToGovDate Is Not Null"))
+    End Sub
+
+    <Fact>
+    Public Sub SessionCostsAreUpdatedAcrossEnrolments()
+        Activate()
+        AddChild(sessionCost:=120)
+        Dim enrolmentId = AddEnrolment()
+        Using update As New frmCCSEnrolmentsBulkSessionUpdateAuto
+            update.Show()
+            Dim listed = Table(update.grdSessions).Rows.Cast(Of DataRow).Single()
+            Assert.Equal(100D, CDec(listed("CurrentFee")))
+            Assert.Equal(120D, CDec(listed("NewFee")))
+            update.btnUpdate.PerformClick()
+            WaitFor(Function() update.pnTop.Enabled)
+            Assert.Equal("1 enrolment(s) updated and submitted to CCS.", update.lblStatus.Text)
+        End Using
+        Assert.Equal(120D, CDec(gblDBConnector.GetSQLValue($"Select standardAmount From CCSEnrolmentSessions Where enrolmentGuid = '{enrolmentGuid}'")))
+        Dim held = Completed(Bootstrap.Container.Resolve(Of EnrolmentsClient)().For(Of Enrolment)().FilterBy($"enrolmentID eq '{enrolmentId}'").Expand("Sessions").QueryAsync()).Single()
+        Assert.Equal(120D, held.Sessions.Single().StandardAmount)
+        Assert.Equal(2, held.OccurrenceNumber)
+    End Sub
+
+    <Fact>
+    Public Sub CorrespondenceAndNotificationsAreRead()
+        Activate()
+        Dim subject = "Letter " & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim content = Encoding.ASCII.GetBytes("%PDF-1.4 letter")
+        AddGovernmentRecord("correspondences", $"{{""dateTime"":""{Date.Now.AddDays(-1):yyyy-MM-ddTHH:mm:ss}+10:00"",""providerID"":""{ProviderId}"",""serviceID"":""{ServiceId}"",""subject"":""{subject}"",""link"":""L-{subject}"",""size"":""15"",""MIMEType"":""application/pdf"",""attachmentContent"":""{Convert.ToBase64String(content)}"",""attachementsSize"":15}}")
+        AddGovernmentRecord("notifications", $"{{""dateTime"":""{Date.Now.AddDays(-1):yyyy-MM-ddTHH:mm:ss}+10:00"",""providerID"":""{ProviderId}"",""serviceID"":""{ServiceId}"",""source"":""ENRCRT"",""sourceID"":"""",""type"":""INFO"",""subject"":""Notice {subject}"",""body"":""Notice"",""ErrorCodes"":[]}}")
+        Using correspondence As New frmCCSCorrespondenceList
+            correspondence.Show()
+            correspondence.btnListServiceCorrespondence.PerformClick()
+            WaitFor(Function() correspondence.pnTop.Enabled AndAlso correspondence.grdCorrespondence.DataSource IsNot Nothing)
+            Dim row = correspondence.grdCorrespondence.Rows.Cast(Of DataGridViewRow).Single(Function(r) $"{r.Cells("Subject").Value}" = subject)
+            correspondence.grdCorrespondence.CurrentCell = row.Cells(0)
+            correspondence.btnOpenAttachment.PerformClick()
+            WaitFor(Function() correspondence.pnTop.Enabled AndAlso correspondence.lblStatus.Text.StartsWith("Attachment saved to "))
+            Assert.Equal(content, IO.File.ReadAllBytes(correspondence.lblStatus.Text.Substring("Attachment saved to ".Length)))
+        End Using
+        Using notifications As New frmCCSMessages
+            notifications.Show()
+            notifications.btnListServiceMessages.PerformClick()
+            WaitFor(Function() notifications.SplitContainer1.Enabled AndAlso notifications.gdNotifications.DataSource IsNot Nothing)
+            Assert.Contains(DirectCast(notifications.gdNotifications.DataSource, DataTable).AsEnumerable(), Function(r) $"{r("subject")}" = $"Notice {subject}")
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProviderAndServiceAreViewed()
+        Activate()
+        Using provider As New frmCCSProviderDetails
+            provider.Show()
+            WaitFor(Function() provider.pnTop.Enabled AndAlso provider.lblStatus.Text.EndsWith("service(s)."))
+            Assert.Equal(ProviderId, provider.txtProviderId.Text)
+            Assert.Contains(Table(provider.grdServices).AsEnumerable(), Function(r) $"{r("ServiceName")}" = "Stand-in Early Learning Centre")
+        End Using
+        Using service As New frmCCSServiceDetails
+            service.Show()
+            WaitFor(Function() service.pnTop.Enabled AndAlso service.lblStatus.Text = "Service read from CCS.")
+            Assert.Equal("Stand-in Early Learning Centre", service.txtServiceName.Text)
+            Assert.Equal(ProviderId, service.txtProviderId.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PersonnelIsAddedWithADocument()
+        Activate()
+        gblDBConnector.ExecuteNonQuery("Insert Into UserDetails (Firstname, Surname, Login, Password1, Supervisor, InclusionSupportEducator) Values ('Kim', 'Helper', 'kim', 'pw', False, False)")
+        Dim document = IO.Path.Combine(IO.Path.GetTempPath(), $"police-check-{Guid.NewGuid():N}.pdf")
+        IO.File.WriteAllBytes(document, Encoding.ASCII.GetBytes("%PDF-1.4 check"))
+        Using users As New frmUsersDetail
+            users.Show()
+            WaitFor(Function() users.dgvUsers.Rows.Count = 2 AndAlso users.gdUserRoles.DataSource IsNot Nothing)
+            Dim kim = users.dgvUsers.Rows.Cast(Of DataGridViewRow).Single(Function(r) $"{DirectCast(r.DataBoundItem, DataRowView)("Login")}" = "kim")
+            users.dgvUsers.CurrentCell = kim.Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+            users.btnCCSLinkNewUser.PerformClick()
+            users.txtFirstName.Text = "Kim"
+            users.txtLastName.Text = "Helper"
+            users.dtpUserDateOfBirth.Value = #6/7/1995#
+            users.txtEmail.Text = "kim@wattle.test"
+            users.ctrlSupportingDocuments.AddDocument("AM0007", document)
+            users.tcUserDetails.SelectedTab = users.tpGeneralDetails
+            users.btnUploadGeneralDetails.PerformClick()
+            WaitFor(Function() messages.Any())
+        End Using
+        Assert.StartsWith("Successful: The request was submitted successfully.", messages.Single())
+        Assert.Contains(ProviderNotifications(), Function(n) n.Subject.StartsWith($"Supporting document {IO.Path.GetFileName(document)} received for person"))
+    End Sub
+
+End Class

@@ -1,0 +1,55 @@
+''' <summary>
+''' Faults found across the parts: a booking added to a week the booking data held no rows for (its
+''' columns computed in SQL), and a booking template row left on "(Select)" for its day.
+''' </summary>
+Public Class FixesTests
+
+    Private Const Week As String = "2210"
+
+    Public Sub New()
+        TestDatabase.Create()
+    End Sub
+
+    ''' <summary>As the bookings form does on the first save into an empty week.</summary>
+    <Fact>
+    Public Sub ABookingAddedToAnEmptyWeekIsSummarised()
+        Dim generator As New clsAccountGenerator, child = Guid.NewGuid()
+        Dim data = generator.GetBookingsData(Week, Week, child)
+        Dim booking = data.NewRow()
+        booking("TransDate") = clsYearWeekDates.GetMondayDateFromYW(Week)
+        booking("SessionHours") = 5
+        data.Rows.Add(booking)
+        Assert.Equal(5D, CDec(generator.GetBookingSummary(Week, Week, child, data).Rows(0)("Mon")))
+    End Sub
+
+    <Fact>
+    Public Sub ATemplateRowLeftWithoutADayIsNotSaved()
+        Dim classGuid = Guid.NewGuid(), sessionGuid = Guid.NewGuid(), child = Guid.NewGuid()
+        gblDBConnector.ExecuteNonQuery($"Insert Into Classifications (ClassificationsGuid, Code, Name, TypeID, Visible) Values ('{classGuid}', 'PRE', 'Preschool', 1, True)")
+        gblDBConnector.ExecuteNonQuery($"Insert Into Sessions (SessionsGuid, ClassGuid, Name, Hours, Visible) Values ('{sessionGuid}', '{classGuid}', 'Morning', 5, True)")
+        gblDBConnector.ExecuteNonQuery($"Insert Into Children (ChildrenGuid, Firstname, Surname, Visible) Values ('{child}', 'Bea', 'Ash', True)")
+        clsCentreDetails.CentreYearWeek = Week
+        gblChildGuid = child
+        Dim messages = 0
+        Dim closer As New Timer With {.Interval = 100}
+        AddHandler closer.Tick, Sub()
+                                    For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
+                                        messages += 1
+                                        f.Close()
+                                    Next
+                                End Sub
+        closer.Start()
+        Using form As New frmCCSBooking
+            form.Show()
+            form.btnTemplateInsert.PerformClick()
+            form.grdTemplate.MoveFirst()
+            form.grdTemplate.SetValue(form.grdTemplate.RootTable.Columns("SessionGuid"), sessionGuid)
+            form.butSaveTemplate.PerformClick()
+        End Using
+        closer.Dispose()
+
+        Assert.Equal(1, messages)
+        Assert.Equal(0, CInt(gblDBConnector.GetSQLValue("Select Count(*) From BookingsTemplate")))
+    End Sub
+
+End Class

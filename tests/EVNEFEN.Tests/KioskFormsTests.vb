@@ -1,0 +1,211 @@
+Imports System.Net.Http
+Imports System.Reflection
+Imports System.Threading
+
+''' <summary>
+''' The kiosk, backup, file cleanup, web site and database components jobs through their forms, on a
+''' new database with one child booked; the kiosk against the Oasis stand-in, and the kiosk menu
+''' against the admin stand-in, which refuses the kiosk.
+''' </summary>
+Public Class KioskFormsTests
+    Implements IDisposable
+
+    Private Const Week As String = "2210"
+    Private ReadOnly Monday As Date = clsYearWeekDates.GetMondayDateFromYW(Week)
+    Private ReadOnly messages As New List(Of String)
+    Private ReadOnly answerer As New Windows.Forms.Timer With {.Interval = 50}
+    Private ReadOnly familyGuid As String = Guid.NewGuid().ToString()
+    Private ReadOnly childGuid As String = Guid.NewGuid().ToString()
+    Private ReadOnly sessionGuid As String = Guid.NewGuid().ToString()
+    Private ReadOnly bookingGuid As String = Guid.NewGuid().ToString()
+
+    Public Sub New()
+        TestDatabase.Create()
+        clsCentreDetails.CentreGUID = Guid.NewGuid().ToString()
+        Dim classGuid = Guid.NewGuid().ToString()
+        Sql($"Insert Into Classifications (ClassificationsGuid, Code, Name, TypeID, TypeOfCare, Visible) Values ('{classGuid}', 'PRE', 'Preschool', {CInt(TypeOfClassification.ClassType)}, 0, True)")
+        Sql($"Insert Into Sessions (SessionsGuid, ClassGuid, Name, Hours, Cost, Start, Finish, ExcludeFromKiosk, Visible) Values ('{sessionGuid}', '{classGuid}', 'Morning', 6, 60, #08:00:00#, #14:00:00#, True, True)")
+        Sql($"Insert Into Families (FamilyGuid, GuardiansSurname, GuardiansFirstName, Visible) Values ('{familyGuid}', 'Ash', 'Ann', True)")
+        Sql($"Insert Into Children (ChildrenGuid, FamilyGuid, Firstname, Surname, Visible) Values ('{childGuid}', '{familyGuid}', 'Bea', 'Ash', True)")
+        Sql($"Insert Into AccountTransactions (AccountTransactionsGuid, ChildGuid, FamilyGuid, YearWeek, TransDate, EntryGuid, EntryType, SessionName, Absent) Values ('{bookingGuid}', '{childGuid}', '{familyGuid}', '{Week}', #{Monday:yyyy-MM-dd}#, '{sessionGuid}', 2, 'Morning', False)")
+        AddHandler answerer.Tick, AddressOf AnswerMessages
+        answerer.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        answerer.Dispose()
+        For Each form In Application.OpenForms.Cast(Of Form)().ToList()
+            form.Close()
+        Next
+    End Sub
+
+    Private Shared Sub Sql(text As String)
+        gblDBConnector.ExecuteNonQuery(text)
+    End Sub
+
+    ''' <summary>
+    ''' Answers each message box OK and keeps its text.
+    ''' </summary>
+    Private Sub AnswerMessages(sender As Object, e As EventArgs)
+        For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+            Dim text = box.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) CStr(f.GetValue(box)))
+            messages.Add(box.Text & ": " & String.Join(" ", text))
+            box.Controls.OfType(Of Button)().First().PerformClick()
+        Next
+    End Sub
+
+    Private Shared Sub WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 30)
+        Dim until = Date.Now.AddSeconds(seconds)
+        While Not condition()
+            If Date.Now > until Then Throw New TimeoutException()
+            Application.DoEvents()
+            Thread.Sleep(20)
+        End While
+    End Sub
+
+    <Fact>
+    Public Sub BackupWritesAZipThatRestoreTakesBack()
+        Dim folder = Path.Combine(Path.GetTempPath(), "evnefen-backup-" & Guid.NewGuid().ToString("N"))
+        Using backup As New frmBackup
+            backup.Show()
+            backup.txtBackupFolder.Text = folder
+            backup.btnBackup.PerformClick()
+        End Using
+        Dim zip = Directory.GetFiles(folder, "*.zip").Single()
+        Sql("Delete From Children")
+
+        Using restore As New frmRestoreDatabase
+            restore.Show()
+            WaitFor(Function() restore.Enabled)
+            ' The zip picked in the restore's Open File dialog.
+            GetType(frmRestoreDatabase).GetField("selectedFilePath", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(restore, zip)
+            GetType(frmRestoreDatabase).GetField("databaseFileName", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(restore, gblXMLDB.DatabaseName)
+            restore.btnRestoreDatabase.PerformClick()
+            Assert.Equal("Database restored successfully.", restore.lblRestoreStatus.Text)
+        End Using
+        Assert.Equal("Bea", gblDBConnector.GetSQLValue("Select FirstName From Children"))
+        Directory.Delete(folder, True)
+    End Sub
+
+    <Fact>
+    Public Sub FileCleanupRoutinesRepairTheData()
+        ' An older database's Transactions row known by its child's ID only, and a CCS payment line
+        ' downloaded twice.
+        For Each column In {"ChildID", "FamilyID", "EntryType"}
+            gblDBConnector.AddField(column, "Transactions", ColType.Long, False, 0, False, False, False)
+        Next
+        gblDBConnector.AddField("TransactionsGuid", "Transactions", ColType.Text, False, 50, False, False, False)
+        Dim childId = gblDBConnector.GetSQLValue("Select ID From Children")
+        Sql($"Insert Into Transactions (ChildID, EntryType, yearweek) Values ({childId}, 1, '{Week}')")
+        For i = 1 To 2
+            Sql("Insert Into CCSPayments (ClearingDocumentNumber, DocumentNumber, LineItemNumber, EnrolmentId) Values ('C1', 'D1', '1', 'E1')")
+        Next
+
+        Using cleanup As New frmFileCleanup
+            cleanup.Show()
+            Dim routines = cleanup.UcDatabaseCleanupRoutines1
+            routines.txtYearWeek.Text = Week
+            routines.chkTransactionsGuids.Checked = True
+            routines.chkCCSPayments.Checked = True
+            routines.btnStart.PerformClick()
+            WaitFor(Function() routines.lblStatus.Text = "Finished" OrElse messages.Any())
+        End Using
+        Assert.Empty(messages)
+        Assert.Equal(childGuid, gblDBConnector.GetSQLValue("Select ChildGUID From Transactions"))
+        Assert.Equal(1, CInt(gblDBConnector.GetSQLValue("Select Count(*) From CCSPayments")))
+    End Sub
+
+    <Fact>
+    Public Sub WebSiteWindowOpens()
+        Using site As New frmWebPageHolder
+            site.Show()
+            Application.DoEvents()
+            Assert.True(site.Visible)
+            Assert.True(site.wbWebPage.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BuildDatabaseComponentsMakesTheRelations()
+        Using components As New frmCreateDBComponents
+            components.Show()
+            components.btnBuild.PerformClick()
+            Assert.All(components.lstLog.Items.Cast(Of String)(), Sub(line) Assert.EndsWith("built.", line))
+        End Using
+        Dim database = New Microsoft.Office.Interop.Access.Dao.DBEngineClass().Workspaces(0).OpenDatabase(gblXMLDB.DatabaseLocation)
+        Assert.Equal("Children", database.Relations("FamiliesChildren").ForeignTable)
+        database.Close()
+    End Sub
+
+    <Fact>
+    Public Async Function KioskMenuShowsTheActivationMessage() As Task
+        Using main As New frmMDIParent()
+            ' The start-up steps that read the admin server's kiosk answer and rebuild the menu.
+            Await DirectCast(GetType(frmMDIParent).GetMethod("FetchCentreDetailsFromAdminServer", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, Nothing), Task)
+            GetType(frmMDIParent).GetMethod("RefreshFormOptions", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, Nothing)
+            main.tsbKiosk.PerformClick()
+        End Using
+        Assert.Contains(messages, Function(m) m.Contains("to have the Kiosk option activated"))
+    End Function
+
+    <Fact>
+    Public Sub KioskReportsShowTheSignInsOfTheWeek()
+        Sql($"Update AccountTransactions Set SignedTimeIn = #{Monday:yyyy-MM-dd} 08:05:00#, SignedTimeOut = #{Monday:yyyy-MM-dd} 14:55:00#")
+        Using report As New frmWeeklyBookingsReport
+            report.Show()
+            report.txtYearWeek.Text = Week
+            report.btnShow.PerformClick()
+            Assert.Equal("Morning 08:05-14:55", report.grdBookings.Rows(0).Cells(2).Value)
+        End Using
+        Using report As New frmKioskAttendanceReport
+            report.Show()
+            report.dtpDate.Value = Monday
+            report.btnShow.PerformClick()
+            Assert.Equal("08:05", report.grdAttendances.Rows(0).Cells("Signed In").Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OasisUploadSignInListAndDownload()
+        Dim key = "test-" & Guid.NewGuid().ToString("N")
+        ' The Oasis settings: the centre's key, and the session sent to the kiosk.
+        Using settings As New frmOasisSettings
+            settings.Show()
+            settings.txtOasisDigitalKey.Text = key
+            settings.clbSessions.SetItemChecked(0, True)
+            settings.btnSave.PerformClick()
+        End Using
+
+        Using upload As New frmOasisV2
+            upload.Show()
+            upload.txtStartYW.Text = Week
+            upload.lbClasses.SetSelected(0, True)
+            upload.butNewExport.PerformClick()
+            WaitFor(Function() messages.Any())
+        End Using
+        Assert.Contains("Data Submitted", messages.Single())
+
+        ' Bea is signed in and out at the kiosk.
+        Using client As New HttpClient()
+            client.PostAsync(New Uri(New Uri(Global.EVNEFEN.My.MySettings.Default.KM_OasisApiUrl), "/stand-in/attendance"),
+                             New StringContent($"{{""key"": ""{key}"", ""id"": ""{bookingGuid}"", ""drop_time"": ""08:05"", ""pickup_time"": ""14:55""}}")).Result.EnsureSuccessStatusCode()
+        End Using
+
+        Using list As New frmWeekAttendanceFromServer(New OasisBookingListProvider)
+            list.Show()
+            list.txtYearWeek.Text = Week
+            list.btnRefresh.PerformClick()
+            WaitFor(Function() list.grdBookings.Rows.Count > 0)
+            Assert.Equal("08:05", list.grdBookings.Rows(0).Cells("colSignIn").Value)
+        End Using
+
+        Using download As New frmOasisDownload
+            download.Show()
+            download.txtYearWeek.Text = Week
+            download.btnStart.PerformClick()
+            WaitFor(Function() download.lstLog.Items.Contains("Attendances downloaded successfully."))
+        End Using
+        Assert.Equal(Monday.AddHours(14).AddMinutes(55), CDate(gblDBConnector.GetSQLValue($"Select SignedTimeOut From AccountTransactions Where AccountTransactionsGuid = '{bookingGuid}'")))
+    End Sub
+
+End Class
