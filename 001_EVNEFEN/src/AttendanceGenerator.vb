@@ -65,7 +65,7 @@ Public Class AttendanceGenerator
             mAttendanceDataSet.Tables.Add(dtCCMSSessions)
 
             Dim dtTransactions As New DataTable("Transactions")
-            da = New OleDb.OleDbDataAdapter("select Transactions.*,Trim(Children.Surname) & ' ' & Trim(Children.FirstName) AS ChildsFullName,Children.SiblingInOtherCare  from Transactions,Children where Children.ID = Transacions.ChildID", gblConnectionString)
+            da = New OleDb.OleDbDataAdapter("select Transactions.*,Trim(Children.Surname) & ' ' & Trim(Children.FirstName) AS ChildsFullName,Children.SiblingInOtherCare  from Transactions,Children where Children.ID = Transactions.ChildID", gblConnectionString)
             da.FillSchema(dtTransactions, SchemaType.Source)
             mAttendanceDataSet.Tables.Add(dtTransactions)
 

@@ -757,7 +757,7 @@ Public Class frmCCSFamilyStatements
         Dim contactsTable As DataTable = Vars.gblDBConnector.GetDataTable(
             "Select FamilyGuid, Email, IIf(IncludeEmail2 = True, Email2, '') as Email2 From Families")
 
-        Dim familyDetails = familyList.Select(Function(fPair) FamilyDetails.Create(fPair.Key.ToString(), fPair.Value))
+        Dim familyDetails = familyList.Select(Function(fPair) Global.EVNEFEN.FamilyDetails.Create(fPair.Key.ToString(), fPair.Value))
         Dim index = 0
         Dim batchSize = 10
         ' Batches of 10 run one after another. The <= test adds one empty pass when the count is a
@@ -819,7 +819,7 @@ Public Class frmCCSFamilyStatements
         Dim contactsTable As DataTable = Vars.gblDBConnector.GetDataTable(
             "Select FamilyGuid, Email, IIf(IncludeEmail2 = True, Email2, '') as Email2 From Families")
 
-        Dim familyDetails = familyList.Select(Function(fPair) FamilyDetails.Create(fPair.Key.ToString(), fPair.Value))
+        Dim familyDetails = familyList.Select(Function(fPair) Global.EVNEFEN.FamilyDetails.Create(fPair.Key.ToString(), fPair.Value))
         ' The tasks are created unstarted, and the helper decides when each one starts.
         Await TaskUtils.RunInConcurrence(familyDetails.Select(
              Function(f) New Task(Of Task)(

@@ -26,11 +26,8 @@ Partial Class frmDailyChart
         Me.txtWeekNo = New System.Windows.Forms.TextBox()
         Me.lblWeekDates = New System.Windows.Forms.Label()
         Me.butDisplay = New System.Windows.Forms.Button()
-        Me.Chart1 = New System.Windows.Forms.DataVisualization.Charting.Chart()
+        Me.butPrint = New System.Windows.Forms.Button()
         Me.dgvDaily = New System.Windows.Forms.DataGridView()
-        Dim ChartArea1 As System.Windows.Forms.DataVisualization.Charting.ChartArea = New System.Windows.Forms.DataVisualization.Charting.ChartArea()
-        Dim Legend1 As System.Windows.Forms.DataVisualization.Charting.Legend = New System.Windows.Forms.DataVisualization.Charting.Legend()
-        CType(Me.Chart1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.dgvDaily, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -69,16 +66,14 @@ Partial Class frmDailyChart
         Me.butDisplay.TabIndex = 3
         Me.butDisplay.Text = "Display"
         '
-        'Chart1
+        'butPrint
         '
-        ChartArea1.Name = "ChartArea1"
-        Me.Chart1.ChartAreas.Add(ChartArea1)
-        Legend1.Name = "Legend1"
-        Me.Chart1.Legends.Add(Legend1)
-        Me.Chart1.Location = New System.Drawing.Point(12, 45)
-        Me.Chart1.Name = "Chart1"
-        Me.Chart1.Size = New System.Drawing.Size(480, 440)
-        Me.Chart1.TabIndex = 4
+        Me.butPrint.UseVisualStyleBackColor = True
+        Me.butPrint.Location = New System.Drawing.Point(385, 10)
+        Me.butPrint.Name = "butPrint"
+        Me.butPrint.Size = New System.Drawing.Size(75, 23)
+        Me.butPrint.TabIndex = 4
+        Me.butPrint.Text = "Print"
         '
         'dgvDaily
         '
@@ -87,9 +82,9 @@ Partial Class frmDailyChart
         Me.dgvDaily.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvDaily.ReadOnly = True
         Me.dgvDaily.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
-        Me.dgvDaily.Location = New System.Drawing.Point(500, 45)
+        Me.dgvDaily.Location = New System.Drawing.Point(12, 45)
         Me.dgvDaily.Name = "dgvDaily"
-        Me.dgvDaily.Size = New System.Drawing.Size(248, 440)
+        Me.dgvDaily.Size = New System.Drawing.Size(736, 440)
         Me.dgvDaily.TabIndex = 5
         '
         'frmDailyChart
@@ -101,11 +96,10 @@ Partial Class frmDailyChart
         Me.Controls.Add(Me.txtWeekNo)
         Me.Controls.Add(Me.lblWeekDates)
         Me.Controls.Add(Me.butDisplay)
-        Me.Controls.Add(Me.Chart1)
+        Me.Controls.Add(Me.butPrint)
         Me.Controls.Add(Me.dgvDaily)
         Me.Name = "frmDailyChart"
         Me.Text = "Daily Chart"
-        CType(Me.Chart1, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.dgvDaily, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
@@ -115,6 +109,6 @@ Partial Class frmDailyChart
     Friend WithEvents txtWeekNo As System.Windows.Forms.TextBox
     Friend WithEvents lblWeekDates As System.Windows.Forms.Label
     Friend WithEvents butDisplay As System.Windows.Forms.Button
-    Friend WithEvents Chart1 As System.Windows.Forms.DataVisualization.Charting.Chart
+    Friend WithEvents butPrint As System.Windows.Forms.Button
     Friend WithEvents dgvDaily As System.Windows.Forms.DataGridView
 End Class

@@ -1,12 +1,12 @@
 Imports System.Data.OleDb
-Imports System.Windows.Forms.DataVisualization.Charting
 
 ''' <summary>
-''' The daily numbers of a week: the children booked each day in each class, charted with one
-''' column series per class and listed in the grid.
+''' The daily numbers chart of a week: for each class, the children booked on each day, shown in
+''' the grid and printed as a list.
 ''' </summary>
 Public Class frmDailyChart
     Dim SelectedYearWeek As String = ""
+    Dim dtDaily As DataTable
 
     Private Sub frmDailyChart_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         txtWeekNo.Text = clsCentreDetails.CentreYearWeek
@@ -28,7 +28,7 @@ Public Class frmDailyChart
             Exit Sub
         End If
 
-        Dim dtDaily As New DataTable("DailyNumbers")
+        Dim dtBookings As New DataTable
         Using cn As New OleDbConnection(gblConnectionString)
             Using da As New OleDbDataAdapter(" Select AccountTransactions.TransDate, Classifications.Name AS ClassName, Count(AccountTransactions.ChildGuid) AS Children " &
                                              " From (AccountTransactions INNER JOIN Sessions ON AccountTransactions.EntryGuid = Sessions.SessionsGuid) INNER JOIN Classifications ON Sessions.ClassGuid = Classifications.ClassificationsGuid " &
@@ -36,20 +36,36 @@ Public Class frmDailyChart
                                              " Group By AccountTransactions.TransDate, Classifications.Name Order By Classifications.Name, AccountTransactions.TransDate ", cn)
                 da.SelectCommand.Parameters.AddWithValue("@YearWeek", SelectedYearWeek)
                 da.SelectCommand.Parameters.AddWithValue("@EntryType", CInt(EntryTypes.Fees))
-                da.Fill(dtDaily)
+                da.Fill(dtBookings)
             End Using
         End Using
-        dgvDaily.DataSource = dtDaily
 
-        Chart1.Series.Clear()
-        For Each row As DataRow In dtDaily.Rows
-            Dim ClassName As String = row("ClassName").ToString
-            Dim ClassSeries As Series = Chart1.Series.FindByName(ClassName)
-            If ClassSeries Is Nothing Then
-                ClassSeries = Chart1.Series.Add(ClassName)
-                ClassSeries.ChartType = SeriesChartType.Column
-            End If
-            ClassSeries.Points.AddXY(DateCheck(row("TransDate")).ToString("ddd dd/MM"), NumCheck(row("Children")))
+        ' One line per class, one column per day of the week from Monday.
+        Dim MondaysDate As Date = clsYearWeekDates.GetMondayDateFromYW(SelectedYearWeek)
+        dtDaily = New DataTable("DailyChart")
+        dtDaily.Columns.Add("ClassName", GetType(String))
+        For Day As Integer = 0 To 6
+            dtDaily.Columns.Add(MondaysDate.AddDays(Day).ToString("ddd dd/MM"), GetType(Integer)).DefaultValue = 0
         Next
+        For Each row As DataRow In dtBookings.Rows
+            Dim ClassRow As DataRow = dtDaily.Select("ClassName = '" & row("ClassName").ToString.Replace("'", "''") & "'").FirstOrDefault
+            If ClassRow Is Nothing Then
+                ClassRow = dtDaily.Rows.Add(row("ClassName"))
+            End If
+            ClassRow(DateCheck(row("TransDate")).ToString("ddd dd/MM")) = NumCheck(row("Children"))
+        Next
+        dgvDaily.DataSource = dtDaily
+    End Sub
+
+    Private Sub butPrint_Click(sender As Object, e As EventArgs) Handles butPrint.Click
+        ' The report prints what Display finds for the week now chosen.
+        butDisplay_Click(butDisplay, EventArgs.Empty)
+        If dtDaily Is Nothing Then Exit Sub
+        Dim rpt As New crtSelectedList
+        rpt.SetDataSource(dtDaily)
+        rpt.DataDefinition.FormulaFields("ReportHeading").Text = "'Daily Chart  Week " & SelectedYearWeek & "   " & lblWeekDates.Text & "'"
+        Dim viewer As New frmReportsViewer(rpt, "Daily Chart")
+        viewer.ShowDialog()
+        viewer.Dispose()
     End Sub
 End Class

@@ -155,13 +155,13 @@ Partial Public Class frmUpdateDataStructure
 
         ' The session rows of the legacy accounts (Transactions is created in UpdateKMTables with
         ' its newer columns only).
-        AddFields("Transactions", ColType.Long, 0, "ChildID", "FamilyID", "EntryType", "TOC", "DayOfWeekNo", "ChgUser", "AttendanceSeq")
+        AddFields("Transactions", ColType.Long, 0, "ChildID", "FamilyID", "EntryType", "TOC", "DayOfWeekNo", "ChgUser", "AbsencesID")
         AddFields("Transactions", ColType.Integer, 0, "BookingAllocation", "BookingAllocationMax", "ExcursionAllocation", "ExcursionAllocationMax")
         AddFields("Transactions", ColType.Date, 0, "TransDate", "Arrival", "Departure", "ChgDate", "CCSDatePaid", "CCSProcessingDate",
                   "ExcursionFormReceivedOn", "BookingFormReceivedOn")
         AddFields("Transactions", ColType.Currency, 0, "Amount", "Hours", "CCBAmount", "ExcursionCost", "Surcharge", "PreSchoolHours", "AttendedHours",
                   "FeeCharged")
-        AddFields("Transactions", ColType.Boolean, 0, "Absent", "CCB", "Jet", "FeeGenerated", "MakeUpDay", "KFundingScheme", "PupilFreeDay", "JFASession")
+        AddFields("Transactions", ColType.Boolean, 0, "Absent", "AbsCounted", "CCB", "Jet", "FeeGenerated", "MakeUpDay", "KFundingScheme", "PupilFreeDay", "JFASession")
         AddFields("Transactions", ColType.Text, 50, "AbsComments", "AttendanceID", "CCBApprovalID", "Comments", "DayOfWeekStr", "Description",
                   "EnrolmentID", "ISCaseID", "PreSchool", "PreSchoolIndicator", "ServiceProviderSessionReference", "SessionName", "SessionType",
                   "TransactionsGUID", "UserName")

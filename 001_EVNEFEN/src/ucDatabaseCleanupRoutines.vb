@@ -5,7 +5,7 @@
 Public Class ucDatabaseCleanupRoutines
 
     Private Sub ucDatabaseCleanupRoutines_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        If Not DesignMode Then txtYearWeek.Text = clsCentreDetails.KMStartWeek
+        txtYearWeek.Text = clsCentreDetails.KMStartWeek
     End Sub
 
     ''' <summary>

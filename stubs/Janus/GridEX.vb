@@ -524,7 +524,7 @@ Namespace Janus.Windows.GridEX
             If f IsNot Nothing AndAlso f.Column IsNot Nothing AndAlso props.Find(f.Column.Field, True) Is Nothing Then f = Nothing
             If Bound.SupportsSorting Then
                 Dim keys = m_root.SortKeys.Where(Function(k) k.Column IsNot Nothing AndAlso props.Find(k.Column.Field, True) IsNot Nothing).Select(
-                    Function(k) k.Column.Field & If(k.SortOrder = SortOrder.Descending, " DESC", " ASC"))
+                    Function(k) props.Find(k.Column.Field, True).Name & If(k.SortOrder = SortOrder.Descending, " DESC", " ASC"))
                 If keys.Any() Then
                     Bound.Sort = String.Join(", ", keys)
                 ElseIf Not String.IsNullOrEmpty(Bound.Sort) Then

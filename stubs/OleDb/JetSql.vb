@@ -642,8 +642,9 @@ Namespace Global.System.Data.OleDb
                 End If
                 cols.Add(list)
             Next
+            ' (A column listed twice from the same table keeps its own name.)
             Dim dup = cols.SelectMany(Function(l) l).GroupBy(Function(x) x.Key, StringComparer.OrdinalIgnoreCase).
-                Where(Function(g) g.Count() > 1).Select(Function(g) g.Key).ToList()
+                Where(Function(g) g.Select(Function(x) If(x.Value, "")).Distinct(StringComparer.OrdinalIgnoreCase).Count() > 1).Select(Function(g) g.Key).ToList()
             Dim isDup = Function(n As String) dup.Contains(n, StringComparer.OrdinalIgnoreCase)
             Dim result As New List(Of List(Of Tok))
             For i = 0 To items.Count - 1

@@ -189,6 +189,8 @@ Namespace Global.System.Data.OleDb
                 If _types(i) Is GetType(Integer) Then row("ColumnSize") = 4
                 If _types(i) Is GetType(Short) Then row("ColumnSize") = 2
                 If _types(i) Is GetType(Boolean) Then row("ColumnSize") = 2
+                ' Jet reports a Yes/No column nullable (it is not Required); only SQLite's copy is NOT NULL.
+                If _types(i) Is GetType(Boolean) Then row("AllowDBNull") = True
             Next
             ' As Jet does, a column read through a scalar subquery is an expression, not a column of
             ' the subquery's table (SQLite names that table and adds its key as a hidden column).
@@ -199,6 +201,10 @@ Namespace Global.System.Data.OleDb
             Next
             For Each row In _schema.AsEnumerable().Where(Function(r) CInt(r("ColumnOrdinal")) >= _types.Length AndAlso $"{r("BaseTableName")}" <> mainTable).ToList()
                 _schema.Rows.Remove(row)
+            Next
+            ' Nor is a column of a derived table (FROM (Select …) alias) a key, and an outer join can leave it Null.
+            For Each row In _schema.AsEnumerable().Where(Function(r) $"{r("BaseTableName")}" = "")
+                row("IsKey") = False : row("IsUnique") = False : row("AllowDBNull") = True
             Next
         End Sub
 

@@ -110,7 +110,8 @@ def CreateEnrolment(req):
     new = req.get('NewEnrolment') or {}
     enrolment_id = new_id('E')
     rec = {k: new[k] for k in ENROLMENT_FIELDS if new.get(k)}
-    rec.update(FaCSIAEnrolmentId=enrolment_id, Status='Pending Confirmation', CCBDetailsUpdated=now(), YTDAbsences='0')
+    rec.update(FaCSIAEnrolmentId=enrolment_id, Status='Pending Confirmation', CCBDetailsUpdated=now(), YTDAbsences='0',
+               ListOfJFAEligibility=[], ListOfISCases=[])
     enrolments[enrolment_id] = rec
     note(rec.get('CCBApprovalId'), 'Enrolment', enrolment_id, 'Enrolment Created', 'Enrolment %s created' % enrolment_id)
     return ok(Enrolment=rec)
@@ -168,7 +169,7 @@ def CreateAttendances(req):
                          'PayeeId': 'PAYEE', 'CCBApprovalId': rec.get('CCBApprovalId'),
                          'EnrolmentId': rec.get('FaCSIAEnrolmentId'), 'AttendanceId': attendance_id,
                          'DatePaid': today(), 'FinancialYear': str(datetime.date.today().year),
-                         'PaymentType': 'CCB', 'RemittanceDescription': 'Attendance %s' % attendance_id,
+                         'PaymentType': 'CCB Fee Reduction', 'RemittanceDescription': 'Attendance %s' % attendance_id,
                          'ProcessingDate': today(), 'GSTExclusiveAmount': rec.get('TotalFee') or '0',
                          'GSTInclusiveAmount': rec.get('TotalFee') or '0', 'PaymentOrRefund': 'Payment',
                          'OffsetIndicator': 'N'})

@@ -40,9 +40,12 @@ Public Class CcmsFormsTests
     End Sub
 
     ''' <summary>
-    ''' Answers each message box Yes (or OK) and keeps its text.
+    ''' Confirms each enrolment, and answers each message box Yes (or OK) and keeps its text.
     ''' </summary>
     Private Sub AnswerMessages(sender As Object, e As EventArgs)
+        For Each confirm In Application.OpenForms.OfType(Of frmEnrolmentsConfirm)().ToList()
+            confirm.butOK.PerformClick()
+        Next
         For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
             Dim text = box.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) CStr(f.GetValue(box)))
             messages.Add(box.Text & ": " & String.Join(" ", text))
@@ -93,6 +96,28 @@ Public Class CcmsFormsTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The child's informal enrolment made in CCMS (from 8 January 2018); gives its enrolment ID.
+    ''' </summary>
+    Private Function CreateEnrolment() As String
+        Assert.True(EnrolmentsCreate_Informal("Informal", #3/4/2016#, #6/5/1985#, #1/8/2018#, approvalId, "LDC", "N", childId,
+                                              "KM-" & childId, "KM-" & familyId, "04", False, Nothing, False, Nothing), gblEnrolmentReturnMessage)
+        Return CStr(gblDBConnector.GetSQLValue($"Select FaCSIAEnrolmentID From CCMSEnrolments Where ChildID = {childId}"))
+    End Function
+
+    ''' <summary>
+    ''' A day of care on the Monday of the week (8:00 to 18:00, a fee of 95) sent to CCMS as the
+    ''' child's attendance of that week.
+    ''' </summary>
+    Private Sub SendAttendance(enrolmentId As String, yearWeek As String)
+        Dim monday = clsYearWeekDates.GetMondayDateFromYW(yearWeek)
+        gblDBConnector.ExecuteNonQuery($"Insert Into Transactions (ChildID, FamilyID, YearWeek, EntryType, TOC, EnrolmentID, TransDate, Arrival, Departure, Hours, Amount, Absent, Jet) " &
+                                       $"Values ({childId}, {familyId}, '{yearWeek}', 2, 0, '{enrolmentId}', #{monday:yyyy-MM-dd}#, #08:00:00#, #18:00:00#, 10, 95, False, False)")
+        Dim output = Attendances_Send(approvalId, enrolmentId, "", "BATCH1", monday.AddDays(6).ToString("yyyy-MM-dd"), 95, 95, 95, "010:00", "", "", 0, 0, "000:00", 0, 0, 1, "050:00",
+                                      childId, familyId, yearWeek, 0)
+        Assert.Equal("OK", output.ListOfReceivedAttendances.Single().ReturnMessage)
+    End Sub
+
     <Fact>
     Public Sub CcbEstimateIsTheSubsidyOnTheNominatedHours()
         Using estimator As New frmCCBEstimator
@@ -113,6 +138,11 @@ Public Class CcmsFormsTests
     Public Sub IssClaimIsCreatedQueriedAndCancelled()
         Dim caseId = "IS" & Guid.NewGuid().ToString("N").Substring(0, 8)
         AddISCase(caseId, "1810")
+        Using viewer As New frmISSViewer
+            viewer.Show()
+            Assert.Equal(caseId, viewer.dgvCases.Rows(0).Cells("ISCaseID").Value)
+            Assert.Equal("IDF Subsidy-Centre Based Care", viewer.dgvPaymentTypes.Rows(0).Cells("PaymentType").Value)
+        End Using
         CreateClaim(caseId, "1810")
         Assert.Equal("Processed", gblDBConnector.GetSQLValue($"Select ISCaseClaimStatus From ISCaseClaim Where ISCaseID = '{caseId}'"))
 
@@ -127,6 +157,13 @@ Public Class CcmsFormsTests
             Assert.Equal("Cancelled", CType(query.dgvClaims.Rows(0).DataBoundItem, DataRowView)("ISCaseClaimStatus"))
         End Using
         Assert.Equal("Cancelled", gblDBConnector.GetSQLValue($"Select ISCaseClaimStatus From ISCaseClaim Where ISCaseID = '{caseId}'"))
+
+        ' Innovative solutions claims: CCMS holds none for the approval.
+        Using innovation As New frmQryISInovationCases
+            innovation.Show()
+            innovation.butQuery.PerformClick()
+            Assert.Equal("0 case claim(s), 0 payment(s)", innovation.lblStatus.Text)
+        End Using
     End Sub
 
     <Fact>
@@ -142,13 +179,26 @@ Public Class CcmsFormsTests
             ' 7.5 hours at the stand-in's IS hourly rate of 23.44.
             Assert.Equal(175.8D, CDec(Assert.Single(payments)("GSTExclusiveAmount")))
         End Using
+
+        ' The CCMS v2 remittance service holds no payments for the service.
+        Bootstrap.RegisterDependencyInjection()
+        Using remittance As New frmRemittancev2
+            remittance.Show()
+            remittance.butQuery.PerformClick()
+            Dim until = Date.Now.AddSeconds(30)
+            While remittance.lblStatus.Text = "" AndAlso Date.Now < until
+                Application.DoEvents()
+            End While
+            Assert.Equal("0 payment(s)", remittance.lblStatus.Text)
+        End Using
     End Sub
 
     <Fact>
-    Public Sub CcmsReportsPrintTheEnrolmentsAndIssPayments()
-        Assert.True(EnrolmentsCreate_Informal("Informal", #3/4/2016#, #6/5/1985#, #1/8/2018#, approvalId, "LDC", "N", childId,
-                                              "KM-" & childId, "KM-" & familyId, "04", False, Nothing, False, Nothing), gblEnrolmentReturnMessage)
-        Dim enrolmentId = CStr(gblDBConnector.GetSQLValue($"Select FaCSIAEnrolmentID From CCMSEnrolments Where ChildID = {childId}"))
+    Public Sub CcmsReportsPrintTheEnrolmentsSessionsAndPayments()
+        Dim yearWeek = clsYearWeekDates.GetYWFromDate(Today.AddDays(-7))
+        Dim enrolmentId = CreateEnrolment()
+        SendAttendance(enrolmentId, yearWeek)
+        Call New SyncronizeCCMS().Syncronize(yearWeek, yearWeek)
         Using report As New frmCCMSEnrollments
             report.Show()
             Dim text = Printed(report.btnReport)
@@ -158,6 +208,23 @@ Public Class CcmsFormsTests
         Using report As New frmCCMSEnrolmentsContactDet
             report.Show()
             Assert.Contains("Ann Ash", Printed(report.btnReport))
+        End Using
+        ' A session of the attendance on its Monday, as CCMS lists it.
+        Dim attendanceId = CStr(gblDBConnector.GetSQLValue($"Select FaCSIAAttendanceID From CCMSAttendance Where FaCSIAEnrolmentID = '{enrolmentId}'"))
+        gblDBConnector.ExecuteNonQuery($"Insert Into CCMSSessions (AttendanceID, SessionDate, SessionType, SessionHours) Values ('{attendanceId}', #{clsYearWeekDates.GetMondayDateFromYW(yearWeek):yyyy-MM-dd}#, 'Hrs', '010:00')")
+        Using report As New frmCCMSSessionTypeReport
+            report.Show()
+            report.txtYearWeek.Text = yearWeek
+            Dim text = Printed(report.btnReport)
+            Assert.Contains("Ash Bea", text)
+            Assert.Contains("010:00", text)
+        End Using
+        Using report As New frmCCMSPayments
+            report.Show()
+            report.txtYearWeek.Text = yearWeek
+            Dim text = Printed(report.btnReport)
+            Assert.Contains(enrolmentId, text)
+            Assert.Contains("95", text)
         End Using
 
         Dim caseId = "IS" & Guid.NewGuid().ToString("N").Substring(0, 8)
@@ -169,6 +236,113 @@ Public Class CcmsFormsTests
             Dim text = Printed(report.btnReport)
             Assert.Contains(caseId, text)
             Assert.Contains("175.8", text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PaymentsAreDownloadedAndWrittenIntoTheAccounts()
+        Dim yearWeek = clsYearWeekDates.GetYWFromDate(Today.AddDays(-7))
+        SendAttendance(CreateEnrolment(), yearWeek)
+        ' The child's account week, with its fee of 95 and nothing paid yet.
+        gblDBConnector.ExecuteNonQuery($"Insert Into CCBSummary (ChildID, FamilyID, YearWeek, WeeklyFee, AmountDue) Values ({childId}, {familyId}, '{yearWeek}', 95, 95)")
+        Using mdi As New Form With {.IsMdiContainer = True}
+            mdi.Show()
+            Dim payments As New frmQueryPaymentsCCBApprovals With {.MdiParent = mdi}
+            payments.Show()
+            payments.txtYearWeek.Text = yearWeek
+            payments.butDownloadPayments.PerformClick()
+            Assert.Equal(95D, DecCheck(gblDBConnector.GetSQLValue($"Select Sum(GSTExclusiveAmount) From CCMSPayments Where CCBApprovalId = '{approvalId}'")))
+        End Using
+        ' Syncronize Accounts: the week's enrolments, attendances and payments, then the accounts.
+        Call New SyncronizeCCMS().Syncronize(yearWeek, yearWeek)
+        Dim week = gblDBConnector.GetDataTable($"Select * From CCBSummary Where ChildID = {childId} And YearWeek = '{yearWeek}'").Rows(0)
+        Assert.Equal(95D, DecCheck(week("CCBAmount")))
+        Assert.True(BoolCheck(week("CCMSPaymentReceived")))
+    End Sub
+
+    <Fact>
+    Public Sub AttendanceUploadIsRefusedOnceSupportHasExpired()
+        ' The maker's admin server gives the support expiry date; its stand-in refuses (expired).
+        Dim fetch = New AdminApiClient(Global.EVNEFEN.My.MySettings.Default.KM_AdminUrl).FetchCentreDetails(clsCentreDetails.CentreGUID)
+        While Not fetch.IsCompleted
+            Application.DoEvents()
+        End While
+        clsCentreDetails.SupportExpiryDate = fetch.Result.Centre.SupportExpiryDate.Value
+        Assert.True(clsCentreDetails.SupportExpiryDate < Today)
+
+        Dim yearWeek = clsYearWeekDates.GetYWFromDate(Today.AddDays(-7))
+        Using mdi As New Form With {.IsMdiContainer = True}
+            mdi.Show()
+            Dim upload As New frmCreateAttendance With {.MdiParent = mdi}
+            upload.Show()
+            upload.txtYearWeek.Text = yearWeek
+            upload.butSendRecords.PerformClick()
+            Assert.True(messages.Any(Function(m) m.Contains("System currently not registered")), String.Join(Environment.NewLine, messages))
+            Assert.Equal("", upload.lblCurrentlyProcessing.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EnrolmentIsCreatedQueriedUpdatedAndCancelled()
+        Dim mdi As New Form With {.IsMdiContainer = True, .ClientSize = New Drawing.Size(1400, 1000)}
+        mdi.Show()
+        Dim enrolments As New frmEnrolments With {.MdiParent = mdi}
+        enrolments.Show()
+        enrolments.cbTypeOfRegistration.SelectedItem = "Informal"
+        enrolments.dgvEnrolments.ClearSelection()
+        enrolments.dgvEnrolments.Rows(0).Selected = True
+        enrolments.butUploadEnrolments.PerformClick()
+        enrolments.Close()
+        Dim enrolmentId = CStr(gblDBConnector.GetSQLValue($"Select FaCSIAEnrolmentID From CCMSEnrolments Where ChildID = {childId}"))
+        Assert.StartsWith("E", enrolmentId)
+
+        Dim query As New frmEnrolmentsQuery With {.MdiParent = mdi}
+        query.Show()
+        query.txtEnrolmentID.Text = enrolmentId
+        query.butQuery.PerformClick()
+        Dim found = CType(query.dgvEnrolments.DataSource, DataTable).Rows.Cast(Of DataRow)().Single()
+        Assert.Equal("Informal", found("Type"))
+        Assert.Equal("", found("EndDate"))
+
+        Dim update As New frmUpdateEnrolments With {.MdiParent = mdi}
+        update.Show()
+        update.cbTypeOfRegistration.SelectedItem = "Informal"
+        update.butRefresh.PerformClick()
+        update.lvEnrolments.Items(0).Selected = True
+        update.chkUpdateEndDate.Checked = True
+        update.dtpEnrolmentEndDate.Value = #6/29/2018#
+        update.btnUpdateFaCSIAEnrolment.PerformClick()
+        query.butQuery.PerformClick()
+        Assert.Equal("29/06/2018", CType(query.dgvEnrolments.DataSource, DataTable).Rows(0)("EndDate"))
+
+        Dim cancel As New frmEnrolmentsCancel With {.MdiParent = mdi}
+        cancel.Show()
+        cancel.cbTypeOfRegistration.SelectedItem = "Informal"
+        cancel.butRefresh.PerformClick()
+        cancel.lvEnrolments.Items(0).Selected = True
+        cancel.btnCancelFaCSIAEnrolment.PerformClick()
+        query.butQuery.PerformClick()
+        Assert.Equal("Cancelled", CType(query.dgvEnrolments.DataSource, DataTable).Rows(0)("Status"))
+        mdi.Close()
+    End Sub
+
+    <Fact>
+    Public Sub CcmsAttendanceIsQueriedAndSynchronised()
+        Dim yearWeek = clsYearWeekDates.GetYWFromDate(Today.AddDays(-7))
+        Dim enrolmentId = CreateEnrolment()
+        SendAttendance(enrolmentId, yearWeek)
+        gblDBConnector.ExecuteNonQuery($"Insert Into CCBSummary (ChildID, FamilyID, YearWeek, WeeklyFee) Values ({childId}, {familyId}, '{yearWeek}', 95)")
+        Using mdi As New Form With {.IsMdiContainer = True}
+            mdi.Show()
+            Dim attendance As New frmQueryAttendance With {.MdiParent = mdi}
+            attendance.Show()
+            attendance.txtYearWeek.Text = yearWeek
+            attendance.butSynchronizeWithFaHSCIA.PerformClick()
+            Dim shown = attendance.lvAttendanceDetails.Items.Cast(Of ListViewItem)().Single()
+            Assert.Equal(enrolmentId, shown.SubItems(3).Text)
+            Dim attendanceId = shown.SubItems(4).Text
+            Assert.Equal(attendanceId, gblDBConnector.GetSQLValue($"Select AttendanceID From CCBSummary Where ChildID = {childId} And YearWeek = '{yearWeek}'"))
+            Assert.Equal("010:00", gblDBConnector.GetSQLValue($"Select SessionHours From CCMSSessions Where AttendanceID = '{attendanceId}'"))
         End Using
     End Sub
 

@@ -214,6 +214,17 @@ Public Class Ccs2FormsTests
             WaitFor(Function() query.pnTop.Enabled AndAlso messages.Any(Function(m) m.StartsWith("Successful")))
             WaitFor(Function() $"{Table(query.grdClaims).Rows(0)("ISCaseClaimStatus")}" = "Cancelled")
         End Using
+        Using cases As New frmISCasesViewer
+            cases.Show()
+            Assert.Equal(caseId, Table(cases.grdCases).Rows.Cast(Of DataRow).Single()("ISCaseID"))
+            Assert.Equal("5", Table(cases.grdCareHours).Rows.Cast(Of DataRow).Single()("DayHours"))
+        End Using
+        Using innovation As New frmQryISInnovationCasesv2
+            innovation.Show()
+            innovation.btnQuery.PerformClick()
+            WaitFor(Function() innovation.pnTop.Enabled)
+            Assert.Equal("0 case claim(s), 0 payment(s).", innovation.lblStatus.Text)
+        End Using
     End Sub
 
     <Fact>

@@ -146,6 +146,26 @@ Public Class CcsFormsTests
         Return upload
     End Function
 
+    ''' <summary>
+    ''' The text of the PDF preview the action opens, once it is rendered; the preview is closed.
+    ''' </summary>
+    Private Shared Function ReadPreview(action As Action) As String
+        Dim preview As String = Nothing
+        Dim reader As New Windows.Forms.Timer With {.Interval = 100}
+        AddHandler reader.Tick,
+            Sub()
+                Dim dialog = Application.OpenForms.OfType(Of frmPdfPreviewDialog)().FirstOrDefault()
+                If dialog Is Nothing OrElse dialog.lblStatus.Text = "" OrElse dialog.lblStatus.Text.StartsWith("Generating") Then Return
+                reader.Stop()
+                preview = dialog.lblStatus.Text & Environment.NewLine & dialog.txtPreview.Text
+                dialog.Close()
+            End Sub
+        reader.Start()
+        action()
+        reader.Dispose()
+        Return preview
+    End Function
+
     <Fact>
     Public Sub DeviceIsActivatedForTheProvidersService()
         Using wizard = Activate()
@@ -293,23 +313,12 @@ Public Class CcsFormsTests
         Activate().Dispose()
         AddChild()
         Dim enrolmentId = SubmitEnrolment()
-        Dim preview As String = Nothing
-        Dim reader As New Windows.Forms.Timer With {.Interval = 100}
-        AddHandler reader.Tick,
-            Sub()
-                Dim dialog = Application.OpenForms.OfType(Of frmPdfPreviewDialog)().FirstOrDefault()
-                If dialog Is Nothing OrElse dialog.txtPreview.Text = "" Then Return
-                reader.Stop()
-                preview = dialog.txtPreview.Text
-                dialog.Close()
-            End Sub
+        Dim preview As String
         Using cwa As New frmCWAForm
             cwa.Show()
             cwa.chkSelectAll.Checked = True
-            reader.Start()
-            cwa.btnPrint.PerformClick()
+            preview = ReadPreview(Sub() cwa.btnPrint.PerformClick())
         End Using
-        reader.Dispose()
         Assert.Contains("Complying Written Arrangement", preview)
         Assert.Contains($"Enrolment ID: {enrolmentId}", preview)
         Assert.Contains($"Child: Bea Ash   CRN: {childCrn}", preview)
@@ -333,6 +342,25 @@ Public Class CcsFormsTests
         ' 85% of the week's 360.00, to the service and the part withheld for the family.
         Assert.Equal(306D, CDec(gblDBConnector.GetSQLValue($"Select TotalCCSAmount From CCSSessionSubsidies Where EnrolmentId = '{enrolmentId}' And YearWeek = '{yearWeek}'")))
         Assert.Equal(3, CInt(gblDBConnector.GetSQLValue($"Select Count(*) From CCSSessionCareSummary Where EnrolmentId = '{enrolmentId}'")))
+    End Sub
+
+    <Fact>
+    Public Sub SubsidyStatementIsMadeForTheFamily()
+        Activate().Dispose()
+        AddChild()
+        Dim enrolmentId = SubmitEnrolment()
+        Dim yearWeek = GenerateWeek(3)
+        UploadWeek(yearWeek).Dispose()
+        Dim preview As String
+        Using statement As New frmSessionSubsidyFamilySelector
+            statement.Show()
+            WaitFor(Function() statement.mnChildren.Items.Count > 0)
+            statement.txtYearWeekStart.Text = yearWeek
+            statement.txtYearWeekEnd.Text = yearWeek
+            preview = ReadPreview(Sub() statement.btnGenerate.PerformClick())
+        End Using
+        Assert.Contains(enrolmentId, preview)
+        Assert.Contains("306.00", preview)
     End Sub
 
 End Class

@@ -9,7 +9,10 @@ Imports System.Threading
 ''' </summary>
 Public Class FeesFormsTests
 
-    Private ReadOnly week As String = clsYearWeekDates.GetYWFromDate(Date.Today)
+    ''' <summary>
+    ''' A week of 2022: the statement options take weeks up to 2251 only.
+    ''' </summary>
+    Private Const week As String = "2210"
 
     Public Sub New()
         TestDatabase.Create()
@@ -147,28 +150,31 @@ Public Class FeesFormsTests
             Application.DoEvents()
             Assert.Equal("Smith Ann", form.txtFamilyName.Text)
             Dim row = WeekRow(form)
-            Assert.Equal({100D, 10D, 50D, 50D}, {row("WeeklyFees"), row("WeeklySessionHoursCBC"), row("CCSAmount"), row("Balance")})
+            ' 50% of the $100 session, less the 5% withheld
+            Assert.Equal({100D, 10D, 47.5D, 52.5D}, {row("WeeklyFees"), row("WeeklySessionHoursCBC"), row("CCSAmount"), row("Balance")})
 
             Using New WhenShown(Of frmAccountEntryReceiptsAddNew)(
                 Sub(dialog)
+                    dialog.cmbDate.SelectedIndex = 0
                     dialog.cmbPaymentType.SelectedIndex = dialog.cmbPaymentType.FindStringExact("Cash")
                     Type(Cells(dialog.grdReceipts), 0, "AmountPaid", "30")
                     dialog.btnSave.PerformClick()
                 End Sub)
                 form.btnAddReceipt.PerformClick()
             End Using
-            Assert.Equal(20D, WeekRow(form)("Balance"))
+            Assert.Equal(22.5D, WeekRow(form)("Balance"))
 
             Using New WhenShown(Of frmAccountEntryReceiptsAddNew)(
                 Sub(dialog)
                     dialog.TabControl1.SelectedTab = dialog.tbRefunds
+                    dialog.cmbDate.SelectedIndex = 0
                     dialog.cmbRefundType.SelectedIndex = dialog.cmbRefundType.FindStringExact("Refund")
                     Type(Cells(dialog.grdRefunds), 0, "AmountPaid", "5")
                     dialog.btnSave.PerformClick()
                 End Sub)
                 form.btnAddReceipt.PerformClick()
             End Using
-            Assert.Equal(25D, WeekRow(form)("Balance"))
+            Assert.Equal(27.5D, WeekRow(form)("Balance"))
         End Using
     End Sub
 
@@ -294,7 +300,7 @@ Public Class FeesFormsTests
             form.Show()
             form.txtYearWeek.Text = week
             form.btnCalculate.PerformClick()
-            Assert.Equal(50D, form.grdFamilies.Rows(0).Cells("Amount").Value)
+            Assert.Equal(52.5D, form.grdFamilies.Rows(0).Cells("Amount").Value)
             Dim upload = form.UploadSelected()
             Pump(Function() upload.IsCompleted)
             Assert.Equal("Uploaded", form.grdFamilies.Rows(0).Cells("Status").Value)
@@ -307,7 +313,7 @@ Public Class FeesFormsTests
             Assert.Contains("Smith Ann: payment not yet paid (Pending)", form.lbxProgress.Items.Cast(Of String))
             Assert.Equal("Uploaded", form.grdPayments.Rows(0).Cells("KMStatus").Value)
         End Using
-        Assert.Equal(50D, DecCheck(Value($"Select UploadedAmount From EziDebitTransactions Where ChildGuid = '{booked.Child}' And FamilyEziReference = '{customerId}'")))
+        Assert.Equal(52.5D, DecCheck(Value($"Select UploadedAmount From EziDebitTransactions Where ChildGuid = '{booked.Child}' And FamilyEziReference = '{customerId}'")))
         Assert.Equal(0, NumCheck(Value("Select Count(*) From Receipt")))
     End Sub
 

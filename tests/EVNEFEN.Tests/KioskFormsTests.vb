@@ -80,6 +80,7 @@ Public Class KioskFormsTests
             ' The zip picked in the restore's Open File dialog.
             GetType(frmRestoreDatabase).GetField("selectedFilePath", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(restore, zip)
             GetType(frmRestoreDatabase).GetField("databaseFileName", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(restore, gblXMLDB.DatabaseName)
+            restore.btnRestoreDatabase.Enabled = True
             restore.btnRestoreDatabase.PerformClick()
             Assert.Equal("Database restored successfully.", restore.lblRestoreStatus.Text)
         End Using
