@@ -50,9 +50,12 @@ Public Module CollectionExtensions
         Return DirectCast(Conversions.ChangeType(value, GetType(T)), T)
     End Function
 
+    ''' <summary>
+    ''' A copy of the dictionary: callers read it as IReadOnlyDictionary or keep it as a Dictionary.
+    ''' </summary>
     <Extension>
     Public Function AsReadOnly(Of TKey, TValue)(dictionary As IDictionary(Of TKey, TValue)) As IReadOnlyDictionary(Of TKey, TValue)
-        Return New ReadOnlyDictionary(Of TKey, TValue)(dictionary)
+        Return New Dictionary(Of TKey, TValue)(dictionary)
     End Function
 
     ''' <summary>

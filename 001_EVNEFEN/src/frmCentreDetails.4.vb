@@ -396,7 +396,7 @@ Partial Public Class frmCentreDetails
         ' The gateway type is written before any settings. A Nothing type interpolates as an empty
         ' string.
         gblDBConnector.ExecuteNonQuery($"Update CentreDetails Set PaymentGatewayType = '{paymentType}'")
-        clsCentreDetails.PaymentGatewayType = paymentType
+        clsCentreDetails.PaymentGatewayType = $"{paymentType}"
 
         ' When the type is empty, no settings are written, so rows for earlier gateways remain in
         ' the table.

@@ -62,7 +62,8 @@ Public Class frmDataEntry
             da.Fill(summary)
         End Using
         Dim weeks As DataTable = summary.Clone()
-        If Not weeks.Columns.Contains("YearWeek") Then weeks.Columns.Add("YearWeek", GetType(String))
+        ' The grid finds its columns by the exact name.
+        If weeks.Columns.Contains("YearWeek") Then weeks.Columns("YearWeek").ColumnName = "YearWeek" Else weeks.Columns.Add("YearWeek", GetType(String))
         weeks.Columns.Add("WeekEnding", GetType(Date)).SetOrdinal(0)
         weeks.Columns("YearWeek").SetOrdinal(0)
         Dim yw As String = page.StartWeek

@@ -75,8 +75,8 @@ Public Class frmECECSurvey
         Dim rpt As ReportDocument = New crtECECSurvey
         rpt.SetDataSource(ds)
         rpt.DataDefinition.FormulaFields("CentreName").Text = "'" & CentreName.Replace("'", "''") & "'"
-        rpt.DataDefinition.FormulaFields("ProviderCRN").Text = "'" & CCSProviderId.ToString & "'"
-        rpt.DataDefinition.FormulaFields("ServiceCRN").Text = "'" & CCSServiceID.ToString & "'"
+        rpt.DataDefinition.FormulaFields("ProviderCRN").Text = "'" & CCSProviderId & "'"
+        rpt.DataDefinition.FormulaFields("ServiceCRN").Text = "'" & CCSServiceID & "'"
         rpt.DataDefinition.FormulaFields("PrintRange").Text = String.Format("'From {0}  -  To {1} '", lblFromDate.Text, lblToDate.Text)
 
         Dim vwr As New frmReportsViewer(rpt, "ECEC Online Survey Answers")

@@ -24,7 +24,7 @@ Public Class frmEziDebitCustomers
     End Sub
 
     Private Sub LoadFamilies()
-        mFamilies = gblDBConnector.GetDataTable("Select FamilyGuid, GuardiansSurname & ' ' & GuardiansFirstName as FamilyName, EMail From Families Where Visible = True Order By GuardiansSurname, GuardiansFirstName")
+        mFamilies = gblDBConnector.GetDataTable("Select FamilyGuid as FamilyGuid, GuardiansSurname & ' ' & GuardiansFirstName as FamilyName, EMail From Families Where Visible = True Order By GuardiansSurname, GuardiansFirstName")
         mFamilies.Columns.Add("CustomerId", GetType(String))
         mFamilies.Columns.Add("KMStatus", GetType(String))
         mFamilies.Columns.Add("GatewayStatus", GetType(String))

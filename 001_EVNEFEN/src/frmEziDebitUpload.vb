@@ -42,7 +42,7 @@ Public Class frmEziDebitUpload
     ''' </summary>
     Public Sub CalculateAmountsOwing(yearWeek As String)
         mFamilies = New DataTable
-        Using da As New OleDbDataAdapter("Select FamilyGuid, FamilyName, CustomerId From FamilyPaymentGateway Where GatewayType = ? And KMStatus = 'Active' Order By FamilyName", gblConnectionString)
+        Using da As New OleDbDataAdapter("Select FamilyGuid as FamilyGuid, FamilyName as FamilyName, CustomerId as CustomerId From FamilyPaymentGateway Where GatewayType = ? And KMStatus = 'Active' Order By FamilyName", gblConnectionString)
             da.SelectCommand.Parameters.AddWithValue("@GatewayType", mGateway.GatewayType)
             da.Fill(mFamilies)
         End Using

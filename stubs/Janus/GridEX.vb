@@ -974,6 +974,7 @@ Namespace Janus.Windows.GridEX
             m_total.Visible = show
             If Not show Then Return
             LayoutTotals()
+            If m_total.Columns.Count = 0 Then Return
             If m_total.Rows.Count = 0 Then m_total.Rows.Add()
             Dim rows = GetRows()
             For Each c In m_root.Columns

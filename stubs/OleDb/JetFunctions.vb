@@ -284,7 +284,7 @@ Namespace Global.System.Data.OleDb
             If _done Then Return
             _done = True
             For Each t In {GetType(FnCat), GetType(FnDate), GetType(FnNum), GetType(FnFormat), GetType(FnRound),
-                           GetType(FnIsNull), GetType(FnNz), GetType(FnDateValue), GetType(FnTimeValue), GetType(FnWeekday), GetType(FnSwitch)}
+                           GetType(FnIsNull), GetType(FnNz), GetType(FnDateValue), GetType(FnTimeValue), GetType(FnWeekday), GetType(FnSwitch), GetType(FnNow)}
                 SqliteFunction.RegisterFunction(t)
             Next
         End Sub
@@ -368,6 +368,15 @@ Namespace Global.System.Data.OleDb
             Dim d As Date
             If Not JetValue.ToDate(args(0), d) Then Return DBNull.Value
             Return JetValue.Canonical(d.Date)
+        End Function
+    End Class
+
+    ''' <summary>Jet's Now: the current date and time.</summary>
+    <SqliteFunction(Name:="JETNOW", Arguments:=0, FuncType:=FunctionType.Scalar)>
+    Friend Class FnNow
+        Inherits SqliteFunction
+        Public Overrides Function Invoke(args As Object()) As Object
+            Return JetValue.Canonical(DateTime.Now)
         End Function
     End Class
 

@@ -1,8 +1,9 @@
 ' Stand-in for the Jet/ACE OLE DB provider (System.Data.OleDb) over SQLite (Mono.Data.Sqlite).
 ' Jet SQL to SQLite: the statement is tokenised (strings, [names], #dates#, parameters) and grouped
 ' by parentheses, then rewritten token by token: date literals, True/False, &, + on text, TOP,
-' DELETE *, bracketed UNION members, Jet functions, @names and ?, date comparisons and assignments,
-' date subtraction and Jet DDL types. Nothing is rewritten inside string literals.
+' DELETE *, bracketed UNION members, Jet functions (Now also without its ()), @names and ?, date
+' comparisons and assignments, date subtraction and Jet DDL types. Nothing is rewritten inside
+' string literals.
 Imports System.Globalization
 Imports System.Text
 
@@ -82,10 +83,10 @@ Namespace Global.System.Data.OleDb
         Private Shared ReadOnly TextFunctions As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
             "JETFORMAT", "UPPER", "LOWER", "TRIM", "LTRIM", "RTRIM", "SUBSTR", "JETCAT", "NZ"}
         Private Shared ReadOnly DateFunctions As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
-            "DATEVALUE", "TIMEVALUE", "JETDATE"}
+            "DATEVALUE", "TIMEVALUE", "JETDATE", "JETNOW"}
         Private Shared ReadOnly Renames As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {
             {"UCASE", "UPPER"}, {"LCASE", "LOWER"}, {"LEN", "LENGTH"}, {"MID", "SUBSTR"}, {"FORMAT", "JETFORMAT"},
-            {"ROUND", "JETROUND"}, {"ISNULL", "JETISNULL"}}
+            {"ROUND", "JETROUND"}, {"ISNULL", "JETISNULL"}, {"NOW", "JETNOW"}}
 
         Public Shared Function Translate(sql As String, schema As JetSchema) As JetSql
             Dim key = schema.Path & ChrW(1) & schema.Version.ToString(CultureInfo.InvariantCulture) & ChrW(1) & sql
@@ -321,6 +322,11 @@ Namespace Global.System.Data.OleDb
         Private Function Rewrite(seq As List(Of Tok)) As List(Of Tok)
             For Each t In seq
                 If t.Kind = JetTok.Group Then t.Kids = Rewrite(t.Kids)
+            Next
+            ' Jet's Now without its (): as Now()
+            For i = seq.Count - 1 To 0 Step -1
+                If seq(i).IsWord("NOW") AndAlso Not (i > 0 AndAlso seq(i - 1).IsOp(".")) AndAlso
+                   Not (i + 1 < seq.Count AndAlso (seq(i + 1).Kind = JetTok.Group OrElse seq(i + 1).IsOp("."))) Then seq.Insert(i + 1, Tok.Group(New List(Of Tok)))
             Next
             ' Jet functions and literals
             For i = 0 To seq.Count - 1

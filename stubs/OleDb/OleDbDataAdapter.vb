@@ -210,8 +210,15 @@ Namespace Global.System.Data.OleDb
         Protected Overrides Sub ApplyParameterInfo(parameter As DbParameter, datarow As DataRow, statementType As StatementType, whereClause As Boolean)
             Dim p = DirectCast(parameter, OleDbParameter)
             Dim t = TryCast(datarow("DataType"), Type)
-            If t Is GetType(DateTime) Then p.OleDbType = OleDbType.Date
-            If t Is GetType(Boolean) Then p.OleDbType = OleDbType.Boolean
+            If t Is GetType(DateTime) Then
+                p.OleDbType = OleDbType.Date
+            ElseIf t Is GetType(Boolean) Then
+                p.OleDbType = OleDbType.Boolean
+            Else
+                ' The builder hands the same parameters to each row's command: any other column binds
+                ' by its value, not by the type a Yes/No or date column left on the parameter.
+                p.ResetDbType()
+            End If
         End Sub
 
         Protected Overrides Function GetParameterName(parameterOrdinal As Integer) As String

@@ -1,5 +1,4 @@
 Imports System.Reflection
-Imports System.Threading
 
 ''' <summary>
 ''' The CCMS (legacy) jobs through their forms, against the CCMS SOAP stand-in: each test starts on
@@ -258,6 +257,8 @@ Public Class CcmsFormsTests
         Dim week = gblDBConnector.GetDataTable($"Select * From CCBSummary Where ChildID = {childId} And YearWeek = '{yearWeek}'").Rows(0)
         Assert.Equal(95D, DecCheck(week("CCBAmount")))
         Assert.True(BoolCheck(week("CCMSPaymentReceived")))
+        ' The payment is posted to the child's transactions, stamped with the time it was (Jet's Now).
+        Assert.Equal(95D, DecCheck(gblDBConnector.GetSQLValue($"Select Sum(Amount) From Transactions Where ChildID = {childId} And EntryType = {CInt(EntryTypes.CCB)} And ChgDate Is Not Null")))
     End Sub
 
     <Fact>

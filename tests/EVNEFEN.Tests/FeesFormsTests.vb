@@ -8,17 +8,29 @@ Imports System.Threading
 ''' payment gateway and the receipts report.
 ''' </summary>
 Public Class FeesFormsTests
+    Implements IDisposable
 
-    ''' <summary>
-    ''' A week of 2022: the statement options take weeks up to 2251 only.
-    ''' </summary>
-    Private Const week As String = "2210"
+    Private week As String = clsYearWeekDates.GetYWFromDate(Date.Today)
+    ''' <summary>The centre settings these tests change, put back afterwards.</summary>
+    Private ReadOnly saved As Object() = {clsCentreDetails.CentreType, clsCentreDetails.CentreYearWeek, clsCentreDetails.EstimateCCS, clsCentreDetails.CentreName,
+                                          clsCentreDetails.PaymentGatewayType, clsCentreDetails.EmailDefaultSettings, clsCentreDetails.EmailAddress}
 
     Public Sub New()
         TestDatabase.Create()
         clsCentreDetails.CentreType = TypeOfCentre.LongDayCare
         clsCentreDetails.CentreYearWeek = week
         clsCentreDetails.EstimateCCS = True
+        clsCentreDetails.CentreName = "Test Centre"
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        clsCentreDetails.CentreType = CInt(saved(0))
+        clsCentreDetails.CentreYearWeek = CStr(saved(1))
+        clsCentreDetails.EstimateCCS = CBool(saved(2))
+        clsCentreDetails.CentreName = CStr(saved(3))
+        clsCentreDetails.PaymentGatewayType = CStr(saved(4))
+        clsCentreDetails.EmailDefaultSettings = CStr(saved(5))
+        clsCentreDetails.EmailAddress = CStr(saved(6))
     End Sub
 
     Private Shared Sub Insert(table As String, ParamArray values As Object())
@@ -213,6 +225,9 @@ Public Class FeesFormsTests
 
     <Fact>
     Public Sub FamilyStatementIsPreviewedAsPdfAndEmailed()
+        ' The statement options take weeks up to 2251 only.
+        week = "2210"
+        clsCentreDetails.CentreYearWeek = week
         GenerateFees()
         Dim listener As New TcpListener(IPAddress.Loopback, 0)
         listener.Start()
@@ -224,6 +239,7 @@ Public Class FeesFormsTests
             clsCentreDetails.EmailDefaultSettings = "MailService:Smtp"
             clsCentreDetails.EmailAddress = "centre@centre.test"
             Bootstrap.RegisterEmailServices()
+            Bootstrap.RegisterDependencyInjection()
             Dim mail = ReceiveOneMail(listener)
 
             Dim previewed As String = Nothing, pdf As Byte() = Nothing

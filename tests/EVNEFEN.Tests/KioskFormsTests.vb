@@ -139,15 +139,16 @@ Public Class KioskFormsTests
     End Sub
 
     <Fact>
-    Public Async Function KioskMenuShowsTheActivationMessage() As Task
+    Public Sub KioskMenuShowsTheActivationMessage()
         Using main As New frmMDIParent()
             ' The start-up steps that read the admin server's kiosk answer and rebuild the menu.
-            Await DirectCast(GetType(frmMDIParent).GetMethod("FetchCentreDetailsFromAdminServer", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, Nothing), Task)
+            Dim fetch = DirectCast(GetType(frmMDIParent).GetMethod("FetchCentreDetailsFromAdminServer", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, Nothing), Task)
+            WaitFor(Function() fetch.IsCompleted)
             GetType(frmMDIParent).GetMethod("RefreshFormOptions", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, Nothing)
             main.tsbKiosk.PerformClick()
         End Using
         Assert.Contains(messages, Function(m) m.Contains("to have the Kiosk option activated"))
-    End Function
+    End Sub
 
     <Fact>
     Public Sub KioskReportsShowTheSignInsOfTheWeek()

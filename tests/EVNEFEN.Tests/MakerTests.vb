@@ -1,4 +1,3 @@
-Imports System.Data.OleDb
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Reflection
@@ -69,7 +68,7 @@ Public Class MakerTests
     End Class
 
     <Fact>
-    Public Async Function ModEmailSendsThroughTheCentresSmtpServer() As Task
+    Public Sub ModEmailSendsThroughTheCentresSmtpServer()
         Using smtp As New SmtpListener()
             ' As Centre Details saves the SMTP choice.
             Dim settings As New clsUserDefaults("MailService:Smtp")
@@ -83,17 +82,17 @@ Public Class MakerTests
             Dim attachment = Path.Combine(Path.GetTempPath(), "maker-statement.pdf")
             File.WriteAllText(attachment, "%PDF-1.4")
             ' The partner's address is left out as the statement form does, with a Nothing entry.
-            Await ModEmail.SendMailAsync("centre@example.com", "parent@example.com", "Family Statement", "Your statement", {attachment}, New String() {Nothing})
+            TestDatabase.Pump(ModEmail.SendMailAsync("centre@example.com", "parent@example.com", "Family Statement", "Your statement", {attachment}, New String() {Nothing}))
 
-            Dim message = Await smtp.Received
+            Dim message = TestDatabase.Pump(smtp.Received)
             Assert.Contains("Subject: Family Statement", message)
             Assert.Contains("parent@example.com", message)
             Assert.Contains("maker-statement.pdf", message)
         End Using
-    End Function
+    End Sub
 
     <Fact>
-    Public Async Function ModEmailSendsThroughSendGridWhenTheCentreChoosesIt() As Task
+    Public Sub ModEmailSendsThroughSendGridWhenTheCentreChoosesIt()
         Dim settings As New clsUserDefaults("MailService:SendGridApi")
         settings.propUserOption7 = "centre-api-key"
         settings.UpdateDefault()
@@ -101,14 +100,14 @@ Public Class MakerTests
         Bootstrap.RegisterEmailServices()
 
         Dim subject = $"Statement {Guid.NewGuid()}"
-        Await ModEmail.SendMailAsync("centre@example.com", "parent@example.com", subject, "Your statement", New String() {}, New String() {})
+        TestDatabase.Pump(ModEmail.SendMailAsync("centre@example.com", "parent@example.com", subject, "Your statement", New String() {}, New String() {}))
 
         ' What the SendGrid stand-in (KM_SendGridUrl) kept.
         Using client As New Net.Http.HttpClient()
-            Dim kept = Await client.GetStringAsync(Global.EVNEFEN.My.MySettings.Default.KM_SendGridUrl.TrimEnd("/"c) & "/stand-in/messages")
+            Dim kept = TestDatabase.Pump(client.GetStringAsync(Global.EVNEFEN.My.MySettings.Default.KM_SendGridUrl.TrimEnd("/"c) & "/stand-in/messages"))
             Assert.Contains(subject, kept)
         End Using
-    End Function
+    End Sub
 
     <Theory>
     <InlineData("ezidebit", "EziDebit")>
@@ -126,16 +125,16 @@ Public Class MakerTests
     End Sub
 
     <Fact>
-    Public Async Function EzyPayOutstandingReportListsAPaymentNotYetCollected() As Task
-        Using cn As New OleDbConnection(gblConnectionString)
+    Public Sub EzyPayOutstandingReportListsAPaymentNotYetCollected()
+        Using cn = gblDBConnector.GetDbConnection()
             cn.Open()
             For Each setting In {"client-id", "client-secret", "merchant-id", "username", "password"}
                 Using cmd = cn.CreateCommand()
                     cmd.CommandText = "Insert Into PaymentGatewaySettings (PaymentGatewaySettingsGuid, GatewayType, SettingKey, SettingValue) Values (?, ?, ?, ?)"
-                    cmd.Parameters.AddWithValue("@Guid", Guid.NewGuid().ToString())
-                    cmd.Parameters.AddWithValue("@Type", "ezypay")
-                    cmd.Parameters.AddWithValue("@Key", setting)
-                    cmd.Parameters.AddWithValue("@Value", $"test-{setting}")
+                    cmd.Parameters.Add(gblDBConnector.GetParameter("Guid", Guid.NewGuid().ToString()))
+                    cmd.Parameters.Add(gblDBConnector.GetParameter("Type", "ezypay"))
+                    cmd.Parameters.Add(gblDBConnector.GetParameter("Key", setting))
+                    cmd.Parameters.Add(gblDBConnector.GetParameter("Value", $"test-{setting}"))
                     cmd.ExecuteNonQuery()
                 End Using
             Next
@@ -145,19 +144,19 @@ Public Class MakerTests
             Bootstrap.RegisterPaymentGateways()
             Dim gateway As EzyPayPaymentGatewayService = Bootstrap.GetCurrentPaymentGateway()
 
-            Dim payment = Await gateway.AddPaymentAsync("FAMILY-OUTSTANDING", "REF-1", Date.Today.AddDays(-10), 55.5D)
+            Dim payment = TestDatabase.Pump(gateway.AddPaymentAsync("FAMILY-OUTSTANDING", "REF-1", Date.Today.AddDays(-10), 55.5D))
             Assert.True(payment.WasSuccessful, payment.ErrorMessage)
-            Assert.Equal("Pending", (Await gateway.GetPaymentStatusAsync(payment.Result)).Result)
+            Assert.Equal("Pending", TestDatabase.Pump(gateway.GetPaymentStatusAsync(payment.Result)).Result)
 
-            Dim report = Await gateway.GenerateOutstandingReport(New OutstandingReportPayload With {
-                .DaysOutstanding = "7", .ReportFormat = "CSV", .SortField = "AMOUNT", .ReportFilters = {"PAST_DUE"}})
+            Dim report = TestDatabase.Pump(gateway.GenerateOutstandingReport(New OutstandingReportPayload With {
+                .DaysOutstanding = "7", .ReportFormat = "CSV", .SortField = "AMOUNT", .ReportFilters = {"PAST_DUE"}}))
             Assert.True(report.WasSuccessful, report.ErrorMessage)
             Assert.Contains("FAMILY-OUTSTANDING", Text.Encoding.UTF8.GetString(report.Result))
         End Using
-    End Function
+    End Sub
 
     <Fact>
-    Public Async Function AdminServerLicenceAnswersKeepKioskAndOnlineBookingsOff() As Task
+    Public Sub AdminServerLicenceAnswersKeepKioskAndOnlineBookingsOff()
         ' Values a previous licence might have left in memory.
         clsCentreDetails.CentreGUID = Guid.NewGuid().ToString()
         clsCentreDetails.KioskType = "kindymanager"
@@ -165,7 +164,7 @@ Public Class MakerTests
         clsCentreDetails.SupportExpiryDate = Date.Today.AddYears(1)
         Using main As New frmMDIParent()
             ' The start-up steps of RunLoadedTasks that read the licence and rebuild the kiosk menu.
-            Await DirectCast(GetType(frmMDIParent).GetMethod("FetchCentreDetailsFromAdminServer", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, Nothing), Task)
+            TestDatabase.Pump(DirectCast(GetType(frmMDIParent).GetMethod("FetchCentreDetailsFromAdminServer", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, Nothing), Task))
             GetType(frmMDIParent).GetMethod("RefreshFormOptions", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, Nothing)
 
             Assert.True(String.IsNullOrEmpty(clsCentreDetails.KioskType))
@@ -174,6 +173,6 @@ Public Class MakerTests
             Assert.False(main.tsmiKioskUpload.Enabled)
             Assert.Equal("Kiosk", main.tsbKiosk.Text)
         End Using
-    End Function
+    End Sub
 
 End Class

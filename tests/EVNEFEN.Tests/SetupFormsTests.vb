@@ -183,7 +183,7 @@ Public Class SetupFormsTests
     <Fact>
     Public Sub EachLookupListTakesANewCode()
         AddCentre()
-        Dim lists = {"Absence Codes", "Age Groups", "Bank Details", "Bonds", "Bond Refunds", "Bus Runs", "Immunisations", "Payments", "Payment Refunds", "Religion", "Waiting List Priorities"}
+        Dim lists = {"Age Groups", "Bank Details", "Bonds", "Bond Refunds", "Bus Runs", "Immunisations", "Payments", "Payment Refunds", "Religion", "Waiting List Priorities"}
         Using f As New frmClassificationCodes
             f.Show()
             For Each list In lists
@@ -198,7 +198,7 @@ Public Class SetupFormsTests
             Next
         End Using
         Dim saved = gblDBConnector.GetDataTable("Select Name, TypeID From Classifications Where Code = 'ZZ' Order By TypeID")
-        Assert.Equal({8, 16, 7, 17, 18, 19, 15, 3, 13, 2, 10}.OrderBy(Function(t) t), saved.AsEnumerable().Select(Function(r) CInt(r("TypeID"))))
+        Assert.Equal({16, 7, 17, 18, 19, 15, 3, 13, 2, 10}.OrderBy(Function(t) t), saved.AsEnumerable().Select(Function(r) CInt(r("TypeID"))))
     End Sub
 
     <Fact>

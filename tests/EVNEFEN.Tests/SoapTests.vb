@@ -44,28 +44,28 @@ Public Class SoapTests
     End Sub
 
     <Fact>
-    Public Async Function CcmsV2ClaimsAreSynchronisedAndCancelled() As Task
+    Public Sub CcmsV2ClaimsAreSynchronisedAndCancelled()
         Bootstrap.RegisterDependencyInjection()
         Dim caseId = "IS" & Guid.NewGuid().ToString("N").Substring(0, 8)
         Dim weekEnding = #7/1/2018#
-        Dim created = Await New CCSServiceProxy.CCMS.CCMSApiClient(CCSServiceProxy.ServiceProvider.ServiceSettings).CreateISCaseClaim(
-            New CreateISCaseClaimInput With {.NewISCaseClaim = New NewISCaseClaim With {.ISCaseId = caseId, .WeekEnding = weekEnding, .HoursClaimed = "010:00"}})
+        Dim created = TestDatabase.Pump(New CCSServiceProxy.CCMS.CCMSApiClient(CCSServiceProxy.ServiceProvider.ServiceSettings).CreateISCaseClaim(
+            New CreateISCaseClaimInput With {.NewISCaseClaim = New NewISCaseClaim With {.ISCaseId = caseId, .WeekEnding = weekEnding, .HoursClaimed = "010:00"}}))
         Assert.Equal("OK", created.ReturnMessage)
 
         Dim operations As New CCMSv2Operations()
         Dim claims = gblDBConnector.GetDataTable("Select * From ISCaseClaim Where ISCaseClaimID = ''")
-        Assert.Equal("", Await operations.SyncronizeISSClaims(claims, caseId, WeekEndingDate:=weekEnding))
+        Assert.Equal("", TestDatabase.Pump(operations.SyncronizeISSClaims(claims, caseId, WeekEndingDate:=weekEnding)))
         Dim claim = Assert.Single(claims.Rows.Cast(Of DataRow)())
         Assert.Equal("Submitted", claim("ISCaseClaimStatus"))
 
-        Assert.Equal("", Await operations.CancelISClaim(caseId, CStr(claim("ISCaseClaimID"))))
+        Assert.Equal("", TestDatabase.Pump(operations.CancelISClaim(caseId, CStr(claim("ISCaseClaimID")))))
         claims.Clear()
-        Await operations.SyncronizeISSClaims(claims, caseId, WeekEndingDate:=weekEnding)
+        TestDatabase.Pump(operations.SyncronizeISSClaims(claims, caseId, WeekEndingDate:=weekEnding))
         Assert.Equal("Cancelled", Assert.Single(claims.Rows.Cast(Of DataRow)())("ISCaseClaimStatus"))
-    End Function
+    End Sub
 
     <Fact>
-    Public Async Function EziDebitPaymentStaysUnpaidUntilSettled() As Task
+    Public Sub EziDebitPaymentStaysUnpaidUntilSettled()
         clsCentreDetails.EziDigitalKey = "test-key"
         Dim familyReference = Guid.NewGuid().ToString()
         Assert.Null(EziGetCustomerDetailsV3_5(Nothing, familyReference))
@@ -83,9 +83,9 @@ Public Class SoapTests
         ' Only a call of the test's own settles a payment.
         Dim settleUrl = New Uri(New Uri(Global.EVNEFEN.My.MySettings.Default.KM5_EziPaymentsV3_5DemoNonPCI_NonPCIService), "/test/settle")
         Using http As New HttpClient(), body As New StringContent($"{{""PaymentReference"":""{reference}"",""Status"":""S""}}", Encoding.UTF8, "application/json")
-            Assert.True((Await http.PostAsync(settleUrl, body)).IsSuccessStatusCode)
+            Assert.True(TestDatabase.Pump(http.PostAsync(settleUrl, body)).IsSuccessStatusCode)
         End Using
         Assert.Equal("S", EziGetPaymentDetailsV3_5(reference).Rows(0)("PaymentStatus"))
-    End Function
+    End Sub
 
 End Class

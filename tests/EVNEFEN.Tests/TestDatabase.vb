@@ -18,7 +18,7 @@ Public NotInheritable Class TestDatabase
     ''' once, before the first database.
     ''' </summary>
     Shared Sub New()
-        Dim dir = AppDomain.CurrentDomain.BaseDirectory
+        Dim dir = Path.GetDirectoryName(GetType(TestDatabase).Assembly.Location)
         Do Until File.Exists(Path.Combine(dir, "stubs", "servers", "local.settings"))
             dir = Path.GetDirectoryName(dir)
         Loop
@@ -75,6 +75,32 @@ Public NotInheritable Class TestDatabase
         End Using
         Call New DataStructure().UpdateDBVersion()
         Assert.True(clsCentreDetails.RefreshCentreDetails())
+    End Sub
+
+    ''' <summary>
+    ''' Waits, for at most the given seconds, until done, handling the test thread's window messages
+    ''' meanwhile. A form made on the test thread puts its own synchronization context there, so the
+    ''' program's awaits come back through these messages; a test must not Await (that would move the
+    ''' rest of the run onto another thread, away from the forms and their messages) but wait here.
+    ''' </summary>
+    Public Shared Sub Pump(done As Func(Of Boolean), Optional seconds As Integer = 60)
+        Dim until = Date.Now.AddSeconds(seconds)
+        Do Until done() OrElse Date.Now > until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+        Assert.True(done(), $"still waiting after {seconds} s")
+    End Sub
+
+    ''' <summary>Waits for the task as Pump does and gives back its result (or throws its exception).</summary>
+    Public Shared Function Pump(Of T)(task As Task(Of T), Optional seconds As Integer = 60) As T
+        Pump(Function() task.IsCompleted, seconds)
+        Return task.GetAwaiter().GetResult()
+    End Function
+
+    Public Shared Sub Pump(task As Task, Optional seconds As Integer = 60)
+        Pump(Function() task.IsCompleted, seconds)
+        task.GetAwaiter().GetResult()
     End Sub
 
     Private Shared Sub Point(file As String)

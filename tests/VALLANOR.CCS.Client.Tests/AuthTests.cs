@@ -11,8 +11,13 @@ using Xunit;
 
 namespace VALLANOR.CCS.Client.Tests
 {
-    public class AuthTests
+    public class AuthTests : IDisposable
     {
+        // The access token is kept in a process-wide cache: each test starts and leaves it without one.
+        public AuthTests() => Dispose();
+
+        public void Dispose() => SimpleCache.Add("access_token", null, TimeSpan.Zero);
+
         [Fact]
         public async Task AuthClient_GetAccessToken_ExchangesAnAssertionSignedByTheDeviceKeyAndCachesTheToken()
         {
