@@ -442,6 +442,7 @@ Public Class clsCentreDetails
             LastChangesId = NumCheck(dbr.Item("KioskLastChangesId"))
             EmailForAccountsDept = dbNullCheck(dbr.Item("EmailForAccountsDept"))
             EmailDefaultSettings = dbNullCheck(dbr.Item("EmailDefaultSettings"))
+            EmailAddressName = dbNullCheck(dbr.Item("EmailAddressName"))
 
             ProxyUsername = dbNullCheck(dbr.Item("ProxyUserName"))
             ProxyPassword = dbNullCheck(dbr.Item("ProxyUserPassword"))

@@ -59,6 +59,7 @@ Public Class frmPdfPreviewDialog
                                            Dim renderer As New PdfDocumentRenderer() With {.Document = mDocument}
                                            renderer.RenderDocument()
                                            renderer.PdfDocument.Save(pdfFile)
+                                           mDocument.BindToRenderer(Nothing) ' free for the e-mail's own renderer
                                            Return renderer.PdfDocument.PageCount
                                        End Function)
             mPdfPath = pdfFile

@@ -476,7 +476,7 @@ Module modLibrary
              " FROM AccountTransactions " & _
              " Where  AccountTransactions.EntryType = " & EntryTypes.Fee & " and AccountTransactions.FeeGenerated = " & CInt(True) & " and ChildGuid = '" & ChildGuid.ToString & "'" & " and AccountTransactions.TransDate < #" & dtEndDate.ToString("yyyy/MM/dd") & "#"
 
-        stSqlPayments = " SELECT Sum(AccountTransactions.Amount) AS SumOfAmount " & _
+        stSqlPayments = " SELECT Sum(IIf(AccountTransactions.EntryType = " & EntryTypes.PaymentRefund & ", AccountTransactions.Amount, -AccountTransactions.Amount)) AS SumOfAmount " & _
              " FROM AccountTransactions " & _
              " Where  (  AccountTransactions.EntryType = " & EntryTypes.PaymentFromParent & " Or AccountTransactions.EntryType = " & EntryTypes.PaymentAllocation & " Or AccountTransactions.EntryType = " & EntryTypes.PaymentReversal & ") and ChildGuid = '" & ChildGuid.ToString & "'" & _
              " and AccountTransactions.TransDate < #" & dtEndDate.ToString("yyyy/MM/dd") & "#"

@@ -154,7 +154,7 @@ Public Class FeesFormsTests
 
     <Fact>
     Public Sub AccountShowsTheWeeksFeesAndSubsidyAndReceiptsAndRefundsChangeTheBalance()
-        GenerateFees()
+        Dim booked = GenerateFees()
         Insert("Classifications", "ClassificationsGuid", Guid.NewGuid().ToString(), "TypeID", CInt(TypeOfClassification.PaymentType), "Code", "CASH", "Name", "Cash", "Visible", True)
         Insert("Classifications", "ClassificationsGuid", Guid.NewGuid().ToString(), "TypeID", CInt(TypeOfClassification.PaymentRefundType), "Code", "REF", "Name", "Refund", "Visible", True)
         Using form As New frmAccountEntry
@@ -187,6 +187,8 @@ Public Class FeesFormsTests
                 form.btnAddReceipt.PerformClick()
             End Using
             Assert.Equal(27.5D, WeekRow(form)("Balance"))
+            ' The receipt dialog's Owing reads the same balance from the ledger.
+            Assert.Equal(27.5D, Calc_OB_CCS(Guid.Parse(booked.Child), Today.AddYears(1)))
         End Using
     End Sub
 

@@ -127,6 +127,8 @@ Public Class SetupFormsTests
         Assert.Equal("Little Gums", Value("Select Name From CentreDetails"))
         Assert.Equal("Little Gums", clsCentreDetails.CentreName)
         Assert.Equal("4127", Value("Select Text2 From Classifications Where ClassificationsGuid = (Select SuburbGuid From CentreDetails)"))
+        gblDBConnector.ExecuteNonQuery("Update CentreDetails Set EmailAddressName = 'Gums Office'")
+        Answering(Sub() clsCentreDetails.RefreshCentreDetails())
 
         Using smtp As New SmtpSink(), f As New frmTestMail
             f.Show()
@@ -134,6 +136,7 @@ Public Class SetupFormsTests
             Answering(Sub() f.btnSend.PerformClick())
             Dim message = smtp.Received.Result
             Assert.Contains("Subject: Test e-mail from Little Gums", message)
+            Assert.Contains("From: ""Gums Office""", message)
             Assert.Contains("parent@example.com", message)
         End Using
     End Sub

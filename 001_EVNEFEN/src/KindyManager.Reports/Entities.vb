@@ -64,7 +64,7 @@ Namespace Global.KindyManager.Reports.Entities
     End Enum
 
     ''' <summary>
-    ''' One account entry. A negative amount is a credit (payment, refund, third-party share).
+    ''' One account entry, as read from the ledger: Sundry and ThirdParty amounts are credits (a refund is negative).
     ''' </summary>
     Public Class AccountTransactionRecord
         Public Property ChildId As Guid

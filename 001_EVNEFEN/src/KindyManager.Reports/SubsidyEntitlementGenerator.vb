@@ -160,8 +160,8 @@ Namespace Global.KindyManager.Reports.SubsidyReport
         Private Shared Sub AddAccountSummary(section As Section, entitlement As SubsidyEntitlement, child As ChildDetails, options As SubsidyReportOptions)
             Dim account = entitlement.AccountTransactions.FirstOrDefault(Function(a) a.ChildId = child.Id)
             If account Is Nothing Then Return
-            Dim charges = account.Records.Where(Function(r) r.Amount > 0).Sum(Function(r) r.Amount)
-            Dim credits = account.Records.Where(Function(r) r.Amount < 0).Sum(Function(r) r.Amount)
+            Dim charges = account.Records.Where(Function(r) SignedAmount(r) > 0).Sum(Function(r) SignedAmount(r))
+            Dim credits = account.Records.Where(Function(r) SignedAmount(r) < 0).Sum(Function(r) SignedAmount(r))
             section.AddParagraph("Account Summary", StyleNames.Heading2)
             Dim table = AddTable(section, {"Opening balance", "Charges", "Payments and credits", "Closing balance"}, {4.5, 4.5, 4.5, 4.5}, 0)
             AddRow(table, $"{account.OpenningBalance:C}", $"{charges:C}", $"{credits:C}", $"{account.OpenningBalance + charges + credits:C}")
@@ -175,12 +175,17 @@ Namespace Global.KindyManager.Reports.SubsidyReport
             Dim table = AddTable(section, {"Date", "Description", "Hours", "Amount"}, {2.5, 10.5, 2, 3}, 2)
             Dim balance = account.OpenningBalance
             For Each record In account.Records
-                balance += record.Amount
+                balance += SignedAmount(record)
                 AddRow(table, $"{record.Date:dd/MM/yyyy}", If(String.IsNullOrWhiteSpace(record.ShortDescription), record.Description, record.ShortDescription),
                        If(record.SessionHours <> 0, $"{record.SessionHours:0.00}", ""), $"{record.Amount:C}{record.AmountSufix}")
             Next
             AddRow(table, "", "Balance", "", $"{balance:C}")
         End Sub
+
+        ''' <summary>Sundry (payments, refunds as negative) and third-party records are credits; the rest are charges.</summary>
+        Private Shared Function SignedAmount(record As AccountTransactionRecord) As Decimal
+            Return If(record.Type = AccountTransactionType.Sundry OrElse record.Type = AccountTransactionType.ThirdParty, -record.Amount, record.Amount)
+        End Function
 
         Private Shared Function FormatTime(value As TimeSpan?) As String
             Return If(value.HasValue, $"{value.Value:hh\:mm}", "")
