@@ -55,6 +55,7 @@ Public Class clsYearWeekDates
     ''' The year-week the date falls in. 5 Jan 2025 (a Sunday) gives "2453".
     ''' </summary>
     Public Shared Function GetYWFromDate(dt As Date) As String
+        If dt = Nothing Then Return "0100" ' an empty date: callers skip "0100"
         Dim monday As Date = GetMondayDateFromDate(dt)
         Dim week As Integer = CInt((monday - GetFirstMondayOfYear(monday.Year)).TotalDays) \ 7 + 1
         Return (monday.Year Mod 100).ToString("00") & week.ToString("00")

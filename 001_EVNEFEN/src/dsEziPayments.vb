@@ -202,8 +202,8 @@ Namespace dsEziPaymentsTableAdapters
         Private Const ReportSql As String =
             "SELECT EziPayment.ID, EziPayment.EziPaymentReference, EziPayment.EziUploadDate, EziPayment.EziPaymentAmount, EziPayment.EziDebitDate, " &
             "EziPayment.EziSettlementDate, EziPayment.EziPaymentStatus, EziPayment.EziBankFailedReason, EziPayment.EziKMStatus, EziPayment.EziPaymentMethod, " &
-            "EziPayment.FamilyReference, EziPayment.FamilyID, EziPayment.ChildID, Families.GuardiansSurname, Families.GuardiansFirstName, Children.Surname, Children.FirstName " &
-            "FROM (EziPayment LEFT JOIN Families ON EziPayment.FamilyID = Families.ID) LEFT JOIN Children ON EziPayment.ChildID = Children.ID " &
+            "EziPayment.FamilyReference, Families.ID AS FamilyID, Children.ID AS ChildID, Families.GuardiansSurname, Families.GuardiansFirstName, Children.Surname, Children.FirstName " &
+            "FROM (EziPayment LEFT JOIN Families ON EziPayment.FamilyGuid = Families.FamilyGUID) LEFT JOIN Children ON EziPayment.ChildGuid = Children.ChildrenGUID " &
             "WHERE EziPayment.EziUploadDate >= ? AND EziPayment.EziUploadDate < ?{0} " &
             "ORDER BY EziPayment.EziUploadDate, Families.GuardiansSurname, Families.GuardiansFirstName, Children.Surname, Children.FirstName"
 

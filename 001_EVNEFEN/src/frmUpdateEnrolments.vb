@@ -301,9 +301,9 @@ Public Class frmUpdateEnrolments
         txtGuardian.Text = lvEnrolments.SelectedItems.Item(0).SubItems(7).Text & " " &
                      lvEnrolments.SelectedItems.Item(0).SubItems(8).Text
 
-        dtpEnrolmentStartDate.Text = lvEnrolments.SelectedItems.Item(0).SubItems(9).Text
+        dtpEnrolmentStartDate.Value = Date.Parse(lvEnrolments.SelectedItems.Item(0).SubItems(9).Text) ' what .Text does on .NET; Mono's wants the picker's own format
 
-        dtpEnrolmentEndDate.Text = lvEnrolments.SelectedItems.Item(0).SubItems(10).Text
+        dtpEnrolmentEndDate.Value = Date.Parse(lvEnrolments.SelectedItems.Item(0).SubItems(10).Text) ' what .Text does on .NET; Mono's wants the picker's own format
 
         ' A time-only literal is midnight of Date.MinValue, so an end date equal to it hides the
         ' picker.

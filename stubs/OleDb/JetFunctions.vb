@@ -111,8 +111,9 @@ Namespace Global.System.Data.OleDb
         ''' <summary>A date value in its stored form; other values are returned as they are.</summary>
         Public Shared Function ToStored(v As Object) As Object
             Dim d As Date
-            If ToDate(v, d) Then Return Canonical(New DateTime(d.Year, d.Month, d.Day, d.Hour, d.Minute, d.Second))
-            Return If(v, DBNull.Value)
+            If Not ToDate(v, d) Then Return If(v, DBNull.Value)
+            If d.Date = Date.MinValue Then d = TimeBase.Add(d.TimeOfDay) ' an empty date goes in as day 0, as ToOADate gives it
+            Return Canonical(New DateTime(d.Year, d.Month, d.Day, d.Hour, d.Minute, d.Second))
         End Function
 
         ''' <summary>A Yes/No value in its stored form (-1/0); other values are returned as they are.</summary>

@@ -1,9 +1,9 @@
 ' Stand-in for the Jet/ACE OLE DB provider (System.Data.OleDb) over SQLite (Mono.Data.Sqlite).
 ' Jet SQL to SQLite: the statement is tokenised (strings, [names], #dates#, parameters) and grouped
 ' by parentheses, then rewritten token by token: date literals, True/False, &, + on text, TOP,
-' DELETE *, bracketed UNION members, Jet functions (Now also without its ()), @names and ?, date
-' comparisons and assignments, date subtraction and Jet DDL types. Nothing is rewritten inside
-' string literals.
+' DELETE *, UPDATE over joined tables, bracketed UNION members, Jet functions (Now also without its
+' ()), @names and ?, date comparisons and assignments, date subtraction and Jet DDL types. Nothing is
+' rewritten inside string literals.
 Imports System.Globalization
 Imports System.Text
 
@@ -124,6 +124,7 @@ Namespace Global.System.Data.OleDb
                 End If
             End If
             IsQuery = toks.Count > 0 AndAlso (toks(0).IsWord("SELECT") OrElse toks(0).Kind = JetTok.Group)
+            toks = UpdateJoin(toks)
             toks = Rewrite(toks)
             If toks.Count > 0 AndAlso toks(0).IsWord("SELECT") Then
                 ExpressionClasses(toks)
@@ -391,6 +392,28 @@ Namespace Global.System.Data.OleDb
                 result.AddRange(s.Toks)
             Next
             Return result
+        End Function
+
+        ''' <summary>
+        ''' UPDATE (a INNER JOIN b ON …) SET a.x = … WHERE … (Jet's update over joined tables) as
+        ''' UPDATE a SET x = … WHERE rowid IN (SELECT a.rowid FROM (a INNER JOIN b ON …) WHERE …).
+        ''' </summary>
+        Private Shared Function UpdateJoin(toks As List(Of Tok)) As List(Of Tok)
+            If toks.Count < 7 OrElse Not toks(0).IsWord("UPDATE") OrElse toks(1).Kind <> JetTok.Group OrElse
+               Not toks(2).IsWord("SET") OrElse Not toks(4).IsOp(".") Then Return toks
+            Dim target = toks(3)
+            Dim w = toks.FindIndex(Function(t) t.IsWord("WHERE"))
+            If w < 0 Then w = toks.Count
+            Dim sets = toks.GetRange(3, w - 3)
+            For i = sets.Count - 2 To 0 Step -1
+                If sets(i).Name = target.Name AndAlso sets(i + 1).IsOp(".") AndAlso (i = 0 OrElse sets(i - 1).IsOp(",")) Then sets.RemoveRange(i, 2)
+            Next
+            Dim inner As New List(Of Tok) From {New Tok(JetTok.Word, "SELECT"), target, New Tok(JetTok.Op, "."), New Tok(JetTok.Word, "rowid"), New Tok(JetTok.Word, "FROM"), toks(1)}
+            inner.AddRange(toks.Skip(w))
+            Dim r As New List(Of Tok) From {toks(0), target, toks(2)}
+            r.AddRange(sets)
+            r.AddRange({New Tok(JetTok.Word, "WHERE"), New Tok(JetTok.Word, "rowid"), New Tok(JetTok.Word, "IN"), Tok.Group(inner)})
+            Return r
         End Function
 
         Private NotInheritable Class Seg

@@ -172,7 +172,7 @@ def CreateAttendances(req):
                          'PaymentType': 'CCB Fee Reduction', 'RemittanceDescription': 'Attendance %s' % attendance_id,
                          'ProcessingDate': today(), 'GSTExclusiveAmount': rec.get('TotalFee') or '0',
                          'GSTInclusiveAmount': rec.get('TotalFee') or '0', 'PaymentOrRefund': 'Payment',
-                         'OffsetIndicator': 'N'})
+                         'OffsetIndicator': 'Y'})  # account posting skips lines marked 'N'
         received.append({'ServiceProviderAttendanceReference': new.get('ServiceProviderAttendanceReference'),
                          'ReturnCode': '0', 'ReturnMessage': 'OK'})
         note(rec.get('CCBApprovalId'), 'Attendance', attendance_id, 'Attendance Received', 'Attendance received')

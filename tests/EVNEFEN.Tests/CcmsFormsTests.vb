@@ -259,6 +259,8 @@ Public Class CcmsFormsTests
         Assert.True(BoolCheck(week("CCMSPaymentReceived")))
         ' The payment is posted to the child's transactions, stamped with the time it was (Jet's Now).
         Assert.Equal(95D, DecCheck(gblDBConnector.GetSQLValue($"Select Sum(Amount) From Transactions Where ChildID = {childId} And EntryType = {CInt(EntryTypes.CCB)} And ChgDate Is Not Null")))
+        ' and the payments are stamped as transferred (an update over the joined tables).
+        Assert.Equal(Today, CDate(gblDBConnector.GetSQLValue($"Select Max(CCMSPaymentsLastTransfered) From CCMSPayments Where CCBApprovalId = '{approvalId}'")))
     End Sub
 
     <Fact>
@@ -296,6 +298,11 @@ Public Class CcmsFormsTests
         enrolments.Close()
         Dim enrolmentId = CStr(gblDBConnector.GetSQLValue($"Select FaCSIAEnrolmentID From CCMSEnrolments Where ChildID = {childId}"))
         Assert.StartsWith("E", enrolmentId)
+        ' With no end date the enrolment stays in the list of current enrolments.
+        Dim current As New frmEnrolments With {.MdiParent = mdi}
+        current.Show()
+        Assert.Equal(enrolmentId, current.dgvEnrolments.Rows(0).Cells("EnrolmentID").Value)
+        current.Close()
 
         Dim query As New frmEnrolmentsQuery With {.MdiParent = mdi}
         query.Show()
@@ -310,6 +317,8 @@ Public Class CcmsFormsTests
         update.cbTypeOfRegistration.SelectedItem = "Informal"
         update.butRefresh.PerformClick()
         update.lvEnrolments.Items(0).Selected = True
+        update.GetType().GetMethod("lvEnrolments_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(update, {update.lvEnrolments, EventArgs.Empty})
+        Assert.Equal(CDate(gblDBConnector.GetSQLValue($"Select StartDate From CCMSEnrolments Where FaCSIAEnrolmentID = '{enrolmentId}'")), update.dtpEnrolmentStartDate.Value)
         update.chkUpdateEndDate.Checked = True
         update.dtpEnrolmentEndDate.Value = #6/29/2018#
         update.btnUpdateFaCSIAEnrolment.PerformClick()

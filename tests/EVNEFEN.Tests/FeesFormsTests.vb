@@ -277,6 +277,57 @@ Public Class FeesFormsTests
     End Sub
 
     <Fact>
+    Public Sub EmailingListSendsTheMessageWithoutAnAttachment()
+        Insert("Families", "FamilyGuid", Guid.NewGuid().ToString(), "GuardiansSurname", "Smith", "GuardiansFirstName", "Ann", "EMail", "ann@smith.test", "Visible", True)
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        Try
+            Dim smtp As New clsUserDefaults("MailService:Smtp")
+            smtp.propUserOption1 = "127.0.0.1"
+            smtp.propUserOption2 = $"{CType(listener.LocalEndpoint, IPEndPoint).Port}"
+            smtp.UpdateDefault()
+            clsCentreDetails.EmailDefaultSettings = "MailService:Smtp"
+            clsCentreDetails.EmailAddress = "centre@centre.test"
+            Bootstrap.RegisterEmailServices()
+            Bootstrap.RegisterDependencyInjection()
+            Dim mail = ReceiveOneMail(listener)
+            Using parent As New Form With {.IsMdiContainer = True}, form As New frmEmailing With {.MdiParent = parent}, answerer As New System.Windows.Forms.Timer With {.Interval = 100}
+                parent.Show()
+                form.Show()
+                form.DsReports.Families.Rows(0)("PrintStatement") = True
+                form.txtMessage.Text = "Closed on 24 December."
+                ' Answers the no-attachment question Yes and the closing message OK.
+                AddHandler answerer.Tick, Sub()
+                                              For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                                                  Dim buttons = box.Controls.OfType(Of Button)().ToList()
+                                                  Call If(buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes"), buttons.First()).PerformClick()
+                                              Next
+                                          End Sub
+                answerer.Start()
+                form.butEmail.PerformClick()
+            End Using
+            Assert.True(mail.Wait(30000), "no mail reached the SMTP listener")
+            Assert.Contains("ann@smith.test", mail.Result)
+            Assert.Contains("Closed on 24 December.", mail.Result)
+        Finally
+            listener.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EziDebitReportListsAnUploadedPaymentWithItsFamilyAndChild()
+        Dim booked = BookChild()
+        Insert("EziPayment", "EziPaymentReference", "REF1", "EziUploadDate", Date.Today, "EziPaymentAmount", 25D, "EziKMStatus", "UPLOADED",
+               "FamilyGuid", booked.Family, "ChildGuid", booked.Child)
+        Dim ds As New dsEziPayments
+        Call New dsEziPaymentsTableAdapters.EziReportTableAdapter().FillAll(ds.EziReport, Date.Today, Date.Today.AddDays(1))
+        Dim row = ds.EziReport.Rows.Cast(Of DataRow)().Single()
+        ' The report's family choice compares FamilyID with the family's ID.
+        Assert.Equal(CInt(Value($"Select ID From Families Where FamilyGuid = '{booked.Family}'")), CInt(row("FamilyID")))
+        Assert.Equal("Tom", row("FirstName"))
+    End Sub
+
+    <Fact>
     Public Sub ThirdPartyPaymentClearsWhatTheThirdPartyOwes()
         Dim payer = Guid.NewGuid().ToString()
         Insert("ThirdParties", "ThirdPartiesGuid", payer, "Organisation", "Council", "FirstName", "Ben", "Surname", "Lee", "Visible", True)
