@@ -472,9 +472,9 @@ Public Class frmCCBApprovalsFees
                     txtAuthorisedPersonID.Text = Now_FeesHeader.UpdateAuthorisedPersonId
                     'Note the strings dont import properly from the xml unless assigned to local variables
                     Dim StartDate As String = Now_FeesHeader.DoE
-                    dtpDOE.Text = StartDate
+                    dtpDOE.Value = Date.Parse(StartDate) ' what .Text does on .NET; Mono's wants the picker's own format
                     Dim EndDate As String = Now_FeesHeader.ExpiryDate
-                    dtpExpiry.Text = EndDate
+                    dtpExpiry.Value = Date.Parse(EndDate) ' what .Text does on .NET; Mono's wants the picker's own format
                     cmbTransportService.Text = Now_FeesHeader.TransportService.ToString
                     cmbEducationalPrograms.Text = Now_FeesHeader.EducationalPrograms.ToString
                     cmbExcursionIncursion.Text = Now_FeesHeader.ExcursionIncursion.ToString

@@ -36,7 +36,7 @@ Public Class frmCCSEnrolmentsBulkSessionUpdateAuto
     End Sub
 
     Private Sub LoadSessions()
-        Dim changes = QueryTable("Select s.CCSEnrolmentSessionsGuid, e.EnrolmentGuid, e.enrolmentID, c.FirstName, c.Surname, ses.Name, s.sessionDay, s.standardAmount, ses.Cost
+        Dim changes = QueryTable("Select s.enrolmentSessionsGuid, e.EnrolmentGuid, e.enrolmentID, c.FirstName, c.Surname, ses.Name, s.sessionDay, s.standardAmount, ses.Cost
                                   From ((CCSEnrolmentSessions As s Inner Join CCSEnrolments As e On s.enrolmentGuid = e.EnrolmentGuid)
                                         Inner Join Sessions As ses On s.SessionsGuid = ses.SessionsGuid)
                                         Inner Join Children As c On e.childGuid = c.ChildrenGuid
@@ -55,7 +55,7 @@ Public Class frmCCSEnrolmentsBulkSessionUpdateAuto
         table.Columns.Add("EnrolmentGuid")
         For Each row As DataRow In changes.Rows
             table.Rows.Add(True, $"{row("Surname")}, {row("FirstName")}", row("enrolmentID"), row("Name"), row("sessionDay"), DecCheck(row("standardAmount")), DecCheck(row("Cost")),
-                           DBNull.Value, row("CCSEnrolmentSessionsGuid"), row("EnrolmentGuid"))
+                           DBNull.Value, row("enrolmentSessionsGuid"), row("EnrolmentGuid"))
         Next
         grdSessions.DataSource = table
         For Each column As DataGridViewColumn In grdSessions.Columns
@@ -111,7 +111,7 @@ Public Class frmCCSEnrolmentsBulkSessionUpdateAuto
                 Dim enrolmentId As String = $"{enrolmentRows.First()("EnrolmentId")}"
                 lblStatus.Text = $"Updating enrolment {enrolmentId}..."
                 For Each row In enrolmentRows
-                    Execute("Update CCSEnrolmentSessions Set standardAmount = ? Where CCSEnrolmentSessionsGuid = ?", row("NewFee"), $"{row("EnrolmentSessionGuid")}")
+                    Execute("Update CCSEnrolmentSessions Set standardAmount = ? Where enrolmentSessionsGuid = ?", row("NewFee"), $"{row("EnrolmentSessionGuid")}")
                 Next
                 Dim enrolment = (Await client.For(Of Enrolment)().FilterBy($"enrolmentID eq '{enrolmentId.Replace("'", "''")}'").Expand("Sessions").QueryAsync()).FirstOrDefault()
                 Dim result As String

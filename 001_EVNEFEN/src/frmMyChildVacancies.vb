@@ -52,9 +52,26 @@ Public Class frmMyChildVacancies
         For Each item In items
             list.Rows.Add(Convert.ChangeType(item.Key, valueType), item.Value)
         Next
-        Return New DataGridViewComboBoxColumn With {.DataPropertyName = dataPropertyName, .HeaderText = header, .DataSource = list,
-                                                    .ValueMember = "Key", .DisplayMember = "Value", .Width = 150}
+        Return New DataGridViewComboBoxColumn With {.CellTemplate = New KeyedComboBoxCell, .DataPropertyName = dataPropertyName, .HeaderText = header,
+                                                    .DataSource = list, .ValueMember = "Key", .DisplayMember = "Value", .Width = 150}
     End Function
+
+    ''' <summary>
+    ''' A list cell that shows the name of its code and keeps the code of the name chosen (Mono's own cell keeps the name).
+    ''' </summary>
+    Private Class KeyedComboBoxCell
+        Inherits DataGridViewComboBoxCell
+
+        Public Overrides Function ParseFormattedValue(formattedValue As Object, cellStyle As DataGridViewCellStyle, formattedValueTypeConverter As System.ComponentModel.TypeConverter, valueTypeConverter As System.ComponentModel.TypeConverter) As Object
+            Dim item = CType(DataSource, DataTable).Rows.Cast(Of DataRow)().FirstOrDefault(Function(r) $"{r("Value")}" = $"{formattedValue}")
+            Return If(item Is Nothing, MyBase.ParseFormattedValue(formattedValue, cellStyle, formattedValueTypeConverter, valueTypeConverter), item("Key"))
+        End Function
+
+        Protected Overrides Function GetFormattedValue(value As Object, rowIndex As Integer, ByRef cellStyle As DataGridViewCellStyle, valueTypeConverter As System.ComponentModel.TypeConverter, formattedValueTypeConverter As System.ComponentModel.TypeConverter, context As DataGridViewDataErrorContexts) As Object
+            Dim item = CType(DataSource, DataTable)?.Rows.Cast(Of DataRow)().FirstOrDefault(Function(r) $"{r("Key")}" = $"{value}")
+            Return If(item Is Nothing, MyBase.GetFormattedValue(value, rowIndex, cellStyle, valueTypeConverter, formattedValueTypeConverter, context), item("Value"))
+        End Function
+    End Class
 
     ''' <summary>
     ''' Lines left without one of the columns named (such as the grid's new line) are not kept.

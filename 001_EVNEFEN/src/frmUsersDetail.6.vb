@@ -1,4 +1,5 @@
 Imports VALLANOR.CCS.Client.Entities.AccountManagement.Personnel
+Imports EVNEFEN.CCS
 
 Partial Public Class frmUsersDetail
 
@@ -10,5 +11,49 @@ Partial Public Class frmUsersDetail
         If currentFormState = FormState.NewCCSUser Then Return AddCCSPersonnel()
         Return UpdateCCSPersonnel()
     End Function
+
+    ' The buttons' handlers: each calls the form's own routine its text names.
+    Private Async Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
+        Try
+            If currentFormState = FormState.NewUser Then Await CreateNewKMUser() Else Await UpdateCCSDetails()
+            RefreshUserList()
+        Catch ex As Exception
+            Me.ShowErrorMessage(ex, "Unsuccessful")
+        End Try
+    End Sub
+
+    Private Async Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
+        Try
+            Await DeleteUser()
+            RefreshUserList()
+        Catch ex As Exception
+            Me.ShowErrorMessage(ex, "Unsuccessful")
+        End Try
+    End Sub
+
+    Private Async Sub btnCCSUpdateUserDetails_Click(sender As Object, e As EventArgs) Handles btnCCSUpdateUserDetails.Click, btnCCSAddUserToService.Click, btnCCSLinkUserToService.Click
+        Try
+            BeginLongTask()
+            If sender IsNot btnCCSLinkUserToService Then
+                Dim response As SubmitPersonnelServiceResponse = Await If(sender Is btnCCSAddUserToService, AddCCSPersonnel(), UpdateCCSPersonnel())
+                response.ShowMessage()
+            End If
+            Await UpdateCCSDetails()
+            RefreshUserList()
+        Catch ex As Exception
+            Me.ShowErrorMessage(ex, "Unsuccessful")
+        Finally
+            FinishLongTask()
+        End Try
+    End Sub
+
+    Private Async Sub btnSuperUserRemoveCCSData_Click(sender As Object, e As EventArgs) Handles btnSuperUserRemoveCCSData.Click
+        Try
+            Await DeleteCCSDetailsFromUser()
+            RefreshUserList()
+        Catch ex As Exception
+            Me.ShowErrorMessage(ex, "Unsuccessful")
+        End Try
+    End Sub
 
 End Class

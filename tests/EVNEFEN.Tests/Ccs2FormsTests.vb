@@ -145,7 +145,7 @@ Public Class Ccs2FormsTests
         enrolmentGuid = Guid.NewGuid().ToString()
         Dim enrolmentId = response.Result.EnrolmentId
         gblDBConnector.ExecuteNonQuery($"Insert Into CCSEnrolments (CCSEnrolmentsGuid, EnrolmentGuid, childGuid, enrolmentID, arrangementType, sessionIndicator, OccurrenceNumber) Values ('{Guid.NewGuid()}', '{enrolmentGuid}', '{childGuid}', '{enrolmentId}', 'CWA', 'R', 1)")
-        gblDBConnector.ExecuteNonQuery($"Insert Into CCSEnrolmentSessions (CCSEnrolmentSessionsGuid, enrolmentGuid, childGuid, enrolmentID, cycleWeekNumber, sessionType, sessionDay, startTime, endTime, standardAmount, sessionUnitOfMeasure, SessionsGuid) Values ('{Guid.NewGuid()}', '{enrolmentGuid}', '{childGuid}', '{enrolmentId}', '1', 'ROUTIN', 'MON', #08:00:00#, #18:00:00#, 100, 'SESSIO', '{sessionGuid}')")
+        gblDBConnector.ExecuteNonQuery($"Insert Into CCSEnrolmentSessions (enrolmentSessionsGuid, enrolmentGuid, childGuid, enrolmentID, cycleWeekNumber, sessionType, sessionDay, startTime, endTime, standardAmount, sessionUnitOfMeasure, SessionsGuid) Values ('{Guid.NewGuid()}', '{enrolmentGuid}', '{childGuid}', '{enrolmentId}', '1', 'ROUTIN', 'MON', #08:00:00#, #18:00:00#, 100, 'SESSIO', '{sessionGuid}')")
         Return enrolmentId
     End Function
 
@@ -241,11 +241,21 @@ Public Class Ccs2FormsTests
                 row("VacancyType") = "PRMNT"
                 rows.Rows.Add(row)
             Next
+            ' The first line's day picked again in the grid's list, as a user does: its code is kept.
+            Dim grid = vacancies.grdVacancies
+            grid.CurrentCell = grid.Rows(0).Cells(0)
+            grid.BeginEdit(True)
+            Application.DoEvents()
+            Dim days = grid.Controls.OfType(Of ComboBox)().Single(Function(c) c.Visible)
+            days.SelectedIndex = days.FindStringExact(VALLANOR.CCS.Client.Constants.CCSConstants.VacancyDaysOfWeek.All("5"))
+            Application.DoEvents()
+            grid.CurrentCell = grid.Rows(1).Cells(0)
             vacancies.btnUpload.PerformClick()
             WaitFor(Function() vacancies.pnTop.Enabled)
             Assert.Equal("2 vacancy line(s) uploaded.", vacancies.lblStatus.Text)
         End Using
         Assert.Equal(2, CInt(gblDBConnector.GetSQLValue("Select Count(*) From MyChildVacancies Where VacancyAvailable = 'Y'")))
+        Assert.Equal(1, CInt(gblDBConnector.GetSQLValue("Select Count(*) From MyChildVacancies Where DayOfWeek = 5")))
 
         Using details As New frmMyChildCentreDetails
             details.Show()
@@ -441,6 +451,8 @@ Public Class Ccs2FormsTests
             users.tcUserDetails.SelectedTab = users.tpGeneralDetails
             users.btnUploadGeneralDetails.PerformClick()
             WaitFor(Function() messages.Any())
+            users.btnSave.PerformClick()
+            WaitFor(Function() $"{gblDBConnector.GetSQLValue("Select CCSFirstname From UserDetails Where Login = 'kim'")}" = "Kim")
         End Using
         Assert.StartsWith("Successful: The request was submitted successfully.", messages.Single())
         Assert.Contains(ProviderNotifications(), Function(n) n.Subject.StartsWith($"Supporting document {IO.Path.GetFileName(document)} received for person"))
