@@ -21,15 +21,27 @@ Public Class frmCCMSEnrollments
         cmbEnrolmentStatus.SelectedIndex = 0
     End Sub
 
+    ''' <summary>The report's SELECT (children still visible), its order, and the report class.</summary>
+    Protected Overridable Function ReportSql() As String
+        Return "SELECT Children.Surname & ' ' & Children.FirstName AS ChildFullName, CCMSEnrolments.FaCSIAEnrolmentID, CCMSEnrolments.CCBApprovalID, " &
+               "CCMSEnrolments.Type, CCMSEnrolments.ServiceType, CCMSEnrolments.Status, CCMSEnrolments.StartDate, CCMSEnrolments.EndDate, " &
+               "CCMSEnrolments.ChildCRN, CCMSEnrolments.ChildDateOfBirth, CCMSEnrolments.ParentGuardianCRN, " &
+               "CCMSEnrolments.ParentGuardianFirstName & ' ' & CCMSEnrolments.ParentGuardianLastName AS ParentGuardianName, " &
+               "CCMSEnrolments.CCBPercentage, CCMSEnrolments.CCBEligibleHours, CCMSEnrolments.YTDAbsences " &
+               "FROM CCMSEnrolments INNER JOIN Children ON CCMSEnrolments.ChildID = Children.ID WHERE Children.Visible = " & gblDBConnector.GetBool(True)
+    End Function
+
+    Protected Overridable Function ReportOrder() As String
+        Return " ORDER BY Children.Surname, Children.FirstName, CCMSEnrolments.StartDate"
+    End Function
+
+    Protected Overridable Function NewReport() As CrystalDecisions.CrystalReports.Engine.ReportClass
+        Return New crtCCMSEnrolments
+    End Function
+
     Private Sub btnReport_Click(sender As Object, e As EventArgs) Handles btnReport.Click
-        Dim sql As String = "SELECT Children.Surname & ' ' & Children.FirstName AS ChildFullName, CCMSEnrolments.FaCSIAEnrolmentID, CCMSEnrolments.CCBApprovalID, " &
-                            "CCMSEnrolments.Type, CCMSEnrolments.ServiceType, CCMSEnrolments.Status, CCMSEnrolments.StartDate, CCMSEnrolments.EndDate, " &
-                            "CCMSEnrolments.ChildCRN, CCMSEnrolments.ChildDateOfBirth, CCMSEnrolments.ParentGuardianCRN, " &
-                            "CCMSEnrolments.ParentGuardianFirstName & ' ' & CCMSEnrolments.ParentGuardianLastName AS ParentGuardianName, " &
-                            "CCMSEnrolments.CCBPercentage, CCMSEnrolments.CCBEligibleHours, CCMSEnrolments.YTDAbsences " &
-                            "FROM CCMSEnrolments INNER JOIN Children ON CCMSEnrolments.ChildID = Children.ID WHERE Children.Visible = " & gblDBConnector.GetBool(True)
         Dim table As New DataTable("CCMSEnrolments")
-        Using da As New OleDbDataAdapter(sql, gblConnectionString)
+        Using da As New OleDbDataAdapter(ReportSql(), gblConnectionString)
             If cmbApproval.Text <> "All" Then
                 da.SelectCommand.CommandText &= " AND CCMSEnrolments.CCBApprovalID = ?"
                 da.SelectCommand.Parameters.AddWithValue("@CCBApprovalID", cmbApproval.Text)
@@ -38,19 +50,19 @@ Public Class frmCCMSEnrollments
                 da.SelectCommand.CommandText &= " AND CCMSEnrolments.Status = ?"
                 da.SelectCommand.Parameters.AddWithValue("@Status", cmbEnrolmentStatus.Text)
             End If
-            da.SelectCommand.CommandText &= " ORDER BY Children.Surname, Children.FirstName, CCMSEnrolments.StartDate"
+            da.SelectCommand.CommandText &= ReportOrder()
             da.Fill(table)
         End Using
         Dim ds As New DataSet
         ds.Tables.Add(table)
 
-        Dim rpt As New crtCCMSEnrolments
+        Dim rpt = NewReport()
         rpt.SetDataSource(ds)
         rpt.DataDefinition.FormulaFields.Item("CenterName").Text = "'" & clsCentreDetails.CentreName.Replace("'", "''") & "'"
         rpt.DataDefinition.FormulaFields.Item("TypeOfCare").Text = "'" & cmbApproval.Text & "'"
         rpt.DataDefinition.FormulaFields.Item("Status").Text = "'" & cmbEnrolmentStatus.Text & "'"
 
-        Dim vFrm As New frmReportsViewer(rpt, "CCMS Enrolments - Government Details")
+        Dim vFrm As New frmReportsViewer(rpt, Text)
         vFrm.Show()
     End Sub
 

@@ -31,17 +31,7 @@ Public Class Ccs2FormsTests
         TestDatabase.Create()
         AddHandler closer.Tick, AddressOf AnswerDialogs
         closer.Start()
-        Using centre As New frmNewCentreDetails
-            centre.Show()
-            centre.txtCentreName.Text = "Wattle Early Learning"
-            centre.txtFirstName.Text = "Sam"
-            centre.txtSurname.Text = "Lee"
-            centre.txtLogin.Text = "sam"
-            centre.txtPassword.Text = "pw"
-            centre.btnSave.PerformClick()
-        End Using
-        Call New DataStructure().UpdateDBVersion()
-        clsCentreDetails.RefreshCentreDetails()
+        TestDatabase.CreateCentre()
         clsCentreDetails.CCMSLoginID = "ccmsuser"
         clsCentreDetails.CCMSPassword = "secret"
         Bootstrap.RegisterDependencyInjection()
@@ -72,17 +62,8 @@ Public Class Ccs2FormsTests
         Next
     End Sub
 
-    Private Shared Sub WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 60)
-        Dim until = Date.Now.AddSeconds(seconds)
-        While Not condition()
-            If Date.Now > until Then Throw New TimeoutException()
-            Application.DoEvents()
-            Thread.Sleep(20)
-        End While
-    End Sub
-
     Private Shared Function Completed(Of T)(work As Task(Of T)) As T
-        WaitFor(Function() work.IsCompleted)
+        TestDatabase.Pump(Function() work.IsCompleted)
         Return work.Result
     End Function
 
@@ -107,12 +88,12 @@ Public Class Ccs2FormsTests
             wizard.txtDeviceName.Text = "Device" & Guid.NewGuid().ToString("N").Substring(0, 8)
             wizard.txtActivationCode.Text = Guid.NewGuid().ToString("N").Substring(0, 10)
             wizard.btnRegisterDevice.PerformClick()
-            WaitFor(Function() wizard.pnUserOptions.Controls.Count > 0 OrElse wizard.lblStep1Status.Text <> "")
+            TestDatabase.Pump(Function() wizard.pnUserOptions.Controls.Count > 0 OrElse wizard.lblStep1Status.Text <> "")
             DirectCast(wizard.pnServiceOptions.Controls(0), RadioButton).Checked = True
             DirectCast(wizard.pnUserOptions.Controls(0), RadioButton).Checked = True
             For Each stepName In {"UpdateUserDetails", "UpdateCentreDetails"}
                 Dim saving = DirectCast(GetType(frmKindyManagerCCSActivation).GetMethod(stepName, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(wizard, Nothing), Task)
-                WaitFor(Function() saving.IsCompleted)
+                TestDatabase.Pump(Function() saving.IsCompleted)
                 saving.Wait()
             Next
         End Using
@@ -197,7 +178,7 @@ Public Class Ccs2FormsTests
             upload.btnList.PerformClick()
             Assert.Equal(4D, CDec(Table(upload.grdClaims).Rows.Cast(Of DataRow).Single()("Hours")))
             upload.btnUpload.PerformClick()
-            WaitFor(Function() upload.pnTop.Enabled)
+            TestDatabase.Pump(Function() upload.pnTop.Enabled)
             Assert.Equal("1 of 1 claim(s) made.", upload.lblStatus.Text)
         End Using
         Dim claimId = CStr(gblDBConnector.GetSQLValue($"Select ISCaseClaimId From AccountTransactions Where ISCaseID = '{caseId}' And ISHoursUploadedDate Is Not Null"))
@@ -208,11 +189,11 @@ Public Class Ccs2FormsTests
             query.cboCaseId.Text = caseId
             query.dtpWeekEnding.Value = Monday(1).AddDays(6)
             query.btnQuery.PerformClick()
-            WaitFor(Function() query.pnTop.Enabled AndAlso query.grdClaims.DataSource IsNot Nothing)
+            TestDatabase.Pump(Function() query.pnTop.Enabled AndAlso query.grdClaims.DataSource IsNot Nothing)
             Assert.Equal("Submitted", Table(query.grdClaims).Rows.Cast(Of DataRow).Single()("ISCaseClaimStatus"))
             query.btnCancelClaim.PerformClick()
-            WaitFor(Function() query.pnTop.Enabled AndAlso messages.Any(Function(m) m.StartsWith("Successful")))
-            WaitFor(Function() $"{Table(query.grdClaims).Rows(0)("ISCaseClaimStatus")}" = "Cancelled")
+            TestDatabase.Pump(Function() query.pnTop.Enabled AndAlso messages.Any(Function(m) m.StartsWith("Successful")))
+            TestDatabase.Pump(Function() $"{Table(query.grdClaims).Rows(0)("ISCaseClaimStatus")}" = "Cancelled")
         End Using
         Using cases As New frmISCasesViewer
             cases.Show()
@@ -222,7 +203,7 @@ Public Class Ccs2FormsTests
         Using innovation As New frmQryISInnovationCasesv2
             innovation.Show()
             innovation.btnQuery.PerformClick()
-            WaitFor(Function() innovation.pnTop.Enabled)
+            TestDatabase.Pump(Function() innovation.pnTop.Enabled)
             Assert.Equal("0 case claim(s), 0 payment(s).", innovation.lblStatus.Text)
         End Using
     End Sub
@@ -251,7 +232,7 @@ Public Class Ccs2FormsTests
             Application.DoEvents()
             grid.CurrentCell = grid.Rows(1).Cells(0)
             vacancies.btnUpload.PerformClick()
-            WaitFor(Function() vacancies.pnTop.Enabled)
+            TestDatabase.Pump(Function() vacancies.pnTop.Enabled)
             Assert.Equal("2 vacancy line(s) uploaded.", vacancies.lblStatus.Text)
         End Using
         Assert.Equal(2, CInt(gblDBConnector.GetSQLValue("Select Count(*) From MyChildVacancies Where VacancyAvailable = 'Y'")))
@@ -269,7 +250,7 @@ Public Class Ccs2FormsTests
                 Table(details.grdFees).Rows.Add(fee)
             Next
             details.btnUpload.PerformClick()
-            WaitFor(Function() details.pnTop.Enabled)
+            TestDatabase.Pump(Function() details.pnTop.Enabled)
             Assert.Equal("The details were uploaded.", details.lblStatus.Text)
         End Using
         Assert.Equal("office@wattle.test", gblDBConnector.GetSQLValue("Select ContactEmail From MyChildDetails"))
@@ -288,16 +269,16 @@ Public Class Ccs2FormsTests
         Assert.True(created.Success)
         Using list As New frmCCSFeeReductionList
             list.Show()
-            WaitFor(Function() list.pnTop.Enabled AndAlso list.grdFeeReductions.DataSource IsNot Nothing)
+            TestDatabase.Pump(Function() list.pnTop.Enabled AndAlso list.grdFeeReductions.DataSource IsNot Nothing)
             list.txtEnrolmentId.Text = enrolmentId
             list.btnList.PerformClick()
-            WaitFor(Function() list.pnTop.Enabled)
+            TestDatabase.Pump(Function() list.pnTop.Enabled)
             Dim listed = Table(list.grdFeeReductions).Rows.Cast(Of DataRow).Single()
             Assert.Equal("Ash, Bea", listed("ChildName"))
             Assert.Equal(100D, CDec(listed("TotalFeeReduction")))
             list.txtCancelReason.Text = "Entered in error"
             list.btnCancelFeeReduction.PerformClick()
-            WaitFor(Function() messages.Any(Function(m) m.StartsWith("Successful")) AndAlso list.pnTop.Enabled)
+            TestDatabase.Pump(Function() messages.Any(Function(m) m.StartsWith("Successful")) AndAlso list.pnTop.Enabled)
         End Using
     End Sub
 
@@ -316,11 +297,11 @@ Public Class Ccs2FormsTests
             End Sub
         Using debts As New frmDebtManagement
             debts.Show()
-            WaitFor(Function() debts.pnTop.Enabled AndAlso debts.grdDebts.DataSource IsNot Nothing)
+            TestDatabase.Pump(Function() debts.pnTop.Enabled AndAlso debts.grdDebts.DataSource IsNot Nothing)
             Dim row = debts.grdDebts.Rows.Cast(Of DataGridViewRow).Single(Function(r) $"{r.Cells("DebtId").Value}" = debtId)
             debts.grdDebts.CurrentCell = row.Cells(0)
             debts.btnSubmitArrangement.PerformClick()
-            WaitFor(Function() debts.pnTop.Enabled AndAlso Table(debts.grdArrangements).Rows.Count > 0)
+            TestDatabase.Pump(Function() debts.pnTop.Enabled AndAlso Table(debts.grdArrangements).Rows.Count > 0)
             Assert.Equal("PENDIN", Table(debts.grdArrangements).Rows(0)("Status"))
             Assert.Equal("P2P", Table(debts.grdArrangements).Rows(0)("ArrangementType"))
         End Using
@@ -363,7 +344,7 @@ Public Class Ccs2FormsTests
             importer.txtStartWeek.Text = clsYearWeekDates.GetYWFromDate(Monday(4))
             importer.txtEndWeek.Text = clsYearWeekDates.GetYWFromDate(Monday(1))
             importer.btnImport.PerformClick()
-            WaitFor(Function() importer.pnTop.Enabled)
+            TestDatabase.Pump(Function() importer.pnTop.Enabled)
             Assert.Equal("1 session report(s) found, 1 week(s) imported.", importer.lblStatus.Text)
         End Using
         Assert.Equal(clsYearWeekDates.GetYWFromDate(Monday(2)), gblDBConnector.GetSQLValue("Select YearWeek From AccountTransactions Where LatestAttendanceUploadToGovDate Is Not Null"))
@@ -380,7 +361,7 @@ Public Class Ccs2FormsTests
             Assert.Equal(100D, CDec(listed("CurrentFee")))
             Assert.Equal(120D, CDec(listed("NewFee")))
             update.btnUpdate.PerformClick()
-            WaitFor(Function() update.pnTop.Enabled)
+            TestDatabase.Pump(Function() update.pnTop.Enabled)
             Assert.Equal("1 enrolment(s) updated and submitted to CCS.", update.lblStatus.Text)
         End Using
         Assert.Equal(120D, CDec(gblDBConnector.GetSQLValue($"Select standardAmount From CCSEnrolmentSessions Where enrolmentGuid = '{enrolmentGuid}'")))
@@ -399,17 +380,17 @@ Public Class Ccs2FormsTests
         Using correspondence As New frmCCSCorrespondenceList
             correspondence.Show()
             correspondence.btnListServiceCorrespondence.PerformClick()
-            WaitFor(Function() correspondence.pnTop.Enabled AndAlso correspondence.grdCorrespondence.DataSource IsNot Nothing)
+            TestDatabase.Pump(Function() correspondence.pnTop.Enabled AndAlso correspondence.grdCorrespondence.DataSource IsNot Nothing)
             Dim row = correspondence.grdCorrespondence.Rows.Cast(Of DataGridViewRow).Single(Function(r) $"{r.Cells("Subject").Value}" = subject)
             correspondence.grdCorrespondence.CurrentCell = row.Cells(0)
             correspondence.btnOpenAttachment.PerformClick()
-            WaitFor(Function() correspondence.pnTop.Enabled AndAlso correspondence.lblStatus.Text.StartsWith("Attachment saved to "))
+            TestDatabase.Pump(Function() correspondence.pnTop.Enabled AndAlso correspondence.lblStatus.Text.StartsWith("Attachment saved to "))
             Assert.Equal(content, IO.File.ReadAllBytes(correspondence.lblStatus.Text.Substring("Attachment saved to ".Length)))
         End Using
         Using notifications As New frmCCSMessages
             notifications.Show()
             notifications.btnListServiceMessages.PerformClick()
-            WaitFor(Function() notifications.SplitContainer1.Enabled AndAlso notifications.gdNotifications.DataSource IsNot Nothing)
+            TestDatabase.Pump(Function() notifications.SplitContainer1.Enabled AndAlso notifications.gdNotifications.DataSource IsNot Nothing)
             Assert.Contains(DirectCast(notifications.gdNotifications.DataSource, DataTable).AsEnumerable(), Function(r) $"{r("subject")}" = $"Notice {subject}")
         End Using
     End Sub
@@ -419,13 +400,13 @@ Public Class Ccs2FormsTests
         Activate()
         Using provider As New frmCCSProviderDetails
             provider.Show()
-            WaitFor(Function() provider.pnTop.Enabled AndAlso provider.lblStatus.Text.EndsWith("service(s)."))
+            TestDatabase.Pump(Function() provider.pnTop.Enabled AndAlso provider.lblStatus.Text.EndsWith("service(s)."))
             Assert.Equal(ProviderId, provider.txtProviderId.Text)
             Assert.Contains(Table(provider.grdServices).AsEnumerable(), Function(r) $"{r("ServiceName")}" = "Stand-in Early Learning Centre")
         End Using
         Using service As New frmCCSServiceDetails
             service.Show()
-            WaitFor(Function() service.pnTop.Enabled AndAlso service.lblStatus.Text = "Service read from CCS.")
+            TestDatabase.Pump(Function() service.pnTop.Enabled AndAlso service.lblStatus.Text = "Service read from CCS.")
             Assert.Equal("Stand-in Early Learning Centre", service.txtServiceName.Text)
             Assert.Equal(ProviderId, service.txtProviderId.Text)
         End Using
@@ -439,7 +420,7 @@ Public Class Ccs2FormsTests
         IO.File.WriteAllBytes(document, Encoding.ASCII.GetBytes("%PDF-1.4 check"))
         Using users As New frmUsersDetail
             users.Show()
-            WaitFor(Function() users.dgvUsers.Rows.Count = 2 AndAlso users.gdUserRoles.DataSource IsNot Nothing)
+            TestDatabase.Pump(Function() users.dgvUsers.Rows.Count = 2 AndAlso users.gdUserRoles.DataSource IsNot Nothing)
             Dim kim = users.dgvUsers.Rows.Cast(Of DataGridViewRow).Single(Function(r) $"{DirectCast(r.DataBoundItem, DataRowView)("Login")}" = "kim")
             users.dgvUsers.CurrentCell = kim.Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
             users.btnCCSLinkNewUser.PerformClick()
@@ -450,9 +431,9 @@ Public Class Ccs2FormsTests
             users.ctrlSupportingDocuments.AddDocument("AM0007", document)
             users.tcUserDetails.SelectedTab = users.tpGeneralDetails
             users.btnUploadGeneralDetails.PerformClick()
-            WaitFor(Function() messages.Any())
+            TestDatabase.Pump(Function() messages.Any())
             users.btnSave.PerformClick()
-            WaitFor(Function() $"{gblDBConnector.GetSQLValue("Select CCSFirstname From UserDetails Where Login = 'kim'")}" = "Kim")
+            TestDatabase.Pump(Function() $"{gblDBConnector.GetSQLValue("Select CCSFirstname From UserDetails Where Login = 'kim'")}" = "Kim")
         End Using
         Assert.StartsWith("Successful: The request was submitted successfully.", messages.Single())
         Assert.Contains(ProviderNotifications(), Function(n) n.Subject.StartsWith($"Supporting document {IO.Path.GetFileName(document)} received for person"))

@@ -42,15 +42,6 @@ Public Class CcsFormsTests
         Next
     End Sub
 
-    Private Shared Sub WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 30)
-        Dim until = Date.Now.AddSeconds(seconds)
-        While Not condition()
-            If Date.Now > until Then Throw New TimeoutException()
-            Application.DoEvents()
-            Thread.Sleep(20)
-        End While
-    End Sub
-
     Private Shared Function Monday(weeksAgo As Integer) As Date
         Return DateTimeUtils.GetMondayFromWeek(Date.Today).AddDays(-7 * weeksAgo)
     End Function
@@ -69,13 +60,13 @@ Public Class CcsFormsTests
         wizard.txtDeviceName.Text = "Device" & Guid.NewGuid().ToString("N").Substring(0, 8)
         wizard.txtActivationCode.Text = Guid.NewGuid().ToString("N").Substring(0, 10)
         wizard.btnRegisterDevice.PerformClick()
-        WaitFor(Function() Not wizard.pnTransparentPanel.Visible AndAlso (wizard.pnStep2.Visible OrElse wizard.lblStep1Status.Text <> ""))
+        TestDatabase.Pump(Function() Not wizard.pnTransparentPanel.Visible AndAlso (wizard.pnStep2.Visible OrElse wizard.lblStep1Status.Text <> ""))
         Assert.True(wizard.lblStep1Status.Text = "", wizard.lblStep1Status.Text)
         DirectCast(wizard.pnServiceOptions.Controls(0), RadioButton).Checked = True
         DirectCast(wizard.pnUserOptions.Controls(0), RadioButton).Checked = True
         For Each stepName In {"UpdateUserDetails", "UpdateCentreDetails"}
             Dim saving = DirectCast(GetType(frmKindyManagerCCSActivation).GetMethod(stepName, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(wizard, Nothing), Task)
-            WaitFor(Function() saving.IsCompleted)
+            TestDatabase.Pump(Function() saving.IsCompleted)
             saving.Wait()
         Next
         Assert.True(clsCentreDetails.RefreshCentreDetails(), String.Join(Environment.NewLine, messages))
@@ -113,7 +104,7 @@ Public Class CcsFormsTests
             arrangement.btnGeneAutom.PerformClick()
             arrangement.txtStartDate.Text = $"{Monday(5):dd/MM/yyyy}"
             arrangement.btnSubmit.PerformClick()
-            WaitFor(Function() arrangement.txtEnrolmentID.Text <> "" OrElse messages.Any(Function(m) m.StartsWith("Unsuccessful")))
+            TestDatabase.Pump(Function() arrangement.txtEnrolmentID.Text <> "" OrElse messages.Any(Function(m) m.StartsWith("Unsuccessful")))
             Assert.Empty(messages.Where(Function(m) m.StartsWith("Unsuccessful")))
             Dim enrolmentId = arrangement.txtEnrolmentID.Text
             arrangement.Close()
@@ -142,7 +133,7 @@ Public Class CcsFormsTests
         upload.txtYearWeek.Text = yearWeek
         upload.btnList.PerformClick()
         upload.btnUpload.PerformClick()
-        WaitFor(Function() upload.pnTop.Enabled)
+        TestDatabase.Pump(Function() upload.pnTop.Enabled)
         Return upload
     End Function
 
@@ -195,7 +186,7 @@ Public Class CcsFormsTests
         Using list As New frmCCSEnrolmentEntitlementList
             list.Show()
             list.btnRefreshEntitlements.PerformClick()
-            WaitFor(Function() list.pnTop.Enabled)
+            TestDatabase.Pump(Function() list.pnTop.Enabled)
             Dim row = DirectCast(list.grdEntitlements.DataSource, DataTable).Rows(0)
             Assert.Equal(85D, CDec(row("EntitlementPercentage")))
             Assert.Equal(100D, CDec(row("EntitlementMaximumHours")))
@@ -234,12 +225,12 @@ Public Class CcsFormsTests
             reports.Show()
             reports.cboEnrolments.SelectedValue = enrolmentId
             reports.btnList.PerformClick()
-            WaitFor(Function() reports.grdSessionReports.DataSource IsNot Nothing)
+            TestDatabase.Pump(Function() reports.grdSessionReports.DataSource IsNot Nothing)
             Dim listed = DirectCast(reports.grdSessionReports.DataSource, DataTable)
             Assert.Equal("Processed", listed.Rows(0)("Status"))
             Assert.Equal(360D, CDec(listed.Rows(0)("Fees")))
             reports.btnWithdraw.PerformClick()
-            WaitFor(Function() reports.grdSessionReports.DataSource IsNot listed)
+            TestDatabase.Pump(Function() reports.grdSessionReports.DataSource IsNot listed)
             Assert.Equal("Withdrawn - Processed", DirectCast(reports.grdSessionReports.DataSource, DataTable).Rows(0)("Status"))
         End Using
         Assert.Equal(0, CInt(gblDBConnector.GetSQLValue($"Select Count(*) From AccountTransactions Where YearWeek = '{yearWeek}' And LatestAttendanceUploadToGovDate Is Not Null")))
@@ -255,7 +246,7 @@ Public Class CcsFormsTests
         Using payments As New frmCCSPayments
             payments.Show()
             payments.btnDownloadPayments.PerformClick()
-            WaitFor(Function() payments.pnTop.Enabled)
+            TestDatabase.Pump(Function() payments.pnTop.Enabled)
             Dim lines = DirectCast(payments.grdPayments.DataSource, DataTable).Select($"EnrolmentId = '{enrolmentId}'")
             ' 85% of the week's 360.00, less 5% withheld.
             Assert.Equal(290.7D, CDec(lines.Single()("Amount")))
@@ -274,7 +265,7 @@ Public Class CcsFormsTests
             percentage.txtChildCRN.Text = childCrn
             percentage.dtpChildDateOfBirth.Value = #3/4/2021#
             percentage.btnReadPercentage.PerformClick()
-            WaitFor(Function() percentage.btnReadPercentage.Enabled)
+            TestDatabase.Pump(Function() percentage.btnReadPercentage.Enabled)
             Assert.Equal("0%", percentage.txtPercentage.Text)
 
             Using certificates As New frmCWBCertificates
@@ -296,14 +287,14 @@ Public Class CcsFormsTests
                     End Sub
                 fill.Start()
                 certificates.btnSubmitNewCertificate.PerformClick()
-                WaitFor(Function() certificates.grdCertificates.DataSource IsNot Nothing)
+                TestDatabase.Pump(Function() certificates.grdCertificates.DataSource IsNot Nothing)
                 fill.Dispose()
                 Dim listed = DirectCast(certificates.grdCertificates.DataSource, DataTable).Select($"ChildCRN = '{childCrn}'").Single()
                 Assert.Equal("Approved", listed("CertificateStatus"))
             End Using
 
             percentage.btnReadPercentage.PerformClick()
-            WaitFor(Function() percentage.btnReadPercentage.Enabled)
+            TestDatabase.Pump(Function() percentage.btnReadPercentage.Enabled)
             Assert.Equal("20%", percentage.txtPercentage.Text)
         End Using
     End Sub
@@ -337,7 +328,7 @@ Public Class CcsFormsTests
             sync.txtStartWeek.Text = yearWeek
             sync.txtEndWeek.Text = yearWeek
             sync.btnSync.PerformClick()
-            WaitFor(Function() sync.lblProgress.Text = "Sync Completed" OrElse messages.Any(Function(m) m.StartsWith("Unsuccessful")))
+            TestDatabase.Pump(Function() sync.lblProgress.Text = "Sync Completed" OrElse messages.Any(Function(m) m.StartsWith("Unsuccessful")))
         End Using
         ' 85% of the week's 360.00, to the service and the part withheld for the family.
         Assert.Equal(306D, CDec(gblDBConnector.GetSQLValue($"Select TotalCCSAmount From CCSSessionSubsidies Where EnrolmentId = '{enrolmentId}' And YearWeek = '{yearWeek}'")))
@@ -354,7 +345,7 @@ Public Class CcsFormsTests
         Dim preview As String
         Using statement As New frmSessionSubsidyFamilySelector
             statement.Show()
-            WaitFor(Function() statement.mnChildren.Items.Count > 0)
+            TestDatabase.Pump(Function() statement.mnChildren.Items.Count > 0)
             statement.txtYearWeekStart.Text = yearWeek
             statement.txtYearWeekEnd.Text = yearWeek
             preview = ReadPreview(Sub() statement.btnGenerate.PerformClick())

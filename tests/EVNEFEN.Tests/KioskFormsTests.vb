@@ -54,15 +54,6 @@ Public Class KioskFormsTests
         Next
     End Sub
 
-    Private Shared Sub WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 30)
-        Dim until = Date.Now.AddSeconds(seconds)
-        While Not condition()
-            If Date.Now > until Then Throw New TimeoutException()
-            Application.DoEvents()
-            Thread.Sleep(20)
-        End While
-    End Sub
-
     <Fact>
     Public Sub BackupWritesAZipThatRestoreTakesBack()
         Dim folder = Path.Combine(Path.GetTempPath(), "evnefen-backup-" & Guid.NewGuid().ToString("N"))
@@ -76,7 +67,7 @@ Public Class KioskFormsTests
 
         Using restore As New frmRestoreDatabase
             restore.Show()
-            WaitFor(Function() restore.Enabled)
+            TestDatabase.Pump(Function() restore.Enabled)
             ' The zip picked in the restore's Open File dialog.
             GetType(frmRestoreDatabase).GetField("selectedFilePath", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(restore, zip)
             GetType(frmRestoreDatabase).GetField("databaseFileName", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(restore, gblXMLDB.DatabaseName)
@@ -109,7 +100,7 @@ Public Class KioskFormsTests
             routines.chkTransactionsGuids.Checked = True
             routines.chkCCSPayments.Checked = True
             routines.btnStart.PerformClick()
-            WaitFor(Function() routines.lblStatus.Text = "Finished" OrElse messages.Any())
+            TestDatabase.Pump(Function() routines.lblStatus.Text = "Finished" OrElse messages.Any())
         End Using
         Assert.Empty(messages)
         Assert.Equal(childGuid, gblDBConnector.GetSQLValue("Select ChildGUID From Transactions"))
@@ -143,7 +134,7 @@ Public Class KioskFormsTests
         Using main As New frmMDIParent()
             ' The start-up steps that read the admin server's kiosk answer and rebuild the menu.
             Dim fetch = DirectCast(GetType(frmMDIParent).GetMethod("FetchCentreDetailsFromAdminServer", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, Nothing), Task)
-            WaitFor(Function() fetch.IsCompleted)
+            TestDatabase.Pump(Function() fetch.IsCompleted)
             GetType(frmMDIParent).GetMethod("RefreshFormOptions", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, Nothing)
             main.tsbKiosk.PerformClick()
         End Using
@@ -183,7 +174,7 @@ Public Class KioskFormsTests
             upload.txtStartYW.Text = Week
             upload.lbClasses.SetSelected(0, True)
             upload.butNewExport.PerformClick()
-            WaitFor(Function() messages.Any())
+            TestDatabase.Pump(Function() messages.Any())
         End Using
         Assert.Contains("Data Submitted", messages.Single())
 
@@ -197,7 +188,7 @@ Public Class KioskFormsTests
             list.Show()
             list.txtYearWeek.Text = Week
             list.btnRefresh.PerformClick()
-            WaitFor(Function() list.grdBookings.Rows.Count > 0)
+            TestDatabase.Pump(Function() list.grdBookings.Rows.Count > 0)
             Assert.Equal("08:05", list.grdBookings.Rows(0).Cells("colSignIn").Value)
         End Using
 
@@ -205,7 +196,7 @@ Public Class KioskFormsTests
             download.Show()
             download.txtYearWeek.Text = Week
             download.btnStart.PerformClick()
-            WaitFor(Function() download.lstLog.Items.Contains("Attendances downloaded successfully."))
+            TestDatabase.Pump(Function() download.lstLog.Items.Contains("Attendances downloaded successfully."))
         End Using
         Assert.Equal(Monday.AddHours(14).AddMinutes(55), CDate(gblDBConnector.GetSQLValue($"Select SignedTimeOut From AccountTransactions Where AccountTransactionsGuid = '{bookingGuid}'")))
     End Sub

@@ -71,15 +71,6 @@ Public Class ReportFormsTests
         Next
     End Sub
 
-    Private Shared Sub WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 30)
-        Dim until = Date.Now.AddSeconds(seconds)
-        While Not condition()
-            If Date.Now > until Then Throw New TimeoutException()
-            Application.DoEvents()
-            Thread.Sleep(20)
-        End While
-    End Sub
-
     ''' <summary>
     ''' Runs the action; the report viewer it opens is printed from its tool bar and closed. The
     ''' printed document as lines.
@@ -98,7 +89,7 @@ Public Class ReportFormsTests
         timer.Start()
         Try
             action()
-            WaitFor(Function() printed().Length > before.Length)
+            TestDatabase.Pump(Function() printed().Length > before.Length)
         Finally
             timer.Dispose()
         End Try

@@ -40,15 +40,6 @@ Public Class StartToMenuTests
         Next
     End Sub
 
-    Private Shared Sub WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 30)
-        Dim until = Date.Now.AddSeconds(seconds)
-        While Not condition()
-            If Date.Now > until Then Throw New TimeoutException()
-            Application.DoEvents()
-            Thread.Sleep(20)
-        End While
-    End Sub
-
     Private Shared Sub AddFamily(family As String, child As String)
         gblDBConnector.ExecuteNonQuery($"Insert Into Families (FamilyGuid, GuardiansSurname, GuardiansFirstName, EMail, Visible) Values ('{family}', 'Ash', 'Ann', 'ann@example.com', True)")
         gblDBConnector.ExecuteNonQuery($"Insert Into Children (ChildrenGuid, FamilyGuid, Firstname, Surname, Visible) Values ('{child}', '{family}', 'Bea', 'Ash', True)")
@@ -67,7 +58,7 @@ Public Class StartToMenuTests
         Using main As New frmMDIParent
             main.Show()
             ' The start-up tasks run once the window shows; the kiosk menu is set from the admin's answer.
-            WaitFor(Function() Bootstrap.Container IsNot Nothing AndAlso Not main.tsmiKioskUpload.Enabled)
+            TestDatabase.Pump(Function() Bootstrap.Container IsNot Nothing AndAlso Not main.tsmiKioskUpload.Enabled)
             Assert.Contains("Logged On As: Sam", main.Text)
             Assert.True(main.tlsKM.Visible)
             Assert.True(main.tlsCCS.Visible)
@@ -114,9 +105,9 @@ Public Class StartToMenuTests
             form.txtCCSDeviceName.Text = "DEV" & Guid.NewGuid().ToString("N").Substring(0, 8)
             form.txtCCSDeviceActivationCode.Text = "1234567890"
             form.txtCCSDeviceOrgId.Text = "2215330321"
-            WaitFor(Function() form.btnCCSRegisterDevice.CanSelect)
+            TestDatabase.Pump(Function() form.btnCCSRegisterDevice.CanSelect)
             form.btnCCSRegisterDevice.PerformClick()
-            WaitFor(Function() form.lblCCSDeviceRegStatus.Text = "Activated", 60)
+            TestDatabase.Pump(Function() form.lblCCSDeviceRegStatus.Text = "Activated", 60)
 
             form.btnSave.PerformClick()
             Assert.Empty(messages)
