@@ -37,10 +37,12 @@ Public Class clsYearWeekDates
     End Function
 
     ''' <summary>
-    ''' The Monday that starts the year-week.
+    ''' The Monday that starts the year-week. A date's text (frmThirdPartyStatements passes its
+    ''' From label, "12/12/2022") gives the Monday of that date's week.
     ''' </summary>
     Public Shared Function GetMondayDateFromYW(yearWeek As String) As Date
         Dim yw As String = yearWeek.Trim
+        If yw.Length <> 4 Then Return GetMondayDateFromDate(CDate(yw))
         Return GetFirstMondayOfYear(2000 + CInt(yw.Substring(0, 2))).AddDays(7 * (CInt(yw.Substring(2, 2)) - 1))
     End Function
 

@@ -51,7 +51,7 @@ Public Class FeesFormsTests
     ''' A family (Ann Smith) with a child (Tom) booked on Mondays in a 10 hour, $100 session, with
     ''' a 50% CCS estimate; the week's booking is made from the template as the bookings screen does.
     ''' </summary>
-    Private Function BookChild(Optional thirdParty As String = Nothing, Optional thirdPartyAmount As Decimal = 0D) As (Family As String, Child As String)
+    Private Function BookChild(Optional thirdParty As String = Nothing, Optional thirdPartyAmount As Decimal = 0D, Optional additionalFee As Decimal = 0D) As (Family As String, Child As String)
         Dim family = Guid.NewGuid().ToString(), child = Guid.NewGuid().ToString(), room = Guid.NewGuid().ToString(), session = Guid.NewGuid().ToString()
         Insert("Families", "FamilyGuid", family, "GuardiansSurname", "Smith", "GuardiansFirstName", "Ann", "EMail", "ann@smith.test", "Visible", True)
         Insert("Children", "ChildrenGuid", child, "FamilyGuid", family, "Surname", "Smith", "FirstName", "Tom", "Visible", True,
@@ -59,13 +59,13 @@ Public Class FeesFormsTests
         Insert("Classifications", "ClassificationsGuid", room, "TypeID", CInt(TypeOfClassification.ClassType), "Code", "NUR", "Name", "Nursery", "Visible", True, "TypeOfCare", 0)
         Insert("Sessions", "SessionsGuid", session, "ClassGuid", room, "Name", "Full Day", "Hours", 10D, "Cost", 100D, "Visible", True)
         Insert("BookingsTemplate", "BookingsTemplateGuid", Guid.NewGuid().ToString(), "ChildGuid", child, "DayOfWeekNo", 1, "SessionGuid", session, "TypeOfCare", 0,
-               "ThirdPartyGuid", If(thirdParty, CObj(DBNull.Value)), "ThirdPartyAmount", thirdPartyAmount)
+               "ThirdPartyGuid", If(thirdParty, CObj(DBNull.Value)), "ThirdPartyAmount", thirdPartyAmount, "AdditionalFeeAmount", additionalFee)
         Call New BookingManager().GenerateBookingsFromTemplate(child, family, week)
         Return (family, child)
     End Function
 
-    Private Function GenerateFees() As (Family As String, Child As String)
-        Dim booked = BookChild()
+    Private Function GenerateFees(Optional additionalFee As Decimal = 0D) As (Family As String, Child As String)
+        Dim booked = BookChild(additionalFee:=additionalFee)
         Call New AccountFeeGenerator With {.Monday = True}.GenerateFeesForYearWeek(week)
         Return booked
     End Function
@@ -230,7 +230,8 @@ Public Class FeesFormsTests
         ' The statement options take weeks up to 2251 only.
         week = "2210"
         clsCentreDetails.CentreYearWeek = week
-        GenerateFees()
+        ' The session carries a $5 additional fee: the account's week is $105.
+        GenerateFees(5D)
         Dim listener As New TcpListener(IPAddress.Loopback, 0)
         listener.Start()
         Try
@@ -256,6 +257,7 @@ Public Class FeesFormsTests
                                 pdf = IO.File.ReadAllBytes(preview.PdfPath)
                                 preview.Close()
                             End Sub)
+                            options.chkSummary.Checked = True
                             options.butPrint.PerformClick()
                         End Using
                     End Sub)
@@ -266,6 +268,7 @@ Public Class FeesFormsTests
                 End Using
             End Using
             Assert.Contains("Tom", previewed)
+            Assert.True(previewed.Contains("$0.00 | $105.00 | $0.00 | $105.00"), previewed)
             Assert.Equal("%PDF", Text.Encoding.ASCII.GetString(pdf, 0, 4))
             Assert.True(mail.Wait(30000), "no mail reached the SMTP listener")
             Assert.Contains("ann@smith.test", mail.Result)
@@ -334,6 +337,11 @@ Public Class FeesFormsTests
         Insert("Classifications", "ClassificationsGuid", Guid.NewGuid().ToString(), "TypeID", CInt(TypeOfClassification.PaymentType), "Code", "EFT", "Name", "EFT", "Visible", True)
         Dim booked = BookChild(payer, 40D)
         Call New AccountFeeGenerator With {.Monday = True}.GenerateFeesForYearWeek(week)
+        ' Another payer's share of another session of the child is not this payer's to pay.
+        Dim other = Guid.NewGuid().ToString()
+        Insert("ThirdParties", "ThirdPartiesGuid", other, "Organisation", "Health Fund", "FirstName", "Jo", "Surname", "Kay", "Visible", True)
+        Insert("AccountTransactions", "AccountTransactionsGUID", Guid.NewGuid().ToString(), "ChildGuid", booked.Child, "FamilyGuid", booked.Family, "EntryType", CInt(EntryTypes.Fee),
+               "Amount", 100D, "FeeGenerated", True, "ThirdPartyGuid", other, "ThirdPartyAmount", 25D, "YearWeek", week, "TransDate", clsYearWeekDates.GetMondayDateFromYW(week))
         Using form As New frmThirdPartyPayments
             form.Show()
             Dim view = form.grdChildren
@@ -344,6 +352,36 @@ Public Class FeesFormsTests
             Assert.Equal(0D, view.Rows(0).Cells("Owing").Value)
         End Using
         Assert.Equal(40D, DecCheck(Value($"Select Amount From AccountTransactions Where EntryType = {CInt(EntryTypes.ThirdPartyPayment)} And ThirdPartyGuid = '{payer}' And ChildGuid = '{booked.Child}'")))
+    End Sub
+
+    <Fact>
+    Public Sub ThirdPartyStatementIsPrintedForTheWeeks()
+        ' The statement window takes weeks up to 2251 only.
+        week = "2210"
+        Dim payer = Guid.NewGuid().ToString()
+        Insert("CentreDetails", "Name", "Test Centre")
+        Insert("ThirdParties", "ThirdPartiesGuid", payer, "Organisation", "Council", "FirstName", "Ben", "Surname", "Lee", "Visible", True)
+        BookChild(payer, 40D)
+        Call New AccountFeeGenerator With {.Monday = True}.GenerateFeesForYearWeek(week)
+        Dim printer = Path.Combine(Path.GetTempPath(), "evnefen-tests", Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("PRINTER_FOLDER", printer)
+        Try
+            Using form As New frmThirdPartyStatements
+                form.Show()
+                form.txtFromWeekNo.Text = week
+                form.txtToWeekNo.Text = week
+                form.DgvThirdParties.Rows(0).Cells("PrintStatement").Value = True
+                form.btnPrint.PerformClick()
+                Using viewer = Application.OpenForms.OfType(Of frmReportsViewer)().Single()
+                    viewer.crViewer.Controls.OfType(Of ToolStrip)().Single().Items.Cast(Of ToolStripItem)().Single(Function(i) i.Text = "Print").PerformClick()
+                End Using
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("PRINTER_FOLDER", Nothing)
+        End Try
+        Dim printed = File.ReadAllText(Directory.GetFiles(Path.Combine(printer, "Default")).Single())
+        Assert.Contains("Opening Balance", printed)
+        Assert.Contains("Full Day", printed)
     End Sub
 
     <Fact>

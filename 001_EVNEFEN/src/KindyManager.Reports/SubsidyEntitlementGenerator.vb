@@ -177,14 +177,14 @@ Namespace Global.KindyManager.Reports.SubsidyReport
             For Each record In account.Records
                 balance += SignedAmount(record)
                 AddRow(table, $"{record.Date:dd/MM/yyyy}", If(String.IsNullOrWhiteSpace(record.ShortDescription), record.Description, record.ShortDescription),
-                       If(record.SessionHours <> 0, $"{record.SessionHours:0.00}", ""), $"{record.Amount:C}{record.AmountSufix}")
+                       If(record.SessionHours <> 0, $"{record.SessionHours:0.00}", ""), $"{record.Amount + record.AdditionalFee:C}{record.AmountSufix}")
             Next
             AddRow(table, "", "Balance", "", $"{balance:C}")
         End Sub
 
-        ''' <summary>Sundry (payments, refunds as negative) and third-party records are credits; the rest are charges.</summary>
+        ''' <summary>Sundry (payments, refunds as negative) and third-party records are credits; the rest are charges, with their additional fee as the account counts it.</summary>
         Private Shared Function SignedAmount(record As AccountTransactionRecord) As Decimal
-            Return If(record.Type = AccountTransactionType.Sundry OrElse record.Type = AccountTransactionType.ThirdParty, -record.Amount, record.Amount)
+            Return If(record.Type = AccountTransactionType.Sundry OrElse record.Type = AccountTransactionType.ThirdParty, -record.Amount, record.Amount + record.AdditionalFee)
         End Function
 
         Private Shared Function FormatTime(value As TimeSpan?) As String
