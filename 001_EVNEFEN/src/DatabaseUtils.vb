@@ -27,7 +27,8 @@ Public Module DatabaseUtils
             Dim keys As String() = If(keyColumns, {"ID"})
             Dim columns = table.Columns.Cast(Of DataColumn)().Where(Function(c) dbColumns.Contains(c.ColumnName)).ToList()
             Dim keyCols = columns.Where(Function(c) keys.Contains(c.ColumnName, StringComparer.OrdinalIgnoreCase)).ToList()
-            Dim valueCols = columns.Except(keyCols).ToList()
+            ' The table's own key, the autoincrement ID, is never updated.
+            Dim valueCols = columns.Except(keyCols).Where(Function(c) Not c.ColumnName.Equals("ID", StringComparison.OrdinalIgnoreCase)).ToList()
             Dim whereKeys As String = String.Join(" And ", keyCols.Select(Function(c) $"[{c.ColumnName}] = ?"))
 
             Using tx = cn.BeginTransaction()
@@ -50,6 +51,12 @@ Public Module DatabaseUtils
                                 keyCols.ForEach(Sub(c) cmd.Parameters.AddWithValue("@key" & c.ColumnName, row(c, DataRowVersion.Original)))
                         End Select
                         cmd.ExecuteNonQuery()
+                        ' An inserted row keeps the ID the database gave it.
+                        If row.RowState = DataRowState.Added AndAlso table.Columns.Contains("ID") AndAlso IsDBNull(row("ID")) Then
+                            cmd.CommandText = "Select @@IDENTITY"
+                            cmd.Parameters.Clear()
+                            row("ID") = cmd.ExecuteScalar()
+                        End If
                     End Using
                 Next
                 tx.Commit()

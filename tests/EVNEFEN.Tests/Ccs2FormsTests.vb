@@ -252,8 +252,13 @@ Public Class Ccs2FormsTests
             details.btnUpload.PerformClick()
             TestDatabase.Pump(Function() details.pnTop.Enabled)
             Assert.Equal("The details were uploaded.", details.lblStatus.Text)
+            ' Saved again in the same window: the rows just inserted are updated.
+            details.txtContactPhone.Text = "07 5555 0101"
+            details.btnSave.PerformClick()
+            Assert.Equal("The details were saved.", details.lblStatus.Text)
         End Using
         Assert.Equal("office@wattle.test", gblDBConnector.GetSQLValue("Select ContactEmail From MyChildDetails"))
+        Assert.Equal("07 5555 0101", gblDBConnector.GetSQLValue("Select ContactPhone From MyChildDetails"))
         Dim published = ProviderNotifications().Select(Function(n) n.Subject).ToList()
         Assert.Contains($"Service {ServiceId} vacancies published", published)
         Assert.Contains($"Service {ServiceId} servicedetails published", published)
