@@ -313,9 +313,12 @@ def post_session_report(record):
         fail(400, 'SR003', 'Every session of care must fall in the reported week.')
     stamp = now()
     previous = find('sessionreports', enrolmentID=record['enrolmentID'], sessionReportStartDate=start.isoformat())
-    statuses = (previous or {}).get('Statuses', [])
     if previous:
         store['sessionreports'].remove(previous)
+        # A withdrawn report is not replaced: its resubmission is a new, live report.
+        previous = None if withdrawn(previous) else previous
+    statuses = (previous or {}).get('Statuses', [])
+    if previous:
         statuses.append({'status': 'REPLAC', 'timeStamp': stamp})
     record.update({'sessionReportStartDate': start.isoformat(), 'sessionReportEndDate': (start + timedelta(days=6)).isoformat(),
                    'initialSubmittedDateTime': (previous or {}).get('initialSubmittedDateTime', stamp), 'updatedDateTime': stamp,

@@ -323,12 +323,26 @@ Public Class CcsFormsTests
         Dim enrolmentId = SubmitEnrolment()
         Dim yearWeek = GenerateWeek(3)
         UploadWeek(yearWeek).Dispose()
+        ' The week is withdrawn and submitted again: the new report stands.
+        Using reports As New frmCCSListSessionReports
+            reports.Show()
+            reports.cboEnrolments.SelectedValue = enrolmentId
+            reports.btnList.PerformClick()
+            TestDatabase.Pump(Function() reports.grdSessionReports.DataSource IsNot Nothing)
+            Dim listed = reports.grdSessionReports.DataSource
+            reports.btnWithdraw.PerformClick()
+            TestDatabase.Pump(Function() reports.grdSessionReports.DataSource IsNot listed)
+        End Using
+        Using upload = UploadWeek(yearWeek)
+            Assert.Equal("1 of 1 session report(s) uploaded.", upload.lblStatus.Text)
+        End Using
         Using sync As New frmSessionSubsidySync
             sync.Show()
             sync.txtStartWeek.Text = yearWeek
             sync.txtEndWeek.Text = yearWeek
             sync.btnSync.PerformClick()
             TestDatabase.Pump(Function() sync.lblProgress.Text = "Sync Completed" OrElse messages.Any(Function(m) m.StartsWith("Unsuccessful")))
+            Assert.True(sync.lblProgress.Text = "Sync Completed", String.Join(" / ", messages))
         End Using
         ' 85% of the week's 360.00, to the service and the part withheld for the family.
         Assert.Equal(306D, CDec(gblDBConnector.GetSQLValue($"Select TotalCCSAmount From CCSSessionSubsidies Where EnrolmentId = '{enrolmentId}' And YearWeek = '{yearWeek}'")))
