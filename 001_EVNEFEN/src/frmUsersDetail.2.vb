@@ -79,6 +79,7 @@ Partial Public Class frmUsersDetail
         table.Columns.Add("PositionText")
         table.Columns.Add("StartDate", GetType(DateTime))
         table.Columns.Add("EndDate", GetType(DateTime))
+        table.Columns.Add("action")
         Return table
     End Function
 

@@ -8,8 +8,18 @@ Partial Public Class frmUsersDetail
     ''' being linked as a new CCS user, otherwise as an update of the linked personnel.
     ''' </summary>
     Private Function UploadCCSGeneralDetails() As Task(Of SubmitPersonnelServiceResponse)
-        If currentFormState = FormState.NewCCSUser Then Return AddCCSPersonnel()
+        If currentFormState = FormState.NewCCSUser Then Return AddCCSPersonnelKeepingId()
         Return UpdateCCSPersonnel()
+    End Function
+
+    ''' <summary>
+    ''' Adds the new personnel and puts the personnel ID the service gives it in the Personnel ID
+    ''' box, which UpdateCCSDetails stores with the user.
+    ''' </summary>
+    Private Async Function AddCCSPersonnelKeepingId() As Task(Of SubmitPersonnelServiceResponse)
+        Dim response = Await AddCCSPersonnel()
+        If response.Success Then txtPersonnelId.Text = response.Result?.PersonId
+        Return response
     End Function
 
     ' The buttons' handlers: each calls the form's own routine its text names.
@@ -35,7 +45,7 @@ Partial Public Class frmUsersDetail
         Try
             BeginLongTask()
             If sender IsNot btnCCSLinkUserToService Then
-                Dim response As SubmitPersonnelServiceResponse = Await If(sender Is btnCCSAddUserToService, AddCCSPersonnel(), UpdateCCSPersonnel())
+                Dim response As SubmitPersonnelServiceResponse = Await If(sender Is btnCCSAddUserToService, AddCCSPersonnelKeepingId(), UpdateCCSPersonnel())
                 response.ShowMessage()
             End If
             Await UpdateCCSDetails()

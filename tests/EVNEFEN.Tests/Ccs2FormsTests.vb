@@ -434,6 +434,9 @@ Public Class Ccs2FormsTests
             users.dtpUserDateOfBirth.Value = #6/7/1995#
             users.txtEmail.Text = "kim@wattle.test"
             users.ctrlSupportingDocuments.AddDocument("AM0007", document)
+            Dim role = DirectCast(users.gdUserRoles.DataSource, DataTable).NewRow()
+            role("Role") = "OPERAT" : role("StartDate") = Date.Today
+            DirectCast(users.gdUserRoles.DataSource, DataTable).Rows.Add(role)
             users.tcUserDetails.SelectedTab = users.tpGeneralDetails
             users.btnUploadGeneralDetails.PerformClick()
             TestDatabase.Pump(Function() messages.Any())
@@ -441,7 +444,10 @@ Public Class Ccs2FormsTests
             TestDatabase.Pump(Function() $"{gblDBConnector.GetSQLValue("Select CCSFirstname From UserDetails Where Login = 'kim'")}" = "Kim")
         End Using
         Assert.StartsWith("Successful: The request was submitted successfully.", messages.Single())
-        Assert.Contains(ProviderNotifications(), Function(n) n.Subject.StartsWith($"Supporting document {IO.Path.GetFileName(document)} received for person"))
+        ' The user is linked to the personnel the service made, with its role at the service.
+        Dim personId = $"{gblDBConnector.GetSQLValue("Select CCSPersonnelId From UserDetails Where Login = 'kim'")}"
+        Assert.Contains("OPERAT", Completed(Bootstrap.Container.Resolve(Of AccountManagementClient)().GetPersonnelAsync(personId)).Roles.Select(Function(r) r.Type))
+        Assert.Contains(ProviderNotifications(), Function(n) n.Subject = $"Supporting document {IO.Path.GetFileName(document)} received for person {personId}")
     End Sub
 
 End Class
