@@ -83,7 +83,7 @@ Namespace Microsoft.Office.Interop.Excel
         ''' <summary>Opens an .xlsx file: every sheet with the values of its cells.</summary>
         Public Function Open(Filename As String, Optional UpdateLinks As Object = Nothing, Optional [ReadOnly] As Object = Nothing) As Workbook
             Dim wb As New Workbook(m_app, Filename)
-            Using stream = File.OpenRead(Filename)
+            Using stream = File.OpenRead(Workbook.LocalPath(Filename))
                 For Each name In MiniExcel.GetSheetNames(stream)
                     Dim sheet = wb.Worksheets.Add()
                     sheet.Name = name
@@ -176,7 +176,7 @@ Namespace Microsoft.Office.Interop.Excel
         Public Sub SaveAs(Optional Filename As Object = Nothing, Optional FileFormat As Object = Nothing, Optional Password As Object = Nothing,
                           Optional WriteResPassword As Object = Nothing, Optional ReadOnlyRecommended As Object = Nothing,
                           Optional CreateBackup As Object = Nothing)
-            Dim target As String = If(Filename Is Nothing, m_fullName, CStr(Filename))
+            Dim target As String = LocalPath(If(Filename Is Nothing, m_fullName, CStr(Filename)))
             If File.Exists(target) Then File.Delete(target)
             Dim sheets As New Dictionary(Of String, Object)
             For Each ws As Worksheet In Worksheets
@@ -191,6 +191,15 @@ Namespace Microsoft.Office.Interop.Excel
         Public Sub Save()
             SaveAs(m_fullName)
         End Sub
+
+        ''' <summary>A Windows path rooted at a drive ("C:\KMData\x.xls") is taken from this machine's
+        ''' root ("/KMData/x.xls"), as Mono's path mapping did; other paths are left as they are.</summary>
+        Friend Shared Function LocalPath(name As String) As String
+            If Path.DirectorySeparatorChar = "/"c AndAlso name IsNot Nothing AndAlso name.Length > 2 AndAlso Char.IsLetter(name(0)) AndAlso name(1) = ":"c AndAlso (name(2) = "\"c OrElse name(2) = "/"c) Then
+                Return "/" & name.Substring(3).Replace("\"c, "/"c)
+            End If
+            Return name
+        End Function
 
         Public Sub Close(Optional SaveChanges As Object = Nothing, Optional Filename As Object = Nothing, Optional RouteWorkbook As Object = Nothing)
             If SaveChanges IsNot Nothing AndAlso CBool(SaveChanges) Then

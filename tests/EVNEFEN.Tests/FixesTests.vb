@@ -52,4 +52,23 @@ Public Class FixesTests
         Assert.Equal(0, CInt(gblDBConnector.GetSQLValue("Select Count(*) From BookingsTemplate")))
     End Sub
 
+    ''' <summary>KM Reports > Lists > Birthdays > Excel saves to C:\KMData\BirthdaytoExcel.xls, here the data folder at the root.</summary>
+    <Fact>
+    Public Sub BirthdayListExportedToExcelIsSavedInTheDataFolder()
+        Dim folderMade = Not Directory.Exists("/KMData"), saved = "/KMData/BirthdaytoExcel.xls", family = Guid.NewGuid()
+        Directory.CreateDirectory("/KMData")
+        gblDBConnector.ExecuteNonQuery($"Insert Into Classifications (ClassificationsGuid, TypeID, Code, Name, Visible) Values ('{Guid.NewGuid()}', {CInt(TypeOfClassification.AgeGroupType)}, '72', 'Preschool', True)")
+        gblDBConnector.ExecuteNonQuery($"Insert Into Families (FamilyGuid, GuardiansSurname, GuardiansFirstName, Visible) Values ('{family}', 'Ash', 'Ann', True)")
+        gblDBConnector.ExecuteNonQuery($"Insert Into Children (ChildrenGuid, FamilyGuid, Firstname, Surname, DOB, Visible) Values ('{Guid.NewGuid()}', '{family}', 'Bea', 'Ash', #03/06/2020#, True)")
+        Using form As New FrmBirthdayListSelection
+            form.Show()
+            form.rdoAllChildren.Checked = True
+            form.btnExcel.PerformClick()
+        End Using
+        Dim sheet = New Microsoft.Office.Interop.Excel.Application().Workbooks.Open(saved).Worksheets(1)
+        Assert.Equal("Bea", CStr(sheet.Cells(2, 4).Value))
+        File.Delete(saved)
+        If folderMade Then Directory.Delete("/KMData")
+    End Sub
+
 End Class
