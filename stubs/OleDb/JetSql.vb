@@ -66,6 +66,8 @@ Namespace Global.System.Data.OleDb
         Public ReadOnly ParamClasses As New List(Of String)
         ''' <summary>For a SELECT: the class of each computed column (by name) that its operands' columns give.</summary>
         Public ReadOnly ResultClasses As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+        ''' <summary>For a SELECT: the tables its FROM clause joins (not those of a subquery or derived table).</summary>
+        Public ReadOnly FromTables As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
         Public AlterTable, AlterColumn, AlterType As String
         Public IsQuery As Boolean
 
@@ -711,6 +713,7 @@ Namespace Global.System.Data.OleDb
             If from < 0 Then Return
             Dim sources As New List(Of KeyValuePair(Of String, String))
             CollectSources(toks.Skip(from + 1).ToList(), sources)
+            CollectJoined(toks.Skip(from + 1).TakeWhile(Function(t) Not t.IsWord("WHERE", "GROUP", "ORDER", "HAVING", "UNION")).ToList())
             For Each it In SplitTop(toks.GetRange(start, from - start), Function(t) t.IsOp(","))
                 If it.Count < 3 OrElse Not it(it.Count - 2).IsWord("AS") Then Continue For
                 Dim cls = ValueClass(it.GetRange(0, it.Count - 2), sources)
@@ -731,6 +734,16 @@ Namespace Global.System.Data.OleDb
             Dim classes = args.Skip(1).Where(Function(a) Not (a.Count = 1 AndAlso a(0).IsWord("NULL"))).Select(Function(a) ValueClass(a, sources)).Distinct().ToList()
             Return If(classes.Count = 1, classes(0), "")
         End Function
+
+        Private Sub CollectJoined(toks As List(Of Tok))
+            For Each t In toks
+                If t.Kind = JetTok.Group Then
+                    If t.Kids.Count = 0 OrElse Not t.Kids(0).IsWord("SELECT") Then CollectJoined(t.Kids)
+                ElseIf (t.Kind = JetTok.Word OrElse t.Kind = JetTok.Quoted) AndAlso _schema.HasTable(t.Name) Then
+                    FromTables.Add(t.Name)
+                End If
+            Next
+        End Sub
 
         ''' <summary>The tables of a FROM clause (joins and brackets included) with the name each is written under.</summary>
         Private Sub CollectSources(toks As List(Of Tok), sources As List(Of KeyValuePair(Of String, String)))

@@ -201,7 +201,7 @@ Namespace Global.System.Data.OleDb
                     Next
                     Dim sb = behavior And (CommandBehavior.KeyInfo Or CommandBehavior.SchemaOnly)
                     Using r = cmd.ExecuteReader(If(sb = 0, CommandBehavior.Default, sb))
-                        Return New OleDbDataReader(r, behavior, _connection, tr.ResultClasses)
+                        Return New OleDbDataReader(r, behavior, _connection, tr.ResultClasses, tr.FromTables)
                     End Using
                 End Using
             Catch ex As SqliteException

@@ -23,6 +23,7 @@ Namespace Global.System.Data.OleDb
         Private _closed As Boolean
         Private ReadOnly _connection As OleDbConnection
         Private ReadOnly _closeConnection As Boolean
+        Private ReadOnly _fromTables As ICollection(Of String)
 
         ''' <summary>The result of a statement that returns no rows.</summary>
         Friend Sub New(affected As Integer)
@@ -32,8 +33,9 @@ Namespace Global.System.Data.OleDb
             _affected = affected
         End Sub
 
-        Friend Sub New(src As SqliteDataReader, behavior As CommandBehavior, connection As OleDbConnection, resultClasses As Dictionary(Of String, String))
+        Friend Sub New(src As SqliteDataReader, behavior As CommandBehavior, connection As OleDbConnection, resultClasses As Dictionary(Of String, String), fromTables As ICollection(Of String))
             _connection = connection
+            _fromTables = fromTables
             _closeConnection = (behavior And CommandBehavior.CloseConnection) <> 0
             Dim n = src.FieldCount
             _visible = src.VisibleFieldCount
@@ -193,13 +195,13 @@ Namespace Global.System.Data.OleDb
                 If _types(i) Is GetType(Boolean) Then row("AllowDBNull") = True
             Next
             ' As Jet does, a column read through a scalar subquery is an expression, not a column of
-            ' the subquery's table (SQLite names that table and adds its key as a hidden column).
-            Dim mainTable = _schema.AsEnumerable().Select(Function(r) $"{r("BaseTableName")}").FirstOrDefault(Function(t) t <> "")
-            For Each row In _schema.AsEnumerable().Where(Function(r) $"{r("BaseTableName")}" <> "" AndAlso $"{r("BaseTableName")}" <> mainTable AndAlso CInt(r("ColumnOrdinal")) < _types.Length).ToList()
+            ' the subquery's table (SQLite names that table and adds its key as a hidden column); a
+            ' column of each table the FROM clause joins keeps its table and key.
+            For Each row In _schema.AsEnumerable().Where(Function(r) $"{r("BaseTableName")}" <> "" AndAlso Not _fromTables.Contains($"{r("BaseTableName")}") AndAlso CInt(r("ColumnOrdinal")) < _types.Length).ToList()
                 row("BaseTableName") = DBNull.Value
                 row("IsExpression") = True
             Next
-            For Each row In _schema.AsEnumerable().Where(Function(r) CInt(r("ColumnOrdinal")) >= _types.Length AndAlso $"{r("BaseTableName")}" <> mainTable).ToList()
+            For Each row In _schema.AsEnumerable().Where(Function(r) CInt(r("ColumnOrdinal")) >= _types.Length AndAlso Not _fromTables.Contains($"{r("BaseTableName")}")).ToList()
                 _schema.Rows.Remove(row)
             Next
             ' Nor is a column of a derived table (FROM (Select …) alias) a key, and an outer join can leave it Null.

@@ -52,6 +52,24 @@ Public Class FixesTests
         Assert.Equal(0, CInt(gblDBConnector.GetSQLValue("Select Count(*) From BookingsTemplate")))
     End Sub
 
+    ''' <summary>CCMS > Enrolments > Update Enrolments lists the Formal enrolments of two children of one family.</summary>
+    <Fact>
+    Public Sub UpdateEnrolmentsListsTwoFormalSiblings()
+        TestDatabase.CreateCentre()
+        gblDBConnector.ExecuteNonQuery($"Insert Into Families (FamilyGuid, GuardiansSurname, GuardiansFirstName, Visible) Values ('{Guid.NewGuid()}', 'Ash', 'Ann', True)")
+        Dim familyId = CInt(gblDBConnector.GetSQLValue("Select Max(ID) From Families"))
+        For Each name In {"Bea", "Cal"}
+            gblDBConnector.ExecuteNonQuery($"Insert Into Children (ChildrenGuid, FamilyID, FirstName, Surname, Visible) Values ('{Guid.NewGuid()}', {familyId}, '{name}', 'Ash', True)")
+            gblDBConnector.ExecuteNonQuery($"Insert Into CCMSEnrolments (ChildID, FaCSIAEnrolmentID, Type, ServiceType, StartDate) Values ({gblDBConnector.GetSQLValue("Select Max(ID) From Children")}, 'E{name}', 'Formal', 'LDC', #2018-01-01#)")
+        Next
+        Using form As New frmUpdateEnrolments
+            form.Show()
+            form.cbTypeOfRegistration.SelectedItem = "Formal"
+            form.butRefresh.PerformClick()
+            Assert.Equal({"Ash  Bea", "Ash  Cal"}, form.lvEnrolments.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).ToArray())
+        End Using
+    End Sub
+
     ''' <summary>KM Reports > Lists > Birthdays > Excel saves to C:\KMData\BirthdaytoExcel.xls, here the data folder at the root.</summary>
     <Fact>
     Public Sub BirthdayListExportedToExcelIsSavedInTheDataFolder()
