@@ -548,8 +548,10 @@ Namespace Janus.Windows.GridEX
             If Bound IsNot Nothing Then Bound.EndEdit()
         End Sub
 
-        ''' <summary>Reads the rows from the bound list again.</summary>
+        ''' <summary>Reads the rows from the bound list again, its row being edited committed first (so a
+        ''' row the filter now leaves out goes).</summary>
         Public Sub Refetch()
+            If Bound IsNot Nothing Then Bound.EndEdit()
             If Bound IsNot Nothing Then Bound.ResetBindings(False)
             ResetFormats()
             UpdateTotals()
@@ -615,9 +617,10 @@ Namespace Janus.Windows.GridEX
             Return m_root.Columns.Item(CInt(column))
         End Function
 
-        ''' <summary>The current row; before the grid has set one, the bound list's current item.</summary>
+        ''' <summary>The current row; before the grid has set one, or while it still shows a row its
+        ''' bound list has just lost, the bound list's current item.</summary>
         Private Function CurrentView() As DataGridViewRow
-            If m_view.CurrentRow IsNot Nothing Then Return m_view.CurrentRow
+            If m_view.CurrentRow IsNot Nothing AndAlso (Bound Is Nothing OrElse m_view.CurrentRow.IsNewRow OrElse m_view.CurrentRow.Index < Bound.Count) Then Return m_view.CurrentRow
             If Bound IsNot Nothing AndAlso Bound.Position >= 0 AndAlso Bound.Position < m_view.Rows.Count Then Return m_view.Rows(Bound.Position)
             Return Nothing
         End Function
