@@ -84,4 +84,35 @@ Public Class UiTests
         Assert.Equal(2, CInt(saved.Rows(0)("DayNumber")))
         Assert.Equal(sessionGuid, CStr(saved.Rows(0)("SessionGuid")))
     End Sub
+
+    ''' <summary>KM > Accounts > CCS (New) > Sessions: Remove Fee on the Friday session (the last row), then Save Changes.</summary>
+    <Fact>
+    Public Sub AFeeRemovedFromASessionLeavesTheGridAndIsSaved()
+        Const week = "2210"
+        AddFamily("Bea")
+        Dim child = Guid.Parse(CStr(gblDBConnector.GetSQLValue("Select ChildrenGuid From Children")))
+        Dim booking = Guid.NewGuid()
+        gblDBConnector.ExecuteNonQuery($"Insert Into AccountTransactions (AccountTransactionsGuid, ChildGuid, YearWeek, EntryType, TransDate, EntryGuid, SessionName, Amount, FeeGenerated, TypeOfCare) Values ('{booking}', '{child}', '{week}', 2, #{clsYearWeekDates.GetMondayDateFromYW(week).AddDays(4):MM/dd/yyyy}#, '{Guid.NewGuid()}', 'Morning', 60, True, 0)")
+        Using form As New frmAccountEntryWeek(child, week, TypeOfCare.LongDayCare)
+            form.Show()
+            Application.DoEvents()
+            Click(Cells(form.grdTransactions), 4, "SessionTimes")
+            Dim shown = form.grdTransactions.RowCount
+            form.btnRemoveFee.PerformClick()
+            Application.DoEvents()
+            Assert.Equal(shown - 1, form.grdTransactions.RowCount)
+            form.btnOk.PerformClick()
+        End Using
+        Assert.False(CBool(gblDBConnector.GetSQLValue($"Select FeeGenerated From AccountTransactions Where AccountTransactionsGuid = '{booking}'")))
+    End Sub
+
+    ''' <summary>A mouse click on the cell, through the grid's own mouse handling.</summary>
+    Private Shared Sub Click(view As DataGridView, row As Integer, column As String)
+        Dim rect = view.GetCellDisplayRectangle(view.Columns(column).Index, row, False)
+        Dim at As New MouseEventArgs(MouseButtons.Left, 1, rect.X + rect.Width \ 2, rect.Y + rect.Height \ 2, 0)
+        For Each handler In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+            GetType(DataGridView).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(view, {at})
+        Next
+        Application.DoEvents()
+    End Sub
 End Class
