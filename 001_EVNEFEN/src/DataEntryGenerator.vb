@@ -61,10 +61,11 @@ Public Class DataEntryGenerator
     End Function
 
     ''' <summary>
-    ''' The child's weekly booking template.
+    ''' The child's weekly booking template, with its session's guid, name, cost and hours.
     ''' </summary>
     Public Function GetTemplateData(childGuid As String) As DataTable
-        Return QueryTable("Select * From Bookings Where ChildGuid = ? Order By DayOfWeekNo", childGuid)
+        Return QueryTable("Select b.*, s.SessionsGuid, s.Name As SessionName, s.Cost As Amount, s.Hours From Bookings As b Left Join Sessions As s On b.SessionID = s.ID " &
+                          "Where b.ChildGuid = ? Order By b.DayOfWeekNo", childGuid)
     End Function
 
     ''' <summary>
@@ -125,15 +126,20 @@ Public Class DataEntryGenerator
 
     ''' <summary>
     ''' The child's booked sessions of one week for the type of care (all types for LongDayCare),
-    ''' in date order.
+    ''' in date order, with the Session and EmptyAdded (False) columns frmDataEntryWeek uses.
     ''' </summary>
     Public Function GetDataEntryDetail(yw As String, childID As Integer, careType As TypeOfCare) As DataTable
+        Dim detail As DataTable
         If careType = TypeOfCare.LongDayCare Then
-            Return QueryTable("Select * From Transactions Where YearWeek = ? And ChildID = ? And EntryType = ? Order By TransDate",
-                              yw, childID, CInt(EntryTypes.Fees))
+            detail = QueryTable("Select * From Transactions Where YearWeek = ? And ChildID = ? And EntryType = ? Order By TransDate",
+                                yw, childID, CInt(EntryTypes.Fees))
+        Else
+            detail = QueryTable("Select * From Transactions Where YearWeek = ? And ChildID = ? And EntryType = ? And TOC = ? Order By TransDate",
+                                yw, childID, CInt(EntryTypes.Fees), CInt(careType))
         End If
-        Return QueryTable("Select * From Transactions Where YearWeek = ? And ChildID = ? And EntryType = ? And TOC = ? Order By TransDate",
-                          yw, childID, CInt(EntryTypes.Fees), CInt(careType))
+        detail.Columns.Add("Session", GetType(String))
+        detail.Columns.Add(New DataColumn("EmptyAdded", GetType(Boolean)) With {.DefaultValue = False})
+        Return detail
     End Function
 
     ''' <summary>

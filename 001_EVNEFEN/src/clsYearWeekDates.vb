@@ -37,9 +37,11 @@ Public Class clsYearWeekDates
     End Function
 
     ''' <summary>
-    ''' The Monday that starts the year-week.
+    ''' The Monday that starts the year-week; no week (Nothing) gives the empty date, as
+    ''' modDateRoutines.GetMondayDateFromYW does.
     ''' </summary>
     Public Shared Function GetMondayDateFromYW(yearWeek As String) As Date
+        If yearWeek Is Nothing Then Return Nothing
         Dim yw As String = yearWeek.Trim
         Return GetFirstMondayOfYear(2000 + CInt(yw.Substring(0, 2))).AddDays(7 * (CInt(yw.Substring(2, 2)) - 1))
     End Function

@@ -262,14 +262,25 @@ Partial Public Class frmUpdateDataStructure
 
             txtUpdateMessage.Text = txtUpdateMessage.Text & vbNewLine & "Bookings Template Table"
             Application.DoEvents()
-            ' Bookings is never created by this method. Only an existing Bookings table in a kindy
-            ' centre gets these three columns. AndAlso skips the TablesExists query for every
-            ' other centre type.
-            If clsCentreDetails.CentreType = TypeOfCentre.PreSchool AndAlso .TablesExists("Bookings") Then
-                .AddField("ChildGUID", "Bookings", ColType.Text, False, 50, False, False, False)
-                .AddField("FamilyGUID", "Bookings", ColType.Text, False, 50, False, False, False)
-                .AddField("ModifiedOnUtc", "Bookings", ColType.Date, False, 0, False, False, False)
-            End If
+            ' Bookings is the old weekly booking template (frmBooking, frmGlobalBookingsUpdate2,
+            ' BookingsFromTemplate), one row per child, day and session.
+            .CreateTable("Bookings")
+            .AddField("BookingsGuid", "Bookings", ColType.Text, False, 50, False, False, False)
+            .AddField("ChildID", "Bookings", ColType.Long, False, 0, False, False, False)
+            .AddField("DayOfWeekNo", "Bookings", ColType.Long, False, 0, False, False, False)
+            .AddField("SessionID", "Bookings", ColType.Long, False, 0, False, False, False)
+            .AddField("TypeOfCare", "Bookings", ColType.Integer, False, 0, False, False, False)
+            .AddField("SessionType", "Bookings", ColType.Text, False, 30, False, False, False)
+            .AddField("Arrival", "Bookings", ColType.Date, False, 0, False, False, False)
+            .AddField("Departure", "Bookings", ColType.Date, False, 0, False, False, False)
+            .AddField("Jet", "Bookings", ColType.Boolean, False, 0, False, False, False)
+            .AddField("KFundingScheme", "Bookings", ColType.Boolean, False, 0, False, False, False)
+            .AddField("PreSchoolHours", "Bookings", ColType.Currency, False, 8, False, False, False)
+            .AddField("PreSchoolIndicator", "Bookings", ColType.Text, False, 30, False, False, False)
+            .AddField("BusRunID", "Bookings", ColType.Long, False, 0, False, False, False)
+            .AddField("ChgDate", "Bookings", ColType.Date, False, 0, False, False, False)
+            .AddField("ChgUser", "Bookings", ColType.Long, False, 0, False, False, False)
+            .AddField("ChildGUID", "Bookings", ColType.Text, False, 50, False, False, False)
             ' The "Bookings Template Table" message covers both the Bookings columns above and
             ' this table.
             .CreateTable("BookingsTemplate")
@@ -672,6 +683,8 @@ Partial Public Class frmUpdateDataStructure
             .AddField("FamilyReference", "EziPayment", ColType.Text, False, 100, False, False, False)
             .AddField("FamilyGuid", "EziPayment", ColType.Text, False, 50, False, False, False)
             .AddField("ChildGuid", "EziPayment", ColType.Text, False, 50, False, False, False)
+            .AddField("FamilyID", "EziPayment", ColType.Long, False, 0, False, False, False)
+            .AddField("ChildID", "EziPayment", ColType.Long, False, 0, False, False, False)
             ' EziDebitDate and EziSettlementDate are Text columns of size 20 in EziPayment but
             ' Date columns in EziDebitTransactions. EziBankReturnCode is Long here but Text there.
             ' Code reading the same name from both tables has to handle different types.
@@ -1277,9 +1290,8 @@ Partial Public Class frmUpdateDataStructure
             .AddField("OtherServices", "Sustainability", ColType.Boolean, False, 0, False, False, False)
             .AddField("WhatOtherServices", "Sustainability", ColType.Text, False, 50, False, False, False)
 
-            ' Transactions is created unconditionally. Bookings and CCBSummary above receive the
-            ' same ChildGUID, FamilyGUID and ModifiedOnUtc columns only when those tables already
-            ' exist.
+            ' Transactions is created unconditionally. CCBSummary above receives the same
+            ' ChildGUID, FamilyGUID and ModifiedOnUtc columns only when that table already exists.
             .CreateTable("Transactions")
             .AddField("ChildGUID", "Transactions", ColType.Text, False, 50, False, False, False)
             .AddField("FamilyGUID", "Transactions", ColType.Text, False, 50, False, False, False)
@@ -1291,6 +1303,7 @@ Partial Public Class frmUpdateDataStructure
             .AddField("ExcursionGuid", "Transactions", ColType.Text, False, 50, False, False, False)
             .AddField("CentreGuid", "Transactions", ColType.Text, False, 50, False, False, False)
             .AddField("SessionsGuid", "Transactions", ColType.Text, False, 50, False, False, False)
+            .AddField("BusRunID", "Transactions", ColType.Long, False, 0, False, False, False)
 
             .CreateTable("ThirdParties")
             .AddField("thirdPartiesGuid", "ThirdParties", ColType.Text, False, 50, False, False, False)

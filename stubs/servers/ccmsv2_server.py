@@ -2,8 +2,11 @@
 """Stand-in for the government's CCMS v2 services (the JSON calls of CCSServiceProxy.CCMS.CCMSApiClient:
 POST /ccms/v2/{service}/{operation}, HTTP basic sign-in) on 127.0.0.1:8704. It keeps the IS case claims
 it is sent and answers the queries from them; every claim created or cancelled leaves a message for
-RetrieveMessages. IS cases, innovative solutions claims and remittances are answered from what it
-holds, which is only what it has been sent."""
+RetrieveMessages, and every claim created is paid in a remittance line (its hours at IS_HOURLY_RATE).
+IS cases are made outside the program (by an inclusion agency): a test or a try adds one for a service
+and child by POSTing the case (or a list of them) as JSON, in the shape QueryISCases answers plus its
+ApprovalId (the service), to /standin/iscases (no sign-in). IS cases, innovative solutions claims and
+remittances are answered from what it holds."""
 import base64, datetime, itertools, json, threading
 from http.server import BaseHTTPRequestHandler, ThreadingHTTPServer
 
@@ -11,7 +14,9 @@ lock = threading.Lock()
 ids = itertools.count(1)
 claims = {}       # ISCaseClaimId -> claim
 messages = []
-cases = {}        # ISCaseId -> case (none are created by the calls the program makes)
+cases = {}        # ISCaseId -> case (added through /standin/iscases)
+payments = []     # remittance lines
+IS_HOURLY_RATE = 23.44
 
 
 def now():
@@ -54,6 +59,13 @@ def CreateISCaseClaim(req):
                         'ServiceProvision': new.get('ServiceProvision'), 'HoursClaimed': new.get('HoursClaimed'),
                         'HoursPaid': '000:00', 'GSTExclusiveAmount': 0, 'ISCaseClaimStatus': 'Submitted',
                         'CreateDate': now()}
+    hours, _, minutes = (new.get('HoursClaimed') or '0').partition(':')
+    amount = round((int(hours or 0) + int(minutes or 0) / 60) * IS_HOURLY_RATE, 2)
+    payments.append({'PaymentLineItemId': 'P%08d' % next(ids), 'ClearingNumber': 'C' + now()[:10].replace('-', ''),
+                     'PayeeId': 'PAYEE', 'ApprovalId': claims[claim_id]['ApprovalId'], 'CaseId': new.get('ISCaseId'),
+                     'CaseClaimId': claim_id, 'DatePaid': now()[:10], 'FinancialYear': now()[:4], 'PaymentType': 'ISS',
+                     'RemittanceDescription': 'IS case claim %s' % claim_id, 'ProcessingDate': now()[:10],
+                     'GSTExclusiveAmount': amount, 'GSTInclusiveAmount': amount, 'PaymentOrRefund': 'Payment', 'OffsetIndicator': 'N'})
     note(claims[claim_id]['ApprovalId'], 'ISCaseClaim', claim_id, 'IS Case Claim Created', 'IS case claim created')
     return {'ReturnCode': 0, 'ReturnMessage': 'OK', 'ISCaseClaimId': claim_id}
 
@@ -86,7 +98,12 @@ def QueryISCases(req):
 
 
 def QueryRemittance(req):
-    return {'ReturnMessage': 'OK', 'ListOfPayments': []}
+    rows = [p for p in payments
+            if all(not req.get(k) or p[k] == req[k] for k in ('ApprovalId', 'ClearingNumber', 'PaymentLineItemId'))
+            and (not req.get('DatePaidFrom') or p['DatePaid'] >= req['DatePaidFrom'][:10])
+            and (not req.get('DatePaidTo') or p['DatePaid'] <= req['DatePaidTo'][:10])]
+    chunk, last = page(req, rows)
+    return {'ReturnMessage': 'OK', 'LastPage': last, 'ListOfPayments': chunk}
 
 
 OPERATIONS = {f.__name__: f for f in (Ping, RetrieveMessages, CreateISCaseClaim, QueryISCaseClaim, CancelISCaseClaim,
@@ -97,6 +114,11 @@ class Handler(BaseHTTPRequestHandler):
     def do_POST(self):
         body = self.rfile.read(int(self.headers.get('Content-Length') or 0))
         parts = self.path.strip('/').split('/')
+        if parts == ['standin', 'iscases']:
+            added = json.loads(body)
+            with lock:
+                cases.update((c['ISCaseId'], c) for c in (added if isinstance(added, list) else [added]))
+            return self.answer(204, None)
         if len(parts) != 4 or parts[:2] != ['ccms', 'v2'] or parts[3] not in OPERATIONS:
             return self.answer(404, {'message': 'Unknown operation %s' % self.path})
         auth = self.headers.get('Authorization') or ''
@@ -110,7 +132,7 @@ class Handler(BaseHTTPRequestHandler):
             self.answer(200, OPERATIONS[parts[3]](json.loads(body or b'{}') or {}))
 
     def answer(self, status, obj):
-        data = json.dumps(obj).encode()
+        data = b'' if obj is None else json.dumps(obj).encode()
         self.send_response(status)
         self.send_header('Content-Type', 'application/json')
         self.send_header('Content-Length', str(len(data)))

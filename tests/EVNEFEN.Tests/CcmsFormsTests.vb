@@ -25,7 +25,7 @@ Public Class CcmsFormsTests
         Assert.Equal(approvalId, clsCentreDetails.ServiceCCBApprovalIDLDC)
         gblDBConnector.ExecuteNonQuery("Insert Into Families (FamilyGuid, GuardiansSurname, GuardiansFirstName, CRN, GuardiansDOB, Visible) Values ('" & Guid.NewGuid().ToString() & "', 'Ash', 'Ann', '201234567K', #1985-06-05#, True)")
         familyId = CInt(gblDBConnector.GetSQLValue("Select Max(ID) From Families"))
-        gblDBConnector.ExecuteNonQuery("Insert Into Children (ChildrenGuid, FamilyID, FirstName, Surname, CRN, DOB, Visible) Values ('" & Guid.NewGuid().ToString() & "', " & familyId & ", 'Bea', 'Ash', '301234567K', #2016-03-04#, True)")
+        gblDBConnector.ExecuteNonQuery("Insert Into Children (ChildrenGuid, FamilyID, FamilyGuid, FirstName, Surname, CRN, DOB, Visible) Values ('" & Guid.NewGuid().ToString() & "', " & familyId & ", '" & CStr(gblDBConnector.GetSQLValue("Select FamilyGuid From Families Where ID = " & familyId)) & "', 'Bea', 'Ash', '301234567K', #2016-03-04#, True)")
         childId = CInt(gblDBConnector.GetSQLValue("Select Max(ID) From Children"))
         AddHandler closer.Tick, AddressOf AnswerMessages
         closer.Start()
@@ -117,6 +117,100 @@ Public Class CcmsFormsTests
         Assert.Equal("OK", output.ListOfReceivedAttendances.Single().ReturnMessage)
     End Sub
 
+    ''' <summary>
+    ''' A long day care class with a morning session (8:00 to 13:00, 5 hours, 60), joined by ID and by
+    ''' guid as the old session windows join them; gives the session's ID.
+    ''' </summary>
+    Private Shared Function AddSession() As Integer
+        Dim classGuid = Guid.NewGuid().ToString()
+        gblDBConnector.ExecuteNonQuery($"Insert Into Classifications (ClassificationsGuid, Code, Name, TypeID, TypeOfCare, Visible) Values ('{classGuid}', 'LDC', 'Long Day', 1, 0, True)")
+        Dim classId = CInt(gblDBConnector.GetSQLValue("Select Max(ID) From Classifications"))
+        gblDBConnector.ExecuteNonQuery($"Insert Into Sessions (SessionsGuid, ClassID, ClassGuid, Name, Hours, Cost, Start, Finish, Visible) Values ('{Guid.NewGuid()}', {classId}, '{classGuid}', 'Morning', 5, 60, #08:00:00#, #13:00:00#, True)")
+        Return CInt(gblDBConnector.GetSQLValue("Select Max(ID) From Sessions"))
+    End Function
+
+    Private Shared Sub Pick(grid As Control, row As Integer, column As String, text As String)
+        Dim view = grid.Controls.OfType(Of DataGridView)().First(Function(v) v.Visible)
+        view.CurrentCell = view.Rows(row).Cells(column)
+        view.BeginEdit(True)
+        Application.DoEvents()
+        Dim list = view.Controls.OfType(Of ComboBox)().Single(Function(c) c.Visible)
+        list.DroppedDown = False
+        list.SelectedIndex = list.FindStringExact(text)
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub OldBookingsTemplateIsSavedAndBooksAWeek()
+        Dim sessionId = AddSession()
+        clsCentreDetails.CentreYearWeek = "1810"
+        gblChildGuid = Guid.Parse(CStr(gblDBConnector.GetSQLValue($"Select ChildrenGuid From Children Where ID = {childId}")))
+        Using mdi As New Form With {.IsMdiContainer = True, .ClientSize = New Drawing.Size(1400, 1000)}
+            mdi.Show()
+            Dim booking As New frmBooking With {.MdiParent = mdi}
+            booking.Show()
+            booking.btnTemplateInsert.PerformClick()
+            Pick(booking.grdTemplate, 0, "DayOfWeekNo", "Tuesday")
+            Pick(booking.grdTemplate, 0, "SessionID", "LDC - Morning")
+            booking.butSaveTemplate.PerformClick()
+            Assert.Equal(sessionId, CInt(gblDBConnector.GetSQLValue($"Select SessionID From Bookings Where ChildID = {childId}")))
+            booking.chkUseWeeklyRange.Checked = True
+            booking.txtStartWeek.Text = "1810"
+            booking.txtEndWeek.Text = "1810"
+            booking.btnUpdateBookingsFromTemplate.PerformClick()
+            booking.Close()
+        End Using
+        Assert.Equal(clsYearWeekDates.GetMondayDateFromYW("1810").AddDays(1), CDate(gblDBConnector.GetSQLValue($"Select TransDate From Transactions Where ChildID = {childId} And YearWeek = '1810' And EntryID = {sessionId}")))
+
+        ' The Global button's window lists the child with the template's hours of its day and books
+        ' the next week from the template.
+        Using update As New frmGlobalBookingsUpdate2
+            update.Show()
+            Assert.Equal(5D, update.grdChildren.GetRows().Single().Cells("TueHours").Value)
+            update.butSelectAll.PerformClick()
+            update.txtFromWeek.Text = "1811"
+            update.txtToWeek.Text = "1811"
+            update.butUpdate.PerformClick()
+        End Using
+        Assert.Equal(clsYearWeekDates.GetMondayDateFromYW("1811").AddDays(1), CDate(gblDBConnector.GetSQLValue($"Select TransDate From Transactions Where ChildID = {childId} And YearWeek = '1811' And EntryID = {sessionId}")))
+    End Sub
+
+    <Fact>
+    Public Sub OldSessionIsInsertedIntoTheWeek()
+        Dim sessionId = AddSession()
+        Using week As New frmDataEntryWeek(childId, "1810", TypeOfCare.LongDayCare)
+            week.Show()
+            week.btnInsert.PerformClick()
+            Pick(week.GridEX1, 0, "EntryID", "Long Day - Morning")
+            Dim view = week.GridEX1.Controls.OfType(Of DataGridView)().First(Function(v) v.Visible)
+            view.CurrentCell = view.Rows(0).Cells("TransDate")
+            view.BeginEdit(True)
+            view.EditingControl.Text = "06/03/2018"
+            view.EndEdit()
+            week.btnOk.PerformClick()
+        End Using
+        Assert.Equal(#3/6/2018#, CDate(gblDBConnector.GetSQLValue($"Select TransDate From Transactions Where ChildID = {childId} And YearWeek = '1810' And EntryID = {sessionId}")))
+    End Sub
+
+    <Fact>
+    Public Sub EziDebitUploadSendsTheChildsBalance()
+        clsCentreDetails.EziDigitalKey = "ccms-" & Guid.NewGuid().ToString("N")
+        Dim customer = New EziPaymentsV3_5DemoNonPCI.NonPCIService().AddCustomer(clsCentreDetails.EziDigitalKey, "KM-" & familyId, "", "Ash", "Ann", "", "", "", "", "",
+                                                                                    "ann@mail.test", "", "2018-01-01", "NO", "NO", "NO", "test")
+        gblDBConnector.ExecuteNonQuery($"Update Families Set EziDebit = True, EZIReference = '{customer.Data.CustomerRef}' Where ID = {familyId}")
+        gblDBConnector.ExecuteNonQuery($"Insert Into CCBSummary (ChildID, FamilyID, YearWeek, AmountDue) Values ({childId}, {familyId}, '1810', 95)")
+        Using mdi As New Form With {.IsMdiContainer = True, .ClientSize = New Drawing.Size(1400, 1000)}
+            mdi.Show()
+            Dim upload As New frmEziUploadPayment With {.MdiParent = mdi}
+            upload.Show()
+            TestDatabase.Pump(Function() upload.btnUpload.Enabled)
+            upload.butSelect.PerformClick()
+            upload.btnUpload.PerformClick()
+        End Using
+        Dim reference = CStr(gblDBConnector.GetSQLValue($"Select EziPaymentReference From EziPayment Where ChildID = {childId} And FamilyID = {familyId} And EziKMStatus = 'UPLOADED'"))
+        Assert.Equal(95D, CDec(EziGetPaymentDetailsV3_5(reference).Rows(0)("PaymentAmount")))
+    End Sub
+
     <Fact>
     Public Sub CcbEstimateIsTheSubsidyOnTheNominatedHours()
         Using estimator As New frmCCBEstimator
@@ -179,16 +273,71 @@ Public Class CcmsFormsTests
             Assert.Equal(175.8D, CDec(Assert.Single(payments)("GSTExclusiveAmount")))
         End Using
 
-        ' The CCMS v2 remittance service holds no payments for the service.
+        ' The CCMS v2 remittance service pays the service's IS case claim it received.
+        clsCentreDetails.CCSServiceID = "190-" & Guid.NewGuid().ToString("N").Substring(0, 8)
         Bootstrap.RegisterDependencyInjection()
+        TestDatabase.Pump(New CCSServiceProxy.CCMS.CCMSApiClient(CCSServiceProxy.ServiceProvider.ServiceSettings).CreateISCaseClaim(New CCSServiceProxy.CCMS.Entities.ISCaseClaim.CreateISCaseClaimInput With {
+            .NewISCaseClaim = New CCSServiceProxy.CCMS.Entities.ISCaseClaim.NewISCaseClaim With {.ApprovalId = clsCentreDetails.CCSServiceID, .ISCaseId = caseId, .WeekEnding = Today, .HoursClaimed = "004:00"}}))
         Using remittance As New frmRemittancev2
             remittance.Show()
+            remittance.txtClearingNumber.Text = "C" & Today.ToString("yyyyMMdd")
             remittance.butQuery.PerformClick()
-            Dim until = Date.Now.AddSeconds(30)
-            While remittance.lblStatus.Text = "" AndAlso Date.Now < until
-                Application.DoEvents()
-            End While
-            Assert.Equal("0 payment(s)", remittance.lblStatus.Text)
+            TestDatabase.Pump(Function() remittance.lblStatus.Text <> "")
+            Assert.Equal("1 payment(s)", remittance.lblStatus.Text)
+            ' 4 hours at the stand-in's IS hourly rate.
+            Assert.Equal(93.76D, CType(remittance.dgvPayments.DataSource, List(Of CCSServiceProxy.CCMS.Entities.Payment.Payment)).Single().GSTExclusiveAmount)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub InclusionSupportCaseMadeInCcmsIsValidatedClaimedQueriedAndViewed()
+        Dim serviceId = "190-" & Guid.NewGuid().ToString("N").Substring(0, 8), caseId = "IS" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim enrolmentId = "E9" & Guid.NewGuid().ToString("N").Substring(0, 8), enrolmentGuid = Guid.NewGuid().ToString()
+        clsCentreDetails.CCSServiceID = serviceId
+        Bootstrap.RegisterDependencyInjection()
+        Dim monday = clsYearWeekDates.GetMondayDateFromDate(Today).AddDays(-7), yearWeek = clsYearWeekDates.GetYWFromDate(monday)
+        Dim childGuid = CStr(gblDBConnector.GetSQLValue($"Select ChildrenGuid From Children Where ID = {childId}"))
+        gblDBConnector.ExecuteNonQuery($"Insert Into CCSEnrolments (CCSEnrolmentsGuid, EnrolmentGuid, childGuid, enrolmentID) Values ('{Guid.NewGuid()}', '{enrolmentGuid}', '{childGuid}', '{enrolmentId}')")
+        gblDBConnector.ExecuteNonQuery($"Insert Into AccountTransactions (AccountTransactionsGUID, ChildGUID, YearWeek, TransDate, EntryType, Amount, SessionHours, SessionName, TypeOfCare, EnrolmentGuid, ISHours, ISEducatorId, ISEducatorName)
+                                         Values ('{Guid.NewGuid()}', '{childGuid}', '{yearWeek}', #{monday:yyyy-MM-dd}#, 2, 100, 10, 'Full Day', 0, '{enrolmentGuid}', 4, '4000000099', 'Kim Helper')")
+        ' The inclusion agency's case for the service and the child's enrolment, made in CCMS.
+        Dim isCase = $"{{""ApprovalId"": ""{serviceId}"", ""ISCaseId"": ""{caseId}"", ""StartDate"": ""{monday.AddDays(-70):yyyy-MM-dd}"", ""EndDate"": ""{monday.AddDays(70):yyyy-MM-dd}"", " &
+                     $"""CaseServiceType"": ""CBDC"", ""Status"": ""Approved"", ""CareProvision"": ""Shared"", ""ListOfISEnrolments"": [{{""EnrolmentId"": ""{enrolmentId}""}}], " &
+                     $"""ListOfSupportHours"": [{{""PaymentType"": ""IDF Subsidy-Centre Based Care"", ""Period"": ""Weekly"", ""Hours"": ""010:00""}}], " &
+                     $"""ListOfCareHours"": [{{""DayOfCare"": ""Monday"", ""PaymentType"": ""Standard"", ""DayHours"": ""5""}}]}}"
+        Using http As New Net.Http.HttpClient(), body As New Net.Http.StringContent(isCase, Text.Encoding.UTF8, "application/json")
+            TestDatabase.Pump(http.PostAsync(New Uri(New Uri(Global.EVNEFEN.My.MySettings.Default.KM_CCS_CCMSRestEndpointUrl), "/standin/iscases"), body)).EnsureSuccessStatusCode()
+        End Using
+
+        Using validation As New frmCCMSInclusionSupportValidation
+            validation.Show()
+            validation.btnDownloadCases.PerformClick()
+            TestDatabase.Pump(Function() validation.pnTop.Enabled)
+            Assert.Equal("1 IS case enrolment(s) held.", validation.lblStatus.Text)
+            validation.txtYearWeek.Text = yearWeek
+            validation.btnValidate.PerformClick()
+            Assert.Equal("1 of 1 session(s) with IS hours are valid.", validation.lblStatus.Text)
+        End Using
+        Using upload As New frmCreateClaimv2
+            upload.Show()
+            upload.txtYearWeek.Text = yearWeek
+            upload.btnList.PerformClick()
+            upload.btnUpload.PerformClick()
+            TestDatabase.Pump(Function() upload.pnTop.Enabled)
+            Assert.Equal("1 of 1 claim(s) made.", upload.lblStatus.Text)
+        End Using
+        Using query As New frmQryISSv2
+            query.Show()
+            query.cboCaseId.Text = caseId
+            query.dtpWeekEnding.Value = monday.AddDays(6)
+            query.btnQuery.PerformClick()
+            TestDatabase.Pump(Function() query.pnTop.Enabled AndAlso query.grdClaims.DataSource IsNot Nothing)
+            Assert.Equal("004:00", CType(query.grdClaims.DataSource, DataTable).Rows.Cast(Of DataRow).Single()("HoursClaimed"))
+        End Using
+        Using cases As New frmISCasesViewer
+            cases.Show()
+            Assert.Equal(enrolmentId, CType(cases.grdCases.DataSource, DataTable).Rows.Cast(Of DataRow).Single()("EnrolmentID"))
+            Assert.Equal("5", CType(cases.grdCareHours.DataSource, DataTable).Rows.Cast(Of DataRow).Single()("DayHours"))
         End Using
     End Sub
 

@@ -77,6 +77,12 @@ End Namespace
 Namespace Global.CCSServiceProxy.CCMS.Entities.Remittance
 
     Public Class RemittanceInput
+        Public Property TransactionId As String
+        Public Property SourceSystemCode As String
+        Public Property ApprovalId As String
+        Public Property ClearingNumber As String
+        Public Property DatePaidFrom As Date?
+        Public Property DatePaidTo As Date?
     End Class
 
     Public Class RemittanceOutput
