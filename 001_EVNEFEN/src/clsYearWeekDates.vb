@@ -37,10 +37,11 @@ Public Class clsYearWeekDates
     End Function
 
     ''' <summary>
-    ''' The Monday that starts the year-week. A date's text (frmThirdPartyStatements passes its
-    ''' From label, "12/12/2022") gives the Monday of that date's week.
+    ''' The Monday that starts the year-week; no week (Nothing) gives the empty date. A date's text
+    ''' (frmThirdPartyStatements passes its From label, "12/12/2022") gives the Monday of that date's week.
     ''' </summary>
     Public Shared Function GetMondayDateFromYW(yearWeek As String) As Date
+        If yearWeek Is Nothing Then Return Nothing
         Dim yw As String = yearWeek.Trim
         If yw.Length <> 4 Then Return GetMondayDateFromDate(CDate(yw))
         Return GetFirstMondayOfYear(2000 + CInt(yw.Substring(0, 2))).AddDays(7 * (CInt(yw.Substring(2, 2)) - 1))
