@@ -368,13 +368,13 @@ Public Class BirthdayListReport
 
             ChildGuid = String.Format("{0}", dr.Item("ChildrenGuid"))
 
-            If Trim(SelectedWeekNo) <> "" Then
+            If Not PrintAllChildren AndAlso Trim(SelectedWeekNo) <> "" Then
                 ClassGuid = dr.Item("ClassRoomGuid")
             End If
 
             ' Bookings must arrive sorted by child and then class, because a new working-copy row
             ' starts only when either Guid differs from the previous booking row. With no week
-            ' selected, ClassGuid stays "1", so rows are grouped by child alone.
+            ' selected (or for all children), ClassGuid stays "1", so rows are grouped by child alone.
             If ChildGuid <> PrevChildGuid OrElse ClassGuid <> PrevClassGuid Then
 
                 ' Recalc the text
@@ -456,7 +456,7 @@ Public Class BirthdayListReport
                     End If
                     CurrentChildDr.Item("Class") = ClassName
 
-                ElseIf Trim(SelectedWeekNo) <> "" Then
+                ElseIf Not PrintAllChildren AndAlso Trim(SelectedWeekNo) <> "" Then
                     CurrentChildDr.Item("Class") = dr.Item("ClassName")
                 Else
                     CurrentChildDr.Item("Class") = "All Children"

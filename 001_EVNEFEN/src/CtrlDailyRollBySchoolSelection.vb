@@ -242,9 +242,9 @@ Public Class CtrlDailyRollBySchoolSelection : Implements IPrint
             ' If parsing fails, TransDate is left as Date.MinValue.
             Date.TryParse(dr("TransDate").ToString, TransDate)
 
-            ' Only the first row of each run for a child is used. Later session rows are skipped,
-            ' so Absent and the message come from that first row.
-            If LastChildID <> dr("ChildrenGUID") Then
+            ' Only the first row of each run for a child in a school/day group is used. Later
+            ' session rows are skipped, so Absent and the message come from that first row.
+            If LastChildID <> dr("ChildrenGUID") OrElse LastClassName <> dr.Item("SchoolName") & " - " & Format$(TransDate, "ddd  dd/MM/yyyy") Then
 
                 'Add blank lines
                 If LastClassName <> dr.Item("SchoolName") & " - " & Format$(TransDate, "ddd  dd/MM/yyyy") Then

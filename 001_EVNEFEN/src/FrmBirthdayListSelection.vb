@@ -24,10 +24,11 @@ Public Class FrmBirthdayListSelection
 
     ''' <summary>
     ''' The report for the choices made; Nothing (after a message) when a week is needed and the
-    ''' one entered is not valid. The all-children list reads no bookings, so it takes no week.
+    ''' one entered is not valid. The all-children list reads no bookings, so it takes a week only
+    ''' for the birthdays of the week.
     ''' </summary>
     Private Function MakeReport() As BirthdayListReport
-        If Not rdoAllChildren.Checked AndAlso Not clsYearWeekDates.ValidateYearWeek(txtWeekNo.Text) Then
+        If (Not rdoAllChildren.Checked OrElse chkBirthdayWithinWeek.Checked) AndAlso Not clsYearWeekDates.ValidateYearWeek(txtWeekNo.Text) Then
             MsgBox("Hey - Dont forget to enter a valid week number.", , "Week Number 1st")
             Return Nothing
         End If
@@ -35,7 +36,7 @@ Public Class FrmBirthdayListSelection
             .PrintAllChildren = rdoAllChildren.Checked,
             .PrintByClass = rdoByClass.Checked,
             .PrintByAgeGroup = rdoByAgeGroup.Checked,
-            .SelectedWeekNo = If(rdoAllChildren.Checked, Nothing, txtWeekNo.Text),
+            .SelectedWeekNo = If(rdoAllChildren.Checked AndAlso Not chkBirthdayWithinWeek.Checked, Nothing, txtWeekNo.Text),
             .ChildBirthdayWithinWeek = chkBirthdayWithinWeek.Checked,
             .OrderBy = If(rdoOrderByAge.Checked, ReportOrderByEnum.Age, ReportOrderByEnum.Name),
             .PageBreak = chkPageBreak.Checked,

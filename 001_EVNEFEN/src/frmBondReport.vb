@@ -1,9 +1,9 @@
 Imports System.Data.OleDb
 
 ''' <summary>
-''' The bond report: each child's bonds as at a date, the bond invoiced (less credits) and the bond
-''' paid (less refunds), so what the centre still holds, printed on the bond register. Held Only
-''' leaves out the children whose bond has been refunded in full.
+''' The bond report: each child's bonds as at a date, the bond invoiced (less credits and refunds)
+''' and the bond paid (less refunds), so what the centre still holds, printed on the bond register.
+''' Held Only leaves out the children whose bond has been refunded in full.
 ''' </summary>
 Public Class frmBondReport
 
@@ -14,7 +14,7 @@ Public Class frmBondReport
     Private Sub btnPrint_Click(sender As Object, e As EventArgs) Handles btnPrint.Click
         Dim dtBonds As New DataTable
         Using cn As New OleDbConnection(gblConnectionString)
-            Using da As New OleDbDataAdapter(" SELECT Children.Surname & '  ' & Children.FirstName AS Childsname, Sum(Bonds.Bond) AS SumBond, Sum(Bonds.Payments) AS SumPayments " &
+            Using da As New OleDbDataAdapter(" SELECT Children.Surname & '  ' & Children.FirstName AS Childsname, Sum(Bonds.Bond) AS SumBond, Sum(Bonds.Payments) AS SumPayments, Sum(IIf(Bonds.EntryType = " & EntryTypes.BondRefund & ", Bonds.Payments, 0)) AS SumRefunds " &
                                              " FROM Bonds INNER JOIN Children ON Bonds.ChildGuid = Children.ChildrenGuid " &
                                              " WHERE Bonds.BondsDate <= ? And Children.Visible = -1 " &
                                              " GROUP BY Children.Surname, Children.FirstName, Children.ChildrenGuid ORDER BY Children.Surname, Children.FirstName ", cn)
@@ -30,11 +30,13 @@ Public Class frmBondReport
             If chkHeldOnly.Checked AndAlso Held = 0 Then Continue For
             Dim drRow As DataRow = dsPrint.Tables("Bonds").NewRow
             drRow("Childsname") = row("Childsname")
-            drRow("Bond") = DecCheck(row("SumBond"))
+            ' A refund (a negative payment) is set against the bond as well as the payments.
+            Dim Bond As Decimal = DecCheck(row("SumBond")) + DecCheck(row("SumRefunds"))
+            drRow("Bond") = Bond
             drRow("Payments") = Held
             ' What is still owed on the bond, if anything.
-            If DecCheck(row("SumBond")) > Held Then
-                drRow("Comments") = "Owing " & Format(DecCheck(row("SumBond")) - Held, "c")
+            If Bond > Held Then
+                drRow("Comments") = "Owing " & Format(Bond - Held, "c")
             End If
             dsPrint.Tables("Bonds").Rows.Add(drRow)
         Next

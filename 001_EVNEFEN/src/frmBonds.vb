@@ -95,7 +95,7 @@ Public Class frmBonds
         FormLoading = False
 
         If mChildGuid <> Guid.Empty Then
-            cmbChildren.SelectedValue = mChildGuid
+            cmbChildren.SelectedValue = mChildGuid.ToString
             ' Item 0 of the bound row is ChildsName, the first column of the combo query.
             mChildsName = cmbChildren.SelectedItem(0)
         End If

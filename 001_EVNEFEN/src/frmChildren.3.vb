@@ -576,8 +576,10 @@ Partial Public Class frmChildren
             Guid.TryParse($"{dr.Item("ChildrenGuid")}", rowguid)
             Guid.TryParse($"{dr.Item("FamilyGuid")}", familyguid)
 
-            ' Marks everything Unchanged so later saves do not send these rows again.
+            ' Marks everything Unchanged so later saves do not send these rows again. Under Mono this
+            ' also resets the family combo bound to the Families table, so the family is chosen again.
             ds.AcceptChanges()
+            cmbFamily.SelectedValue = dr.Item("FamilyGuid")
             gblChildGuid = rowguid
             gblFamilyGuid = familyguid
         End If

@@ -359,7 +359,11 @@ Partial Public Class frmChildren
             ' Both dates must parse to something later than Date.MinValue, and a priority must be
             ' chosen, before the dialog opens.
             If DateCheck(txtDateApplied.Text) > Date.MinValue And DateCheck(txtDateRequired.Text) > Date.MinValue And cmbPriority.Text > "" Then
+                ' ValidateRecord copies the tab into dr only while validating; dr then holds changes
+                ' still to be saved.
+                FormStatus = "Validating"
                 ValidateRecord()
+                FormStatus = "Changed"
 
                 Dim strPriority As String = String.Format("{0}", cmbPriority.Text)
                 Dim res As DialogResult = frmWaitingListEntry.ShowWaitingListDialog(dr, "CalledFromChildren", "NoAction", strPriority)

@@ -265,4 +265,66 @@ Public Class BookingsFormsTests
         Assert.True(IsDBNull(New clsAccountGenerator().GetBookingsData(Week, Week, Guid.Parse(children(0))).Rows(0)("BusRunGuid")))
     End Sub
 
+    ''' <summary>The Children window: a child saved twice keeps its family.</summary>
+    <Fact>
+    Public Sub ChildSavedTwiceKeepsItsFamily()
+        Using form As New frmChildren
+            form.Show()
+            Application.DoEvents()
+            form.DataGridView1.CurrentCell = form.DataGridView1.Rows(1).Cells(0)
+            Assert.Equal("Bea", form.txtChildFirstname.Text)
+            For Each note In {"Naps after lunch", "Naps at noon"}
+                form.txtNotes.Text = note
+                form.btnSave.PerformClick()
+            Next
+        End Using
+        Assert.Equal(familyGuid, $"{gblDBConnector.GetSQLValue($"Select FamilyGuid From Children Where ChildrenGuid = '{children(0)}'")}")
+    End Sub
+
+    ''' <summary>The Children window's waiting-list days open with the dates and priority typed on its tab.</summary>
+    <Fact>
+    Public Sub WaitingListDaysOpenWithTheDatesAndPriorityTypedOnTheChildsTab()
+        Dim priority = Classification(CInt(TypeOfClassification.WaitingListPriorityType), "Sibling", 0D)
+        Dim shown As String = Nothing
+        Using form As New frmChildren
+            form.Show()
+            Application.DoEvents()
+            form.DataGridView1.CurrentCell = form.DataGridView1.Rows(1).Cells(0)
+            DirectCast(form.TabWaitingList.Parent, TabControl).SelectedTab = form.TabWaitingList
+            form.txtDateApplied.Text = "01/03/2024"
+            form.txtDateRequired.Text = "01/07/2024"
+            form.cmbPriority.SelectedValue = priority
+            Dim timer As New Timer With {.Interval = 50}
+            AddHandler timer.Tick, Sub()
+                                       Dim dialog = Application.OpenForms.OfType(Of frmWaitingListEntry)().FirstOrDefault()
+                                       If dialog Is Nothing OrElse Not dialog.Visible Then Return
+                                       timer.Stop()
+                                       shown = $"{dialog.txtDateApplied.Text} {dialog.txtDateRequired.Text} {dialog.cmbPriority.Text} {dialog.Panel4.Enabled}"
+                                       dialog.Close()
+                                   End Sub
+            timer.Start()
+            form.btnWaitListAdd.PerformClick()
+            timer.Dispose()
+            form.btnSave.PerformClick()
+        End Using
+        Assert.Equal($"{CStr(#3/1/2024#)} {CStr(#7/1/2024#)} Sibling True", shown)
+    End Sub
+
+    ''' <summary>Excursions by Child: a session and excursion picked on a day are booked on that day.</summary>
+    <Fact>
+    Public Sub ExcursionsByChildBooksTheSessionAndExcursionOnTheDayPicked()
+        Dim excursionGuid = Classification(CInt(TypeOfClassification.ExcursionType), "Zoo", 15D)
+        Sql("Update Classifications Set Maximum = 20")
+        Using form As New frmExcursionsByChildCCS
+            form.Show()
+            form.txtWeeks.Text = "1"
+            form.cmbChildren.SelectedValue = children(0)
+            Pick(Cells(form.gridexBookings), 2, "EntryGuid", "PRE - Morning")
+            Pick(Cells(form.gridexBookings), 2, "ExcursionGuid", "Zoo")
+            form.butSaveSessions.PerformClick()
+        End Using
+        Dim booked = Bookings().Rows.Cast(Of DataRow).Single()
+        Assert.Equal({Monday.AddDays(2).ToString("d"), excursionGuid}, {CDate(booked("TransDate")).ToString("d"), CStr(booked("ExcursionGuid"))})
+    End Sub
+
 End Class

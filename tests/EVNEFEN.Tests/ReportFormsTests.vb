@@ -177,6 +177,24 @@ Public Class ReportFormsTests
     End Sub
 
     <Fact>
+    Public Sub ExcursionConfirmationIsEmailedWithoutAnExtraAttachment()
+        gblDBConnector.ExecuteNonQuery("Update Families Set EMail = 'ann@smith.test' Where FamilyGuid = '" & smith & "'")
+        Dim settings As New clsUserDefaults("MailService:SendGridApi") With {.propUserOption7 = "centre-api-key"}
+        settings.UpdateDefault()
+        clsCentreDetails.EmailDefaultSettings = "MailService:SendGridApi"
+        clsCentreDetails.EmailAddress = "centre@wattle.test"
+        Bootstrap.RegisterEmailServices()
+        ' The print options take weeks up to 2252 only.
+        Insert("AccountTransactions", "AccountTransactionsGuid", Guid.NewGuid().ToString(), "ChildGuid", tom, "FamilyGuid", smith, "YearWeek", "2210",
+               "TransDate", clsYearWeekDates.GetMondayDateFromYW("2210"), "EntryType", CInt(EntryTypes.Fees), "EntryGuid", fullDay, "Amount", 100D)
+        Dim form = Shown(New frmExcursionPrintOptions With {.SelectedStartWeek = "2210", .SelectedEndWeek = "2210", .SelectedFamilyGuid = smith, .SelectedChildGuid = tom})
+        form.txtFromWeekNo.Text = "2210"
+        form.txtToWeekNo.Text = "2210"
+        form.butEmail.PerformClick()
+        Assert.True(form.lblEmailSent.Visible)
+    End Sub
+
+    <Fact>
     Public Sub FinancialSummaryCcsTotalsEachWeeksAccountSummaries()
         Insert("AccountSummary", "ChildGuid", tom, "FamilyGuid", smith, "YearWeek", Week, "WeeklyFee", 200D, "CCSAmount", 120D, "SurchargesCCSNo", 15D,
                "CreditsCCSYes", 5D, "AmountPaid", 50D, "RefundGiven", 10D, "AmountDue", 90D)
@@ -204,12 +222,27 @@ Public Class ReportFormsTests
     Public Sub BondReportListsTheBondsStillHeld()
         Insert("Bonds", "ChildGuid", tom, "EntryType", CInt(EntryTypes.BondInvoice), "BondsDate", Monday, "Bond", 300D)
         Insert("Bonds", "ChildGuid", tom, "EntryType", CInt(EntryTypes.BondPayment), "BondsDate", Monday, "Payments", 200D)
+        Insert("Bonds", "ChildGuid", amy, "EntryType", CInt(EntryTypes.BondInvoice), "BondsDate", Monday, "Bond", 100D)
         Insert("Bonds", "ChildGuid", amy, "EntryType", CInt(EntryTypes.BondPayment), "BondsDate", Monday, "Payments", 100D)
         Insert("Bonds", "ChildGuid", amy, "EntryType", CInt(EntryTypes.BondRefund), "BondsDate", Monday.AddDays(1), "Payments", -100D)
         Dim form = Shown(New frmBondReport)
         form.dtpAsAt.Value = Monday.AddDays(7)
         Dim bond = Rows(PrintedOne(Sub() form.btnPrint.PerformClick()), "Bonds").Single()
         Assert.Equal({"Smith  Tom", "300", "200", "Owing " & Format(100D, "c")}, {bond("Childsname"), bond("Bond"), bond("Payments"), bond("Comments")})
+        ' Amy's bond, paid and refunded in full, is owed no more.
+        form.chkHeldOnly.Checked = False
+        bond = Rows(PrintedOne(Sub() form.btnPrint.PerformClick()), "Bonds").First()
+        Assert.Equal({"Jones  Amy", "0", "0", ""}, {bond("Childsname"), bond("Bond"), bond("Payments"), bond("Comments")})
+    End Sub
+
+    <Fact>
+    Public Sub BondWindowOpensOnTheChildAndPrintsItsRegister()
+        Insert("Bonds", "BondsGuid", Guid.NewGuid().ToString(), "ChildGuid", tom, "EntryType", CInt(EntryTypes.BondInvoice), "BondsDate", Monday, "Bond", 300D, "Comments", "Inv # 1")
+        Insert("Bonds", "BondsGuid", Guid.NewGuid().ToString(), "ChildGuid", tom, "EntryType", CInt(EntryTypes.BondPayment), "BondsDate", Monday, "Payments", 200D, "Comments", "Rec # 1")
+        Dim form = Shown(New frmBonds(Guid.Parse(tom), "Smith Tom"))
+        Assert.Equal("Smith Tom", form.cmbChildren.Text)
+        Dim register = Rows(PrintedOne(Sub() form.butPrintRegister.PerformClick()), "Bonds")
+        Assert.Equal({"300||Inv # 1", "|200|Rec # 1"}, register.Select(Function(r) r("Bond") & "|" & r("Payments") & "|" & r("Comments")))
     End Sub
 
     <Fact>
@@ -251,6 +284,10 @@ Public Class ReportFormsTests
         Assert.Equal("By Selected Classes  For Week 2410 - By Name", Value(lines, "txtReportSelection").Trim())
         Dim child = Rows(lines, "Children").Single()
         Assert.Equal({"Tom", "Nursery", "M", "W"}, {child("FirstName"), child("Class"), child("StrMonday"), child("StrWednesday")})
+        ' All the children, whose birthday falls in the week: Tom, not Amy.
+        form.rdoAllChildren.Checked = True
+        child = Rows(PrintedOne(Sub() form.btnPrint.PerformClick()), "Children").Single()
+        Assert.Equal({"Tom", "All Children"}, {child("FirstName"), child("Class")})
     End Sub
 
     <Fact>
@@ -544,6 +581,19 @@ Public Class ReportFormsTests
                                                         teachers.butSelectAll.PerformClick()
                                                     End Sub), "DailyRoll")
         Assert.Contains(teachersRoll, Function(r) r("ChildsFullName").Contains("Tom"))
+
+        ' Tom, the only child of his school, is on the by-school roll each day he is booked.
+        Dim school = Guid.NewGuid().ToString()
+        Insert("Classifications", "ClassificationsGuid", school, "TypeID", CInt(TypeOfClassification.SchoolsType), "Name", "Hill School", "Text1", "Gate 2", "Visible", True)
+        gblDBConnector.ExecuteNonQuery("Update Children Set SchoolGuid = '" & school & "' Where ChildrenGuid = '" & tom & "'")
+        Dim bySchool As New CtrlDailyRollBySchoolSelection("Daily Roll By School")
+        Dim schoolDays = Rows(PrintRoll(bySchool, Sub()
+                                                      bySchool.txtWeekNo.Text = Week
+                                                      bySchool.chkMonday.Checked = True
+                                                      bySchool.chkWednesday.Checked = True
+                                                      bySchool.butSelectAll.PerformClick()
+                                                  End Sub), "DailyRoll").Where(Function(r) r("ChildsFullName").Contains("Tom"))
+        Assert.Equal({Monday, Monday.AddDays(2)}.Select(Function(d) "Hill School - " & Format(d, "ddd  dd/MM/yyyy")), schoolDays.Select(Function(r) r("ClassName")))
 
         Dim bookings As New CtrlBookingsSelection
         Dim booked = Rows(PrintRoll(bookings, Sub()
