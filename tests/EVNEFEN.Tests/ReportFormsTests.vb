@@ -238,7 +238,7 @@ Public Class ReportFormsTests
     <Fact>
     Public Sub BondWindowOpensOnTheChildAndPrintsItsRegister()
         Insert("Bonds", "BondsGuid", Guid.NewGuid().ToString(), "ChildGuid", tom, "EntryType", CInt(EntryTypes.BondInvoice), "BondsDate", Monday, "Bond", 300D, "Comments", "Inv # 1")
-        Insert("Bonds", "BondsGuid", Guid.NewGuid().ToString(), "ChildGuid", tom, "EntryType", CInt(EntryTypes.BondPayment), "BondsDate", Monday, "Payments", 200D, "Comments", "Rec # 1")
+        Insert("Bonds", "BondsGuid", Guid.NewGuid().ToString(), "ChildGuid", tom, "EntryType", CInt(EntryTypes.BondPayment), "BondsDate", Monday.AddDays(1), "Payments", 200D, "Comments", "Rec # 1")
         Dim form = Shown(New frmBonds(Guid.Parse(tom), "Smith Tom"))
         Assert.Equal("Smith Tom", form.cmbChildren.Text)
         Dim register = Rows(PrintedOne(Sub() form.butPrintRegister.PerformClick()), "Bonds")
