@@ -210,8 +210,8 @@ Public Class frmBonds
         Dim GridExRow As Janus.Windows.GridEX.GridEXRow
 
         GridExRow = GridEX1.GetRow
-        mChildGuid = GridExRow.Cells("ChildID").Value
-        cmbChildren.SelectedValue = mChildGuid
+        mChildGuid = Guid.Parse(GridExRow.Cells("ChildrenGuid").Value)
+        cmbChildren.SelectedValue = mChildGuid.ToString
 
     End Sub
 

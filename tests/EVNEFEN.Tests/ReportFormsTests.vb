@@ -243,6 +243,10 @@ Public Class ReportFormsTests
         Assert.Equal("Smith Tom", form.cmbChildren.Text)
         Dim register = Rows(PrintedOne(Sub() form.butPrintRegister.PerformClick()), "Bonds")
         Assert.Equal({"300||Inv # 1", "|200|Rec # 1"}, register.Select(Function(r) r("Bond") & "|" & r("Payments") & "|" & r("Comments")))
+        ' From the all-children view, a double-click on a bond row goes to that row's child.
+        form.cmbChildren.SelectedIndex = 0
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(form.GridEX1, {EventArgs.Empty})
+        Assert.Equal("Smith Tom", form.cmbChildren.Text)
     End Sub
 
     <Fact>
