@@ -25,6 +25,7 @@ Partial Class frmCCMSApprovalCentre
         Me.lblApprovalID = New System.Windows.Forms.Label()
         Me.cmbApprovalID = New System.Windows.Forms.ComboBox()
         Me.btnSync = New System.Windows.Forms.Button()
+        Me.btnUpdate = New System.Windows.Forms.Button()
         Me.lblCentreName = New System.Windows.Forms.Label()
         Me.txtCentreName = New System.Windows.Forms.TextBox()
         Me.lblAddress = New System.Windows.Forms.Label()
@@ -80,6 +81,15 @@ Partial Class frmCCMSApprovalCentre
         Me.btnSync.TabIndex = 2
         Me.btnSync.Text = "Sync from CCMS"
         Me.btnSync.UseVisualStyleBackColor = True
+        '
+        'btnUpdate
+        '
+        Me.btnUpdate.Location = New System.Drawing.Point(450, 10)
+        Me.btnUpdate.Name = "btnUpdate"
+        Me.btnUpdate.Size = New System.Drawing.Size(120, 25)
+        Me.btnUpdate.TabIndex = 3
+        Me.btnUpdate.Text = "Send to CCMS"
+        Me.btnUpdate.UseVisualStyleBackColor = True
         '
         'lblCentreName
         '
@@ -341,6 +351,7 @@ Partial Class frmCCMSApprovalCentre
         Me.Controls.Add(Me.lblAddress)
         Me.Controls.Add(Me.txtCentreName)
         Me.Controls.Add(Me.lblCentreName)
+        Me.Controls.Add(Me.btnUpdate)
         Me.Controls.Add(Me.btnSync)
         Me.Controls.Add(Me.cmbApprovalID)
         Me.Controls.Add(Me.lblApprovalID)
@@ -355,6 +366,7 @@ Partial Class frmCCMSApprovalCentre
     Friend WithEvents lblApprovalID As System.Windows.Forms.Label
     Friend WithEvents cmbApprovalID As System.Windows.Forms.ComboBox
     Friend WithEvents btnSync As System.Windows.Forms.Button
+    Friend WithEvents btnUpdate As System.Windows.Forms.Button
     Friend WithEvents lblCentreName As System.Windows.Forms.Label
     Friend WithEvents txtCentreName As System.Windows.Forms.TextBox
     Friend WithEvents lblAddress As System.Windows.Forms.Label

@@ -253,7 +253,18 @@ Partial Public Class frmCentreDetails
         Try
             Me.txtCCMSPassword.Text = row("CCMSPassword").ToString
             Me.txtCCMSUserName.Text = row("CCMSLogonID").ToString
-            txtLDCApprID.Text = row("CCBApprovalIDLDC").ToString
+            For Each care In {"LDC", "BSC", "ASC", "VAC", "FDC", "OCC", "PS"}
+                FlowLayoutPanel2.Controls("txt" & care & "ApprID").Text = row("CCBApprovalID" & care).ToString
+                FlowLayoutPanel2.Controls("txt" & care & "ApprDate").Text = DateCheckToStr(row("CCBApprovalDate" & care))
+                FlowLayoutPanel2.Controls("txt" & care & "RegoNum").Text = row("KM_RegoNo" & care).ToString
+                FlowLayoutPanel2.Controls("txt" & care & "ExpDate").Text = DateCheckToStr(row("KM_ExpiryDate" & care))
+            Next
+            txtNANRegoNum.Text = row("KM_RegoNoNAN").ToString
+            txtOrganizationID.Text = row("CCMSOrganisationID").ToString
+            txtCCMSStartingWeek.Text = row("KM_StartWeek").ToString
+            txtPayeeID.Text = row("CCMSPayeeID").ToString
+            txtPayeeName.Text = row("CCMSPayeeUsername").ToString
+            txtPayeePassword.Text = row("CCMSPayeePassword").ToString
 
             ' For all but the support login, a 9-character approval ID locks that care type's four
             ' fields. Locking any of them also locks the CCMS credentials and centre type below.

@@ -65,9 +65,18 @@ Partial Public Class frmCentreDetails
         row("CCMSLogonID") = txtCCMSUserName.Text
     End Sub
     Private Sub CopyTabCCMS(row As DataRow)
-        ' This stores the current shared DeactivateCCMS value, not anything entered on this form.
+        ' The registration numbers and expiry dates come from the maker's server and are not stored here.
         Try
             row("DeactivateCCMS") = clsCentreDetails.DeactivateCCMS
+            For Each care In {"LDC", "BSC", "ASC", "VAC", "FDC", "OCC", "PS"}
+                row("CCBApprovalID" & care) = FlowLayoutPanel2.Controls("txt" & care & "ApprID").Text
+                row("CCBApprovalDate" & care) = DateCheck(FlowLayoutPanel2.Controls("txt" & care & "ApprDate").Text)
+            Next
+            row("CCMSOrganisationID") = txtOrganizationID.Text
+            row("KM_StartWeek") = txtCCMSStartingWeek.Text
+            row("CCMSPayeeID") = txtPayeeID.Text
+            row("CCMSPayeeUsername") = txtPayeeName.Text
+            row("CCMSPayeePassword") = txtPayeePassword.Text
         Catch e As Exception
             clsCentreDetails.ShowCCMSToolbar = False
         End Try

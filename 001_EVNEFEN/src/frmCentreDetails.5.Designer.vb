@@ -144,6 +144,12 @@ Partial Public Class frmCentreDetails
         Me.txtOrganizationID = New System.Windows.Forms.TextBox()
         Me.Label23 = New System.Windows.Forms.Label()
         Me.txtCCMSStartingWeek = New System.Windows.Forms.TextBox()
+        Me.lblPayeeID = New System.Windows.Forms.Label()
+        Me.txtPayeeID = New System.Windows.Forms.TextBox()
+        Me.lblPayeeName = New System.Windows.Forms.Label()
+        Me.txtPayeeName = New System.Windows.Forms.TextBox()
+        Me.lblPayeePassword = New System.Windows.Forms.Label()
+        Me.txtPayeePassword = New System.Windows.Forms.TextBox()
         Me.tpCCMS = New System.Windows.Forms.TabPage()
         Me.Label8 = New System.Windows.Forms.Label()
         Me.txtCCMSUserName = New System.Windows.Forms.TextBox()
@@ -918,6 +924,28 @@ Partial Public Class frmCentreDetails
         Me.txtCCMSStartingWeek.Name = "txtCCMSStartingWeek"
         Me.txtCCMSStartingWeek.Size = New System.Drawing.Size(60, 20)
         Me.txtCCMSStartingWeek.TabIndex = 131
+        Me.lblPayeeID.Location = New System.Drawing.Point(8, 306)
+        Me.lblPayeeID.Name = "lblPayeeID"
+        Me.lblPayeeID.Size = New System.Drawing.Size(150, 20)
+        Me.lblPayeeID.Text = "Payee ID"
+        Me.txtPayeeID.Location = New System.Drawing.Point(164, 306)
+        Me.txtPayeeID.Name = "txtPayeeID"
+        Me.txtPayeeID.Size = New System.Drawing.Size(160, 20)
+        Me.lblPayeeName.Location = New System.Drawing.Point(8, 332)
+        Me.lblPayeeName.Name = "lblPayeeName"
+        Me.lblPayeeName.Size = New System.Drawing.Size(150, 20)
+        Me.lblPayeeName.Text = "Payee User Name"
+        Me.txtPayeeName.Location = New System.Drawing.Point(164, 332)
+        Me.txtPayeeName.Name = "txtPayeeName"
+        Me.txtPayeeName.Size = New System.Drawing.Size(160, 20)
+        Me.lblPayeePassword.Location = New System.Drawing.Point(8, 358)
+        Me.lblPayeePassword.Name = "lblPayeePassword"
+        Me.lblPayeePassword.Size = New System.Drawing.Size(150, 20)
+        Me.lblPayeePassword.Text = "Payee Password"
+        Me.txtPayeePassword.Location = New System.Drawing.Point(164, 358)
+        Me.txtPayeePassword.Name = "txtPayeePassword"
+        Me.txtPayeePassword.Size = New System.Drawing.Size(160, 20)
+        Me.txtPayeePassword.UseSystemPasswordChar = True
         Me.tpCCMS.Location = New System.Drawing.Point(4, 22)
         Me.tpCCMS.Name = "tpCCMS"
         Me.tpCCMS.Size = New System.Drawing.Size(736, 454)
@@ -1656,6 +1684,7 @@ Partial Public Class frmCentreDetails
         Me.gbCSSDeviceRegistration.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblCCSDeviceExpiryOn, Me.Label37, Me.lblCCSPRODADeviceLastestUpdate})
         Me.tpCCMS.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label16, Me.Label10, Me.Label12, Me.Label13, Me.Label14, Me.FlowLayoutPanel2})
         Me.tpCCMS.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label15, Me.txtOrganizationID, Me.Label23, Me.txtCCMSStartingWeek})
+        Me.tpCCMS.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblPayeeID, Me.txtPayeeID, Me.lblPayeeName, Me.txtPayeeName, Me.lblPayeePassword, Me.txtPayeePassword})
         Me.FlowLayoutPanel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblLDC, Me.txtLDCApprID, Me.txtLDCApprDate, Me.txtLDCRegoNum, Me.txtLDCExpDate, Me.lblASC})
         Me.FlowLayoutPanel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.txtASCApprID, Me.txtASCApprDate, Me.txtASCRegoNum, Me.txtASCExpDate, Me.lblBSC, Me.txtBSCApprID})
         Me.FlowLayoutPanel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.txtBSCApprDate, Me.txtBSCRegoNum, Me.txtBSCExpDate, Me.lblVAC, Me.txtVACApprID, Me.txtVACApprDate})
@@ -1732,5 +1761,9 @@ Partial Public Class frmCentreDetails
         Me.ResumeLayout(False)
         Me.PerformLayout()
     End Sub
+
+    Friend WithEvents lblPayeeID As System.Windows.Forms.Label
+    Friend WithEvents lblPayeeName As System.Windows.Forms.Label
+    Friend WithEvents lblPayeePassword As System.Windows.Forms.Label
 
 End Class

@@ -208,10 +208,10 @@ Public Class frmDatabaseLocation
         End Try
 
         If frm.ShowDialog = DialogResult.OK Then
-            ' This uses the KMConnection setting as the prefix, a different setting from the
-            ' ProviderString used by Locate Existing.
-            txtConnectionString.Text = My.Settings.KMConnection.ToString + frm.txtDBPath.Text
+            txtConnectionString.Text = My.Settings.ProviderString.ToString + frm.txtDBPath.Text
+            gblConnectionString = txtConnectionString.Text
             dbLocation = frm.txtDBPath.Text
+            gblXMLDB.DatabaseName = System.IO.Path.GetFileName(dbLocation)
             btnSave.Enabled = True
         End If
         frm.Dispose()

@@ -35,6 +35,8 @@ Public Class frmFamilyList
             ta.Fill(DsReports.ListFamily)
 
             dgvList.AutoGenerateColumns = False
+            ' Bound afresh, as Mono's grid does not show the rows of a table refilled under it.
+            dgvList.DataSource = Nothing
             dgvList.DataSource = DsReports.List
         Catch ex As Exception
             Throw
@@ -134,8 +136,9 @@ Public Class frmFamilyList
 
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
         Try
-            ' Commits the cell being edited so Update includes it.
+            ' Commits the cell being edited and the grid row it is in, so Update includes it.
             dgvList.EndEdit()
+            CType(dgvList.CurrentRow?.DataBoundItem, DataRowView)?.EndEdit()
             Dim ta = New dsReportsTableAdapters.ListTableAdapter()
             ta.Connection = New OleDbConnection(gblConnectionString)
             ta.Update(DsReports.List)

@@ -34,7 +34,7 @@ Partial Class frmNewCentreDetails
         Me.lblPostCode = New System.Windows.Forms.Label()
         Me.txtPostCode = New System.Windows.Forms.TextBox()
         Me.lblPhone = New System.Windows.Forms.Label()
-        Me.txtPhone = New System.Windows.Forms.TextBox()
+        Me.txtPhone = New System.Windows.Forms.MaskedTextBox()
         Me.lblEmailAddress = New System.Windows.Forms.Label()
         Me.txtEmailAddress = New System.Windows.Forms.TextBox()
         Me.lblCurrentWeek = New System.Windows.Forms.Label()
@@ -181,7 +181,7 @@ Partial Class frmNewCentreDetails
         'txtPhone
         '
         Me.txtPhone.Location = New System.Drawing.Point(150, 204)
-        Me.txtPhone.MaxLength = 20
+        Me.txtPhone.Mask = "(00) 0000 0000"
         Me.txtPhone.Name = "txtPhone"
         Me.txtPhone.Size = New System.Drawing.Size(220, 20)
         Me.txtPhone.TabIndex = 16
@@ -425,7 +425,7 @@ Partial Class frmNewCentreDetails
     Friend WithEvents lblPostCode As System.Windows.Forms.Label
     Friend WithEvents txtPostCode As System.Windows.Forms.TextBox
     Friend WithEvents lblPhone As System.Windows.Forms.Label
-    Friend WithEvents txtPhone As System.Windows.Forms.TextBox
+    Friend WithEvents txtPhone As System.Windows.Forms.MaskedTextBox
     Friend WithEvents lblEmailAddress As System.Windows.Forms.Label
     Friend WithEvents txtEmailAddress As System.Windows.Forms.TextBox
     Friend WithEvents lblCurrentWeek As System.Windows.Forms.Label

@@ -45,8 +45,8 @@ Public Class frmNewCentreDetails
         Dim suburbGuid As String = ""
         If Trim(txtSuburb.Text) <> "" Then suburbGuid = GetSuburbGuid(Trim(txtSuburb.Text), Trim(txtState.Text), Trim(txtPostCode.Text))
 
-        Const sql = "Insert Into CentreDetails (CentreDetailsGUID, Name, ServiceType, TypeOfCentre, ABN, Street, SuburbGuid, Phone, EmailAddress, YearWeek, OpeningTime, ClosingTime, ShowCCSToolBar, ShowCCMSToolBar, EstimateCCS, IncludeSignatureOnReports)
-                                Values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)"
+        Const sql = "Insert Into CentreDetails (CentreDetailsGUID, Name, ServiceType, TypeOfCentre, ABN, Street, SuburbGuid, Phone, EmailAddress, YearWeek, OpeningTime, ClosingTime, ShowCCSToolBar, ShowCCMSToolBar, EstimateCCS, IncludeSignatureOnReports, CCMSLogonID, CCMSPassword)
+                                Values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)"
         Using cn As New OleDbConnection(gblConnectionString), cmd As New OleDbCommand(sql, cn)
             cmd.Parameters.AddWithValue("@CentreDetailsGUID", Guid.NewGuid.ToString)
             cmd.Parameters.AddWithValue("@Name", Trim(txtCentreName.Text))
@@ -64,6 +64,8 @@ Public Class frmNewCentreDetails
             cmd.Parameters.AddWithValue("@ShowCCMSToolBar", False)
             cmd.Parameters.AddWithValue("@EstimateCCS", True)
             cmd.Parameters.AddWithValue("@IncludeSignatureOnReports", True)
+            cmd.Parameters.AddWithValue("@CCMSLogonID", "")
+            cmd.Parameters.AddWithValue("@CCMSPassword", "")
             cn.Open()
             cmd.ExecuteNonQuery()
         End Using

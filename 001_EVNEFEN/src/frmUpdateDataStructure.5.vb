@@ -98,13 +98,15 @@ Partial Public Class frmUpdateDataStructure
                   "Casual", "FullDay", "HalfDay", "Other")
 
         gblDBConnector.CreateTable("Approvals_Users")
-        AddFields("Approvals_Users", ColType.Date, 0, "StartDate", "EndDate", "DateOfBirth", "DateOfEffect")
+        AddFields("Approvals_Users", ColType.Date, 0, "StartDate", "EndDate", "DateOfBirth", "DateOfEffect", "ChgDate")
         AddFields("Approvals_Users", ColType.Boolean, 0, "IsAuthorisedPerson", "IsContact", "IsCurrent", "IsKeyPersonnel")
-        AddFields("Approvals_Users", ColType.Long, 0, "KMUserID")
+        AddFields("Approvals_Users", ColType.Long, 0, "KMUserID", "ChgUser")
         AddFields("Approvals_Users", ColType.Text, 50, "CCBApprovalID", "AuthorisedPersonId", "AuthorisedPersonFirstname", "AuthorisedPersonLastname",
                   "SPPersonnelId", "CCMSPersonnelId", "CarerCRN", "AddressLine1", "AddressLine2", "PostCode", "State", "Suburb", "AuthorisationStatus",
                   "EmailAddress", "Firstname", "Lastname", "Surname", "NQAId", "PhoneNumber", "PositionTitle", "PositionType", "QualificationOther",
-                  "Relationship", "RoleOfContact", "Title")
+                  "Relationship", "RoleOfContact", "Title", "Qualification1", "Qualification2", "Qualification3", "Status")
+        ' The Family Details permission of User Profiles (frmUsers).
+        AddFields("UserDetails", ColType.Boolean, 0, "Families")
 
         gblDBConnector.CreateTable("Approvals_FeesHeader")
         AddFields("Approvals_FeesHeader", ColType.Date, 0, "LastUpdatedOn", "ExpiryDate", "DoE")
@@ -183,7 +185,7 @@ Partial Public Class frmUpdateDataStructure
         AddFields("CentreDetails", ColType.Text, 50, "CCCALastUpdate", "ProgramConverted")
         AddFields("CentreDetails", ColType.Date, 0, "CCCALastUpdateDate", "CCMSPaymentsLastDownloaded")
         AddFields("CentreDetails", ColType.Currency, 0, "StandardHourlyRate")
-        AddFields("CentreDetails", ColType.Boolean, 0, "CCMSTransactionsHaveAccurred")
+        AddFields("CentreDetails", ColType.Boolean, 0, "CCMSTransactionsHaveAccurred", "DeactivateCCMS")
 
     End Sub
 

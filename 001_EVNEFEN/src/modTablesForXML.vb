@@ -99,6 +99,18 @@ Module modTablesForXML
                 Dim tblUpdateProfile As DataTable = New DataTable
                 CreateTableFor(tblUpdateProfile, "UpdateProfileRequest")
                 Dim drAddToUpdateProfile As DataRow = tblUpdateProfile.NewRow()
+                drAddToUpdateProfile("TransactionID") = UpdateProfile_Input.TransactionId
+                drAddToUpdateProfile("SourceSystemCode") = UpdateProfile_Input.SourceSystemCode
+                drAddToUpdateProfile("AuthorisedPersonFirstName") = UpdateProfile_Input.AuthorisedPersonFirstName
+                drAddToUpdateProfile("AuthorisedPersonLastName") = UpdateProfile_Input.AuthorisedPersonLastName
+                drAddToUpdateProfile("AuthorisedPersonId") = UpdateProfile_Input.AuthorisedPersonId
+                drAddToUpdateProfile("CCBApprovalId") = UpdateProfile_Input.CCBApprovalId
+                UpdateOperationProfile = UpdateProfile_Input.UpdateOperationalProfile
+                For Each field In {"ServiceName", "Address", "Phone", "Email", "ContactName", "ContactPhone", "ContactEmail", "Website"}
+                    drAddToUpdateProfile(field) = CallByName(UpdateOperationProfile, field, CallType.Get)
+                Next
+                tblUpdateProfile.Rows.Add(drAddToUpdateProfile)
+                myDS.Tables.Add(tblUpdateProfile)
 
         End Select
         ' The file name is the request name plus ".txt", for example UpdateFeesRequest.txt. The
@@ -113,7 +125,7 @@ Module modTablesForXML
     ''' </summary>
     Private Sub CreateTableFor(ByRef WorkingTable As DataTable, ByVal NameOfTable As String)
         Select Case NameOfTable
-            Case "UpdateFeesRequest"
+            Case "UpdateFeesRequest", "UpdateProfileRequest"
                 ' Text sizes become MaxLength, and assigning a longer string to a row throws
                 ' ArgumentException. For example, a 37-character TransactionID fails against 36.
                 CreateFieldFor(WorkingTable, "TransactionID", ColType.Text, 36)
@@ -122,6 +134,11 @@ Module modTablesForXML
                 CreateFieldFor(WorkingTable, "AuthorisedPersonLastName", ColType.Text, 50)
                 CreateFieldFor(WorkingTable, "AuthorisedPersonId", ColType.Text, 30)
                 CreateFieldFor(WorkingTable, "CCBApprovalId", ColType.Text, 15)
+                If NameOfTable = "UpdateProfileRequest" Then
+                    For Each field In {"ServiceName", "Address", "Phone", "Email", "ContactName", "ContactPhone", "ContactEmail", "Website"}
+                        CreateFieldFor(WorkingTable, field, ColType.Text, 255)
+                    Next
+                End If
             Case "UpdateFeeHeaders"
                 CreateFieldFor(WorkingTable, "DoE", ColType.Date)
                 CreateFieldFor(WorkingTable, "TransportService", ColType.Text, 30)

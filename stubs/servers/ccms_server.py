@@ -244,6 +244,9 @@ def UpdatePersonnel(req):
 
 
 def UpdateProfile(req):
+    a = approval(req.get('CCBApprovalId'))
+    a['OperationalProfile'] = req.get('UpdateOperationalProfile') or {}
+    note(a['CCBApprovalId'], 'Approval', a['CCBApprovalId'], 'Profile Updated', 'Profile updated')
     return ok()
 
 

@@ -12,6 +12,9 @@ Public Class SetupFormsTests
         TestDatabase.Create()
     End Sub
 
+    ''' <summary>The captions of the message boxes Answering answered.</summary>
+    Private Shared ReadOnly Shown As New List(Of String)
+
     ''' <summary>
     ''' Runs action; each dialog it opens is answered: a message box by Yes or OK, a form of the
     ''' program by the next of answers (which fills it in and presses its button).
@@ -26,6 +29,7 @@ Public Class SetupFormsTests
                     If f.GetType().Assembly Is GetType(frmParent).Assembly Then
                         pending.Dequeue()(f)
                     Else
+                        Shown.Add(f.Text)
                         Dim button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) {"Yes", "OK"}.Contains(b.Text.Replace("&", "")))
                         If button IsNot Nothing Then button.PerformClick() Else f.Close()
                     End If
@@ -219,7 +223,8 @@ Public Class SetupFormsTests
     End Sub
 
     <Fact>
-    Public Sub CcmsApprovalIsSynchronised()
+    Public Sub CcmsApprovalIsSynchronisedAndItsProfileSent()
+        TestDatabase.CreateCentre()
         Dim approvalId = "AP" & Guid.NewGuid().ToString("N").Substring(0, 8)
         clsCentreDetails.ServiceCCBApprovalIDLDC = approvalId
         ' What CCMS holds for the approval.
@@ -227,13 +232,105 @@ Public Class SetupFormsTests
         service.UpdatePersonnel(New CCBApprovalInterface.UpdatePersonnel_Input With {
             .TransactionId = Guid.NewGuid().ToString(), .CCBApprovalId = approvalId,
             .ListOfUpdateAllPersonnel = {New CCBApprovalInterface.UpdateAllPersonnel With {.SPPersonnelId = "1", .FirstName = "Kim", .LastName = "Lee", .PositionTitle = "Director"}}})
+        service.UpdateFees(New CCBApprovalInterface.UpdateFees_Input With {.CCBApprovalId = approvalId,
+            .UpdateFeeHeader = New CCBApprovalInterface.UpdateFeeHeader With {.Phone = "07 5555 0000", .Email = "contact@example.com"}})
 
         Using f As New frmCCMSApprovalCentre
             f.Show()
             Assert.Equal(approvalId, f.cmbApprovalID.Text)
             Answering(Sub() f.btnSync.PerformClick())
             Assert.Equal("Kim Lee Director", String.Join(" ", {"colFirstName", "colLastName", "colPositionTitle"}.Select(Function(c) CStr(f.dgvPersonnel.Rows(0).Cells(c).Value))))
+            Answering(Sub() f.btnUpdate.PerformClick())
         End Using
+        ' The profile and contact the window showed are what CCMS now holds.
+        Dim profile = service.QueryCCBApproval(New CCBApprovalInterface.QueryCCBApproval_Input With {.CCBApprovalId = approvalId}).Approval.OperationalProfile
+        Assert.Equal("Wattle Early Learning 07 5555 0000 contact@example.com", $"{profile.ServiceName} {profile.ContactPhone} {profile.ContactEmail}")
+    End Sub
+
+    <Fact>
+    Public Sub CentreDetailsKeepsWhatIsTypedOnTheCcmsTab()
+        TestDatabase.CreateCentre()
+        gblDBConnector.ExecuteNonQuery("Update CentreDetails Set ShowCCMSToolBar = True, KM_RegoNoLDC = 'R-1'")
+        Using f As New frmCentreDetails
+            f.Show()
+            f.txtMaxNumberOfChildren.Text = "40" : f.txtOpeningTime.Text = "07:00" : f.txtClosingTime.Text = "18:00"
+            f.TabControl1.SelectedTab = f.tpCCMS
+            Assert.Equal("R-1", f.txtLDCRegoNum.Text)
+            f.txtLDCApprID.Text = "AP0000001" : f.txtLDCApprDate.Text = "01/07/2024" : f.txtOrganizationID.Text = "ORG-1"
+            f.txtCCMSStartingWeek.Text = "2427" : f.txtPayeeID.Text = "PY-1" : f.txtPayeeName.Text = "payee" : f.txtPayeePassword.Text = "secret"
+            Answering(Sub() f.btnSave.PerformClick())
+        End Using
+        Assert.Equal("AP0000001 01/07/2024 ORG-1 2427 PY-1 payee secret",
+                     String.Join(" ", clsCentreDetails.ServiceCCBApprovalIDLDC, clsCentreDetails.ServiceCCBApprovalDateLDC.ToString("dd/MM/yyyy"), clsCentreDetails.CCMSOrganisationID,
+                                 clsCentreDetails.KMStartWeek, clsCentreDetails.CCMSPayeeID, clsCentreDetails.CCMSPayeeUsername, clsCentreDetails.CCMSPayeePassword))
+        Using f As New frmCentreDetails
+            f.Show()
+            Assert.Equal("AP0000001 01/07/2024 PY-1", $"{f.txtLDCApprID.Text} {f.txtLDCApprDate.Text} {f.txtPayeeID.Text}")
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DatabaseMaintenanceTestsTheConnectionAndLinksATypedFile()
+        TestDatabase.CreateCentre()
+        Dim folder = Path.Combine(Path.GetTempPath(), "evnefen-link-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        gblXMLFileName = Path.Combine(folder, "Company")
+        Try
+            Using f As New frmDatabaseLocation
+                f.Show()
+                Shown.Clear()
+                Answering(Sub() f.btnSaveURL.PerformClick())
+                Assert.Equal({"Error While Trying to Log On"}, Shown)
+                Answering(Sub() f.btnManual.PerformClick(),
+                          Sub(d)
+                              DirectCast(d, frmManualDatabaseLink).txtDBPath.Text = Path.Combine(folder, "Other.accdb")
+                              DirectCast(d, frmManualDatabaseLink).btnOK.PerformClick()
+                          End Sub)
+                f.btnSave.PerformClick()
+            End Using
+            Assert.Equal(Global.EVNEFEN.My.MySettings.Default.ProviderString & Path.Combine(folder, "Other.accdb"), gblXMLDB.MainConnectionString)
+            Assert.Contains(Path.Combine(folder, "Other.accdb"), File.ReadAllText(gblXMLFileName & ".xml"))
+        Finally
+            gblXMLFileName = Nothing
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ManageListKeepsANameTypedInTheGridsNewRow()
+        Using f As New frmFamilyList
+            f.Show()
+            f.cmbListType.SelectedItem = "Email"
+            f.dgvList.CurrentCell = f.dgvList.Rows(f.dgvList.NewRowIndex).Cells(0)
+            f.dgvList.BeginEdit(True)
+            f.dgvList.EditingControl.Text = "Late payers"
+            f.btnSave.PerformClick()
+            f.cmbListType.SelectedItem = "Statement"
+            f.cmbListType.SelectedItem = "Email"
+            Assert.Contains("Late payers", f.dgvList.Rows.Cast(Of DataGridViewRow)().Select(Function(r) $"{r.Cells(0).Value}"))
+        End Using
+        Assert.Equal("1", Value("Select Count(*) From List Where Name = 'Late payers' And Type = 3"))
+    End Sub
+
+    <Fact>
+    Public Sub UserProfilesShowsAUserAndAddsOneWithFamilyDetails()
+        TestDatabase.CreateCentre()
+        ' Under Mono the grid clears its selection before it moves or closes, and the form says
+        ' "No Record Selected" each time, so closing is answered too.
+        Dim f As New frmUsers
+        Try
+            f.Show()
+            Application.DoEvents()
+            Answering(Sub() f.dgvUsers.Rows(1).Selected = True)
+            Assert.Equal("sam", f.txtLoginName.Text)
+            Answering(Sub() f.btnAddNew.PerformClick())
+            f.txtFirstname_KM.Text = "Kim" : f.txtLastName_KM.Text = "Ng" : f.txtLoginName.Text = "kim" : f.txtLoginPassword.Text = "pw2"
+            f.chkFamilyDetails.Checked = True
+            Answering(Sub() f.btnSaveKM.PerformClick())
+        Finally
+            Answering(Sub() f.Close())
+        End Try
+        Assert.Equal("True", Value("Select Families From UserDetails Where Login = 'kim'"))
     End Sub
 
     <Fact>

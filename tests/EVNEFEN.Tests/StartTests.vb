@@ -77,6 +77,7 @@ Public Class StartTests
             form.Show()
             Assert.True(form.grpFirstUser.Visible)
             form.txtCentreName.Text = "Sunshine Childcare"
+            form.txtPhone.Text = "0732114455"
             form.txtFirstName.Text = "Jane"
             form.txtSurname.Text = "Smith"
             form.txtLogin.Text = "jane"
@@ -89,6 +90,7 @@ Public Class StartTests
         Assert.Equal("Yes", ds.CheckDBVersion())
         Assert.True(clsCentreDetails.RefreshCentreDetails())
         Assert.Equal("Sunshine Childcare", clsCentreDetails.CentreName)
+        Assert.Equal("(07) 3211 4455", clsCentreDetails.Phone)
         Assert.True(clsCentreDetails.ShowCCSToolbar)
 
         Assert.Equal(DialogResult.OK, TryLogIn("jane", "Secret1"))

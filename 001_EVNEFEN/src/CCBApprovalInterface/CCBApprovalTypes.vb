@@ -23,6 +23,7 @@ Namespace CCBApprovalInterface
         Public Property ListOfFeeHeaders() As FeeHeader()
         <System.Xml.Serialization.XmlArrayItemAttribute(IsNullable:=false)>  _
         Public Property ListOfAllPersonnel() As AllPersonnel()
+        Public Property OperationalProfile() As UpdateOperationalProfile
     End Class
 
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.6.1064.2"),  _
@@ -213,18 +214,37 @@ Namespace CCBApprovalInterface
      System.SerializableAttribute(),  _
      System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=true, [Namespace]:="http://facsia.gov.au/interfaces")>  _
     Public Class UpdateProfile_Input
+        Public Property TransactionId() As String
+        Public Property SourceSystemCode() As String
+        Public Property CCBApprovalId() As String
+        Public Property AuthorisedPersonFirstName() As String
+        Public Property AuthorisedPersonLastName() As String
+        Public Property AuthorisedPersonId() As String
+        Public Property UpdateOperationalProfile() As UpdateOperationalProfile
     End Class
 
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.6.1064.2"),  _
      System.SerializableAttribute(),  _
      System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=true, [Namespace]:="http://facsia.gov.au/interfaces")>  _
     Public Class UpdateProfile_Output
+        <System.Xml.Serialization.XmlElementAttribute(DataType:="integer")>  _
+        Public Property ReturnCode() As String
+        Public Property ReturnError() As String
+        Public Property ReturnMessage() As String
     End Class
 
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.6.1064.2"),  _
      System.SerializableAttribute(),  _
      System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://facsia.gov.au/interfaces")>  _
     Public Class UpdateOperationalProfile
+        Public Property ServiceName() As String
+        Public Property Address() As String
+        Public Property Phone() As String
+        Public Property Email() As String
+        Public Property ContactName() As String
+        Public Property ContactPhone() As String
+        Public Property ContactEmail() As String
+        Public Property Website() As String
     End Class
 
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.6.1064.2")>  _
