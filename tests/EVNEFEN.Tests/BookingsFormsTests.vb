@@ -74,6 +74,8 @@ Public Class BookingsFormsTests
     <Fact>
     Public Sub WeeklyBookingsAndTemplatesAreBookedThroughTheBookingsForm()
         gblChildGuid = Guid.Parse(children(0))
+        ' The program remembers the last template range for the session; this test starts without one.
+        strStartYWForBookingTemplate = "" : strEndYWForBookingTemplate = ""
         Using form As New frmCCSBooking
             form.Show()
             Application.DoEvents()
