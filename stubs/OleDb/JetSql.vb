@@ -583,6 +583,10 @@ Namespace Global.System.Data.OleDb
                 ElseIf t.IsOp(Comparisons) AndAlso k > 0 AndAlso k + 1 < segs.Count AndAlso Not segs(k - 1).IsStop AndAlso Not segs(k + 1).IsStop Then
                     Dim lc = ClassOf(segs(k - 1).Toks, If(inSet, table, Nothing))
                     Dim rc = If(inSet, "", ClassOf(segs(k + 1).Toks, Nothing))
+                    ' Jet compares text without its trailing blanks: a literal compared with = or <> drops them
+                    For Each side In {segs(k - 1), segs(k + 1)}
+                        If Not inSet AndAlso t.IsOp("=", "<>") AndAlso side.Toks.Count = 1 AndAlso side.First.Kind = JetTok.Str Then side.First.Text = side.First.Text.TrimEnd(" "c)
+                    Next
                     If inSet AndAlso t.IsOp("=") Then
                         If lc <> "" AndAlso rc <> lc Then segs(k + 1).Toks = Coerce(segs(k + 1).Toks, lc)
                         ' SET t.col = … : SQLite takes the column name alone

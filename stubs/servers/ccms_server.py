@@ -228,6 +228,10 @@ def UpdateFees(req):
                   UpdateAuthorisedPersonFirstName=req.get('AuthorisedPersonFirstName', ''),
                   UpdateAuthorisedPersonLastName=req.get('AuthorisedPersonLastName', ''),
                   ListOfFees=[dict(f, FeeDetailRowId=new_id('F')) for f in h.get('ListOfUpdateFees') or []])
+    # the My Child contact is sent as a personnel ID; CCMS answers with that person's names
+    contact = next((p for p in a['ListOfAllPersonnel'] if p.get('CCMSPersonnelId') == h.get('MyChildContactPersonnelId')), None)
+    if contact:
+        header.update(MyChildContactFirstName=contact.get('FirstName', ''), MyChildContactLastName=contact.get('LastName', ''))
     a['ListOfFeeHeaders'].append(header)
     note(a['CCBApprovalId'], 'Approval', a['CCBApprovalId'], 'Fees Updated', 'Fees updated')
     return ok()

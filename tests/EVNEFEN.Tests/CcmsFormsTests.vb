@@ -505,4 +505,21 @@ Public Class CcmsFormsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub FeesAreDownloadedAndUploadedWithTheContactPerson()
+        ' The approval's key person as Users' Synchronise stores it, and the fees CCMS holds.
+        gblDBConnector.ExecuteNonQuery($"Insert Into Approvals_Users (CCBApprovalID, CCMSPersonnelId, Firstname, Lastname, IsCurrent, IsKeyPersonnel) Values ('{approvalId}', 'S77', 'Kim', 'Lee', True, True)")
+        Dim service As New CCBApprovalInterface.FaCSIACCBApprovalInterface With {.Url = gblFaCSIA_URL}
+        service.UpdateFees(New CCBApprovalInterface.UpdateFees_Input With {.CCBApprovalId = approvalId, .UpdateFeeHeader = New CCBApprovalInterface.UpdateFeeHeader With {
+            .DoE = #7/1/2018#, .DoESpecified = True, .TransportService = "N", .EducationalPrograms = "Y", .ExcursionIncursion = "N", .ListOfUpdateFees = {New CCBApprovalInterface.UpdateFees With {.AgeGroup = "0-2 years", .Period = "Weekly", .RateMin = 95, .RateMax = 95}}}})
+        Using fees As New frmCCBApprovalsFees
+            fees.Show()
+            fees.ButSync.PerformClick()
+            fees.cmbMyChildContactPersonnelId.SelectedIndex = fees.cmbMyChildContactPersonnelId.FindStringExact("Kim Lee")
+            fees.butUpload.PerformClick()
+        End Using
+        Dim header = service.QueryCCBApproval(New CCBApprovalInterface.QueryCCBApproval_Input With {.CCBApprovalId = approvalId}).Approval.ListOfFeeHeaders.Single(Function(h) h.Current = "Y")
+        Assert.Equal("S77 0-2 years 95", $"{header.MyChildContactPersonnelId} {header.ListOfFees.Single().AgeGroup} {header.ListOfFees.Single().RateMin}")
+    End Sub
+
 End Class
