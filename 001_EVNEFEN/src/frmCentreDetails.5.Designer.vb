@@ -736,6 +736,7 @@ Partial Public Class frmCentreDetails
         Me.Label14.Text = "Expiry Date"
         Me.lblLDC.Location = New System.Drawing.Point(8, 6)
         Me.lblLDC.Name = "lblLDC"
+        Me.lblLDC.Margin = New System.Windows.Forms.Padding(3)
         Me.lblLDC.Size = New System.Drawing.Size(130, 20)
         Me.lblLDC.TabIndex = 87
         Me.lblLDC.Text = "LDC"
@@ -757,6 +758,7 @@ Partial Public Class frmCentreDetails
         Me.txtLDCExpDate.TabIndex = 91
         Me.lblASC.Location = New System.Drawing.Point(8, 32)
         Me.lblASC.Name = "lblASC"
+        Me.lblASC.Margin = New System.Windows.Forms.Padding(3)
         Me.lblASC.Size = New System.Drawing.Size(130, 20)
         Me.lblASC.TabIndex = 92
         Me.lblASC.Text = "ASC"
@@ -778,6 +780,7 @@ Partial Public Class frmCentreDetails
         Me.txtASCExpDate.TabIndex = 96
         Me.lblBSC.Location = New System.Drawing.Point(8, 58)
         Me.lblBSC.Name = "lblBSC"
+        Me.lblBSC.Margin = New System.Windows.Forms.Padding(3)
         Me.lblBSC.Size = New System.Drawing.Size(130, 20)
         Me.lblBSC.TabIndex = 97
         Me.lblBSC.Text = "BSC"
@@ -799,6 +802,7 @@ Partial Public Class frmCentreDetails
         Me.txtBSCExpDate.TabIndex = 101
         Me.lblVAC.Location = New System.Drawing.Point(8, 84)
         Me.lblVAC.Name = "lblVAC"
+        Me.lblVAC.Margin = New System.Windows.Forms.Padding(3)
         Me.lblVAC.Size = New System.Drawing.Size(130, 20)
         Me.lblVAC.TabIndex = 102
         Me.lblVAC.Text = "VAC"
@@ -820,6 +824,7 @@ Partial Public Class frmCentreDetails
         Me.txtVACExpDate.TabIndex = 106
         Me.lblOCC.Location = New System.Drawing.Point(8, 110)
         Me.lblOCC.Name = "lblOCC"
+        Me.lblOCC.Margin = New System.Windows.Forms.Padding(3)
         Me.lblOCC.Size = New System.Drawing.Size(130, 20)
         Me.lblOCC.TabIndex = 107
         Me.lblOCC.Text = "OCC"
@@ -841,6 +846,7 @@ Partial Public Class frmCentreDetails
         Me.txtOCCExpDate.TabIndex = 111
         Me.lblFDC.Location = New System.Drawing.Point(8, 136)
         Me.lblFDC.Name = "lblFDC"
+        Me.lblFDC.Margin = New System.Windows.Forms.Padding(3)
         Me.lblFDC.Size = New System.Drawing.Size(130, 20)
         Me.lblFDC.TabIndex = 112
         Me.lblFDC.Text = "FDC"
@@ -862,6 +868,7 @@ Partial Public Class frmCentreDetails
         Me.txtFDCExpDate.TabIndex = 116
         Me.lblPSC.Location = New System.Drawing.Point(8, 162)
         Me.lblPSC.Name = "lblPSC"
+        Me.lblPSC.Margin = New System.Windows.Forms.Padding(3)
         Me.lblPSC.Size = New System.Drawing.Size(130, 20)
         Me.lblPSC.TabIndex = 117
         Me.lblPSC.Text = "PreSchool"
@@ -883,6 +890,7 @@ Partial Public Class frmCentreDetails
         Me.txtPSExpDate.TabIndex = 121
         Me.lblNan.Location = New System.Drawing.Point(8, 188)
         Me.lblNan.Name = "lblNan"
+        Me.lblNan.Margin = New System.Windows.Forms.Padding(3)
         Me.lblNan.Size = New System.Drawing.Size(130, 20)
         Me.lblNan.TabIndex = 122
         Me.lblNan.Text = "Nanny"
@@ -902,6 +910,7 @@ Partial Public Class frmCentreDetails
         Me.txtNANExpDate.Name = "txtNANExpDate"
         Me.txtNANExpDate.Size = New System.Drawing.Size(110, 20)
         Me.txtNANExpDate.TabIndex = 126
+        Me.FlowLayoutPanel2.FlowDirection = System.Windows.Forms.FlowDirection.TopDown
         Me.FlowLayoutPanel2.Location = New System.Drawing.Point(8, 34)
         Me.FlowLayoutPanel2.Name = "FlowLayoutPanel2"
         Me.FlowLayoutPanel2.Size = New System.Drawing.Size(630, 214)
@@ -1685,13 +1694,13 @@ Partial Public Class frmCentreDetails
         Me.tpCCMS.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label16, Me.Label10, Me.Label12, Me.Label13, Me.Label14, Me.FlowLayoutPanel2})
         Me.tpCCMS.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label15, Me.txtOrganizationID, Me.Label23, Me.txtCCMSStartingWeek})
         Me.tpCCMS.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblPayeeID, Me.txtPayeeID, Me.lblPayeeName, Me.txtPayeeName, Me.lblPayeePassword, Me.txtPayeePassword})
-        Me.FlowLayoutPanel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblLDC, Me.txtLDCApprID, Me.txtLDCApprDate, Me.txtLDCRegoNum, Me.txtLDCExpDate, Me.lblASC})
-        Me.FlowLayoutPanel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.txtASCApprID, Me.txtASCApprDate, Me.txtASCRegoNum, Me.txtASCExpDate, Me.lblBSC, Me.txtBSCApprID})
-        Me.FlowLayoutPanel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.txtBSCApprDate, Me.txtBSCRegoNum, Me.txtBSCExpDate, Me.lblVAC, Me.txtVACApprID, Me.txtVACApprDate})
-        Me.FlowLayoutPanel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.txtVACRegoNum, Me.txtVACExpDate, Me.lblOCC, Me.txtOCCApprID, Me.txtOCCApprDate, Me.txtOCCRegoNum})
-        Me.FlowLayoutPanel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.txtOCCExpDate, Me.lblFDC, Me.txtFDCApprID, Me.txtFDCApprDate, Me.txtFDCRegoNum, Me.txtFDCExpDate})
-        Me.FlowLayoutPanel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblPSC, Me.txtPSApprID, Me.txtPSApprDate, Me.txtPSRegoNum, Me.txtPSExpDate, Me.lblNan})
-        Me.FlowLayoutPanel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.txtNANApprID, Me.txtNANApprDate, Me.txtNANRegoNum, Me.txtNANExpDate})
+        ' Column by column (top down): SetTypeOfCare breaks the flow after the last shown care type, so
+        ' each shown care type makes one row under the column headings.
+        Me.FlowLayoutPanel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblLDC, Me.lblASC, Me.lblBSC, Me.lblVAC, Me.lblOCC, Me.lblFDC, Me.lblPSC, Me.lblNan})
+        Me.FlowLayoutPanel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.txtLDCApprID, Me.txtASCApprID, Me.txtBSCApprID, Me.txtVACApprID, Me.txtOCCApprID, Me.txtFDCApprID, Me.txtPSApprID, Me.txtNANApprID})
+        Me.FlowLayoutPanel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.txtLDCApprDate, Me.txtASCApprDate, Me.txtBSCApprDate, Me.txtVACApprDate, Me.txtOCCApprDate, Me.txtFDCApprDate, Me.txtPSApprDate, Me.txtNANApprDate})
+        Me.FlowLayoutPanel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.txtLDCRegoNum, Me.txtASCRegoNum, Me.txtBSCRegoNum, Me.txtVACRegoNum, Me.txtOCCRegoNum, Me.txtFDCRegoNum, Me.txtPSRegoNum, Me.txtNANRegoNum})
+        Me.FlowLayoutPanel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.txtLDCExpDate, Me.txtASCExpDate, Me.txtBSCExpDate, Me.txtVACExpDate, Me.txtOCCExpDate, Me.txtFDCExpDate, Me.txtPSExpDate, Me.txtNANExpDate})
         Me.tpISS.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label8, Me.txtCCMSUserName, Me.Label9, Me.txtCCMSPassword})
         Me.pnMailTypes.Controls.AddRange(New System.Windows.Forms.Control() {Me.rbtnMailTypeSmtp, Me.rbtnMailTypeSendGrid, Me.rbtnMailTypeKmMail})
         Me.tpInternetSettings.Controls.AddRange(New System.Windows.Forms.Control() {Me.pnMailTypes, Me.gbMailTypeSmtpServer, Me.gbMailTypeSendGrid, Me.Label33, Me.txtEmailAddress, Me.Label77})

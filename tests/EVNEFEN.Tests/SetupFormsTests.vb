@@ -256,6 +256,8 @@ Public Class SetupFormsTests
             f.txtMaxNumberOfChildren.Text = "40" : f.txtOpeningTime.Text = "07:00" : f.txtClosingTime.Text = "18:00"
             f.TabControl1.SelectedTab = f.tpCCMS
             Assert.Equal("R-1", f.txtLDCRegoNum.Text)
+            ' The care type's four boxes stand in one row under the column headings.
+            Assert.Single({f.txtLDCApprID, f.txtLDCApprDate, f.txtLDCRegoNum, f.txtLDCExpDate}.Select(Function(t) t.Top).Distinct())
             f.txtLDCApprID.Text = "AP0000001" : f.txtLDCApprDate.Text = "01/07/2024" : f.txtOrganizationID.Text = "ORG-1"
             f.txtCCMSStartingWeek.Text = "2427" : f.txtPayeeID.Text = "PY-1" : f.txtPayeeName.Text = "payee" : f.txtPayeePassword.Text = "secret"
             Answering(Sub() f.btnSave.PerformClick())
