@@ -281,6 +281,12 @@ Partial Public Class frmUpdateDataStructure
             .AddField("ChgDate", "Bookings", ColType.Date, False, 0, False, False, False)
             .AddField("ChgUser", "Bookings", ColType.Long, False, 0, False, False, False)
             .AddField("ChildGUID", "Bookings", ColType.Text, False, 50, False, False, False)
+            ' A kindy centre's Bookings table also gets these columns.
+            If clsCentreDetails.CentreType = TypeOfCentre.PreSchool AndAlso .TablesExists("Bookings") Then
+                .AddField("ChildGUID", "Bookings", ColType.Text, False, 50, False, False, False)
+                .AddField("FamilyGUID", "Bookings", ColType.Text, False, 50, False, False, False)
+                .AddField("ModifiedOnUtc", "Bookings", ColType.Date, False, 0, False, False, False)
+            End If
             ' The "Bookings Template Table" message covers both the Bookings columns above and
             ' this table.
             .CreateTable("BookingsTemplate")

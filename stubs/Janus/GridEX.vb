@@ -551,8 +551,10 @@ Namespace Janus.Windows.GridEX
         ''' <summary>Reads the rows from the bound list again, its row being edited committed first (so a
         ''' row the filter now leaves out goes).</summary>
         Public Sub Refetch()
-            If Bound IsNot Nothing Then Bound.EndEdit()
-            If Bound IsNot Nothing Then Bound.ResetBindings(False)
+            If Bound IsNot Nothing Then
+                Bound.EndEdit()
+                Bound.ResetBindings(False)
+            End If
             ResetFormats()
             UpdateTotals()
             m_view.Invalidate()

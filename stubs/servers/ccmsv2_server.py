@@ -99,7 +99,7 @@ def QueryISCases(req):
 
 def QueryRemittance(req):
     rows = [p for p in payments
-            if all(not req.get(k) or p[k] == req[k] for k in ('ApprovalId', 'ClearingNumber', 'PaymentLineItemId'))
+            if all(not req.get(k) or p[k] == req[k] for k in ('ApprovalId', 'ClearingNumber'))
             and (not req.get('DatePaidFrom') or p['DatePaid'] >= req['DatePaidFrom'][:10])
             and (not req.get('DatePaidTo') or p['DatePaid'] <= req['DatePaidTo'][:10])]
     chunk, last = page(req, rows)

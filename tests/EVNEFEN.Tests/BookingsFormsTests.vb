@@ -53,20 +53,6 @@ Public Class BookingsFormsTests
         Return generator.GetBookingSummary(Week, Week, Guid.Parse(child), data).Rows(0)
     End Function
 
-    Private Shared Function Cells(grid As Control) As DataGridView
-        Return grid.Controls.OfType(Of DataGridView)().First(Function(v) v.Visible)
-    End Function
-
-    Private Shared Sub Pick(view As DataGridView, row As Integer, column As String, text As String)
-        view.CurrentCell = view.Rows(row).Cells(column)
-        view.BeginEdit(True)
-        Application.DoEvents()
-        Dim list = view.Controls.OfType(Of ComboBox)().Single(Function(c) c.Visible)
-        list.DroppedDown = False
-        list.SelectedIndex = list.FindStringExact(text)
-        Application.DoEvents()
-    End Sub
-
     Private Shared Sub TickAll(form As Form)
         CType(form.Controls("butSelectAll"), Button).PerformClick()
     End Sub

@@ -129,17 +129,6 @@ Public Class CcmsFormsTests
         Return CInt(gblDBConnector.GetSQLValue("Select Max(ID) From Sessions"))
     End Function
 
-    Private Shared Sub Pick(grid As Control, row As Integer, column As String, text As String)
-        Dim view = grid.Controls.OfType(Of DataGridView)().First(Function(v) v.Visible)
-        view.CurrentCell = view.Rows(row).Cells(column)
-        view.BeginEdit(True)
-        Application.DoEvents()
-        Dim list = view.Controls.OfType(Of ComboBox)().Single(Function(c) c.Visible)
-        list.DroppedDown = False
-        list.SelectedIndex = list.FindStringExact(text)
-        Application.DoEvents()
-    End Sub
-
     <Fact>
     Public Sub OldBookingsTemplateIsSavedAndBooksAWeek()
         Dim sessionId = AddSession()
@@ -150,8 +139,8 @@ Public Class CcmsFormsTests
             Dim booking As New frmBooking With {.MdiParent = mdi}
             booking.Show()
             booking.btnTemplateInsert.PerformClick()
-            Pick(booking.grdTemplate, 0, "DayOfWeekNo", "Tuesday")
-            Pick(booking.grdTemplate, 0, "SessionID", "LDC - Morning")
+            Pick(Cells(booking.grdTemplate), 0, "DayOfWeekNo", "Tuesday")
+            Pick(Cells(booking.grdTemplate), 0, "SessionID", "LDC - Morning")
             booking.butSaveTemplate.PerformClick()
             Assert.Equal(sessionId, CInt(gblDBConnector.GetSQLValue($"Select SessionID From Bookings Where ChildID = {childId}")))
             booking.chkUseWeeklyRange.Checked = True
@@ -181,12 +170,8 @@ Public Class CcmsFormsTests
         Using week As New frmDataEntryWeek(childId, "1810", TypeOfCare.LongDayCare)
             week.Show()
             week.btnInsert.PerformClick()
-            Pick(week.GridEX1, 0, "EntryID", "Long Day - Morning")
-            Dim view = week.GridEX1.Controls.OfType(Of DataGridView)().First(Function(v) v.Visible)
-            view.CurrentCell = view.Rows(0).Cells("TransDate")
-            view.BeginEdit(True)
-            view.EditingControl.Text = "06/03/2018"
-            view.EndEdit()
+            Pick(Cells(week.GridEX1), 0, "EntryID", "Long Day - Morning")
+            Type(Cells(week.GridEX1), 0, "TransDate", "06/03/2018")
             week.btnOk.PerformClick()
         End Using
         Assert.Equal(#3/6/2018#, CDate(gblDBConnector.GetSQLValue($"Select TransDate From Transactions Where ChildID = {childId} And YearWeek = '1810' And EntryID = {sessionId}")))

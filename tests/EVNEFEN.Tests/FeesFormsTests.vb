@@ -109,18 +109,6 @@ Public Class FeesFormsTests
         End Sub
     End Class
 
-    Private Shared Function Cells(grid As Control) As DataGridView
-        Return grid.Controls.OfType(Of DataGridView)().First(Function(v) v.Visible)
-    End Function
-
-    Private Shared Sub Type(view As DataGridView, row As Integer, column As String, text As String)
-        view.CurrentCell = view.Rows(row).Cells(column)
-        view.BeginEdit(True)
-        view.EditingControl.Text = text
-        view.EndEdit()
-        Application.DoEvents()
-    End Sub
-
     Private Function WeekRow(form As frmAccountEntry) As DataRow
         Return DirectCast(form.grdWeeks.DataSource, DataTable).Select($"YearWeek = '{week}'").Single()
     End Function

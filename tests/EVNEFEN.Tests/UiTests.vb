@@ -8,18 +8,6 @@ Public Class UiTests
         TestDatabase.Create()
     End Sub
 
-    Private Shared Function Cells(grid As Control) As DataGridView
-        Return grid.Controls.OfType(Of DataGridView)().First(Function(v) v.Visible)
-    End Function
-
-    Private Shared Sub Type(view As DataGridView, row As Integer, column As String, text As String)
-        view.CurrentCell = view.Rows(row).Cells(column)
-        view.BeginEdit(True)
-        view.EditingControl.Text = text
-        view.EndEdit()
-        Application.DoEvents()
-    End Sub
-
     Private Shared Function AddFamily(ParamArray children() As String) As Guid
         Dim familyGuid = Guid.NewGuid()
         gblDBConnector.ExecuteNonQuery($"Insert Into Families (FamilyGuid, GuardiansSurname, GuardiansFirstName, Visible) Values ('{familyGuid}', 'Ash', 'Ann', True)")
@@ -63,15 +51,8 @@ Public Class UiTests
                 timer.Stop()
                 form.butInsert.PerformClick()
                 Dim view = Cells(form.grdDaysRequired)
-                For Each pick In {("DayNumber", "Tuesday"), ("SessionGuid", "PRE - Morning")}
-                    view.CurrentCell = view.Rows(0).Cells(pick.Item1)
-                    view.BeginEdit(True)
-                    Application.DoEvents()
-                    Dim list = view.Controls.OfType(Of ComboBox)().Single(Function(c) c.Visible)
-                    list.DroppedDown = False
-                    list.SelectedIndex = list.FindStringExact(pick.Item2)
-                    Application.DoEvents()
-                Next
+                Pick(view, 0, "DayNumber", "Tuesday")
+                Pick(view, 0, "SessionGuid", "PRE - Morning")
                 form.butSave.PerformClick()
             End Sub
         timer.Start()
