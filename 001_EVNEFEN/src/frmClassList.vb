@@ -64,7 +64,9 @@ Public Class frmClassList
 
     Private Sub btnAddClass_Click(sender As Object, e As EventArgs) Handles btnAddClass.Click
         Using f As New frmClasses(ds)
-            If f.ShowDialog() = DialogResult.OK Then LoadData()
+            ' A refused save leaves the dialog's new row in ds; without a save it is dropped, so
+            ' the next Update does not send it.
+            If f.ShowDialog() = DialogResult.OK Then LoadData() Else ds.RejectChanges()
         End Using
     End Sub
 
@@ -90,7 +92,7 @@ Public Class frmClassList
             Exit Sub
         End If
         Using f As New frmSession(ds, SelectedClass())
-            If f.ShowDialog() = DialogResult.OK Then LoadData()
+            If f.ShowDialog() = DialogResult.OK Then LoadData() Else ds.RejectChanges()
         End Using
     End Sub
 

@@ -325,6 +325,9 @@ Public Class frmClassificationCodes
                 reasons.MdiParent = frmMDIParent
                 reasons.Show()
         End Select
+        ' A form closed after a refused save leaves its new row in ds; it is dropped here, so the
+        ' next entry's Update does not send it. Saved rows were accepted by their Update.
+        ds.RejectChanges()
     End Sub
     ''' <summary>
     ''' Opens the edit form for the selected list, on the selected row.

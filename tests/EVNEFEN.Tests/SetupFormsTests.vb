@@ -162,6 +162,14 @@ Public Class SetupFormsTests
         AddCentre()
         Using f As New frmClassList
             f.Show()
+            ' A class refused for its empty maximum, then closed, leaves nothing for the next Save.
+            Answering(Sub() f.btnAddClass.PerformClick(),
+                      Sub(d)
+                          Dim dialog = DirectCast(d, frmClasses)
+                          dialog.txtDescription.Text = "Joeys"
+                          dialog.btnSave.PerformClick()
+                          dialog.btnClose.PerformClick()
+                      End Sub)
             Answering(Sub() f.btnAddClass.PerformClick(),
                       Sub(d)
                           Dim dialog = DirectCast(d, frmClasses)
@@ -195,6 +203,12 @@ Public Class SetupFormsTests
             f.Show()
             For Each list In lists
                 f.lbClassificationType.SelectedItem = list
+                ' An entry refused for its empty description, then closed, leaves nothing for the next Save.
+                Answering(Sub() f.btnAddClass.PerformClick(),
+                          Sub(d)
+                              DirectCast(d.Controls("btnSave"), Button).PerformClick()
+                              DirectCast(d.Controls("btnClose"), Button).PerformClick()
+                          End Sub)
                 Answering(Sub() f.btnAddClass.PerformClick(),
                           Sub(d)
                               d.Controls("txtShortCode").Text = "ZZ"
