@@ -29,6 +29,9 @@ Partial Class frmCCMSInclusionSupportValidation
         Me.btnDownloadCases = New System.Windows.Forms.Button()
         Me.btnValidate = New System.Windows.Forms.Button()
         Me.lblStatus = New System.Windows.Forms.Label()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.cboEducator = New System.Windows.Forms.ComboBox()
+        Me.btnNameEducator = New System.Windows.Forms.Button()
         CType(Me.grdHours, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnTop.SuspendLayout()
         Me.SuspendLayout()
@@ -52,6 +55,9 @@ Partial Class frmCCMSInclusionSupportValidation
         Me.pnTop.Controls.Add(Me.txtYearWeek)
         Me.pnTop.Controls.Add(Me.btnDownloadCases)
         Me.pnTop.Controls.Add(Me.btnValidate)
+        Me.pnTop.Controls.Add(Me.Label2)
+        Me.pnTop.Controls.Add(Me.cboEducator)
+        Me.pnTop.Controls.Add(Me.btnNameEducator)
         Me.pnTop.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnTop.Size = New System.Drawing.Size(900, 45)
         Me.pnTop.TabIndex = 0
@@ -90,6 +96,33 @@ Partial Class frmCCMSInclusionSupportValidation
         Me.btnValidate.UseVisualStyleBackColor = True
         Me.btnValidate.Name = "btnValidate"
         '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(420, 14)
+        Me.Label2.Text = "IS educator"
+        Me.Label2.TabIndex = 4
+        Me.Label2.Name = "Label2"
+        '
+        'cboEducator
+        '
+        Me.cboEducator.DisplayMember = "Name"
+        Me.cboEducator.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboEducator.Location = New System.Drawing.Point(490, 10)
+        Me.cboEducator.Size = New System.Drawing.Size(180, 21)
+        Me.cboEducator.TabIndex = 5
+        Me.cboEducator.ValueMember = "CCSPersonnelId"
+        Me.cboEducator.Name = "cboEducator"
+        '
+        'btnNameEducator
+        '
+        Me.btnNameEducator.Location = New System.Drawing.Point(680, 8)
+        Me.btnNameEducator.Size = New System.Drawing.Size(150, 25)
+        Me.btnNameEducator.Text = "Name Session's Educator"
+        Me.btnNameEducator.TabIndex = 6
+        Me.btnNameEducator.UseVisualStyleBackColor = True
+        Me.btnNameEducator.Name = "btnNameEducator"
+        '
         'lblStatus
         '
         Me.lblStatus.Dock = System.Windows.Forms.DockStyle.Bottom
@@ -123,4 +156,7 @@ Partial Class frmCCMSInclusionSupportValidation
     Friend WithEvents btnDownloadCases As Button
     Friend WithEvents btnValidate As Button
     Friend WithEvents lblStatus As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents cboEducator As ComboBox
+    Friend WithEvents btnNameEducator As Button
 End Class

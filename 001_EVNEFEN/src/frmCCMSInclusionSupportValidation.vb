@@ -3,7 +3,7 @@ Imports System.Data.OleDb
 ''' <summary>
 ''' Checks a week's inclusion support hours (the IS hours of the children's sessions) before they
 ''' are claimed: each needs the child's CCS enrolment, an IS case of the session's type of care that
-''' covers the day, an IS educator, no more hours than the session nor than the case allows that
+''' covers the day, an IS educator (named here), no more hours than the session nor than the case allows that
 ''' day. The sessions that pass are given their case; the IS cases can be downloaded from CCMS first.
 ''' </summary>
 Public Class frmCCMSInclusionSupportValidation
@@ -22,6 +22,24 @@ Public Class frmCCMSInclusionSupportValidation
 
     Private Sub frmCCMSInclusionSupportValidation_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         txtYearWeek.Text = clsYearWeekDates.GetYWFromDate(Date.Today.AddDays(-7))
+        cboEducator.DataSource = QueryTable("Select CCSPersonnelId, Firstname + ' ' + Surname As Name From UserDetails Where InclusionSupportEducator = True Order By Firstname, Surname")
+    End Sub
+
+    ''' <summary>
+    ''' Names the educator chosen (a user ticked as Inclusion Support Educator) as the IS educator of the selected session.
+    ''' </summary>
+    Private Sub btnNameEducator_Click(sender As Object, e As EventArgs) Handles btnNameEducator.Click
+        If grdHours.CurrentRow Is Nothing OrElse cboEducator.SelectedIndex < 0 Then Exit Sub
+        Using cn As New OleDbConnection(gblDBConnector.GetConnectionString()), cmd As New OleDbCommand("Update AccountTransactions Set ISEducatorId = ?, ISEducatorName = ? Where AccountTransactionsGUID = ?", cn)
+            cmd.Parameters.AddWithValue("@ISEducatorId", $"{cboEducator.SelectedValue}")
+            cmd.Parameters.AddWithValue("@ISEducatorName", cboEducator.Text)
+            cmd.Parameters.AddWithValue("@AccountTransactionsGUID", $"{DirectCast(grdHours.CurrentRow.DataBoundItem, DataRowView)("AccountTransactionsGUID")}")
+            cn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim index = grdHours.CurrentRow.Index
+        btnValidate.PerformClick()
+        grdHours.CurrentCell = grdHours.Rows(index).Cells("ChildName")
     End Sub
 
     Private Shared Function QueryTable(sql As String, ParamArray values As Object()) As DataTable
@@ -74,6 +92,7 @@ Public Class frmCCMSInclusionSupportValidation
         table.Columns.Add("EnrolmentId")
         table.Columns.Add("ISCaseId")
         table.Columns.Add("Errors")
+        table.Columns.Add("AccountTransactionsGUID")
         Dim valid As Integer = 0
         Using cn As New OleDbConnection(gblDBConnector.GetConnectionString())
             cn.Open()
@@ -105,10 +124,11 @@ Public Class frmCCMSInclusionSupportValidation
                     valid += 1
                 End If
                 table.Rows.Add($"{row("Surname")}, {row("FirstName")}", careDate, row("SessionName"), DecCheck(row("SessionHours")), isHours, row("ISEducatorName"),
-                               enrolmentId, caseId, String.Join(" ", errors))
+                               enrolmentId, caseId, String.Join(" ", errors), row("AccountTransactionsGUID"))
             Next
         End Using
         grdHours.DataSource = table
+        grdHours.Columns("AccountTransactionsGUID").Visible = False
         lblStatus.Text = $"{valid} of {table.Rows.Count} session(s) with IS hours are valid."
     End Sub
 End Class

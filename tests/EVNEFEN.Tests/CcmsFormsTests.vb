@@ -283,8 +283,9 @@ Public Class CcmsFormsTests
         Dim monday = clsYearWeekDates.GetMondayDateFromDate(Today).AddDays(-7), yearWeek = clsYearWeekDates.GetYWFromDate(monday)
         Dim childGuid = CStr(gblDBConnector.GetSQLValue($"Select ChildrenGuid From Children Where ID = {childId}"))
         gblDBConnector.ExecuteNonQuery($"Insert Into CCSEnrolments (CCSEnrolmentsGuid, EnrolmentGuid, childGuid, enrolmentID) Values ('{Guid.NewGuid()}', '{enrolmentGuid}', '{childGuid}', '{enrolmentId}')")
-        gblDBConnector.ExecuteNonQuery($"Insert Into AccountTransactions (AccountTransactionsGUID, ChildGUID, YearWeek, TransDate, EntryType, Amount, SessionHours, SessionName, TypeOfCare, EnrolmentGuid, ISHours, ISEducatorId, ISEducatorName)
-                                         Values ('{Guid.NewGuid()}', '{childGuid}', '{yearWeek}', #{monday:yyyy-MM-dd}#, 2, 100, 10, 'Full Day', 0, '{enrolmentGuid}', 4, '4000000099', 'Kim Helper')")
+        gblDBConnector.ExecuteNonQuery($"Insert Into AccountTransactions (AccountTransactionsGUID, ChildGUID, YearWeek, TransDate, EntryType, Amount, SessionHours, SessionName, TypeOfCare, EnrolmentGuid, ISHours)
+                                         Values ('{Guid.NewGuid()}', '{childGuid}', '{yearWeek}', #{monday:yyyy-MM-dd}#, 2, 100, 10, 'Full Day', 0, '{enrolmentGuid}', 4)")
+        gblDBConnector.ExecuteNonQuery("Insert Into UserDetails (Firstname, Surname, Login, Password1, Supervisor, InclusionSupportEducator, CCSPersonnelId) Values ('Kim', 'Helper', 'kim', 'pw', False, True, '4000000099')")
         ' The inclusion agency's case for the service and the child's enrolment, made in CCMS.
         Dim isCase = $"{{""ApprovalId"": ""{serviceId}"", ""ISCaseId"": ""{caseId}"", ""StartDate"": ""{monday.AddDays(-70):yyyy-MM-dd}"", ""EndDate"": ""{monday.AddDays(70):yyyy-MM-dd}"", " &
                      $"""CaseServiceType"": ""CBDC"", ""Status"": ""Approved"", ""CareProvision"": ""Shared"", ""ListOfISEnrolments"": [{{""EnrolmentId"": ""{enrolmentId}""}}], " &
@@ -301,6 +302,8 @@ Public Class CcmsFormsTests
             Assert.Equal("1 IS case enrolment(s) held.", validation.lblStatus.Text)
             validation.txtYearWeek.Text = yearWeek
             validation.btnValidate.PerformClick()
+            validation.cboEducator.Text = "Kim Helper"
+            validation.btnNameEducator.PerformClick()
             Assert.Equal("1 of 1 session(s) with IS hours are valid.", validation.lblStatus.Text)
         End Using
         Using upload As New frmCreateClaimv2

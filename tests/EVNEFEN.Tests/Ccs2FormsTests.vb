@@ -131,11 +131,11 @@ Public Class Ccs2FormsTests
     End Function
 
     ''' <summary>
-    ''' A fee transaction of the child's session on the day, with the IS hours and educator given.
+    ''' A fee transaction of the child's session on the day, with the IS hours given.
     ''' </summary>
-    Private Sub AddSession(day As Date, Optional isHours As Decimal = 0, Optional educatorId As String = Nothing)
-        gblDBConnector.ExecuteNonQuery($"Insert Into AccountTransactions (AccountTransactionsGUID, ChildGUID, FamilyGUID, YearWeek, TransDate, EntryType, Amount, SessionHours, SessionName, TypeOfCare, EnrolmentGuid, ISHours, ISEducatorId, ISEducatorName)
-                                         Values ('{Guid.NewGuid()}', '{childGuid}', '{familyGuid}', '{clsYearWeekDates.GetYWFromDate(day)}', #{day:yyyy-MM-dd}#, 2, 100, 10, 'Full Day', 0, '{enrolmentGuid}', {isHours}, {If(educatorId Is Nothing, "Null", $"'{educatorId}'")}, 'Kim Helper')")
+    Private Sub AddSession(day As Date, Optional isHours As Decimal = 0)
+        gblDBConnector.ExecuteNonQuery($"Insert Into AccountTransactions (AccountTransactionsGUID, ChildGUID, FamilyGUID, YearWeek, TransDate, EntryType, Amount, SessionHours, SessionName, TypeOfCare, EnrolmentGuid, ISHours)
+                                         Values ('{Guid.NewGuid()}', '{childGuid}', '{familyGuid}', '{clsYearWeekDates.GetYWFromDate(day)}', #{day:yyyy-MM-dd}#, 2, 100, 10, 'Full Day', 0, '{enrolmentGuid}', {isHours})")
     End Sub
 
     ''' <summary>
@@ -161,7 +161,8 @@ Public Class Ccs2FormsTests
         gblDBConnector.ExecuteNonQuery($"Insert Into CCSEnrolments (CCSEnrolmentsGuid, EnrolmentGuid, childGuid, enrolmentID) Values ('{Guid.NewGuid()}', '{enrolmentGuid}', '{childGuid}', '{enrolmentId}')")
         gblDBConnector.ExecuteNonQuery($"Insert Into ISCase (ServiceID, ISCaseID, EnrolmentID, ISCaseStartDate, ISCaseEndDate, Status, ISCaseType, CareProvision) Values ('{ServiceId}', '{caseId}', '{enrolmentId}', #{Monday(10):yyyy-MM-dd}#, #{Monday(-10):yyyy-MM-dd}#, 'Approved', 'CBDC', 'Shared')")
         gblDBConnector.ExecuteNonQuery($"Insert Into ISCaseHours (ISCaseID, DayOfCare, PaymentType, DayHours, ServiceId) Values ('{caseId}', 'Monday', 'Standard', '5', '{ServiceId}')")
-        AddSession(Monday(1), 4, "4000000099")
+        gblDBConnector.ExecuteNonQuery("Insert Into UserDetails (Firstname, Surname, Login, Password1, Supervisor, InclusionSupportEducator, CCSPersonnelId) Values ('Kim', 'Helper', 'kim', 'pw', False, True, '4000000099')")
+        AddSession(Monday(1), 4)
         AddSession(Monday(1).AddDays(1), 6)
         Dim yearWeek = clsYearWeekDates.GetYWFromDate(Monday(1))
 
@@ -169,7 +170,13 @@ Public Class Ccs2FormsTests
             validation.Show()
             validation.txtYearWeek.Text = yearWeek
             validation.btnValidate.PerformClick()
+            Assert.Equal("0 of 2 session(s) with IS hours are valid.", validation.lblStatus.Text)
+            ' The Monday session's educator is named from the users ticked as Inclusion Support Educator.
+            validation.grdHours.CurrentCell = validation.grdHours.Rows(0).Cells("ChildName")
+            validation.cboEducator.Text = "Kim Helper"
+            validation.btnNameEducator.PerformClick()
             Assert.Equal("1 of 2 session(s) with IS hours are valid.", validation.lblStatus.Text)
+            Assert.Equal("Kim Helper", Table(validation.grdHours).Rows(0)("Educator"))
             Assert.Equal("No IS educator is named.", Table(validation.grdHours).Rows(1)("Errors"))
         End Using
         Using upload As New frmCreateClaimv2
@@ -177,6 +184,7 @@ Public Class Ccs2FormsTests
             upload.txtYearWeek.Text = yearWeek
             upload.btnList.PerformClick()
             Assert.Equal(4D, CDec(Table(upload.grdClaims).Rows.Cast(Of DataRow).Single()("Hours")))
+            Assert.Equal("Kim Helper", Table(upload.grdClaims).Rows(0)("Educators"))
             upload.btnUpload.PerformClick()
             TestDatabase.Pump(Function() upload.pnTop.Enabled)
             Assert.Equal("1 of 1 claim(s) made.", upload.lblStatus.Text)
