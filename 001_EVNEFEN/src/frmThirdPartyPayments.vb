@@ -34,7 +34,7 @@ Public Class frmThirdPartyPayments
         mChildren.Columns.Add("Owing", GetType(Decimal))
         mChildren.Columns.Add("Amount", GetType(Decimal))
         For Each row As DataRow In mChildren.Rows
-            row("Owing") = ThirdPartyOwing($"{row("ChildrenGuid")}")
+            row("Owing") = ThirdPartyOwing($"{row("ChildrenGuid")}", $"{cmbThirdParty.SelectedValue}", dtpDate.Value)
         Next
         mChildren.AcceptChanges()
         grdChildren.DataSource = mChildren
@@ -46,26 +46,6 @@ Public Class frmThirdPartyPayments
         grdChildren.Columns("Amount").DefaultCellStyle.Format = "N2"
         UpdateTotal()
     End Sub
-
-    ''' <summary>
-    ''' What the chosen third party owes for the child up to the payment date, counted as
-    ''' Calc_OB_ThirdParty counts a child's (its share of generated session fees less its payments),
-    ''' but of this third party only.
-    ''' </summary>
-    Private Function ThirdPartyOwing(childGuid As String) As Decimal
-        Using cn As New OleDbConnection(gblConnectionString),
-              cmd As New OleDbCommand("Select Sum(IIf(EntryType = ?, -Amount, ThirdPartyAmount)) From AccountTransactions " &
-                                      "Where ChildGuid = ? And ThirdPartyGuid = ? And TransDate < ? And (EntryType = ? Or (EntryType = ? And FeeGenerated = True))", cn)
-            cmd.Parameters.AddWithValue("@PaymentType", CInt(EntryTypes.ThirdPartyPayment))
-            cmd.Parameters.AddWithValue("@ChildGuid", childGuid)
-            cmd.Parameters.AddWithValue("@ThirdPartyGuid", $"{cmbThirdParty.SelectedValue}")
-            cmd.Parameters.Add("@TransDate", OleDbType.Date).Value = dtpDate.Value.Date.AddDays(1)
-            cmd.Parameters.AddWithValue("@Payment", CInt(EntryTypes.ThirdPartyPayment))
-            cmd.Parameters.AddWithValue("@Fee", CInt(EntryTypes.Fee))
-            cn.Open()
-            Return DecCheck(cmd.ExecuteScalar())
-        End Using
-    End Function
 
     Private Sub cmbThirdParty_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbThirdParty.SelectedIndexChanged, dtpDate.ValueChanged
         If mChildren IsNot Nothing Then LoadChildren()

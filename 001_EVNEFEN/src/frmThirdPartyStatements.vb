@@ -172,10 +172,10 @@ Public Class frmThirdPartyStatements
 
         For Each dr As DataRow In dt.Rows
 
-            ' The opening balance is taken per child, as at the day before the Monday of the from
-            ' week. That date is also used as TransDate, so the row sorts ahead of that week's
-            ' transactions.
-            OpeningBalance = modLibrary.Calc_OB_ThirdParty(Guid.Parse(dr("ChildrenGUID")), d1.AddDays(-1))
+            ' The opening balance is taken per third party and child, as at the day before the
+            ' Monday of the from week. That date is also used as TransDate, so the row sorts ahead
+            ' of that week's transactions.
+            OpeningBalance = modLibrary.ThirdPartyOwing($"{dr("ChildrenGUID")}", $"{dr("ThirdPartiesGuid")}", d1.AddDays(-1))
 
             With dtThirdPartyStatements
 

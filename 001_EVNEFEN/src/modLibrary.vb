@@ -567,6 +567,26 @@ Module modLibrary
         End Try
     End Function
 
+    ''' <summary>
+    ''' What the third party owes for the child up to the end date, counted as
+    ''' Calc_OB_ThirdParty counts a child's (its share of generated session fees less its payments),
+    ''' but of this third party only.
+    ''' </summary>
+    Public Function ThirdPartyOwing(childGuid As String, thirdPartyGuid As String, endDate As Date) As Decimal
+        Using cn As New OleDbConnection(gblConnectionString),
+              cmd As New OleDbCommand("Select Sum(IIf(EntryType = ?, -Amount, ThirdPartyAmount)) From AccountTransactions " &
+                                      "Where ChildGuid = ? And ThirdPartyGuid = ? And TransDate < ? And (EntryType = ? Or (EntryType = ? And FeeGenerated = True))", cn)
+            cmd.Parameters.AddWithValue("@PaymentType", CInt(EntryTypes.ThirdPartyPayment))
+            cmd.Parameters.AddWithValue("@ChildGuid", childGuid)
+            cmd.Parameters.AddWithValue("@ThirdPartyGuid", thirdPartyGuid)
+            cmd.Parameters.Add("@TransDate", OleDbType.Date).Value = endDate.Date.AddDays(1)
+            cmd.Parameters.AddWithValue("@Payment", CInt(EntryTypes.ThirdPartyPayment))
+            cmd.Parameters.AddWithValue("@Fee", CInt(EntryTypes.Fee))
+            cn.Open()
+            Return DecCheck(cmd.ExecuteScalar())
+        End Using
+    End Function
+
     Public Function CalcEziUploaded(ChildID As Long) As Decimal
         CalcEziUploaded = 0
         Dim cb As New OleDbConnection(gblConnectionString)

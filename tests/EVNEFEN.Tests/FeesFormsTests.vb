@@ -346,29 +346,73 @@ Public Class FeesFormsTests
     Public Sub ThirdPartyStatementIsPrintedForTheWeeks()
         ' The statement window takes weeks up to 2251 only.
         week = "2210"
-        Dim payer = Guid.NewGuid().ToString()
+        Dim brisbane = Guid.NewGuid().ToString(), metro = Guid.NewGuid().ToString()
         Insert("CentreDetails", "Name", "Test Centre")
-        Insert("ThirdParties", "ThirdPartiesGuid", payer, "Organisation", "Council", "FirstName", "Ben", "Surname", "Lee", "Visible", True)
-        BookChild(payer, 40D)
-        Call New AccountFeeGenerator With {.Monday = True}.GenerateFeesForYearWeek(week)
+        Insert("ThirdParties", "ThirdPartiesGuid", brisbane, "Organisation", "Brisbane", "FirstName", "Ben", "Surname", "Lee", "Email", "ben@brisbane.test", "Visible", True)
+        Insert("ThirdParties", "ThirdPartiesGuid", metro, "Organisation", "Metro", "FirstName", "Jo", "Surname", "Kay", "Email", "jo@metro.test", "Visible", True)
+        Insert("Classifications", "ClassificationsGuid", Guid.NewGuid().ToString(), "TypeID", CInt(TypeOfClassification.PaymentType), "Code", "EFT", "Name", "EFT", "Visible", True)
+        ' Brisbane pays $60 of Monday's session and Metro $30 of Thursday's, this week and the next.
+        Dim booked = BookChild(brisbane, 60D)
+        Insert("BookingsTemplate", "BookingsTemplateGuid", Guid.NewGuid().ToString(), "ChildGuid", booked.Child, "DayOfWeekNo", 4, "SessionGuid", Value("Select SessionsGuid From Sessions"),
+               "TypeOfCare", 0, "ThirdPartyGuid", metro, "ThirdPartyAmount", 30D, "AdditionalFeeAmount", 0D)
+        Call New BookingManager().GenerateBookingsFromTemplate(booked.Child, booked.Family, week, "2211")
+        Call New AccountFeeGenerator With {.Monday = True, .Thursday = True}.GenerateFeesForYearWeek(week)
+        Call New AccountFeeGenerator With {.Monday = True, .Thursday = True}.GenerateFeesForYearWeek("2211")
+        ' Metro pays its $30 on the Thursday.
+        Using form As New frmThirdPartyPayments
+            form.Show()
+            form.dtpDate.Value = clsYearWeekDates.GetMondayDateFromYW(week).AddDays(3)
+            form.cmbThirdParty.SelectedValue = metro
+            Type(form.grdChildren, 0, "Amount", "30")
+            form.btnSave.PerformClick()
+        End Using
         Dim printer = Path.Combine(Path.GetTempPath(), "evnefen-tests", Guid.NewGuid().ToString("N"))
         Environment.SetEnvironmentVariable("PRINTER_FOLDER", printer)
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
         Try
-            Using form As New frmThirdPartyStatements
+            Dim smtp As New clsUserDefaults("MailService:Smtp")
+            smtp.propUserOption1 = "127.0.0.1"
+            smtp.propUserOption2 = $"{CType(listener.LocalEndpoint, IPEndPoint).Port}"
+            smtp.UpdateDefault()
+            clsCentreDetails.EmailDefaultSettings = "MailService:Smtp"
+            clsCentreDetails.EmailAddress = "centre@centre.test"
+            Bootstrap.RegisterEmailServices()
+            Bootstrap.RegisterDependencyInjection()
+            ' Each click mails each payer its statement once.
+            Dim mails = Enumerable.Range(0, 4).Select(Function(i) ReceiveOneMail(listener)).ToArray()
+            Using form As New frmThirdPartyStatements, answerer As New System.Windows.Forms.Timer With {.Interval = 100}
                 form.Show()
-                form.txtFromWeekNo.Text = week
-                form.txtToWeekNo.Text = week
+                form.txtFromWeekNo.Text = "2211"
+                form.txtToWeekNo.Text = "2211"
                 form.DgvThirdParties.Rows(0).Cells("PrintStatement").Value = True
+                form.DgvThirdParties.Rows(1).Cells("PrintStatement").Value = True
                 form.btnPrint.PerformClick()
                 Using viewer = Application.OpenForms.OfType(Of frmReportsViewer)().Single()
                     viewer.crViewer.Controls.OfType(Of ToolStrip)().Single().Items.Cast(Of ToolStripItem)().Single(Function(i) i.Text = "Print").PerformClick()
                 End Using
+                ' A failed PDF export's message is answered OK.
+                AddHandler answerer.Tick, Sub()
+                                              For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                                                  box.Controls.OfType(Of Button)().First().PerformClick()
+                                              Next
+                                          End Sub
+                answerer.Start()
+                form.butEmail.PerformClick()
+                form.butEmail.PerformClick()
             End Using
+            Assert.True(Task.WaitAll(mails, 30000), "not every mail reached the SMTP listener")
+            ' The PDF's base64 starts "JVBERi" (%PDF).
+            Assert.All(mails, Sub(mail) Assert.Contains("JVBERi", mail.Result))
         Finally
             Environment.SetEnvironmentVariable("PRINTER_FOLDER", Nothing)
+            listener.Stop()
         End Try
+        ' Each payer's statement opens with its own share less its own payments: Metro has paid its $30.
         Dim printed = File.ReadAllText(Directory.GetFiles(Path.Combine(printer, "Default")).Single())
-        Assert.Contains("Opening Balance", printed)
+        Dim opening = Function(payer As String) printed.Split(CChar(vbLf)).Single(Function(l) l.Contains(payer) AndAlso l.Contains("Opening Balance")).Split("|"c)(9).Trim()
+        Assert.Equal("60", opening("Brisbane"))
+        Assert.Equal("0", opening("Metro"))
         Assert.Contains("Full Day", printed)
     End Sub
 

@@ -85,14 +85,21 @@ Namespace Global.KindyManager.Services.EmailServices
                     Next
                 End If
 
-                ' Port 25 when none is set, as the older statement form does.
-                Using client As New SmtpClient(settings.Host, If(settings.Port > 0, settings.Port, 25))
-                    client.EnableSsl = settings.UseSSL
-                    If Not String.IsNullOrEmpty(settings.UserName) Then
-                        client.Credentials = New NetworkCredential(settings.UserName, settings.Password)
-                    End If
-                    Await client.SendMailAsync(message)
-                End Using
+                Try
+                    ' Port 25 when none is set, as the older statement form does.
+                    Using client As New SmtpClient(settings.Host, If(settings.Port > 0, settings.Port, 25))
+                        client.EnableSsl = settings.UseSSL
+                        If Not String.IsNullOrEmpty(settings.UserName) Then
+                            client.Credentials = New NetworkCredential(settings.UserName, settings.Password)
+                        End If
+                        Await client.SendMailAsync(message)
+                    End Using
+                Finally
+                    ' Mono's MailMessage.Dispose leaves the attached files open, so each is closed here.
+                    For Each attachment In message.Attachments
+                        attachment.Dispose()
+                    Next
+                End Try
             End Using
         End Function
     End Class
