@@ -19,7 +19,7 @@ Public Class frmCCSAttendancesUploadValidations
     ''' </summary>
     Friend Shared Function GetWeekSessions(yearWeek As String) As DataTable
         Dim dt As New DataTable
-        Using da As New OleDbDataAdapter("Select t.AccountTransactionsGUID, t.ChildGUID, t.FamilyGUID, t.TransDate, t.EntryGuid, t.SessionName, t.Amount, t.FeeGenerated, t.Absent,
+        Using da As New OleDbDataAdapter("Select t.AccountTransactionsGUID, t.ChildGUID, t.FamilyGUID, t.TransDate, t.EntryGuid, t.SessionName, t.Amount, t.AdditionalFeeAmount, t.FeeGenerated, t.Absent,
                                                  t.SessionTimeIN, t.SessionTimeOut, t.SignedTimeIn, t.SignedTimeOut, t.EnrolmentGuid, t.LatestAttendanceUploadToGovDate,
                                                  c.Surname + ', ' + c.FirstName as ChildName, e.EnrolmentGuid as EnrolmentFound, e.enrolmentID, e.latestStatus, e.arrangementStartDate, e.arrangementEndDate
                                           From (AccountTransactions as t Inner Join Children as c On t.ChildGUID = c.ChildrenGuid)

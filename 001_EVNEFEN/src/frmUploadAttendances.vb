@@ -54,7 +54,7 @@ Public Class frmUploadAttendances
             Dim first As DataRow = group.First()
             Dim errors = String.Join("; ", group.Select(Function(r) $"{r("Errors")}").Where(Function(x) x <> "").Distinct())
             Dim uploaded = group.Where(Function(r) Not IsDBNull(r("LatestAttendanceUploadToGovDate"))).Select(Function(r) CDate(r("LatestAttendanceUploadToGovDate"))).ToList()
-            dt.Rows.Add(errors = "", first("ChildName"), first("enrolmentID"), group.Count(), group.Sum(Function(r) DecCheck(r("Amount"))), errors,
+            dt.Rows.Add(errors = "", first("ChildName"), first("enrolmentID"), group.Count(), group.Sum(Function(r) DecCheck(r("Amount")) + DecCheck(r("AdditionalFeeAmount"))), errors,
                         If(uploaded.Any(), CObj(uploaded.Max()), DBNull.Value), DBNull.Value, first("ChildGUID"), first("FamilyGUID"), first("EnrolmentGuid"))
         Next
         dt.AcceptChanges()
@@ -91,7 +91,7 @@ Public Class frmUploadAttendances
                 .Date = CDate(session("TransDate")).Date,
                 .StartTime = CDate(session("SessionTimeIN")).TimeOfDay,
                 .EndTime = CDate(session("SessionTimeOut")).TimeOfDay,
-                .AmountCharged = DecCheck(session("Amount")),
+                .AmountCharged = DecCheck(session("Amount")) + DecCheck(session("AdditionalFeeAmount")),
                 .IsChildAbsent = BoolCheck(session("Absent")),
                 .SessionFeeDescription = $"{session("SessionName")}@{session("EntryGuid")}"}
             If Not care.IsChildAbsent AndAlso Not IsDBNull(session("SignedTimeIn")) AndAlso Not IsDBNull(session("SignedTimeOut")) Then

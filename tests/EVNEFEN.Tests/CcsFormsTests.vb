@@ -220,6 +220,15 @@ Public Class CcsFormsTests
         AddChild()
         Dim enrolmentId = SubmitEnrolment()
         Dim yearWeek = GenerateWeek(3)
+        ' A $15 additional fee on the Monday session: the report charges 120 + 15 for it.
+        gblDBConnector.ExecuteNonQuery($"Insert Into Classifications (ClassificationsGuid, Code, Name, TypeID, SubsidyValue, Visible) Values ('{Guid.NewGuid()}', 'MEA', 'Meals', {CInt(TypeOfClassification.AdditionalFee)}, 15, True)")
+        Using fees As New frmGlobalAdditionalFeesAdd
+            fees.Show()
+            fees.dtpFromDate.Value = Monday(3)
+            fees.dtpToDate.Value = Monday(3)
+            fees.butSelectAll.PerformClick()
+            fees.btnUpdate.PerformClick()
+        End Using
         UploadWeek(yearWeek).Dispose()
         Using reports As New frmCCSListSessionReports
             reports.Show()
@@ -228,7 +237,7 @@ Public Class CcsFormsTests
             TestDatabase.Pump(Function() reports.grdSessionReports.DataSource IsNot Nothing)
             Dim listed = DirectCast(reports.grdSessionReports.DataSource, DataTable)
             Assert.Equal("Processed", listed.Rows(0)("Status"))
-            Assert.Equal(360D, CDec(listed.Rows(0)("Fees")))
+            Assert.Equal(375D, CDec(listed.Rows(0)("Fees")))
             reports.btnWithdraw.PerformClick()
             TestDatabase.Pump(Function() reports.grdSessionReports.DataSource IsNot listed)
             Assert.Equal("Withdrawn - Processed", DirectCast(reports.grdSessionReports.DataSource, DataTable).Rows(0)("Status"))
