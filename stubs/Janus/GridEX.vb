@@ -37,6 +37,7 @@ Namespace Janus.Windows.GridEX
         Private m_editRow As Integer = -1
         Private m_editCol As GridEXColumn
         Private m_editOld As Object
+        Private m_pending As Tuple(Of DataGridViewRow, GridEXColumn, Object)
 
         Private m_allowEdit As InheritableBoolean = InheritableBoolean.Default
         Private m_allowAddNew As InheritableBoolean = InheritableBoolean.Default
@@ -128,6 +129,7 @@ Namespace Janus.Windows.GridEX
 
             AddHandler m_view.CellBeginEdit, AddressOf OnCellBeginEdit
             AddHandler m_view.CellEndEdit, AddressOf OnCellEndEdit
+            AddHandler m_view.RowLeave, AddressOf OnRowLeave
             AddHandler m_view.CellValueChanged, AddressOf OnCellValueChanged
             AddHandler m_view.CurrentCellDirtyStateChanged, AddressOf OnDirtyStateChanged
             AddHandler m_view.CellFormatting, AddressOf OnCellFormatting
@@ -282,7 +284,7 @@ Namespace Janus.Windows.GridEX
                     Case Global.Janus.Windows.GridEX.ScrollBars.None : m_view.ScrollBars = System.Windows.Forms.ScrollBars.None
                     Case Global.Janus.Windows.GridEX.ScrollBars.Horizontal : m_view.ScrollBars = System.Windows.Forms.ScrollBars.Horizontal
                     Case Global.Janus.Windows.GridEX.ScrollBars.Vertical : m_view.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
-                    Case Else : m_view.ScrollBars = System.Windows.Forms.ScrollBars.Both
+                    Case Else : m_view.ScrollBars = If(m_columnAutoResize, System.Windows.Forms.ScrollBars.Vertical, System.Windows.Forms.ScrollBars.Both)
                 End Select
             End Set
         End Property
@@ -304,6 +306,7 @@ Namespace Janus.Windows.GridEX
             Set(value As Boolean)
                 m_columnAutoResize = value
                 m_view.AutoSizeColumnsMode = If(value, DataGridViewAutoSizeColumnsMode.Fill, DataGridViewAutoSizeColumnsMode.None)
+                ScrollBars = m_scrollBars
             End Set
         End Property
 
@@ -657,7 +660,7 @@ Namespace Janus.Windows.GridEX
         End Property
 
         Public Function GetRows() As GridEXRow()
-            Return m_view.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow AndAlso r.Visible).Select(Function(r) New GridEXRow(Me, r)).ToArray()
+            Return m_view.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow AndAlso r.Visible AndAlso (Bound Is Nothing OrElse r.DataBoundItem IsNot Nothing)).Select(Function(r) New GridEXRow(Me, r)).ToArray()
         End Function
 
         Public Function GetDataRows() As GridEXRow()
@@ -799,6 +802,7 @@ Namespace Janus.Windows.GridEX
         ''' <summary>The value of a cell: the bound field's value, or the unbound cell's.</summary>
         Friend Function ReadCell(row As DataGridViewRow, column As GridEXColumn) As Object
             If column Is Nothing Then Return Nothing
+            If m_pending IsNot Nothing AndAlso m_pending.Item1 Is row AndAlso m_pending.Item2 Is column Then Return m_pending.Item3
             If column.View Is Nothing AndAlso m_suspend = 0 Then SyncColumns()
             Dim item = If(row.IsNewRow, Nothing, row.DataBoundItem)
             If item IsNot Nothing Then
@@ -1064,6 +1068,13 @@ Namespace Janus.Windows.GridEX
             End If
         End Sub
 
+        ''' <summary>Mono's grid makes its new row a record as soon as the row is entered and keeps it when
+        ''' the row is left; a new row left with nothing in it is no record.</summary>
+        Private Sub OnRowLeave(sender As Object, e As DataGridViewCellEventArgs)
+            Dim item = If(e.RowIndex >= 0 AndAlso e.RowIndex < m_view.Rows.Count, TryCast(m_view.Rows(e.RowIndex).DataBoundItem, DataRowView), Nothing)
+            If item IsNot Nothing AndAlso item.IsNew AndAlso item.Row.ItemArray.All(Function(v) TypeOf v Is DBNull) Then item.CancelEdit()
+        End Sub
+
         Private Sub OnCellEndEdit(sender As Object, e As DataGridViewCellEventArgs)
             Dim col = m_editCol
             If col Is Nothing OrElse e.RowIndex <> m_editRow Then Return
@@ -1178,8 +1189,9 @@ Namespace Janus.Windows.GridEX
             CommitList(True)
         End Sub
 
-        ''' <summary>Writes the picked item to the cell and hides the list (giving the focus back to
-        ''' the grid unless it is moving elsewhere).</summary>
+        ''' <summary>Hides the list (giving the focus back to the grid unless it is moving elsewhere) and
+        ''' raises CellValueChanged while the pick is in the cell only (the bound row still holds the old
+        ''' value), then writes it to the row.</summary>
         Private Sub CommitList(refocus As Boolean)
             If m_list Is Nothing OrElse m_listRow Is Nothing OrElse m_listFilling Then Return
             Dim item = TryCast(m_list.SelectedItem, GridEXValueListItem)
@@ -1188,8 +1200,11 @@ Namespace Janus.Windows.GridEX
             If item Is Nothing OrElse row.DataGridView Is Nothing Then Return
             Dim old = ReadCell(row, col)
             If SameValue(old, item.Value) Then Return
-            WriteCell(row, col, If(item.Value, DBNull.Value))
+            If row.IsNewRow Then row = NewRecord()
+            m_pending = Tuple.Create(row, col, If(item.Value, DBNull.Value))
             RaiseEvent CellValueChanged(Me, New ColumnActionEventArgs(col))
+            m_pending = Nothing
+            WriteCell(row, col, If(item.Value, DBNull.Value))
             RaiseEvent CellUpdated(Me, New ColumnActionEventArgs(col))
             RaiseEvent CellEdited(Me, New ColumnActionEventArgs(col))
         End Sub

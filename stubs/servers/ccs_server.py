@@ -369,7 +369,7 @@ def post_no_longer_at_risk(record):
 
 
 def post_personnel(record):
-    person_id = record.get('personID') or next_id('40', 8)
+    person_id = record.get('personID') or next(i for i in iter(lambda: next_id('40', 8), None) if not find('personnel', personID=i))
     person = {k: record[k] for k in ('personID', 'firstName', 'middleName', 'lastName', 'dateOfBirth') if k in record}
     person['personID'] = person_id
     documents = record.get('SupportingDocuments') or []

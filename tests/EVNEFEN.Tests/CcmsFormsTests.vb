@@ -134,34 +134,55 @@ Public Class CcmsFormsTests
         Dim sessionId = AddSession()
         clsCentreDetails.CentreYearWeek = "1810"
         gblChildGuid = Guid.Parse(CStr(gblDBConnector.GetSQLValue($"Select ChildrenGuid From Children Where ID = {childId}")))
-        Using mdi As New Form With {.IsMdiContainer = True, .ClientSize = New Drawing.Size(1400, 1000)}
+        Dim hung As Boolean
+        Using mdi As New Form With {.IsMdiContainer = True, .ClientSize = New Drawing.Size(1400, 1000)}, watch As New Windows.Forms.Timer With {.Interval = 45000}
             mdi.Show()
             Dim booking As New frmBooking With {.MdiParent = mdi}
+            ' A summary grid repainted without end keeps DoEvents from returning: a watch hides it after 45 s,
+            ' so the test fails instead of hanging.
+            AddHandler watch.Tick, Sub()
+                                       hung = True
+                                       watch.Stop()
+                                       booking.grdSummary.Visible = False
+                                   End Sub
+            watch.Start()
             booking.Show()
+            ' The window as the program shows it: the summary grid at its designer's height.
+            booking.Height -= booking.grdSummary.Height - 332
             booking.btnTemplateInsert.PerformClick()
             Pick(Cells(booking.grdTemplate), 0, "DayOfWeekNo", "Tuesday")
             Pick(Cells(booking.grdTemplate), 0, "SessionID", "LDC - Morning")
             booking.butSaveTemplate.PerformClick()
-            Assert.Equal(sessionId, CInt(gblDBConnector.GetSQLValue($"Select SessionID From Bookings Where ChildID = {childId}")))
+            Assert.Equal(sessionId, CInt(gblDBConnector.GetSQLValue($"Select SessionID From Bookings Where ChildID = {childId} And SessionType = 'Hrs'")))
+            Assert.False(hung, "The summary grid was repainted without end.")
+
+            ' The week picked in the summary is booked from the template.
+            Dim summary = Cells(booking.grdSummary)
+            summary.CurrentCell = summary.Rows.Cast(Of DataGridViewRow).Single(Function(r) $"{r.Cells("YearWeek").Value}" = "1812").Cells("YearWeek")
+            booking.btnUpdateBookingsFromTemplate.PerformClick()
+
+            ' The Global button's window lists the child with the template's hours of its day and books
+            ' the next week from the template.
+            Using update As New frmGlobalBookingsUpdate2
+                update.Show()
+                Assert.Equal(5D, update.grdChildren.GetRows().Single().Cells("TueHours").Value)
+                update.butSelectAll.PerformClick()
+                update.txtFromWeek.Text = "1811"
+                update.txtToWeek.Text = "1811"
+                update.butUpdate.PerformClick()
+            End Using
+            watch.Stop()
+
             booking.chkUseWeeklyRange.Checked = True
             booking.txtStartWeek.Text = "1810"
             booking.txtEndWeek.Text = "1810"
             booking.btnUpdateBookingsFromTemplate.PerformClick()
             booking.Close()
         End Using
-        Assert.Equal(clsYearWeekDates.GetMondayDateFromYW("1810").AddDays(1), CDate(gblDBConnector.GetSQLValue($"Select TransDate From Transactions Where ChildID = {childId} And YearWeek = '1810' And EntryID = {sessionId}")))
-
-        ' The Global button's window lists the child with the template's hours of its day and books
-        ' the next week from the template.
-        Using update As New frmGlobalBookingsUpdate2
-            update.Show()
-            Assert.Equal(5D, update.grdChildren.GetRows().Single().Cells("TueHours").Value)
-            update.butSelectAll.PerformClick()
-            update.txtFromWeek.Text = "1811"
-            update.txtToWeek.Text = "1811"
-            update.butUpdate.PerformClick()
-        End Using
-        Assert.Equal(clsYearWeekDates.GetMondayDateFromYW("1811").AddDays(1), CDate(gblDBConnector.GetSQLValue($"Select TransDate From Transactions Where ChildID = {childId} And YearWeek = '1811' And EntryID = {sessionId}")))
+        Assert.False(hung, "An update did not end while the summary grid was shown.")
+        For Each yearWeek In {"1810", "1811", "1812"}
+            Assert.Equal(clsYearWeekDates.GetMondayDateFromYW(yearWeek).AddDays(1), CDate(gblDBConnector.GetSQLValue($"Select TransDate From Transactions Where ChildID = {childId} And YearWeek = '{yearWeek}' And EntryID = {sessionId} And SessionType = 'Hrs'")))
+        Next
     End Sub
 
     <Fact>
@@ -174,7 +195,7 @@ Public Class CcmsFormsTests
             Type(Cells(week.GridEX1), 0, "TransDate", "06/03/2018")
             week.btnOk.PerformClick()
         End Using
-        Assert.Equal(#3/6/2018#, CDate(gblDBConnector.GetSQLValue($"Select TransDate From Transactions Where ChildID = {childId} And YearWeek = '1810' And EntryID = {sessionId}")))
+        Assert.Equal(#3/6/2018#, CDate(gblDBConnector.GetSQLValue($"Select TransDate From Transactions Where ChildID = {childId} And YearWeek = '1810' And EntryID = {sessionId} And SessionType = 'Hrs'")))
     End Sub
 
     <Fact>

@@ -434,9 +434,19 @@ Public Class Ccs2FormsTests
             users.dtpUserDateOfBirth.Value = #6/7/1995#
             users.txtEmail.Text = "kim@wattle.test"
             users.ctrlSupportingDocuments.AddDocument("AM0007", document)
-            Dim role = DirectCast(users.gdUserRoles.DataSource, DataTable).NewRow()
-            role("Role") = "OPERAT" : role("StartDate") = Date.Today
-            DirectCast(users.gdUserRoles.DataSource, DataTable).Rows.Add(role)
+            ' A click on the roles grid's new row opens the role list; the role picked and its start date typed
+            ' make the one role.
+            Dim roles = Cells(users.gdUserRoles)
+            Dim cell = roles.GetCellDisplayRectangle(roles.Columns("Role").Index, 0, False)
+            For Each handler In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+                GetType(DataGridView).GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(roles, {New MouseEventArgs(MouseButtons.Left, 1, cell.X + 5, cell.Y + 5, 0)})
+            Next
+            Application.DoEvents()
+            Dim list = roles.Controls.OfType(Of ComboBox)().Single(Function(c) c.Visible)
+            list.DroppedDown = False
+            list.SelectedIndex = list.FindStringExact("Operational")
+            Application.DoEvents()
+            Type(roles, 0, "StartDate", Date.Today.ToString("dd/MM/yyyy"))
             users.tcUserDetails.SelectedTab = users.tpGeneralDetails
             users.btnUploadGeneralDetails.PerformClick()
             TestDatabase.Pump(Function() messages.Any())
@@ -444,9 +454,12 @@ Public Class Ccs2FormsTests
             TestDatabase.Pump(Function() $"{gblDBConnector.GetSQLValue("Select CCSFirstname From UserDetails Where Login = 'kim'")}" = "Kim")
         End Using
         Assert.StartsWith("Successful: The request was submitted successfully.", messages.Single())
-        ' The user is linked to the personnel the service made, with its role at the service.
+        ' The user is linked to the new personnel the service made, with its one role at the service;
+        ' the service's own personnel keeps its name.
         Dim personId = $"{gblDBConnector.GetSQLValue("Select CCSPersonnelId From UserDetails Where Login = 'kim'")}"
-        Assert.Contains("OPERAT", Completed(Bootstrap.Container.Resolve(Of AccountManagementClient)().GetPersonnelAsync(personId)).Roles.Select(Function(r) r.Type))
+        Assert.NotEqual(Ccs2FormsTests.PersonId, personId)
+        Assert.Equal({"OPERAT"}, Completed(Bootstrap.Container.Resolve(Of AccountManagementClient)().GetPersonnelAsync(personId)).Roles.Select(Function(r) r.Type))
+        Assert.Equal("Alex", Completed(Bootstrap.Container.Resolve(Of AccountManagementClient)().GetPersonnelAsync(Ccs2FormsTests.PersonId)).FirstName)
         Assert.Contains(ProviderNotifications(), Function(n) n.Subject = $"Supporting document {IO.Path.GetFileName(document)} received for person {personId}")
     End Sub
 
