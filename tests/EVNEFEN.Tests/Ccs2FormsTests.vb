@@ -445,11 +445,7 @@ Public Class Ccs2FormsTests
             ' A click on the roles grid's new row opens the role list; the role picked and its start date typed
             ' make the one role.
             Dim roles = Cells(users.gdUserRoles)
-            Dim cell = roles.GetCellDisplayRectangle(roles.Columns("Role").Index, 0, False)
-            For Each handler In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
-                GetType(DataGridView).GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(roles, {New MouseEventArgs(MouseButtons.Left, 1, cell.X + 5, cell.Y + 5, 0)})
-            Next
-            Application.DoEvents()
+            Click(roles, 0, "Role")
             Dim list = roles.Controls.OfType(Of ComboBox)().Single(Function(c) c.Visible)
             list.DroppedDown = False
             list.SelectedIndex = list.FindStringExact("Operational")

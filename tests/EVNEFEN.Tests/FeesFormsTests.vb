@@ -181,6 +181,20 @@ Public Class FeesFormsTests
     End Sub
 
     ''' <summary>
+    ''' The centre's mail goes through its own SMTP server, the listener.
+    ''' </summary>
+    Private Shared Sub UseSmtp(listener As TcpListener)
+        Dim smtp As New clsUserDefaults("MailService:Smtp")
+        smtp.propUserOption1 = "127.0.0.1"
+        smtp.propUserOption2 = $"{CType(listener.LocalEndpoint, IPEndPoint).Port}"
+        smtp.UpdateDefault()
+        clsCentreDetails.EmailDefaultSettings = "MailService:Smtp"
+        clsCentreDetails.EmailAddress = "centre@centre.test"
+        Bootstrap.RegisterEmailServices()
+        Bootstrap.RegisterDependencyInjection()
+    End Sub
+
+    ''' <summary>
     ''' A one-message SMTP server: the text of the message it was sent.
     ''' </summary>
     Private Shared Function ReceiveOneMail(listener As TcpListener) As Task(Of String)
@@ -223,14 +237,7 @@ Public Class FeesFormsTests
         Dim listener As New TcpListener(IPAddress.Loopback, 0)
         listener.Start()
         Try
-            Dim smtp As New clsUserDefaults("MailService:Smtp")
-            smtp.propUserOption1 = "127.0.0.1"
-            smtp.propUserOption2 = $"{CType(listener.LocalEndpoint, IPEndPoint).Port}"
-            smtp.UpdateDefault()
-            clsCentreDetails.EmailDefaultSettings = "MailService:Smtp"
-            clsCentreDetails.EmailAddress = "centre@centre.test"
-            Bootstrap.RegisterEmailServices()
-            Bootstrap.RegisterDependencyInjection()
+            UseSmtp(listener)
             Dim mail = ReceiveOneMail(listener)
 
             Dim previewed As String = Nothing, pdf As Byte() = Nothing
@@ -273,14 +280,7 @@ Public Class FeesFormsTests
         Dim listener As New TcpListener(IPAddress.Loopback, 0)
         listener.Start()
         Try
-            Dim smtp As New clsUserDefaults("MailService:Smtp")
-            smtp.propUserOption1 = "127.0.0.1"
-            smtp.propUserOption2 = $"{CType(listener.LocalEndpoint, IPEndPoint).Port}"
-            smtp.UpdateDefault()
-            clsCentreDetails.EmailDefaultSettings = "MailService:Smtp"
-            clsCentreDetails.EmailAddress = "centre@centre.test"
-            Bootstrap.RegisterEmailServices()
-            Bootstrap.RegisterDependencyInjection()
+            UseSmtp(listener)
             Dim mail = ReceiveOneMail(listener)
             Using parent As New Form With {.IsMdiContainer = True}, form As New frmEmailing With {.MdiParent = parent}, answerer As New System.Windows.Forms.Timer With {.Interval = 100}
                 parent.Show()
@@ -371,14 +371,7 @@ Public Class FeesFormsTests
         Dim listener As New TcpListener(IPAddress.Loopback, 0)
         listener.Start()
         Try
-            Dim smtp As New clsUserDefaults("MailService:Smtp")
-            smtp.propUserOption1 = "127.0.0.1"
-            smtp.propUserOption2 = $"{CType(listener.LocalEndpoint, IPEndPoint).Port}"
-            smtp.UpdateDefault()
-            clsCentreDetails.EmailDefaultSettings = "MailService:Smtp"
-            clsCentreDetails.EmailAddress = "centre@centre.test"
-            Bootstrap.RegisterEmailServices()
-            Bootstrap.RegisterDependencyInjection()
+            UseSmtp(listener)
             ' Each click mails each payer its statement once.
             Dim mails = Enumerable.Range(0, 4).Select(Function(i) ReceiveOneMail(listener)).ToArray()
             Using form As New frmThirdPartyStatements, answerer As New System.Windows.Forms.Timer With {.Interval = 100}

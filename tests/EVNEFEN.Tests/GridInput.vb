@@ -24,4 +24,14 @@ Public Module GridInput
         list.SelectedIndex = list.FindStringExact(text)
         Application.DoEvents()
     End Sub
+
+    ''' <summary>A mouse click on the cell, through the grid's own mouse handling.</summary>
+    Public Sub Click(view As DataGridView, row As Integer, column As String)
+        Dim rect = view.GetCellDisplayRectangle(view.Columns(column).Index, row, False)
+        Dim at As New MouseEventArgs(MouseButtons.Left, 1, rect.X + rect.Width \ 2, rect.Y + rect.Height \ 2, 0)
+        For Each handler In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+            GetType(DataGridView).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(view, {at})
+        Next
+        Application.DoEvents()
+    End Sub
 End Module

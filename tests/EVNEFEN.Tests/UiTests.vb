@@ -86,14 +86,4 @@ Public Class UiTests
         End Using
         Assert.False(CBool(gblDBConnector.GetSQLValue($"Select FeeGenerated From AccountTransactions Where AccountTransactionsGuid = '{booking}'")))
     End Sub
-
-    ''' <summary>A mouse click on the cell, through the grid's own mouse handling.</summary>
-    Private Shared Sub Click(view As DataGridView, row As Integer, column As String)
-        Dim rect = view.GetCellDisplayRectangle(view.Columns(column).Index, row, False)
-        Dim at As New MouseEventArgs(MouseButtons.Left, 1, rect.X + rect.Width \ 2, rect.Y + rect.Height \ 2, 0)
-        For Each handler In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
-            GetType(DataGridView).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(view, {at})
-        Next
-        Application.DoEvents()
-    End Sub
 End Class
