@@ -38,6 +38,8 @@ Namespace Janus.Windows.GridEX
         Private m_editCol As GridEXColumn
         Private m_editOld As Object
         Private m_pending As Tuple(Of DataGridViewRow, GridEXColumn, Object)
+        Private m_selected As New List(Of Object)
+        Private m_holding As Boolean
 
         Private m_allowEdit As InheritableBoolean = InheritableBoolean.Default
         Private m_allowAddNew As InheritableBoolean = InheritableBoolean.Default
@@ -137,7 +139,7 @@ Namespace Janus.Windows.GridEX
             AddHandler m_view.CellClick, AddressOf OnCellClick
             AddHandler m_view.CellContentClick, AddressOf OnCellContentClick
             AddHandler m_view.CellDoubleClick, AddressOf OnCellDoubleClick
-            AddHandler m_view.SelectionChanged, Sub(s, e) RaiseEvent SelectionChanged(Me, e)
+            AddHandler m_view.SelectionChanged, AddressOf OnSelectionChanged
             AddHandler m_view.CurrentCellChanged, Sub(s, e) RaiseEvent CurrentCellChanged(Me, e)
             AddHandler m_view.DataBindingComplete, Sub(s, e)
                                                        ResetFormats()
@@ -461,7 +463,7 @@ Namespace Janus.Windows.GridEX
             Bound = Nothing
             Dim list = ResolveList(m_dataSource, m_dataMember)
             If list IsNot Nothing Then
-                Bound = New BindingSource With {.DataSource = list}
+                Bound = New GridBindingSource With {.Grid = Me, .DataSource = list}
                 RetrieveFields()
                 ApplyView()
             End If
@@ -750,6 +752,45 @@ Namespace Janus.Windows.GridEX
             Next
             Return rows.Where(Function(r) Not r.IsNewRow).OrderBy(Function(r) r.Index).ToList()
         End Function
+
+        ''' <summary>Raises SelectionChanged when the selected records change.</summary>
+        Private Sub OnSelectionChanged(sender As Object, e As EventArgs)
+            If m_holding Then Return
+            Dim now = SelectedRowViews().Select(AddressOf Record).ToList()
+            If now.SequenceEqual(m_selected) Then Return
+            m_selected = now
+            RaiseEvent SelectionChanged(Me, e)
+        End Sub
+
+        Private Shared Function Record(row As DataGridViewRow) As Object
+            Return If(TryCast(row.DataBoundItem, DataRowView)?.Row, If(row.DataBoundItem, row))
+        End Function
+
+        ''' <summary>The bound list: Mono's grid selects the current row alone whenever the list is reset (as
+        ''' AcceptChanges and ResetBindings do); the grid keeps the records it had selected.</summary>
+        Private Class GridBindingSource
+            Inherits BindingSource
+            Public Grid As GridEX
+
+            Protected Overrides Sub OnListChanged(e As ListChangedEventArgs)
+                If Grid Is Nothing OrElse e.ListChangedType <> ListChangedType.Reset OrElse Grid.m_holding Then
+                    MyBase.OnListChanged(e)
+                    Return
+                End If
+                Grid.m_holding = True
+                Try
+                    MyBase.OnListChanged(e)
+                    Dim kept = Grid.m_view.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow AndAlso Grid.m_selected.Contains(Record(r))).ToList()
+                    If kept.Count > 0 Then
+                        Grid.m_view.ClearSelection()
+                        kept.ForEach(Sub(r) r.Selected = True)
+                    End If
+                Finally
+                    Grid.m_holding = False
+                End Try
+                Grid.OnSelectionChanged(Grid, EventArgs.Empty)
+            End Sub
+        End Class
 
         Friend Sub ClearSelection()
             m_view.ClearSelection()
