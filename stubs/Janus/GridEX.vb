@@ -352,7 +352,7 @@ Namespace Janus.Windows.GridEX
 
         Public Property BoundMode As Global.Janus.Windows.GridEX.BoundMode
         Public Property UpdateMode As Global.Janus.Windows.GridEX.UpdateMode
-        Public Property UpdateOnLeave As Boolean
+        Public Property UpdateOnLeave As Boolean = True
         Public Property AutoEdit As Boolean
         Public Property AllowColumnDrag As Boolean
             Get
