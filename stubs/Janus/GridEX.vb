@@ -159,7 +159,9 @@ Namespace Janus.Windows.GridEX
                                           If m_total.Visible Then m_total.HorizontalScrollingOffset = m_view.HorizontalScrollingOffset
                                       End Sub
             AddHandler m_view.Leave, Sub(s, e)
-                                         If UpdateOnLeave Then UpdateData()
+                                         If Not UpdateOnLeave Then Return
+                                         DropUntouched(TryCast(Bound?.Current, DataRowView))
+                                         UpdateData()
                                      End Sub
         End Sub
 
@@ -1110,9 +1112,12 @@ Namespace Janus.Windows.GridEX
         End Sub
 
         ''' <summary>Mono's grid makes its new row a record as soon as the row is entered and keeps it when
-        ''' the row is left; a new row left with nothing in it is no record.</summary>
+        ''' the row, or the grid, is left; a new row left with nothing in it is no record.</summary>
         Private Sub OnRowLeave(sender As Object, e As DataGridViewCellEventArgs)
-            Dim item = If(e.RowIndex >= 0 AndAlso e.RowIndex < m_view.Rows.Count, TryCast(m_view.Rows(e.RowIndex).DataBoundItem, DataRowView), Nothing)
+            DropUntouched(If(e.RowIndex >= 0 AndAlso e.RowIndex < m_view.Rows.Count, TryCast(m_view.Rows(e.RowIndex).DataBoundItem, DataRowView), Nothing))
+        End Sub
+
+        Private Shared Sub DropUntouched(item As DataRowView)
             If item IsNot Nothing AndAlso item.IsNew AndAlso item.Row.ItemArray.All(Function(v) TypeOf v Is DBNull) Then item.CancelEdit()
         End Sub
 
