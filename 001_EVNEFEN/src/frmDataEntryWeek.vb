@@ -610,6 +610,7 @@ Public Class frmDataEntryWeek
                     Return False
                 End If
                 TrDate = dr("TransDate")
+                dr("DayOfWeekNo") = (TrDate.DayOfWeek + 1) Mod 7
 
                 ' Set Approval ID if not there
                 dr("EnrolmentID") = DataEntryGenerator.GetEnrolmentID(mChildId, TrDate, toc)
