@@ -156,9 +156,15 @@ Public Class CcmsFormsTests
             Assert.Equal(sessionId, CInt(gblDBConnector.GetSQLValue($"Select SessionID From Bookings Where ChildID = {childId} And SessionType = 'Hrs'")))
             Assert.False(hung, "The summary grid was repainted without end.")
 
-            ' The week picked in the summary is booked from the template.
+            ' The week clicked in the summary is booked from the template and shown with its hours;
+            ' another week clicked and back, it is booked again from the template once.
             Dim summary = Cells(booking.grdSummary)
-            summary.CurrentCell = summary.Rows.Cast(Of DataGridViewRow).Single(Function(r) $"{r.Cells("YearWeek").Value}" = "1812").Cells("YearWeek")
+            Dim week = Function(yearWeek As String) summary.Rows.Cast(Of DataGridViewRow).Single(Function(r) $"{r.Cells("YearWeek").Value}" = yearWeek).Index
+            Click(summary, week("1812"), "YearWeek")
+            booking.btnUpdateBookingsFromTemplate.PerformClick()
+            Assert.Equal(5D, booking.grdBooking.GetRows().Single().Cells("Hours").Value)
+            Click(summary, week("1811"), "YearWeek")
+            Click(summary, week("1812"), "YearWeek")
             booking.btnUpdateBookingsFromTemplate.PerformClick()
 
             ' The Global button's window lists the child with the template's hours of its day and books
@@ -181,6 +187,7 @@ Public Class CcmsFormsTests
         End Using
         Assert.False(hung, "An update did not end while the summary grid was shown.")
         For Each yearWeek In {"1810", "1811", "1812"}
+            Assert.Equal(1, CInt(gblDBConnector.GetSQLValue($"Select Count(*) From Transactions Where ChildID = {childId} And YearWeek = '{yearWeek}'")))
             Assert.Equal(clsYearWeekDates.GetMondayDateFromYW(yearWeek).AddDays(1), CDate(gblDBConnector.GetSQLValue($"Select TransDate From Transactions Where ChildID = {childId} And YearWeek = '{yearWeek}' And EntryID = {sessionId} And SessionType = 'Hrs'")))
         Next
     End Sub
@@ -196,6 +203,16 @@ Public Class CcmsFormsTests
             week.btnOk.PerformClick()
         End Using
         Assert.Equal(#3/6/2018#, CDate(gblDBConnector.GetSQLValue($"Select TransDate From Transactions Where ChildID = {childId} And YearWeek = '1810' And EntryID = {sessionId} And SessionType = 'Hrs'")))
+        ' The row has its day (Tuesday is 3 as the window's CCMS import numbers days), and the Bookings window
+        ' saves that week.
+        Assert.Equal("3", $"{gblDBConnector.GetSQLValue($"Select DayOfWeekNo From Transactions Where ChildID = {childId} And YearWeek = '1810'")}")
+        clsCentreDetails.CentreYearWeek = "1810"
+        gblChildGuid = Guid.Parse(CStr(gblDBConnector.GetSQLValue($"Select ChildrenGuid From Children Where ID = {childId}")))
+        Using booking As New frmBooking
+            booking.Show()
+            booking.btnSave.PerformClick()
+        End Using
+        Assert.Empty(messages)
     End Sub
 
     <Fact>
