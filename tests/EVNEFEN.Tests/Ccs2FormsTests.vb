@@ -429,11 +429,12 @@ Public Class Ccs2FormsTests
     Public Sub PersonnelIsAddedWithADocument()
         Activate()
         gblDBConnector.ExecuteNonQuery("Insert Into UserDetails (Firstname, Surname, Login, Password1, Supervisor, InclusionSupportEducator) Values ('Kim', 'Helper', 'kim', 'pw', False, False)")
+        gblDBConnector.ExecuteNonQuery("Insert Into UserDetails (Firstname, Surname, Login, Password1, Supervisor, InclusionSupportEducator) Values ('Lee', 'Carer', 'lee', 'pw', False, False)")
         Dim document = IO.Path.Combine(IO.Path.GetTempPath(), $"police-check-{Guid.NewGuid():N}.pdf")
         IO.File.WriteAllBytes(document, Encoding.ASCII.GetBytes("%PDF-1.4 check"))
         Using users As New frmUsersDetail
             users.Show()
-            TestDatabase.Pump(Function() users.dgvUsers.Rows.Count = 2 AndAlso users.gdUserRoles.DataSource IsNot Nothing)
+            TestDatabase.Pump(Function() users.dgvUsers.Rows.Count = 3 AndAlso users.gdUserRoles.DataSource IsNot Nothing)
             Dim kim = users.dgvUsers.Rows.Cast(Of DataGridViewRow).Single(Function(r) $"{DirectCast(r.DataBoundItem, DataRowView)("Login")}" = "kim")
             users.dgvUsers.CurrentCell = kim.Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
             users.btnCCSLinkNewUser.PerformClick()
@@ -456,13 +457,34 @@ Public Class Ccs2FormsTests
             TestDatabase.Pump(Function() messages.Any())
             users.btnSave.PerformClick()
             TestDatabase.Pump(Function() $"{gblDBConnector.GetSQLValue("Select CCSFirstname From UserDetails Where Login = 'kim'")}" = "Kim")
+            ' A second person added straight after in the same window, its role picked last and Add clicked (the
+            ' click takes the focus from the roles grid), has its role at the service too.
+            Dim lee = users.dgvUsers.Rows.Cast(Of DataGridViewRow).Single(Function(r) $"{DirectCast(r.DataBoundItem, DataRowView)("Login")}" = "lee")
+            users.dgvUsers.CurrentCell = lee.Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+            users.btnCCSLinkNewUser.PerformClick()
+            users.txtFirstName.Text = "Lee"
+            users.txtLastName.Text = "Carer"
+            users.dtpUserDateOfBirth.Value = #3/4/1990#
+            users.txtEmail.Text = "lee@wattle.test"
+            roles = Cells(users.gdUserRoles)
+            Click(roles, 0, "Role")
+            list = roles.Controls.OfType(Of ComboBox)().Single(Function(c) c.Visible)
+            list.DroppedDown = False
+            list.SelectedIndex = list.FindStringExact("Operational")
+            Application.DoEvents()
+            users.btnCCSAddUserToService.Focus()
+            users.btnCCSAddUserToService.PerformClick()
+            TestDatabase.Pump(Function() $"{gblDBConnector.GetSQLValue("Select CCSFirstname From UserDetails Where Login = 'lee'")}" = "Lee")
         End Using
-        Assert.StartsWith("Successful: The request was submitted successfully.", messages.Single())
-        ' The user is linked to the new personnel the service made, with its one role at the service;
+        Assert.All(messages, Sub(m) Assert.StartsWith("Successful: The request was submitted successfully.", m))
+        ' Each user is linked to the new personnel the service made, with its one role at the service;
         ' the service's own personnel keeps its name.
         Dim personId = $"{gblDBConnector.GetSQLValue("Select CCSPersonnelId From UserDetails Where Login = 'kim'")}"
         Assert.NotEqual(Ccs2FormsTests.PersonId, personId)
         Assert.Equal({"OPERAT"}, Completed(Bootstrap.Container.Resolve(Of AccountManagementClient)().GetPersonnelAsync(personId)).Roles.Select(Function(r) r.Type))
+        Dim secondId = $"{gblDBConnector.GetSQLValue("Select CCSPersonnelId From UserDetails Where Login = 'lee'")}"
+        Assert.Equal("OPERAT", $"{gblDBConnector.GetSQLValue("Select CCSRoles From UserDetails Where Login = 'lee'")}")
+        Assert.Equal({"OPERAT"}, Completed(Bootstrap.Container.Resolve(Of AccountManagementClient)().GetPersonnelAsync(secondId)).Roles.Select(Function(r) r.Type))
         Assert.Equal("Alex", Completed(Bootstrap.Container.Resolve(Of AccountManagementClient)().GetPersonnelAsync(Ccs2FormsTests.PersonId)).FirstName)
         Assert.Contains(ProviderNotifications(), Function(n) n.Subject = $"Supporting document {IO.Path.GetFileName(document)} received for person {personId}")
     End Sub
