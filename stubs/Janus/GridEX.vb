@@ -769,12 +769,19 @@ Namespace Janus.Windows.GridEX
         End Function
 
         ''' <summary>The bound list: Mono's grid selects the current row alone whenever the list is reset (as
-        ''' AcceptChanges and ResetBindings do); the grid keeps the records it had selected.</summary>
+        ''' AcceptChanges and ResetBindings do); the grid keeps the records it had selected. A value it writes
+        ''' (a list pick, SetValue) that moves the current row in the sort leaves Mono's grid at the old
+        ''' position; the grid keeps the row current, so CellEdited's GetValue and SetValue act on it.</summary>
         Private Class GridBindingSource
             Inherits BindingSource
             Public Grid As GridEX
 
             Protected Overrides Sub OnListChanged(e As ListChangedEventArgs)
+                If Grid IsNot Nothing AndAlso e.ListChangedType = ListChangedType.ItemMoved AndAlso Grid.m_writing AndAlso Grid.m_view.CurrentRow?.Index = e.OldIndex Then
+                    MyBase.OnListChanged(e)
+                    Position = e.NewIndex
+                    Return
+                End If
                 If Grid Is Nothing OrElse e.ListChangedType <> ListChangedType.Reset OrElse Grid.m_holding Then
                     MyBase.OnListChanged(e)
                     Return
