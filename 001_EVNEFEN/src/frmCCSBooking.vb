@@ -1022,7 +1022,7 @@ Public Class frmCCSBooking
       Dim timeIn As Date = CDate(grdBooking.GetValue(grdBooking.RootTable.Columns("SessionTimeIN")))
       Dim timeOut As Date = CDate(grdBooking.GetValue(grdBooking.RootTable.Columns("SessionTimeOut")))
       Dim diffHours As TimeSpan = timeOut.TimeOfDay.Subtract(timeIn.TimeOfDay)
-      grdBooking.SetValue(grdBooking.RootTable.Columns("Hours"), Math.Round(diffHours.TotalHours, 2))
+      grdBooking.SetValue(grdBooking.RootTable.Columns("SessionHours"), Math.Round(diffHours.TotalHours, 2))
       Return
     End If
 

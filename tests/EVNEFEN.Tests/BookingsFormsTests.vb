@@ -81,6 +81,8 @@ Public Class BookingsFormsTests
             Dim row = form.grdBooking.GetRows().Single(Function(r) IsDBNull(r.Cells("EntryGuid").Value)).Position
             Pick(Cells(form.grdBooking), row, "EntryGuid", "PRE - Morning")
             Pick(Cells(form.grdBooking), row, "TransDate", Monday.AddDays(4).ToString("dd/MM/yyyy (ddd)"))
+            ' Leaving at noon makes the Friday session 4 hours.
+            Type(Cells(form.grdBooking), form.grdBooking.Row, "SessionTimeOut", "12:00")
             form.butSaveBookings.PerformClick()
 
             ' Cal: a Wednesday template applied to this week and the next.
@@ -116,7 +118,7 @@ Public Class BookingsFormsTests
         Dim saved = Bookings()
         Dim bea = saved.Select($"ChildGuid = '{children(0)}'")
         Assert.Equal({Monday, Monday.AddDays(4)}, bea.Select(Function(r) CDate(r("TransDate")).Date).ToArray())
-        Assert.Equal(5D, CDec(bea(1)("SessionHours")))
+        Assert.Equal(4D, CDec(bea(1)("SessionHours")))
         Assert.Equal({Monday.AddDays(2), Monday.AddDays(9)}, saved.Select($"ChildGuid = '{children(1)}'").Select(Function(r) CDate(r("TransDate")).Date).ToArray())
     End Sub
 
