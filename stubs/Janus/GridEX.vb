@@ -710,7 +710,7 @@ Namespace Janus.Windows.GridEX
 
         Public Sub MoveTo(position As Integer)
             If position < 0 OrElse position >= m_view.Rows.Count Then Return
-            Dim first = m_view.Columns.GetFirstColumn(DataGridViewElementStates.Visible)
+            Dim first = m_view.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).FirstOrDefault()
             If first Is Nothing OrElse Not m_view.Rows(position).Visible Then Return
             Dim colIndex = If(m_view.CurrentCell IsNot Nothing AndAlso m_view.Columns(m_view.CurrentCell.ColumnIndex).Visible, m_view.CurrentCell.ColumnIndex, first.Index)
             Dim cell = m_view.Rows(position).Cells(colIndex)

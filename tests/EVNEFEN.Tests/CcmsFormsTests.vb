@@ -155,6 +155,9 @@ Public Class CcmsFormsTests
             booking.butSaveTemplate.PerformClick()
             Assert.Equal(sessionId, CInt(gblDBConnector.GetSQLValue($"Select SessionID From Bookings Where ChildID = {childId} And SessionType = 'Hrs'")))
             Assert.False(hung, "The summary grid was repainted without end.")
+            ' Update pressed with the window as it opened books the centre's current week, the summary's selected row.
+            booking.btnUpdateBookingsFromTemplate.PerformClick()
+            Assert.Equal("1810", gblDBConnector.GetSQLValue($"Select YearWeek From Transactions Where ChildID = {childId}"))
 
             ' The week clicked in the summary is booked from the template and shown with its hours;
             ' another week clicked and back, it is booked again from the template once.
