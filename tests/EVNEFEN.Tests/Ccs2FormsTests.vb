@@ -435,23 +435,25 @@ Public Class Ccs2FormsTests
         Using users As New frmUsersDetail
             users.Show()
             TestDatabase.Pump(Function() users.dgvUsers.Rows.Count = 3 AndAlso users.gdUserRoles.DataSource IsNot Nothing)
-            Dim kim = users.dgvUsers.Rows.Cast(Of DataGridViewRow).Single(Function(r) $"{DirectCast(r.DataBoundItem, DataRowView)("Login")}" = "kim")
-            users.dgvUsers.CurrentCell = kim.Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
-            users.btnCCSLinkNewUser.PerformClick()
-            users.txtFirstName.Text = "Kim"
-            users.txtLastName.Text = "Helper"
-            users.dtpUserDateOfBirth.Value = #6/7/1995#
-            users.txtEmail.Text = "kim@wattle.test"
+            ' The user is linked as a new person; a click on the roles grid's new row opens the role list.
+            Dim linkNew = Sub(login As String, firstName As String, lastName As String, born As Date)
+                              Dim user = users.dgvUsers.Rows.Cast(Of DataGridViewRow).Single(Function(r) $"{DirectCast(r.DataBoundItem, DataRowView)("Login")}" = login)
+                              users.dgvUsers.CurrentCell = user.Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+                              users.btnCCSLinkNewUser.PerformClick()
+                              users.txtFirstName.Text = firstName
+                              users.txtLastName.Text = lastName
+                              users.dtpUserDateOfBirth.Value = born
+                              users.txtEmail.Text = $"{login}@wattle.test"
+                              Click(Cells(users.gdUserRoles), 0, "Role")
+                              Dim list = Cells(users.gdUserRoles).Controls.OfType(Of ComboBox)().Single(Function(c) c.Visible)
+                              list.DroppedDown = False
+                              list.SelectedIndex = list.FindStringExact("Operational")
+                              Application.DoEvents()
+                          End Sub
+            ' The role picked and its start date typed make the one role.
+            linkNew("kim", "Kim", "Helper", #6/7/1995#)
             users.ctrlSupportingDocuments.AddDocument("AM0007", document)
-            ' A click on the roles grid's new row opens the role list; the role picked and its start date typed
-            ' make the one role.
-            Dim roles = Cells(users.gdUserRoles)
-            Click(roles, 0, "Role")
-            Dim list = roles.Controls.OfType(Of ComboBox)().Single(Function(c) c.Visible)
-            list.DroppedDown = False
-            list.SelectedIndex = list.FindStringExact("Operational")
-            Application.DoEvents()
-            Type(roles, 0, "StartDate", Date.Today.ToString("dd/MM/yyyy"))
+            Type(Cells(users.gdUserRoles), 0, "StartDate", Date.Today.ToString("dd/MM/yyyy"))
             users.tcUserDetails.SelectedTab = users.tpGeneralDetails
             users.btnUploadGeneralDetails.PerformClick()
             TestDatabase.Pump(Function() messages.Any())
@@ -459,19 +461,7 @@ Public Class Ccs2FormsTests
             TestDatabase.Pump(Function() $"{gblDBConnector.GetSQLValue("Select CCSFirstname From UserDetails Where Login = 'kim'")}" = "Kim")
             ' A second person added straight after in the same window, its role picked last and Add clicked (the
             ' click takes the focus from the roles grid), has its role at the service too.
-            Dim lee = users.dgvUsers.Rows.Cast(Of DataGridViewRow).Single(Function(r) $"{DirectCast(r.DataBoundItem, DataRowView)("Login")}" = "lee")
-            users.dgvUsers.CurrentCell = lee.Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
-            users.btnCCSLinkNewUser.PerformClick()
-            users.txtFirstName.Text = "Lee"
-            users.txtLastName.Text = "Carer"
-            users.dtpUserDateOfBirth.Value = #3/4/1990#
-            users.txtEmail.Text = "lee@wattle.test"
-            roles = Cells(users.gdUserRoles)
-            Click(roles, 0, "Role")
-            list = roles.Controls.OfType(Of ComboBox)().Single(Function(c) c.Visible)
-            list.DroppedDown = False
-            list.SelectedIndex = list.FindStringExact("Operational")
-            Application.DoEvents()
+            linkNew("lee", "Lee", "Carer", #3/4/1990#)
             users.btnCCSAddUserToService.Focus()
             users.btnCCSAddUserToService.PerformClick()
             TestDatabase.Pump(Function() $"{gblDBConnector.GetSQLValue("Select CCSFirstname From UserDetails Where Login = 'lee'")}" = "Lee")
@@ -481,10 +471,11 @@ Public Class Ccs2FormsTests
         ' the service's own personnel keeps its name.
         Dim personId = $"{gblDBConnector.GetSQLValue("Select CCSPersonnelId From UserDetails Where Login = 'kim'")}"
         Assert.NotEqual(Ccs2FormsTests.PersonId, personId)
-        Assert.Equal({"OPERAT"}, Completed(Bootstrap.Container.Resolve(Of AccountManagementClient)().GetPersonnelAsync(personId)).Roles.Select(Function(r) r.Type))
+        Dim serviceRoles = Function(id As String) Completed(Bootstrap.Container.Resolve(Of AccountManagementClient)().GetPersonnelAsync(id)).Roles.Select(Function(r) r.Type)
+        Assert.Equal({"OPERAT"}, serviceRoles(personId))
         Dim secondId = $"{gblDBConnector.GetSQLValue("Select CCSPersonnelId From UserDetails Where Login = 'lee'")}"
         Assert.Equal("OPERAT", $"{gblDBConnector.GetSQLValue("Select CCSRoles From UserDetails Where Login = 'lee'")}")
-        Assert.Equal({"OPERAT"}, Completed(Bootstrap.Container.Resolve(Of AccountManagementClient)().GetPersonnelAsync(secondId)).Roles.Select(Function(r) r.Type))
+        Assert.Equal({"OPERAT"}, serviceRoles(secondId))
         Assert.Equal("Alex", Completed(Bootstrap.Container.Resolve(Of AccountManagementClient)().GetPersonnelAsync(Ccs2FormsTests.PersonId)).FirstName)
         Assert.Contains(ProviderNotifications(), Function(n) n.Subject = $"Supporting document {IO.Path.GetFileName(document)} received for person {personId}")
     End Sub
