@@ -65,6 +65,8 @@ Partial Public Class frmCCSEnrolmentArrangement
             Dim sessions As DataTable = QueryTable("Select SessionsGuid, Name As SessionName, Start, Finish, Hours, Cost From Sessions Where Visible = True Order By Name")
             sessions.TableName = "SessionsTable"
             enrolmentSessionsDataset.Tables.Add(sessions)
+            grdWeek1.DropDowns("DropDownSessions").SetDataBinding(enrolmentSessionsDataset, sessions.TableName)
+            grdWeek2.DropDowns("DropDownSessions").SetDataBinding(enrolmentSessionsDataset, sessions.TableName)
             For Each week In {1, 2}
                 Dim weekTable As DataTable = QueryTable("Select * From CCSEnrolmentSessions Where EnrolmentGuid = ? And " &
                                                         If(week = 1, "(cycleWeekNumber Is Null Or cycleWeekNumber <> '2')", "cycleWeekNumber = '2'"),

@@ -176,6 +176,21 @@ Public Class CcsFormsTests
         Dim enrolmentId = SubmitEnrolment()
         Assert.StartsWith("E800", enrolmentId)
         Assert.Equal(3, CInt(gblDBConnector.GetSQLValue($"Select Count(*) From CCSEnrolmentSessions as s Inner Join CCSEnrolments as e On s.enrolmentGuid = e.EnrolmentGuid Where e.enrolmentID = '{enrolmentId}'")))
+        ' A Thursday session added by hand takes its times from the session picked by name.
+        Using list As New frmCCSEnrolments
+            list.Show()
+            list.btnOpenEnrolment.PerformClick()
+            Dim arrangement = Application.OpenForms.OfType(Of frmCCSEnrolmentArrangement)().Last()
+            Application.DoEvents()
+            arrangement.butWeek1Insert.PerformClick()
+            Pick(Cells(arrangement.grdWeek1), 3, "sessionType", "Routine")
+            Pick(Cells(arrangement.grdWeek1), 3, "sessionDay", "Thursday")
+            Pick(Cells(arrangement.grdWeek1), 3, "SessionsGuid", "Full Day")
+            arrangement.btnSave.PerformClick()
+            arrangement.Close()
+        End Using
+        Dim added = gblDBConnector.GetDataTable("Select * From CCSEnrolmentSessions Where sessionDay = '4'").Rows.Cast(Of DataRow).Single()
+        Assert.Equal("ROUTIN 08:00-18:00 10", $"{added("sessionType")} {added("startTime"):HH:mm}-{added("endTime"):HH:mm} {added("hoursInCasualSession"):0.##}")
     End Sub
 
     <Fact>
