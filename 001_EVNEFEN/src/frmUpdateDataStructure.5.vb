@@ -4,7 +4,7 @@ Partial Public Class frmUpdateDataStructure
     ''' The tables and columns of the CCMS (legacy) interface and the CCB accounts that its jobs
     ''' query: enrolments, attendances and their sessions, payments, messages, JFA periods,
     ''' entitlement adjustments, vacancies, approval personnel and fees, the weekly CCB summary
-    ''' and the older columns of Transactions, Children and CentreDetails.
+    ''' and the older columns of Transactions, Children, CentreDetails, DeletedReceipts and DeletedRefunds.
     ''' </summary>
     Private Sub UpdateCCMSTables()
 
@@ -166,7 +166,7 @@ Partial Public Class frmUpdateDataStructure
         AddFields("Transactions", ColType.Boolean, 0, "Absent", "AbsCounted", "CCB", "Jet", "FeeGenerated", "MakeUpDay", "KFundingScheme", "PupilFreeDay", "JFASession")
         AddFields("Transactions", ColType.Text, 50, "AbsComments", "AttendanceID", "CCBApprovalID", "Comments", "DayOfWeekStr", "Description",
                   "EnrolmentID", "ISCaseID", "PreSchool", "PreSchoolIndicator", "ServiceProviderSessionReference", "SessionName", "SessionType",
-                  "TransactionsGUID", "UserName")
+                  "TransactionsGUID", "UserName", "FeeCscsType")
 
         AddFields("Children", ColType.Text, 20, "EnrolmentIDLDC", "EnrolmentIDBSC", "EnrolmentIDASC", "EnrolmentIDVac", "EnrolmentIDFDC",
                   "EnrolmentIDOCC", "CCMSOB")
@@ -186,6 +186,9 @@ Partial Public Class frmUpdateDataStructure
         AddFields("CentreDetails", ColType.Date, 0, "CCCALastUpdateDate", "CCMSPaymentsLastDownloaded")
         AddFields("CentreDetails", ColType.Currency, 0, "StandardHourlyRate")
         AddFields("CentreDetails", ColType.Boolean, 0, "CCMSTransactionsHaveAccurred", "DeactivateCCMS")
+        AddFields("CentreDetails", ColType.Long, 0, "SuburbID")
+        AddFields("DeletedReceipts", ColType.Date, 0, "ChgDate")
+        AddFields("DeletedRefunds", ColType.Date, 0, "ChgDate")
 
     End Sub
 
