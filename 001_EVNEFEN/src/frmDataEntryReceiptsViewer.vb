@@ -447,76 +447,8 @@ Public Class frmDataEntryReceiptsViewer
                 Exit Sub
         End Select
 
-        Dim RecAmount As Decimal = 0.0
-        Dim RecRows2 As Janus.Windows.GridEX.GridEXRow() = grdHeader.GetRows
-        For frows As Integer = 0 To RecRows2.Length - 1
-            Dim aRow As Janus.Windows.GridEX.GridEXRow = RecRows2(frows)
-            If aRow.Cells("HiddenReceiptID").Value = SelectedNumber _
-               And aRow.Cells("Type").Text = "Refund" Then
-                RecAmount = aRow.Cells("TotalAmount").Value
-
-            End If
-        Next
-
-        If MsgBox("Are you Sure you Wish to Delete Refund " & SelectedNumber, _
-                        MsgBoxStyle.YesNo, "Delete") = MsgBoxResult.Yes Then
-
-            lblUpdating.Visible = True
-            Application.DoEvents()
-            Dim tTable As DataTable = gblDBConnector.GetDataTable("Select * From Transactions Where EntryID = " & SelectedNumber & " and EntryType = " & EntryTypes.PaymentRefund)
-
-            For Each r As DataRow In tTable.Rows
-
-                Dim ChildName As String = gblDBConnector.GetSQLValue("select Surname + ' ' + Firstname from Children where ID = " & r("ChildID"))
-                Dim UsersName As String = Mid(Trim(clsCentreDetails.KMLoginFirstName) & "  " & Trim(clsCentreDetails.KMLoginLastName), 1, 50)
-                If UsersName.Trim.Length < 1 Then
-                    UsersName = "*"
-                End If
-
-
-                Dim FamilyName As String = SelectedFamily.Replace("'", "''")
-                ChildName = ChildName.Replace("'", "''")
-                UsersName = UsersName.Replace("'", "''")
-                Dim mGuid As Guid = Guid.NewGuid()
-                Dim DeletedRefundsGUID As String = mGuid.ToString()
-
-
-                Dim SQL As String = "Insert into DeletedRefunds ({0}) values ({1})"
-                MakeSql(SQL, "ChgDate", "'" & Today.ToString() & "'", False, True)
-                MakeSql(SQL, "UsersName", "'" & Mid(UsersName, 1, 50) & "'", False, False)
-
-                MakeSql(SQL, "RefundNo", SelectedNumber, False, False)
-                MakeSql(SQL, "RefundDate", "'" & DateCheck(r.Item("TransDate")) & "'", False, False)
-                MakeSql(SQL, "RefundAmount", RecAmount, False, False)
-
-                MakeSql(SQL, "ChildAmount", r("Amount"), False, False)
-                MakeSql(SQL, "FamilyName", "'" & Mid(FamilyName, 1, 50) & "'", False, False)
-                MakeSql(SQL, "ChildName", "'" & Mid(ChildName, 1, 50) & "'", False, False)
-                MakeSql(SQL, "RefundType", "'" & Replace(r("Description").ToString, "'", "''") & "'", False, False)
-                MakeSql(SQL, "[DeletedRefundsGUID]", "'" & DeletedRefundsGUID & "'", False, False)
-
-                CleanSql(SQL)
-                Try
-                    gblDBConnector.ExecuteNonQuery(SQL)
-
-                Catch ex As Exception
-                    MsgBox("Error - Refund Not Deleted " & vbCrLf & ex.Message.ToString, , ChildName)
-                    Exit Sub
-                End Try
-
-            Next
-
-            'delete refund
-            gblDBConnector.ExecuteNonQuery("Delete From Refunds Where ID = " & SelectedNumber)
-            gblDBConnector.ExecuteNonQuery("Delete From Transactions Where EntryID = " & SelectedNumber & " and EntryType = " & EntryTypes.PaymentRefund)
-
-            'Sync Child Accounts
-            Dim tableCH As DataTable = gblDBConnector.GetDataTable("Select ID from Children Where FamilyID = " & mCurrFamilyID)
-            For Each r As DataRow In tableCH.Rows
-                SyncChildsAccount(r("ID"), mCurrYearWeek, Nothing, "")
-            Next
-
-        End If
+        ' A refund is reprinted the same way, by its refund number.
+        If SelectedReceiptNumber > 0 Then PrintReceipts("RefundByRefund", Str(SelectedReceiptNumber), Str(SelectedReceiptNumber), txtFamilyName.Text, txtFamilyName.Text)
         Me.Close()
     End Sub
 
