@@ -60,12 +60,20 @@ Public Class CcmsFormsTests
     Private Shared Function Printed(print As Button) As String
         Dim printer = Path.Combine(Path.GetTempPath(), "evnefen-tests", Guid.NewGuid().ToString("N"))
         Environment.SetEnvironmentVariable("PRINTER_FOLDER", printer)
+        ' The viewer is printed and closed once it shows, whether it was shown modal or not.
+        Dim timer As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   For Each shown In Application.OpenForms.OfType(Of frmReportsViewer)().Where(Function(v) v.Visible).ToList()
+                                       shown.crViewer.Controls.OfType(Of ToolStrip)().Single().Items.Cast(Of ToolStripItem)().Single(Function(i) i.Text = "Print").PerformClick()
+                                       shown.Close()
+                                   Next
+                               End Sub
+        timer.Start()
         Try
             print.PerformClick()
-            Dim shown = Application.OpenForms.OfType(Of frmReportsViewer)().Last()
-            shown.crViewer.Controls.OfType(Of ToolStrip)().Single().Items.Cast(Of ToolStripItem)().Single(Function(i) i.Text = "Print").PerformClick()
-            shown.Close()
+            TestDatabase.Pump(Function() Directory.Exists(Path.Combine(printer, "Default")) AndAlso Directory.GetFiles(Path.Combine(printer, "Default")).Any())
         Finally
+            timer.Dispose()
             Environment.SetEnvironmentVariable("PRINTER_FOLDER", Nothing)
         End Try
         Return File.ReadAllText(Directory.GetFiles(Path.Combine(printer, "Default")).Single())
@@ -201,6 +209,45 @@ Public Class CcmsFormsTests
             Assert.Equal(1, CInt(gblDBConnector.GetSQLValue($"Select Count(*) From Transactions Where ChildID = {childId} And YearWeek = '{yearWeek}'")))
             Assert.Equal(clsYearWeekDates.GetMondayDateFromYW(yearWeek).AddDays(1), CDate(gblDBConnector.GetSQLValue($"Select TransDate From Transactions Where ChildID = {childId} And YearWeek = '{yearWeek}' And EntryID = {sessionId} And SessionType = 'Hrs'")))
         Next
+    End Sub
+
+    <Fact>
+    Public Sub OldReceiptsViewerPrintsDeletesAndReprintsTheRefund()
+        ' Receipts 101 and 102 and refund 7 of week 1810 as a converted database holds them: each head's
+        ' line in Transactions (EntryType 1 or 3, EntryID the head's ID).
+        gblDBConnector.ExecuteNonQuery($"Insert Into Classifications (ClassificationsGuid, Code, Name, TypeID, Visible) Values ('{Guid.NewGuid()}', 'CASH', 'Cash', {CInt(TypeOfClassification.PaymentType)}, True)")
+        Dim cash = CInt(gblDBConnector.GetSQLValue("Select Max(ID) From Classifications"))
+        For Each head In {("Receipt", "ReceiptNo, ReceiptDate, PaymentType", 101, 60, EntryTypes.Payment), ("Receipt", "ReceiptNo, ReceiptDate, PaymentType", 102, 25, EntryTypes.Payment),
+                          ("Refunds", "RefundNo, RefundDate, RefundType", 7, 10, EntryTypes.PaymentRefund)}
+            gblDBConnector.ExecuteNonQuery($"Insert Into {head.Item1} ({head.Item2}, FamilyID, TotalAmount, Description, YearWeek) Values ({head.Item3}, #2018-03-05#, {cash}, {familyId}, {head.Item4}, 'Cash', '1810')")
+            gblDBConnector.ExecuteNonQuery($"Insert Into Transactions (ChildID, FamilyID, YearWeek, EntryType, EntryID, TransDate, Amount, Description) " &
+                                           $"Values ({childId}, {familyId}, '1810', {CInt(head.Item5)}, {gblDBConnector.GetSQLValue($"Select Max(ID) From {head.Item1}")}, #2018-03-05#, {head.Item4}, 'Cash')")
+        Next
+        ' The viewer as the Receipts button of Accounts > CCMS (Old) opens it, one head clicked in the upper grid.
+        Dim opened = Function(number As Integer)
+                         Dim viewer As New frmDataEntryReceiptsViewer(childId, "1810", familyId, 0, 0)
+                         viewer.Show()
+                         Dim header = Cells(viewer.grdHeader)
+                         Click(header, header.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("Number").Value) = number).Index, "Number")
+                         ' and the Click a real mouse-up raises, which the window handles.
+                         GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(header, {EventArgs.Empty})
+                         Return viewer
+                     End Function
+        ' The one row of a printed document's Receipts table, its cells trimmed.
+        Dim printedRow = Function(text As String)
+                             Dim lines = text.Split({vbCrLf, vbLf}, StringSplitOptions.None)
+                             Return lines(Array.IndexOf(lines, "Receipts (1 rows)") + 3).Split("|"c).Select(Function(c) c.Trim())
+                         End Function
+        Assert.Equal({"101", "5/03/2018", "60", "Ash Ann", "Ash  Bea", "Cash", "60", ""}, printedRow(Printed(opened(101).butPrint)))
+        opened(102).btnDelete.PerformClick()
+        Assert.Equal(0, CInt(gblDBConnector.GetSQLValue("Select Count(*) From Receipt Where ReceiptNo = 102")))
+        Assert.Equal(Today, CDate(gblDBConnector.GetSQLValue("Select ChgDate From DeletedReceipts Where ReceiptNo = 102")))
+        Assert.Equal({"7", "5/03/2018", "10", "Ash Ann", "Ash  Bea", "Cash", "10", ""}, printedRow(Printed(opened(7).butPrint)))
+        Assert.Equal(1, CInt(gblDBConnector.GetSQLValue("Select Count(*) From Refunds Where RefundNo = 7")))
+        ' Delete deletes it.
+        opened(7).btnDelete.PerformClick()
+        Assert.Equal(0, CInt(gblDBConnector.GetSQLValue("Select Count(*) From Refunds")))
+        Assert.Equal(Today, CDate(gblDBConnector.GetSQLValue("Select ChgDate From DeletedRefunds")))
     End Sub
 
     <Fact>
