@@ -433,15 +433,16 @@ Namespace Janus.Windows.GridEX
             Rebind()
         End Sub
 
-        ''' <summary>The list a data source stands for: a table is shown through a view of its own.</summary>
+        ''' <summary>The list a data source stands for: a table is shown through its DefaultView, as a
+        ''' DataGridView bound to a table shows it, so a filter or sort the program sets on that view reaches the grid.</summary>
         Friend Shared Function ResolveList(source As Object, member As String) As IList
             If source Is Nothing Then Return Nothing
             If TypeOf source Is DataSet Then
                 Dim ds = DirectCast(source, DataSet)
                 Dim t As DataTable = If(String.IsNullOrEmpty(member), If(ds.Tables.Count > 0, ds.Tables(0), Nothing), ds.Tables(member))
-                Return If(t Is Nothing, Nothing, New DataView(t))
+                Return t?.DefaultView
             End If
-            If TypeOf source Is DataTable Then Return New DataView(DirectCast(source, DataTable))
+            If TypeOf source Is DataTable Then Return DirectCast(source, DataTable).DefaultView
             If TypeOf source Is IList Then Return DirectCast(source, IList)
             If TypeOf source Is IListSource Then Return DirectCast(source, IListSource).GetList()
             If TypeOf source Is IEnumerable Then Return DirectCast(source, IEnumerable).Cast(Of Object)().ToList()
@@ -465,7 +466,10 @@ Namespace Janus.Windows.GridEX
             Bound = Nothing
             Dim list = ResolveList(m_dataSource, m_dataMember)
             If list IsNot Nothing Then
+                ' Mono's BindingSource clears the list's filter when it takes the list; the program's filter is kept.
+                Dim rowFilter = TryCast(list, DataView)?.RowFilter
                 Bound = New GridBindingSource With {.Grid = Me, .DataSource = list}
+                If rowFilter <> "" Then DirectCast(list, DataView).RowFilter = rowFilter
                 RetrieveFields()
                 ApplyView()
             End If
@@ -516,7 +520,7 @@ Namespace Janus.Windows.GridEX
         End Function
 
         ''' <summary>Applies the table's sort keys and filter to the bound list (or hides the
-        ''' unbound rows the filter leaves out).</summary>
+        ''' unbound rows the filter leaves out); it removes only a sort or filter the grid set.</summary>
         Friend Sub ApplyView()
             If m_init OrElse m_suspend > 0 Then Return
             Dim f = m_root.Filter
@@ -539,10 +543,10 @@ Namespace Janus.Windows.GridEX
                 End If
             End If
             If Bound.SupportsFiltering Then
-                If f Is Nothing OrElse f.Column Is Nothing Then
-                    Bound.RemoveFilter()
-                Else
+                If f IsNot Nothing AndAlso f.Column IsNot Nothing Then
                     Bound.Filter = f.ToRowFilter(f.Column.Field)
+                ElseIf Not String.IsNullOrEmpty(Bound.Filter) Then
+                    Bound.RemoveFilter()
                 End If
             End If
             ResetFormats()
@@ -1379,10 +1383,10 @@ Namespace Janus.Windows.GridEX
             Return "'" & Convert.ToString(v, CultureInfo.InvariantCulture).Replace("'", "''") & "'"
         End Function
 
-        ''' <summary>The items of a list source as value/text pairs.</summary>
+        ''' <summary>The items of a list source as value/text pairs (a table's: all its rows).</summary>
         Friend Shared Function ListItems(source As Object, valueMember As String, displayMember As String) As List(Of GridEXValueListItem)
             Dim result As New List(Of GridEXValueListItem)
-            Dim list As IList = If(TypeOf source Is BindingSource, DirectCast(source, IList), ResolveList(source, ""))
+            Dim list As IList = If(TypeOf source Is BindingSource, DirectCast(source, IList), If(TypeOf source Is DataTable, New DataView(DirectCast(source, DataTable)), ResolveList(source, "")))
             If list Is Nothing Then Return result
             Dim props = ListBindingHelper.GetListItemProperties(list)
             Dim vp As PropertyDescriptor = Nothing, dp As PropertyDescriptor = Nothing
