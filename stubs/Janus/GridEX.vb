@@ -116,6 +116,7 @@ Namespace Janus.Windows.GridEX
                 .SelectionMode = DataGridViewSelectionMode.FullRowSelect,
                 .MultiSelect = False,
                 .RowHeadersVisible = False,
+                .ShowRowErrors = True,
                 .BackgroundColor = SystemColors.Window,
                 .EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2,
                 .EnableHeadersVisualStyles = False}
@@ -1316,6 +1317,15 @@ Namespace Janus.Windows.GridEX
                 End If
             End If
             If row.IsNewRow Then Return
+            ' Mono's grid never reads the errors a program marks on a bound row (IDataErrorInfo) and hides row errors
+            ' unless ShowRowErrors is set: they are shown as the cell's and the row's error text (the row's own edit
+            ' error stays while the edit is open; the row header, painted before its cells, is painted again).
+            Dim errors = TryCast(row.DataBoundItem, IDataErrorInfo)
+            If errors IsNot Nothing AndAlso col.View.DataPropertyName <> "" Then row.Cells(e.ColumnIndex).ErrorText = errors(col.View.DataPropertyName)
+            If errors IsNot Nothing AndAlso Not m_view.IsCurrentCellInEditMode AndAlso row.ErrorText <> errors.Error Then
+                row.ErrorText = errors.Error
+                m_view.InvalidateRow(e.RowIndex)
+            End If
             Dim f = Formats(row)
             If Not f.Loaded Then
                 f.Loaded = True

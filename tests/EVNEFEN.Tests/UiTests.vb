@@ -32,6 +32,7 @@ Public Class UiTests
         End Using
     End Sub
 
+    ''' <summary>A day saved without its session is marked in the grid and not written; once its session is picked it is saved.</summary>
     <Fact>
     Public Sub WaitingListDayPickedInTheGridIsSaved()
         Dim familyGuid = AddFamily("Dee")
@@ -42,7 +43,7 @@ Public Class UiTests
         gblDBConnector.ExecuteNonQuery($"Insert Into Classifications (ClassificationsGuid, Code, Name, TypeID, Visible) Values ('{classGuid}', 'PRE', 'Preschool', 1, True)")
         gblDBConnector.ExecuteNonQuery($"Insert Into Sessions (SessionsGuid, ClassGuid, Name, Hours, Cost, Visible) Values ('{sessionGuid}', '{classGuid}', 'Morning', 5, 60, True)")
 
-        Dim result As DialogResult
+        Dim result As DialogResult, shownError As String = Nothing
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick,
             Sub()
@@ -52,6 +53,9 @@ Public Class UiTests
                 form.butInsert.PerformClick()
                 Dim view = Cells(form.grdDaysRequired)
                 Pick(view, 0, "DayNumber", "Tuesday")
+                form.butSave.PerformClick()
+                Application.DoEvents()
+                shownError = view.Rows(0).Cells("SessionGuid").ErrorText
                 Pick(view, 0, "SessionGuid", "PRE - Morning")
                 form.butSave.PerformClick()
             End Sub
@@ -59,6 +63,7 @@ Public Class UiTests
         result = frmWaitingListEntry.ShowWaitingListDialog(child, "CalledFromChildren", "Modify")
         timer.Dispose()
 
+        Assert.Equal("Session Not Selected", shownError)
         Assert.Equal(DialogResult.OK, result)
         Dim saved = gblDBConnector.GetDataTable($"Select DayNumber, SessionGuid From WaitingListDays Where ChildGuid = '{child("ChildrenGuid")}'")
         Assert.Equal(1, saved.Rows.Count)
