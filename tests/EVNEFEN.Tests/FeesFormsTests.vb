@@ -177,6 +177,32 @@ Public Class FeesFormsTests
             Assert.Equal(27.5D, WeekRow(form)("Balance"))
             ' The receipt dialog's Owing reads the same balance from the ledger.
             Assert.Equal(27.5D, Calc_OB_CCS(Guid.Parse(booked.Child), Today.AddYears(1)))
+
+            ' The receipts viewer lists the clicked refund's line alone, and Delete asks for that refund (answered No).
+            Dim lines As String() = Nothing, asked As String = Nothing
+            Using New WhenShown(Of frmAccountEntryReceiptsViewer)(
+                Sub(viewer)
+                    Click(Cells(viewer.grdHeader), 1, "Number")
+                    Dim view = Cells(viewer.grdTransactions)
+                    lines = view.Rows.Cast(Of DataGridViewRow).Select(Function(r) $"{r.Cells("Type").Value} {r.Cells("Child").Value} {r.Cells("Amount").Value:0.##}").ToArray()
+                    ' A click on the line also raises the grid's Click, which the window handles.
+                    Click(view, 0, "Child")
+                    GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(view, {EventArgs.Empty})
+                    Using answerer As New System.Windows.Forms.Timer With {.Interval = 100}
+                        AddHandler answerer.Tick, Sub()
+                                                      For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                                                          asked = String.Join(" ", box.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) f.GetValue(box)))
+                                                          box.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "No").PerformClick()
+                                                      Next
+                                                  End Sub
+                        answerer.Start()
+                        viewer.btnDelete.PerformClick()
+                    End Using
+                End Sub)
+                form.btnReceipts.PerformClick()
+            End Using
+            Assert.Equal({"Refund Tom 5"}, lines)
+            Assert.Contains("Delete Refund 1", asked)
         End Using
     End Sub
 
