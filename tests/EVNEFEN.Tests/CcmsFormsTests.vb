@@ -229,8 +229,6 @@ Public Class CcmsFormsTests
                          viewer.Show()
                          Dim header = Cells(viewer.grdHeader)
                          Click(header, header.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("Number").Value) = number).Index, "Number")
-                         ' and the Click a real mouse-up raises, which the window handles.
-                         GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(header, {EventArgs.Empty})
                          Return viewer
                      End Function
         ' The one row of a printed document's Receipts table, its cells trimmed.

@@ -185,9 +185,7 @@ Public Class FeesFormsTests
                     Click(Cells(viewer.grdHeader), 1, "Number")
                     Dim view = Cells(viewer.grdTransactions)
                     lines = view.Rows.Cast(Of DataGridViewRow).Select(Function(r) $"{r.Cells("Type").Value} {r.Cells("Child").Value} {r.Cells("Amount").Value:0.##}").ToArray()
-                    ' A click on the line also raises the grid's Click, which the window handles.
                     Click(view, 0, "Child")
-                    GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(view, {EventArgs.Empty})
                     Using answerer As New System.Windows.Forms.Timer With {.Interval = 100}
                         AddHandler answerer.Tick, Sub()
                                                       For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()

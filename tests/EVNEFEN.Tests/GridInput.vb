@@ -29,7 +29,7 @@ Public Module GridInput
     Public Sub Click(view As DataGridView, row As Integer, column As String)
         Dim rect = view.GetCellDisplayRectangle(view.Columns(column).Index, row, False)
         Dim at As New MouseEventArgs(MouseButtons.Left, 1, rect.X + rect.Width \ 2, rect.Y + rect.Height \ 2, 0)
-        For Each handler In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+        For Each handler In {"OnMouseDown", "OnMouseUp", "OnClick", "OnMouseClick"}
             GetType(DataGridView).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(view, {at})
         Next
         Application.DoEvents()
