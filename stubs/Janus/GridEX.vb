@@ -467,10 +467,7 @@ Namespace Janus.Windows.GridEX
             Bound = Nothing
             Dim list = ResolveList(m_dataSource, m_dataMember)
             If list IsNot Nothing Then
-                ' Mono's BindingSource clears the list's filter when it takes the list; the program's filter is kept.
-                Dim rowFilter = TryCast(list, DataView)?.RowFilter
                 Bound = New GridBindingSource With {.Grid = Me, .DataSource = list}
-                If rowFilter <> "" Then DirectCast(list, DataView).RowFilter = rowFilter
                 RetrieveFields()
                 ApplyView()
             End If

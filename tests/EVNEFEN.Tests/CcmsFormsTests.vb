@@ -60,15 +60,7 @@ Public Class CcmsFormsTests
     Private Shared Function Printed(print As Button) As String
         Dim printer = Path.Combine(Path.GetTempPath(), "evnefen-tests", Guid.NewGuid().ToString("N"))
         Environment.SetEnvironmentVariable("PRINTER_FOLDER", printer)
-        ' The viewer is printed and closed once it shows, whether it was shown modal or not.
-        Dim timer As New Windows.Forms.Timer With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   For Each shown In Application.OpenForms.OfType(Of frmReportsViewer)().Where(Function(v) v.Visible).ToList()
-                                       shown.crViewer.Controls.OfType(Of ToolStrip)().Single().Items.Cast(Of ToolStripItem)().Single(Function(i) i.Text = "Print").PerformClick()
-                                       shown.Close()
-                                   Next
-                               End Sub
-        timer.Start()
+        Dim timer = TestDatabase.PrintingViewers()
         Try
             print.PerformClick()
             TestDatabase.Pump(Function() Directory.Exists(Path.Combine(printer, "Default")) AndAlso Directory.GetFiles(Path.Combine(printer, "Default")).Any())

@@ -79,14 +79,7 @@ Public Class ReportFormsTests
         Dim folder = Path.Combine(printer, "Default")
         Dim printed = Function() If(Directory.Exists(folder), Directory.GetFiles(folder), New String() {})
         Dim before = printed()
-        Dim timer As New Windows.Forms.Timer With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   For Each viewer In Application.OpenForms.OfType(Of frmReportsViewer)().Where(Function(v) v.Visible).ToList()
-                                       viewer.crViewer.Controls.OfType(Of ToolStrip)().Single().Items.Cast(Of ToolStripItem)().Single(Function(i) i.Text = "Print").PerformClick()
-                                       viewer.Close()
-                                   Next
-                               End Sub
-        timer.Start()
+        Dim timer = TestDatabase.PrintingViewers()
         Try
             action()
             TestDatabase.Pump(Function() printed().Length > before.Length)

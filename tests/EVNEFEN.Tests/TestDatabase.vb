@@ -92,6 +92,19 @@ Public NotInheritable Class TestDatabase
         Assert.True(done(), $"still waiting after {seconds} s")
     End Sub
 
+    ''' <summary>A started timer that prints each report viewer from its tool bar once it shows (modal or not) and closes it.</summary>
+    Public Shared Function PrintingViewers() As Windows.Forms.Timer
+        Dim timer As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   For Each viewer In Application.OpenForms.OfType(Of frmReportsViewer)().Where(Function(v) v.Visible).ToList()
+                                       viewer.crViewer.Controls.OfType(Of ToolStrip)().Single().Items.Cast(Of ToolStripItem)().Single(Function(i) i.Text = "Print").PerformClick()
+                                       viewer.Close()
+                                   Next
+                               End Sub
+        timer.Start()
+        Return timer
+    End Function
+
     ''' <summary>Waits for the task as Pump does and gives back its result (or throws its exception).</summary>
     Public Shared Function Pump(Of T)(task As Task(Of T), Optional seconds As Integer = 60) As T
         Pump(Function() task.IsCompleted, seconds)
