@@ -271,6 +271,20 @@ Public Class BookingsFormsTests
         Assert.Equal(familyGuid, $"{gblDBConnector.GetSQLValue($"Select FamilyGuid From Children Where ChildrenGuid = '{children(0)}'")}")
     End Sub
 
+    ''' <summary>The Children window: a child typed into the newly opened window, without New, is saved with its family.</summary>
+    <Fact>
+    Public Sub ChildTypedIntoTheNewlyOpenedWindowIsSavedWithItsFamily()
+        Using form As New frmChildren
+            form.Show()
+            Application.DoEvents()
+            form.txtChildFirstname.Text = "Dot" : form.txtChildSurname.Text = "Ash"
+            form.cmbFamily.SelectedValue = familyGuid
+            form.txtDOB.Text = "01/02/2022"
+            form.btnSave.PerformClick()
+        End Using
+        Assert.Equal(familyGuid, $"{gblDBConnector.GetSQLValue("Select FamilyGuid From Children Where Firstname = 'Dot'")}")
+    End Sub
+
     ''' <summary>The Children window's waiting-list days open with the dates and priority typed on its tab.</summary>
     <Fact>
     Public Sub WaitingListDaysOpenWithTheDatesAndPriorityTypedOnTheChildsTab()
