@@ -66,6 +66,12 @@ Partial Public Class frmChildren
         ' Both checkboxes show only for CentreType 0.
         chkIsEligibleForPreSchoolHours.Visible = clsCentreDetails.CentreType = 0
         chkIsSchoolAge.Visible = clsCentreDetails.CentreType = 0
+        ' Start on the blank placeholder row the way New does. The child guid is kept for
+        ' SyncWithChildID, which opens the window on the child other screens last chose.
+        Dim syncChildGuid As Guid = gblChildGuid
+        gblChildGuid = Guid.Empty
+        SelectRow(dr)
+        gblChildGuid = syncChildGuid
 
         ' Set last, so the visibility changes above never leave the form marked as changed.
         Me.FormStatus = "Unchanged"
