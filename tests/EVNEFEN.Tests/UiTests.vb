@@ -71,18 +71,23 @@ Public Class UiTests
         Assert.Equal(sessionGuid, CStr(saved.Rows(0)("SessionGuid")))
     End Sub
 
-    ''' <summary>KM > Accounts > CCS (New) > Sessions: Remove Fee on the Friday session (the last row), then Save Changes.</summary>
+    ''' <summary>KM > Accounts > CCS (New) > Sessions: the Friday session clicked, the grid sorted by a click on the Amount
+    ''' header (which moves Friday), Remove Fee, then Save Changes: Friday's fee is removed, Wednesday's stays.</summary>
     <Fact>
-    Public Sub AFeeRemovedFromASessionLeavesTheGridAndIsSaved()
+    Public Sub AFeeRemovedAfterASortIsTheClickedOneAndIsSaved()
         Const week = "2210"
         AddFamily("Bea")
         Dim child = Guid.Parse(CStr(gblDBConnector.GetSQLValue("Select ChildrenGuid From Children")))
-        Dim booking = Guid.NewGuid()
-        gblDBConnector.ExecuteNonQuery($"Insert Into AccountTransactions (AccountTransactionsGuid, ChildGuid, YearWeek, EntryType, TransDate, EntryGuid, SessionName, Amount, FeeGenerated, TypeOfCare) Values ('{booking}', '{child}', '{week}', 2, #{clsYearWeekDates.GetMondayDateFromYW(week).AddDays(4):MM/dd/yyyy}#, '{Guid.NewGuid()}', 'Morning', 60, True, 0)")
+        Dim booking = Guid.NewGuid(), other = Guid.NewGuid(), classGuid = Guid.NewGuid(), sessionGuid = Guid.NewGuid()
+        gblDBConnector.ExecuteNonQuery($"Insert Into Classifications (ClassificationsGuid, Code, Name, TypeID, Visible) Values ('{classGuid}', 'LD', 'Long Day', 1, True)")
+        gblDBConnector.ExecuteNonQuery($"Insert Into Sessions (SessionsGuid, ClassGuid, Name, Hours, Cost, Visible) Values ('{sessionGuid}', '{classGuid}', 'Morning', 5, 60, True)")
+        gblDBConnector.ExecuteNonQuery($"Insert Into AccountTransactions (AccountTransactionsGuid, ChildGuid, YearWeek, EntryType, TransDate, EntryGuid, SessionName, Amount, FeeGenerated, TypeOfCare) Values ('{booking}', '{child}', '{week}', 2, #{clsYearWeekDates.GetMondayDateFromYW(week).AddDays(4):MM/dd/yyyy}#, '{sessionGuid}', 'Morning', 60, True, 0)")
+        gblDBConnector.ExecuteNonQuery($"Insert Into AccountTransactions (AccountTransactionsGuid, ChildGuid, YearWeek, EntryType, TransDate, EntryGuid, SessionName, Amount, FeeGenerated, TypeOfCare) Values ('{other}', '{child}', '{week}', 2, #{clsYearWeekDates.GetMondayDateFromYW(week).AddDays(2):MM/dd/yyyy}#, '{sessionGuid}', 'Morning', 90, True, 0)")
         Using form As New frmAccountEntryWeek(child, week, TypeOfCare.LongDayCare)
             form.Show()
             Application.DoEvents()
             Click(Cells(form.grdTransactions), 4, "SessionTimes")
+            Click(Cells(form.grdTransactions), -1, "Amount")
             Dim shown = form.grdTransactions.RowCount
             form.btnRemoveFee.PerformClick()
             Application.DoEvents()
@@ -90,5 +95,6 @@ Public Class UiTests
             form.btnOk.PerformClick()
         End Using
         Assert.False(CBool(gblDBConnector.GetSQLValue($"Select FeeGenerated From AccountTransactions Where AccountTransactionsGuid = '{booking}'")))
+        Assert.True(CBool(gblDBConnector.GetSQLValue($"Select FeeGenerated From AccountTransactions Where AccountTransactionsGuid = '{other}'")))
     End Sub
 End Class
