@@ -40,6 +40,7 @@ Namespace Janus.Windows.GridEX
         Private m_pending As Tuple(Of DataGridViewRow, GridEXColumn, Object)
         Private m_selected As New List(Of Object)
         Private m_holding As Boolean
+        Private m_current As Object
 
         Private m_allowEdit As InheritableBoolean = InheritableBoolean.Default
         Private m_allowAddNew As InheritableBoolean = InheritableBoolean.Default
@@ -142,6 +143,7 @@ Namespace Janus.Windows.GridEX
             AddHandler m_view.CellDoubleClick, AddressOf OnCellDoubleClick
             AddHandler m_view.SelectionChanged, AddressOf OnSelectionChanged
             AddHandler m_view.CurrentCellChanged, Sub(s, e) RaiseEvent CurrentCellChanged(Me, e)
+            AddHandler m_view.CurrentCellChanged, Sub(s, e) If Not m_holding Then m_current = If(m_view.CurrentRow Is Nothing, Nothing, Record(m_view.CurrentRow))
             AddHandler m_view.DataBindingComplete, Sub(s, e)
                                                        ResetFormats()
                                                        UpdateTotals()
@@ -791,6 +793,8 @@ Namespace Janus.Windows.GridEX
                 Grid.m_holding = True
                 Try
                     MyBase.OnListChanged(e)
+                    Dim current = Grid.m_view.Rows.Cast(Of DataGridViewRow)().FirstOrDefault(Function(r) Not r.IsNewRow AndAlso Equals(Record(r), Grid.m_current))
+                    If current IsNot Nothing AndAlso current IsNot Grid.m_view.CurrentRow Then Grid.MoveTo(current.Index)
                     Dim kept = Grid.m_view.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow AndAlso Grid.m_selected.Contains(Record(r))).ToList()
                     If kept.Count > 0 Then
                         Grid.m_view.ClearSelection()
