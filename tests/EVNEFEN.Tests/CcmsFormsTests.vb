@@ -194,7 +194,19 @@ Public Class CcmsFormsTests
             booking.txtStartWeek.Text = "1810"
             booking.txtEndWeek.Text = "1810"
             booking.btnUpdateBookingsFromTemplate.PerformClick()
+            ' Back on the weeks' first page, two weeks selected as a click and a Shift-click on the next
+            ' week do: the window closes without an exception (one in its closing would end the program).
+            booking.Button2.PerformClick()
+            booking.btnReverse.PerformClick()
+            Click(summary, week("1811"), "YearWeek")
+            summary.Rows(week("1812")).Selected = True
+            Assert.Equal(2, booking.grdSummary.SelectedItems.Count)
+            Dim thrown As Exception = Nothing
+            Dim keep As Threading.ThreadExceptionEventHandler = Sub(s, e) thrown = e.Exception
+            AddHandler Application.ThreadException, keep
             booking.Close()
+            RemoveHandler Application.ThreadException, keep
+            Assert.True(thrown Is Nothing, $"{thrown}")
         End Using
         Assert.False(hung, "An update did not end while the summary grid was shown.")
         For Each yearWeek In {"1810", "1811", "1812"}
