@@ -762,6 +762,7 @@ Namespace Janus.Windows.GridEX
         ''' <summary>Raises SelectionChanged when the selected records change.</summary>
         Private Sub OnSelectionChanged(sender As Object, e As EventArgs)
             If m_holding Then Return
+            If Disposing Then Return
             Dim now = SelectedRowViews().Select(AddressOf Record).ToList()
             If now.SequenceEqual(m_selected) Then Return
             m_selected = now
