@@ -9,9 +9,9 @@ Namespace Janus.Windows.GridEX
     End Enum
 
     Public Enum TriState
-        [Default]
-        [True]
-        [False]
+        [Default] = -2
+        [True] = -1
+        [False] = 0
     End Enum
 
     Public Enum TextAlignment
