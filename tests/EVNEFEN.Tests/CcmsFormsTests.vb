@@ -176,7 +176,10 @@ Public Class CcmsFormsTests
             Assert.Equal("5", $"{gblDBConnector.GetSQLValue($"Select DayOfWeekNo From Transactions Where ChildID = {childId} And TransDate = #{thursday:yyyy-MM-dd}#")}")
             Click(summary, week("1811"), "YearWeek")
             Click(summary, week("1812"), "YearWeek")
+            ' With the summary sorted by its Thursday, which the update empties, the week clicked is the one booked.
+            Click(summary, -1, "Thu")
             booking.btnUpdateBookingsFromTemplate.PerformClick()
+            Assert.Empty(messages)
 
             ' The Global button's window lists the child with the template's hours of its day and books
             ' the next week from the template.
