@@ -769,12 +769,18 @@ Namespace Janus.Windows.GridEX
             RaiseEvent SelectionChanged(Me, e)
         End Sub
 
-        Private Shared Function Record(row As DataGridViewRow) As Object
+        Friend Shared Function Record(row As DataGridViewRow) As Object
             Return If(TryCast(row.DataBoundItem, DataRowView)?.Row, If(row.DataBoundItem, row))
         End Function
 
+        ''' <summary>The row holding the record, or Nothing.</summary>
+        Friend Function RowOf(item As Object) As DataGridViewRow
+            Return m_view.Rows.Cast(Of DataGridViewRow)().FirstOrDefault(Function(r) Not r.IsNewRow AndAlso Equals(Record(r), item))
+        End Function
+
         ''' <summary>The bound list: Mono's grid selects the current row alone whenever the list is reset (as
-        ''' AcceptChanges and ResetBindings do); the grid keeps the records it had selected. A value it writes
+        ''' AcceptChanges and ResetBindings do) or a record is moved by a value the grid did not write; the
+        ''' grid keeps its current record and the records it had selected. A value it writes
         ''' (a list pick, SetValue) that moves the current row in the sort leaves Mono's grid at the old
         ''' position; the grid keeps the row current, so CellEdited's GetValue and SetValue act on it.</summary>
         Private Class GridBindingSource
@@ -787,14 +793,14 @@ Namespace Janus.Windows.GridEX
                     Position = e.NewIndex
                     Return
                 End If
-                If Grid Is Nothing OrElse e.ListChangedType <> ListChangedType.Reset OrElse Grid.m_holding Then
+                If Grid Is Nothing OrElse Not (e.ListChangedType = ListChangedType.Reset OrElse e.ListChangedType = ListChangedType.ItemMoved AndAlso Not Grid.m_writing) OrElse Grid.m_holding Then
                     MyBase.OnListChanged(e)
                     Return
                 End If
                 Grid.m_holding = True
                 Try
                     MyBase.OnListChanged(e)
-                    Dim current = Grid.m_view.Rows.Cast(Of DataGridViewRow)().FirstOrDefault(Function(r) Not r.IsNewRow AndAlso Equals(Record(r), Grid.m_current))
+                    Dim current = Grid.RowOf(Grid.m_current)
                     If current IsNot Nothing AndAlso current IsNot Grid.m_view.CurrentRow Then Grid.MoveTo(current.Index)
                     Dim kept = Grid.m_view.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow AndAlso Grid.m_selected.Contains(Record(r))).ToList()
                     If kept.Count > 0 Then
@@ -1251,7 +1257,7 @@ Namespace Janus.Windows.GridEX
 
         ''' <summary>Hides the list (giving the focus back to the grid unless it is moving elsewhere) and
         ''' raises CellValueChanged while the pick is in the cell only (the bound row still holds the old
-        ''' value), then writes it to the row.</summary>
+        ''' value), then writes it to the record's row (which the handler's writes may have moved).</summary>
         Private Sub CommitList(refocus As Boolean)
             If m_list Is Nothing OrElse m_listRow Is Nothing OrElse m_listFilling Then Return
             Dim item = TryCast(m_list.SelectedItem, GridEXValueListItem)
@@ -1261,10 +1267,11 @@ Namespace Janus.Windows.GridEX
             Dim old = ReadCell(row, col)
             If SameValue(old, item.Value) Then Return
             If row.IsNewRow Then row = NewRecord()
+            Dim target As New GridEXRow(Me, row)
             m_pending = Tuple.Create(row, col, If(item.Value, DBNull.Value))
             RaiseEvent CellValueChanged(Me, New ColumnActionEventArgs(col))
             m_pending = Nothing
-            WriteCell(row, col, If(item.Value, DBNull.Value))
+            WriteCell(target.View, col, If(item.Value, DBNull.Value))
             RaiseEvent CellUpdated(Me, New ColumnActionEventArgs(col))
             RaiseEvent CellEdited(Me, New ColumnActionEventArgs(col))
         End Sub

@@ -5,13 +5,23 @@ Imports System.ComponentModel
 Namespace Janus.Windows.GridEX
 
     Public Class GridEXRow
-        Friend ReadOnly View As DataGridViewRow
+        Private ReadOnly m_view As DataGridViewRow, m_record As Object
         Private ReadOnly m_grid As GridEX
 
         Friend Sub New(grid As GridEX, view As DataGridViewRow)
             m_grid = grid
-            Me.View = view
+            m_view = view
+            m_record = GridEX.Record(view)
         End Sub
+
+        ''' <summary>The grid's row of the record the row was made for (Mono's grid replaces its rows when a
+        ''' record moves in the sort).</summary>
+        Friend ReadOnly Property View As DataGridViewRow
+            Get
+                If Equals(GridEX.Record(m_view), m_record) Then Return m_view
+                Return If(m_grid.RowOf(m_record), m_view)
+            End Get
+        End Property
 
         Public ReadOnly Property GridEX As GridEX
             Get
