@@ -72,14 +72,15 @@ Public Class UiTests
     End Sub
 
     ''' <summary>KM > Accounts > CCS (New) > Sessions: the Friday session clicked, the grid sorted by a click on the Amount
-    ''' header (which moves Friday), Remove Fee, then Save Changes: Friday's fee is removed, Wednesday's stays.</summary>
+    ''' header (which moves Friday), Remove Fee, Add with a day and a session picked in the new row (which moves it), then
+    ''' Save Changes: Friday's fee is removed, Wednesday's stays, and the new row is saved with its session.</summary>
     <Fact>
     Public Sub AFeeRemovedAfterASortIsTheClickedOneAndIsSaved()
         Const week = "2210"
         AddFamily("Bea")
         Dim child = Guid.Parse(CStr(gblDBConnector.GetSQLValue("Select ChildrenGuid From Children")))
         Dim booking = Guid.NewGuid(), other = Guid.NewGuid(), classGuid = Guid.NewGuid(), sessionGuid = Guid.NewGuid()
-        gblDBConnector.ExecuteNonQuery($"Insert Into Classifications (ClassificationsGuid, Code, Name, TypeID, Visible) Values ('{classGuid}', 'LD', 'Long Day', 1, True)")
+        gblDBConnector.ExecuteNonQuery($"Insert Into Classifications (ClassificationsGuid, Code, Name, TypeID, TypeOfCare, Visible) Values ('{classGuid}', 'LD', 'Long Day', 1, 0, True)")
         gblDBConnector.ExecuteNonQuery($"Insert Into Sessions (SessionsGuid, ClassGuid, Name, Hours, Cost, Visible) Values ('{sessionGuid}', '{classGuid}', 'Morning', 5, 60, True)")
         gblDBConnector.ExecuteNonQuery($"Insert Into AccountTransactions (AccountTransactionsGuid, ChildGuid, YearWeek, EntryType, TransDate, EntryGuid, SessionName, Amount, FeeGenerated, TypeOfCare) Values ('{booking}', '{child}', '{week}', 2, #{clsYearWeekDates.GetMondayDateFromYW(week).AddDays(4):MM/dd/yyyy}#, '{sessionGuid}', 'Morning', 60, True, 0)")
         gblDBConnector.ExecuteNonQuery($"Insert Into AccountTransactions (AccountTransactionsGuid, ChildGuid, YearWeek, EntryType, TransDate, EntryGuid, SessionName, Amount, FeeGenerated, TypeOfCare) Values ('{other}', '{child}', '{week}', 2, #{clsYearWeekDates.GetMondayDateFromYW(week).AddDays(2):MM/dd/yyyy}#, '{sessionGuid}', 'Morning', 90, True, 0)")
@@ -92,9 +93,13 @@ Public Class UiTests
             form.btnRemoveFee.PerformClick()
             Application.DoEvents()
             Assert.Equal(shown - 1, form.grdTransactions.RowCount)
+            form.btnInsert.PerformClick()
+            Pick(Cells(form.grdTransactions), 0, "TransDate", $"{clsYearWeekDates.GetMondayDateFromYW(week).AddDays(1):dd/MM/yy (ddd)}")
+            Pick(Cells(form.grdTransactions), 0, "EntryGuid", "Long Day - Morning")
             form.btnOk.PerformClick()
         End Using
         Assert.False(CBool(gblDBConnector.GetSQLValue($"Select FeeGenerated From AccountTransactions Where AccountTransactionsGuid = '{booking}'")))
         Assert.True(CBool(gblDBConnector.GetSQLValue($"Select FeeGenerated From AccountTransactions Where AccountTransactionsGuid = '{other}'")))
+        Assert.Equal(3, CInt(gblDBConnector.GetSQLValue($"Select Count(*) From AccountTransactions Where EntryGuid = '{sessionGuid}'")))
     End Sub
 End Class
