@@ -72,8 +72,8 @@ Public Class UiTests
     End Sub
 
     ''' <summary>KM > Accounts > CCS (New) > Sessions: the Friday session clicked, the grid sorted by a click on the Amount
-    ''' header (which moves Friday), Remove Fee, Add with a day and a session picked in the new row (which moves it), then
-    ''' Save Changes: Friday's fee is removed, Wednesday's stays, and the new row is saved with its session.</summary>
+    ''' header (which moves Friday), Remove Fee, a session picked in an empty day's row (which moves it), then Save Changes:
+    ''' Friday's fee is removed, Wednesday's stays, and the day's row is saved with its session.</summary>
     <Fact>
     Public Sub AFeeRemovedAfterASortIsTheClickedOneAndIsSaved()
         Const week = "2210"
@@ -93,8 +93,6 @@ Public Class UiTests
             form.btnRemoveFee.PerformClick()
             Application.DoEvents()
             Assert.Equal(shown - 1, form.grdTransactions.RowCount)
-            form.btnInsert.PerformClick()
-            Pick(Cells(form.grdTransactions), 0, "TransDate", $"{clsYearWeekDates.GetMondayDateFromYW(week).AddDays(1):dd/MM/yy (ddd)}")
             Pick(Cells(form.grdTransactions), 0, "EntryGuid", "Long Day - Morning")
             form.btnOk.PerformClick()
         End Using
