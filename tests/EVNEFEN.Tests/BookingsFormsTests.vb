@@ -288,23 +288,18 @@ Public Class BookingsFormsTests
     ''' <summary>The Children window: a New child refused on Save as a duplicate writes no Children row.</summary>
     <Fact>
     Public Sub DuplicateChildRefusedOnSaveWritesNoChildrenRow()
-        Dim asked As String = Nothing
+        Dim asked As New List(Of String)
         Using form As New frmChildren, timer As New Timer With {.Interval = 50}
             form.Show()
             Application.DoEvents()
             form.btnAddNew.PerformClick()
             form.txtChildFirstname.Text = "Bea" : form.txtChildSurname.Text = "Ash"
             form.cmbFamily.SelectedValue = familyGuid
-            AddHandler timer.Tick, Sub()
-                                       For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-                                           asked = String.Join(" ", box.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) f.GetValue(box)))
-                                           box.Controls.OfType(Of Button)().First().PerformClick()
-                                       Next
-                                   End Sub
+            AddHandler timer.Tick, Sub() asked.AddRange(TestDatabase.AnswerMessageBoxes())
             timer.Start()
             form.btnSave.PerformClick()
         End Using
-        Assert.Contains("There is already a 'Bea Ash' in the system.", asked)
+        Assert.Contains("There is already a 'Bea Ash' in the system.", String.Join(" ", asked))
         Assert.Equal(2, CInt(gblDBConnector.GetSQLValue("Select Count(*) From Children")))
     End Sub
 

@@ -48,13 +48,7 @@ Public Class Ccs2FormsTests
     ''' Answers each message box Yes (or OK) and keeps its text; runs the step waiting for a dialog.
     ''' </summary>
     Private Sub AnswerDialogs(sender As Object, e As EventArgs)
-        For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-            Dim text = box.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) CStr(f.GetValue(box)))
-            messages.Add(box.Text & ": " & String.Join(" ", text))
-            Dim buttons = box.Controls.OfType(Of Button)().ToList()
-            Dim answer = If(buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes"), If(buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "OK"), buttons.First()))
-            answer.PerformClick()
-        Next
+        messages.AddRange(TestDatabase.AnswerMessageBoxes("Yes", "OK"))
         For Each dialog In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso dialogSteps.ContainsKey(f.GetType())).ToList()
             Dim stepToTake = dialogSteps(dialog.GetType())
             dialogSteps.Remove(dialog.GetType())

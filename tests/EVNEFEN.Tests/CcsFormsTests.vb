@@ -33,13 +33,7 @@ Public Class CcsFormsTests
     ''' Answers each message box Yes (or OK) and keeps its text.
     ''' </summary>
     Private Sub AnswerMessages(sender As Object, e As EventArgs)
-        For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-            Dim text = box.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) CStr(f.GetValue(box)))
-            messages.Add(box.Text & ": " & String.Join(" ", text))
-            Dim buttons = box.Controls.OfType(Of Button)().ToList()
-            Dim answer = If(buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes"), If(buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "OK"), buttons.First()))
-            answer.PerformClick()
-        Next
+        messages.AddRange(TestDatabase.AnswerMessageBoxes("Yes", "OK"))
     End Sub
 
     Private Shared Function Monday(weeksAgo As Integer) As Date

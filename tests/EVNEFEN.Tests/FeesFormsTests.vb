@@ -179,7 +179,7 @@ Public Class FeesFormsTests
             Assert.Equal(27.5D, Calc_OB_CCS(Guid.Parse(booked.Child), Today.AddYears(1)))
 
             ' The receipts viewer lists the clicked refund's line alone, and Delete asks for that refund (answered No).
-            Dim lines As String() = Nothing, asked As String = Nothing
+            Dim lines As String() = Nothing, asked As New List(Of String)
             Using New WhenShown(Of frmAccountEntryReceiptsViewer)(
                 Sub(viewer)
                     Click(Cells(viewer.grdHeader), 1, "Number")
@@ -187,12 +187,7 @@ Public Class FeesFormsTests
                     lines = view.Rows.Cast(Of DataGridViewRow).Select(Function(r) $"{r.Cells("Type").Value} {r.Cells("Child").Value} {r.Cells("Amount").Value:0.##}").ToArray()
                     Click(view, 0, "Child")
                     Using answerer As New System.Windows.Forms.Timer With {.Interval = 100}
-                        AddHandler answerer.Tick, Sub()
-                                                      For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-                                                          asked = String.Join(" ", box.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) f.GetValue(box)))
-                                                          box.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "No").PerformClick()
-                                                      Next
-                                                  End Sub
+                        AddHandler answerer.Tick, Sub() asked.AddRange(TestDatabase.AnswerMessageBoxes("No"))
                         answerer.Start()
                         viewer.btnDelete.PerformClick()
                     End Using
@@ -200,7 +195,7 @@ Public Class FeesFormsTests
                 form.btnReceipts.PerformClick()
             End Using
             Assert.Equal({"Refund Tom 5"}, lines)
-            Assert.Contains("Delete Refund 1", asked)
+            Assert.Contains("Delete Refund 1", String.Join(" ", asked))
         End Using
     End Sub
 
@@ -312,12 +307,7 @@ Public Class FeesFormsTests
                 form.DsReports.Families.Rows(0)("PrintStatement") = True
                 form.txtMessage.Text = "Closed on 24 December."
                 ' Answers the no-attachment question Yes and the closing message OK.
-                AddHandler answerer.Tick, Sub()
-                                              For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-                                                  Dim buttons = box.Controls.OfType(Of Button)().ToList()
-                                                  Call If(buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes"), buttons.First()).PerformClick()
-                                              Next
-                                          End Sub
+                AddHandler answerer.Tick, Sub() TestDatabase.AnswerMessageBoxes("Yes")
                 answerer.Start()
                 form.butEmail.PerformClick()
             End Using
@@ -409,11 +399,7 @@ Public Class FeesFormsTests
                     viewer.crViewer.Controls.OfType(Of ToolStrip)().Single().Items.Cast(Of ToolStripItem)().Single(Function(i) i.Text = "Print").PerformClick()
                 End Using
                 ' A failed PDF export's message is answered OK.
-                AddHandler answerer.Tick, Sub()
-                                              For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-                                                  box.Controls.OfType(Of Button)().First().PerformClick()
-                                              Next
-                                          End Sub
+                AddHandler answerer.Tick, Sub() TestDatabase.AnswerMessageBoxes()
                 answerer.Start()
                 form.butEmail.PerformClick()
                 form.butEmail.PerformClick()

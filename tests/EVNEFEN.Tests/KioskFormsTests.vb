@@ -47,11 +47,7 @@ Public Class KioskFormsTests
     ''' Answers each message box OK and keeps its text.
     ''' </summary>
     Private Sub AnswerMessages(sender As Object, e As EventArgs)
-        For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-            Dim text = box.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) CStr(f.GetValue(box)))
-            messages.Add(box.Text & ": " & String.Join(" ", text))
-            box.Controls.OfType(Of Button)().First().PerformClick()
-        Next
+        messages.AddRange(TestDatabase.AnswerMessageBoxes())
     End Sub
 
     <Fact>

@@ -64,11 +64,7 @@ Public Class ReportFormsTests
 
     ''' <summary>Answers each message box OK (or Yes).</summary>
     Private Sub AnswerMessages(sender As Object, e As EventArgs)
-        For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-            Dim buttons = box.Controls.OfType(Of Button)().ToList()
-            Dim answer = If(buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes"), If(buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "OK"), buttons.First()))
-            answer.PerformClick()
-        Next
+        TestDatabase.AnswerMessageBoxes("Yes", "OK")
     End Sub
 
     ''' <summary>

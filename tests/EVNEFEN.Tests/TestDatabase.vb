@@ -92,6 +92,20 @@ Public NotInheritable Class TestDatabase
         Assert.True(done(), $"still waiting after {seconds} s")
     End Sub
 
+    ''' <summary>Answers each message box shown with the first of the buttons named that it has (else its first
+    ''' button); gives each box's caption and text.</summary>
+    Public Shared Function AnswerMessageBoxes(ParamArray buttons As String()) As List(Of String)
+        Dim answered As New List(Of String)
+        For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+            Dim text = box.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) CStr(f.GetValue(box)))
+            answered.Add(box.Text & ": " & String.Join(" ", text))
+            Dim shown = box.Controls.OfType(Of Button)().ToList()
+            Dim answer = buttons.Select(Function(name) shown.FirstOrDefault(Function(b) b.Text.Replace("&", "") = name)).FirstOrDefault(Function(b) b IsNot Nothing)
+            Call If(answer, shown.First()).PerformClick()
+        Next
+        Return answered
+    End Function
+
     ''' <summary>A started timer that prints each report viewer from its tool bar once it shows (modal or not) and closes it.</summary>
     Public Shared Function PrintingViewers() As Windows.Forms.Timer
         Dim timer As New Windows.Forms.Timer With {.Interval = 50}
