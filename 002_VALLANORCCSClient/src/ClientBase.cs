@@ -154,10 +154,10 @@ namespace VALLANOR.CCS.Client
    {
     Task<IEnumerable<T>> CallPageFunc(int index)
     {
-     // With pageSize 100: index 0 gives skip 0 and top 100; index 1 gives skip 101 and top 200;
-     // index 2 gives skip 201 and top 300.
-     var skip = index == 0 ? 0 : index * pageSize + 1;
-     var top = (index * pageSize) + pageSize;
+     // With pageSize 100: index 0 gives skip 0 and top 100; index 1 gives skip 100 and top 100;
+     // index 2 gives skip 200 and top 100.
+     var skip = index * pageSize;
+     var top = pageSize;
      // The query begins with "&" even when baseQueryString is empty.
      var query = $"{baseQueryString}&$top={top}&$skip={skip}";
 

@@ -14,8 +14,8 @@ It keeps in memory what it is sent and answers from it:
   service's own side is worked out from them: each confirmed enrolment has an entitlement, each
   session report that stands (not withdrawn) a session subsidy, each week of subsidies a payment;
   notifications record what happened. Lists answer as {"d":{"results":[...]}}, with navigation lists
-  as {"results":[...]}; $filter (eq/ge/le/... joined by and), $top and $skip as the client pages
-  ($skip is the first row, counted from 1, and $top the last row).
+  as {"results":[...]}; $filter (eq/ge/le/... joined by and), $top and $skip as OData has them
+  ($skip rows are passed over, then at most $top rows are given).
 - The government's own records (providers, services, personnel, debts, correspondence) start from SEED below and
   can be added to with POST /standin/<collection> (a JSON object or list).
 """
@@ -141,7 +141,7 @@ def matches(record, conds):
 
 def page(items, query):
     skip, top = int(query.get('$skip', 0) or 0), query.get('$top')
-    return items[max(skip - 1, 0):int(top) if top else None]
+    return items[skip:skip + int(top) if top else None]
 
 
 def parse_query(text):

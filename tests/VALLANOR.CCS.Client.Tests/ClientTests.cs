@@ -150,7 +150,23 @@ namespace VALLANOR.CCS.Client.Tests
                 Assert.Equal(100m, payments[0].Items.Single().Amount);
                 Assert.Equal(2, server.Requests.Count);
                 Assert.All(server.Requests, r => Assert.Contains("$expand=Items&$filter=serviceID eq '190-000002'", r.Query));
-                Assert.EndsWith("&$top=20&$skip=11", server.Requests.Last().Query);
+                Assert.EndsWith("&$top=10&$skip=10", server.Requests.Last().Query);
+            }
+        }
+
+        [Fact]
+        public async Task PaymentsClient_GetPayments_PagesThroughEveryPaymentOnce()
+        {
+            var all = Enumerable.Range(1, 25).Select(n => "{\"clearingDocumentNumber\":\"CD" + n + "\",\"totalAmount\":\"1.00\"}").ToList();
+            using (var server = new TestServer(r =>
+            {
+                int Option(string name) => int.Parse(System.Text.RegularExpressions.Regex.Match(r.Query, "\\" + name + "=(\\d+)").Groups[1].Value);
+                return TestServer.Json(200, Clients.Results(all.Skip(Option("$skip")).Take(Option("$top")).ToArray()));
+            }))
+            {
+                var payments = await Clients.Create<PaymentsClient>(server).GetPaymentsAsync();
+
+                Assert.Equal(Enumerable.Range(1, 25).Select(n => "CD" + n), payments.Select(p => p.ClearingDocumentNumber));
             }
         }
 
