@@ -50,7 +50,7 @@ namespace VALLANOR.CCS.Client
 
             if (!string.IsNullOrWhiteSpace(enrolmentId))
             {
-                filter.Add($"enrolmentID eq '{enrolmentId}'");
+                filter.Add($"enrolmentID eq '{enrolmentId.Replace("'", "''")}'");
             }
 
             if (reportDate.HasValue)
@@ -111,7 +111,7 @@ namespace VALLANOR.CCS.Client
 
             // The report's key is made of two parts: the enrolment ID and the start date,
             // formatted as yyyy-MM-dd. Both must match the stored report.
-            return $"{reportEntityDescription.Endpoint}(enrolmentID='{sessionReport.EnrolmentId}',sessionReportStartDate='{sessionReport.ReportStartDate:yyyy-MM-dd}')";
+            return $"{reportEntityDescription.Endpoint}(enrolmentID='{sessionReport.EnrolmentId.Replace("'", "''")}',sessionReportStartDate='{sessionReport.ReportStartDate:yyyy-MM-dd}')";
         }
     }
 }
