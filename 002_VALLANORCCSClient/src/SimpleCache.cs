@@ -4,7 +4,7 @@ using System.Collections.Generic;
 namespace VALLANOR.CCS.Client
 {
     /// <summary>
-    /// Process-wide in-memory cache with per-entry expiry; the dictionary has no locking.
+    /// Process-wide in-memory cache with per-entry expiry; access to the dictionary is locked.
     /// </summary>
     public static class SimpleCache
     {
@@ -19,6 +19,7 @@ namespace VALLANOR.CCS.Client
         /// Adding an existing key replaces its content and restarts its expiry.
         /// </summary>
         public static void Add(string key, object content, TimeSpan expiryTime) {
+          lock (cache) {
             if (cache.ContainsKey(key))
             {
                 cache[key] = new CacheContent() {
@@ -32,12 +33,14 @@ namespace VALLANOR.CCS.Client
                     expiryTime = DateTime.Now.Add(expiryTime)
                 });
             }
+          }
         }
 
         /// <summary>
         /// Returns default(T) for a missing or expired entry; expired entries are never removed.
         /// </summary>
         public static T GetCacheOrNull<T>(string key) {
+          lock (cache) {
             if (cache.ContainsKey(key)) {
                 var valueContent = cache[key];
                 if (valueContent.expiryTime > DateTime.Now) {
@@ -47,6 +50,7 @@ namespace VALLANOR.CCS.Client
             }
 
             return default(T);
+          }
         }
     }
 }
