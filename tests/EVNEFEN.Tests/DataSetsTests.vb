@@ -46,7 +46,7 @@ Public Class DataSetsTests
         Return childGuid
     End Function
 
-    ' J07: a list added in the grid is saved with the chosen list type and a GUID.
+    ' A list added in the grid is saved with the chosen list type and a GUID.
     <Fact>
     Public Sub FamilyListSavesANewListWithItsType()
         Using form As New frmFamilyList()
@@ -62,7 +62,7 @@ Public Class DataSetsTests
         Assert.Equal(36, gblDBConnector.GetSQLValue("Select ListGUID From List Where Name = 'Newsletter'").ToString().Length)
     End Sub
 
-    ' J85: payments and refunds of a week range, named by their type and totalled per type.
+    ' Payments and refunds of a week range, named by their type and totalled per type.
     <Fact>
     Public Sub PaymentsReportNamesAndTotalsPaymentsAndRefundsByType()
         Dim cash = Guid.NewGuid().ToString(), refund = Guid.NewGuid().ToString()
@@ -90,7 +90,7 @@ Public Class DataSetsTests
         End Using
     End Sub
 
-    ' J90: the ticked families' details, one row per child, with every contact column copied for printing.
+    ' The ticked families' details, one row per child, with every contact column copied for printing.
     <Fact>
     Public Sub FamilyDetailsListPrintsTickedFamiliesWithTheirContacts()
         AddChild(AddFamily("Adams"), "Ann")
@@ -110,7 +110,7 @@ Public Class DataSetsTests
         End Using
     End Sub
 
-    ' J95: families with booked children are listed; printing puts the ticked ones in ReportSelection.
+    ' Families with booked children are listed; printing puts the ticked ones in ReportSelection.
     <Fact>
     Public Sub VerificationFormSelectsTheTickedFamilies()
         gblDBConnector.ExecuteNonQuery("Insert Into CentreDetails (Name) Values ('Centre')")
