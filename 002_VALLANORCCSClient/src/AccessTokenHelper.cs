@@ -10,8 +10,7 @@ namespace VALLANOR.CCS.Client
   public static string RequestAccessToken(CCSServiceConfiguration settings)
   {
    // The key must match the one AuthClient uses when it stores the token.
-   var accessToken = SimpleCache.GetCacheOrNull<string>(AccessTokenCacheKey);
-   return accessToken;
+   return SimpleCache.GetCacheOrNull<string>(AccessTokenCacheKey);
   }
  }
 }

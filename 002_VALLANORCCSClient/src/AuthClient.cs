@@ -103,8 +103,7 @@ namespace VALLANOR.CCS.Client
     null,
     signingCredentials);
 
-   var handlerToken = handler.WriteToken(token);
-   return handlerToken;
+   return handler.WriteToken(token);
   }
 
   private SigningCredentials CreateRsaSigningCredentials()
@@ -121,8 +120,7 @@ namespace VALLANOR.CCS.Client
    {
     KeyId = Configuration.DeviceName
    };
-   var signingCredentials = new SigningCredentials(key, SecurityAlgorithms.RsaSha256);
-   return signingCredentials;
+   return new SigningCredentials(key, SecurityAlgorithms.RsaSha256);
   }
  }
 }
