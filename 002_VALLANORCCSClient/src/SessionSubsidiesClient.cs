@@ -38,7 +38,7 @@ namespace VALLANOR.CCS.Client
             return GetSessionSubsidiesAsync(
                 enrolmentId,
                 reportStartDate,
-                new[] { "SessionOfCares", "SessionOfCares/Entitlements" });
+                new[] { EntityExpandOptions.SessionSubsidy.SessionOfCares, EntityExpandOptions.SessionSubsidy.Entitlements });
         }
 
         public Task<IEnumerable<SessionSubsidy>> GetSessionSubsidiesAsync(string enrolmentId, DateTime reportStartDate, string[] expandTo)
@@ -67,7 +67,7 @@ namespace VALLANOR.CCS.Client
                 enrolmentId,
                 reportStartDate,
                 reportEndDate,
-                new[] { "SessionOfCares", "SessionOfCares/Entitlements" });
+                new[] { EntityExpandOptions.SessionSubsidy.SessionOfCares, EntityExpandOptions.SessionSubsidy.Entitlements });
         }
 
         /// <summary>
