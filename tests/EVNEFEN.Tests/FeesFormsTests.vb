@@ -33,16 +33,6 @@ Public Class FeesFormsTests
         clsCentreDetails.EmailAddress = CStr(saved(6))
     End Sub
 
-    Private Shared Sub Insert(table As String, ParamArray values As Object())
-        Dim cmd = gblDBConnector.GetCommand()
-        Dim names = Enumerable.Range(0, values.Length \ 2).Select(Function(i) CStr(values(2 * i))).ToArray()
-        cmd.CommandText = "Insert Into " & table & " (" & String.Join(", ", names) & ") Values (" & String.Join(", ", names.Select(Function(n) "?")) & ")"
-        For i = 0 To names.Length - 1
-            cmd.Parameters.Add(gblDBConnector.GetParameter(names(i), values(2 * i + 1)))
-        Next
-        gblDBConnector.ExecuteNonQuery(cmd, Nothing)
-    End Sub
-
     Private Shared Function Value(sql As String) As Object
         Return gblDBConnector.GetSQLValue(sql)
     End Function
@@ -53,13 +43,13 @@ Public Class FeesFormsTests
     ''' </summary>
     Private Function BookChild(Optional thirdParty As String = Nothing, Optional thirdPartyAmount As Decimal = 0D, Optional additionalFee As Decimal = 0D) As (Family As String, Child As String)
         Dim family = Guid.NewGuid().ToString(), child = Guid.NewGuid().ToString(), room = Guid.NewGuid().ToString(), session = Guid.NewGuid().ToString()
-        Insert("Families", "FamilyGuid", family, "GuardiansSurname", "Smith", "GuardiansFirstName", "Ann", "EMail", "ann@smith.test", "Visible", True)
-        Insert("Children", "ChildrenGuid", child, "FamilyGuid", family, "Surname", "Smith", "FirstName", "Tom", "Visible", True,
-               "ChildEstimatedPercentage", 50D, "ChildEstimatedHours", 100D)
-        Insert("Classifications", "ClassificationsGuid", room, "TypeID", CInt(TypeOfClassification.ClassType), "Code", "NUR", "Name", "Nursery", "Visible", True, "TypeOfCare", 0)
-        Insert("Sessions", "SessionsGuid", session, "ClassGuid", room, "Name", "Full Day", "Hours", 10D, "Cost", 100D, "Visible", True)
-        Insert("BookingsTemplate", "BookingsTemplateGuid", Guid.NewGuid().ToString(), "ChildGuid", child, "DayOfWeekNo", 1, "SessionGuid", session, "TypeOfCare", 0,
-               "ThirdPartyGuid", If(thirdParty, CObj(DBNull.Value)), "ThirdPartyAmount", thirdPartyAmount, "AdditionalFeeAmount", additionalFee)
+        TestDatabase.Insert("Families", "FamilyGuid", family, "GuardiansSurname", "Smith", "GuardiansFirstName", "Ann", "EMail", "ann@smith.test", "Visible", True)
+        TestDatabase.Insert("Children", "ChildrenGuid", child, "FamilyGuid", family, "Surname", "Smith", "FirstName", "Tom", "Visible", True,
+                            "ChildEstimatedPercentage", 50D, "ChildEstimatedHours", 100D)
+        TestDatabase.Insert("Classifications", "ClassificationsGuid", room, "TypeID", CInt(TypeOfClassification.ClassType), "Code", "NUR", "Name", "Nursery", "Visible", True, "TypeOfCare", 0)
+        TestDatabase.Insert("Sessions", "SessionsGuid", session, "ClassGuid", room, "Name", "Full Day", "Hours", 10D, "Cost", 100D, "Visible", True)
+        TestDatabase.Insert("BookingsTemplate", "BookingsTemplateGuid", Guid.NewGuid().ToString(), "ChildGuid", child, "DayOfWeekNo", 1, "SessionGuid", session, "TypeOfCare", 0,
+                            "ThirdPartyGuid", If(thirdParty, CObj(DBNull.Value)), "ThirdPartyAmount", thirdPartyAmount, "AdditionalFeeAmount", additionalFee)
         Call New BookingManager().GenerateBookingsFromTemplate(child, family, week)
         Return (family, child)
     End Function
@@ -143,8 +133,8 @@ Public Class FeesFormsTests
     <Fact>
     Public Sub AccountShowsTheWeeksFeesAndSubsidyAndReceiptsAndRefundsChangeTheBalance()
         Dim booked = GenerateFees()
-        Insert("Classifications", "ClassificationsGuid", Guid.NewGuid().ToString(), "TypeID", CInt(TypeOfClassification.PaymentType), "Code", "CASH", "Name", "Cash", "Visible", True)
-        Insert("Classifications", "ClassificationsGuid", Guid.NewGuid().ToString(), "TypeID", CInt(TypeOfClassification.PaymentRefundType), "Code", "REF", "Name", "Refund", "Visible", True)
+        TestDatabase.Insert("Classifications", "ClassificationsGuid", Guid.NewGuid().ToString(), "TypeID", CInt(TypeOfClassification.PaymentType), "Code", "CASH", "Name", "Cash", "Visible", True)
+        TestDatabase.Insert("Classifications", "ClassificationsGuid", Guid.NewGuid().ToString(), "TypeID", CInt(TypeOfClassification.PaymentRefundType), "Code", "REF", "Name", "Refund", "Visible", True)
         Using form As New frmAccountEntry
             form.Show()
             Application.DoEvents()
@@ -295,7 +285,7 @@ Public Class FeesFormsTests
 
     <Fact>
     Public Sub EmailingListSendsTheMessageWithoutAnAttachment()
-        Insert("Families", "FamilyGuid", Guid.NewGuid().ToString(), "GuardiansSurname", "Smith", "GuardiansFirstName", "Ann", "EMail", "ann@smith.test", "Visible", True)
+        TestDatabase.Insert("Families", "FamilyGuid", Guid.NewGuid().ToString(), "GuardiansSurname", "Smith", "GuardiansFirstName", "Ann", "EMail", "ann@smith.test", "Visible", True)
         Dim listener As New TcpListener(IPAddress.Loopback, 0)
         listener.Start()
         Try
@@ -322,8 +312,8 @@ Public Class FeesFormsTests
     <Fact>
     Public Sub EziDebitReportListsAnUploadedPaymentWithItsFamilyAndChild()
         Dim booked = BookChild()
-        Insert("EziPayment", "EziPaymentReference", "REF1", "EziUploadDate", Date.Today, "EziPaymentAmount", 25D, "EziKMStatus", "UPLOADED",
-               "FamilyGuid", booked.Family, "ChildGuid", booked.Child)
+        TestDatabase.Insert("EziPayment", "EziPaymentReference", "REF1", "EziUploadDate", Date.Today, "EziPaymentAmount", 25D, "EziKMStatus", "UPLOADED",
+                            "FamilyGuid", booked.Family, "ChildGuid", booked.Child)
         Dim ds As New dsEziPayments
         Call New dsEziPaymentsTableAdapters.EziReportTableAdapter().FillAll(ds.EziReport, Date.Today, Date.Today.AddDays(1))
         Dim row = ds.EziReport.Rows.Cast(Of DataRow)().Single()
@@ -335,15 +325,15 @@ Public Class FeesFormsTests
     <Fact>
     Public Sub ThirdPartyPaymentClearsWhatTheThirdPartyOwes()
         Dim payer = Guid.NewGuid().ToString()
-        Insert("ThirdParties", "ThirdPartiesGuid", payer, "Organisation", "Council", "FirstName", "Ben", "Surname", "Lee", "Visible", True)
-        Insert("Classifications", "ClassificationsGuid", Guid.NewGuid().ToString(), "TypeID", CInt(TypeOfClassification.PaymentType), "Code", "EFT", "Name", "EFT", "Visible", True)
+        TestDatabase.Insert("ThirdParties", "ThirdPartiesGuid", payer, "Organisation", "Council", "FirstName", "Ben", "Surname", "Lee", "Visible", True)
+        TestDatabase.Insert("Classifications", "ClassificationsGuid", Guid.NewGuid().ToString(), "TypeID", CInt(TypeOfClassification.PaymentType), "Code", "EFT", "Name", "EFT", "Visible", True)
         Dim booked = BookChild(payer, 40D)
         Call New AccountFeeGenerator With {.Monday = True}.GenerateFeesForYearWeek(week)
         ' Another payer's share of another session of the child is not this payer's to pay.
         Dim other = Guid.NewGuid().ToString()
-        Insert("ThirdParties", "ThirdPartiesGuid", other, "Organisation", "Health Fund", "FirstName", "Jo", "Surname", "Kay", "Visible", True)
-        Insert("AccountTransactions", "AccountTransactionsGUID", Guid.NewGuid().ToString(), "ChildGuid", booked.Child, "FamilyGuid", booked.Family, "EntryType", CInt(EntryTypes.Fee),
-               "Amount", 100D, "FeeGenerated", True, "ThirdPartyGuid", other, "ThirdPartyAmount", 25D, "YearWeek", week, "TransDate", clsYearWeekDates.GetMondayDateFromYW(week))
+        TestDatabase.Insert("ThirdParties", "ThirdPartiesGuid", other, "Organisation", "Health Fund", "FirstName", "Jo", "Surname", "Kay", "Visible", True)
+        TestDatabase.Insert("AccountTransactions", "AccountTransactionsGUID", Guid.NewGuid().ToString(), "ChildGuid", booked.Child, "FamilyGuid", booked.Family, "EntryType", CInt(EntryTypes.Fee),
+                            "Amount", 100D, "FeeGenerated", True, "ThirdPartyGuid", other, "ThirdPartyAmount", 25D, "YearWeek", week, "TransDate", clsYearWeekDates.GetMondayDateFromYW(week))
         Using form As New frmThirdPartyPayments
             form.Show()
             Dim view = form.grdChildren
@@ -361,14 +351,14 @@ Public Class FeesFormsTests
         ' The statement window takes weeks up to 2251 only.
         week = "2210"
         Dim brisbane = Guid.NewGuid().ToString(), metro = Guid.NewGuid().ToString()
-        Insert("CentreDetails", "Name", "Test Centre")
-        Insert("ThirdParties", "ThirdPartiesGuid", brisbane, "Organisation", "Brisbane", "FirstName", "Ben", "Surname", "Lee", "Email", "ben@brisbane.test", "Visible", True)
-        Insert("ThirdParties", "ThirdPartiesGuid", metro, "Organisation", "Metro", "FirstName", "Jo", "Surname", "Kay", "Email", "jo@metro.test", "Visible", True)
-        Insert("Classifications", "ClassificationsGuid", Guid.NewGuid().ToString(), "TypeID", CInt(TypeOfClassification.PaymentType), "Code", "EFT", "Name", "EFT", "Visible", True)
+        TestDatabase.Insert("CentreDetails", "Name", "Test Centre")
+        TestDatabase.Insert("ThirdParties", "ThirdPartiesGuid", brisbane, "Organisation", "Brisbane", "FirstName", "Ben", "Surname", "Lee", "Email", "ben@brisbane.test", "Visible", True)
+        TestDatabase.Insert("ThirdParties", "ThirdPartiesGuid", metro, "Organisation", "Metro", "FirstName", "Jo", "Surname", "Kay", "Email", "jo@metro.test", "Visible", True)
+        TestDatabase.Insert("Classifications", "ClassificationsGuid", Guid.NewGuid().ToString(), "TypeID", CInt(TypeOfClassification.PaymentType), "Code", "EFT", "Name", "EFT", "Visible", True)
         ' Brisbane pays $60 of Monday's session and Metro $30 of Thursday's, this week and the next.
         Dim booked = BookChild(brisbane, 60D)
-        Insert("BookingsTemplate", "BookingsTemplateGuid", Guid.NewGuid().ToString(), "ChildGuid", booked.Child, "DayOfWeekNo", 4, "SessionGuid", Value("Select SessionsGuid From Sessions"),
-               "TypeOfCare", 0, "ThirdPartyGuid", metro, "ThirdPartyAmount", 30D, "AdditionalFeeAmount", 0D)
+        TestDatabase.Insert("BookingsTemplate", "BookingsTemplateGuid", Guid.NewGuid().ToString(), "ChildGuid", booked.Child, "DayOfWeekNo", 4, "SessionGuid", Value("Select SessionsGuid From Sessions"),
+                            "TypeOfCare", 0, "ThirdPartyGuid", metro, "ThirdPartyAmount", 30D, "AdditionalFeeAmount", 0D)
         Call New BookingManager().GenerateBookingsFromTemplate(booked.Child, booked.Family, week, "2211")
         Call New AccountFeeGenerator With {.Monday = True, .Thursday = True}.GenerateFeesForYearWeek(week)
         Call New AccountFeeGenerator With {.Monday = True, .Thursday = True}.GenerateFeesForYearWeek("2211")
@@ -422,7 +412,7 @@ Public Class FeesFormsTests
     <Fact>
     Public Sub FamilyRegisteredWithTheGatewayHasItsPaymentUploadedAndStillUnpaidWhenDownloaded()
         Dim booked = GenerateFees()
-        Insert("PaymentGatewaySettings", "PaymentGatewaySettingsGuid", Guid.NewGuid().ToString(), "GatewayType", "ezidebit", "SettingKey", "digitalkey", "SettingValue", "fees-" & Guid.NewGuid().ToString("N"))
+        TestDatabase.Insert("PaymentGatewaySettings", "PaymentGatewaySettingsGuid", Guid.NewGuid().ToString(), "GatewayType", "ezidebit", "SettingKey", "digitalkey", "SettingValue", "fees-" & Guid.NewGuid().ToString("N"))
         clsCentreDetails.PaymentGatewayType = "ezidebit"
         Try
             Bootstrap.RegisterPaymentGateways()
@@ -463,11 +453,11 @@ Public Class FeesFormsTests
     Public Sub ReceiptIsListedAndPrintedInTheReceiptsReport()
         Dim booked = GenerateFees()
         Dim cash = Guid.NewGuid().ToString(), receipt = Guid.NewGuid().ToString()
-        Insert("CentreDetails", "Name", "Test Centre")
-        Insert("Classifications", "ClassificationsGuid", cash, "TypeID", CInt(TypeOfClassification.PaymentType), "Code", "CASH", "Name", "Cash", "Visible", True)
-        Insert("Receipt", "ReceiptNo", 1, "ReceiptDate", Date.Today, "YearWeek", week, "TotalAmount", 30D, "ReceiptGUID", receipt, "PaymentTypeGuid", cash, "FamilyGuid", booked.Family)
-        Insert("AccountTransactions", "AccountTransactionsGuid", Guid.NewGuid().ToString(), "EntryGuid", receipt, "ChildGuid", booked.Child, "FamilyGuid", booked.Family,
-               "EntryType", CInt(EntryTypes.Payment), "Amount", 30D, "YearWeek", week, "TransDate", Date.Today, "Comments", "Fees")
+        TestDatabase.Insert("CentreDetails", "Name", "Test Centre")
+        TestDatabase.Insert("Classifications", "ClassificationsGuid", cash, "TypeID", CInt(TypeOfClassification.PaymentType), "Code", "CASH", "Name", "Cash", "Visible", True)
+        TestDatabase.Insert("Receipt", "ReceiptNo", 1, "ReceiptDate", Date.Today, "YearWeek", week, "TotalAmount", 30D, "ReceiptGUID", receipt, "PaymentTypeGuid", cash, "FamilyGuid", booked.Family)
+        TestDatabase.Insert("AccountTransactions", "AccountTransactionsGuid", Guid.NewGuid().ToString(), "EntryGuid", receipt, "ChildGuid", booked.Child, "FamilyGuid", booked.Family,
+                            "EntryType", CInt(EntryTypes.Payment), "Amount", 30D, "YearWeek", week, "TransDate", Date.Today, "Comments", "Fees")
         clsCentreDetails.SigPath = ""
         Using form As New frmReceipts
             form.Show()

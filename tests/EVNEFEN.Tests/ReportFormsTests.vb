@@ -24,21 +24,21 @@ Public Class ReportFormsTests
         TestDatabase.Create()
         TestDatabase.CreateCentre("Wattle Centre")
         clsCentreDetails.CentreYearWeek = Week
-        Insert("Families", "FamilyGuid", smith, "GuardiansSurname", "Smith", "GuardiansFirstName", "Ann", "GuardiansMobilePhone", "0400 111 222",
-               "BPayReferenceNumber", "1234567", "HealthCareNo", "HC-77", "Visible", True)
-        Insert("Families", "FamilyGuid", jones, "GuardiansSurname", "Jones", "GuardiansFirstName", "Bea", "Visible", True)
-        Insert("Children", "ChildrenGuid", tom, "FamilyGuid", smith, "Surname", "Smith", "FirstName", "Tom", "DOB", #3/6/2020#,
-               "IndigenousStatus", "Aboriginal not TS Islander", "EnrolmentLastUpdated", #1/2/2020#, "Visible", True)
-        Insert("Children", "ChildrenGuid", amy, "FamilyGuid", jones, "Surname", "Jones", "FirstName", "Amy", "DOB", #8/9/2021#,
-               "EnrolmentLastUpdated", Date.Today, "Visible", True)
-        Insert("Classifications", "ClassificationsGuid", nursery, "TypeID", CInt(TypeOfClassification.ClassType), "Code", "NUR", "Name", "Nursery", "Visible", True)
-        Insert("Sessions", "SessionsGuid", fullDay, "ClassGuid", nursery, "Name", "Full Day", "Hours", 10D, "Cost", 100D, "Visible", True)
-        Insert("BookingsTemplate", "BookingsTemplateGuid", Guid.NewGuid().ToString(), "ChildGuid", tom, "DayOfWeekNo", 2, "SessionGuid", fullDay)
-        Insert("CCSEnrolments", "EnrolmentGuid", enrolment, "childGuid", tom, "enrolmentID", "ENR-1", "EntitlementMaximumHours", 12D)
+        TestDatabase.Insert("Families", "FamilyGuid", smith, "GuardiansSurname", "Smith", "GuardiansFirstName", "Ann", "GuardiansMobilePhone", "0400 111 222",
+                            "BPayReferenceNumber", "1234567", "HealthCareNo", "HC-77", "Visible", True)
+        TestDatabase.Insert("Families", "FamilyGuid", jones, "GuardiansSurname", "Jones", "GuardiansFirstName", "Bea", "Visible", True)
+        TestDatabase.Insert("Children", "ChildrenGuid", tom, "FamilyGuid", smith, "Surname", "Smith", "FirstName", "Tom", "DOB", #3/6/2020#,
+                            "IndigenousStatus", "Aboriginal not TS Islander", "EnrolmentLastUpdated", #1/2/2020#, "Visible", True)
+        TestDatabase.Insert("Children", "ChildrenGuid", amy, "FamilyGuid", jones, "Surname", "Jones", "FirstName", "Amy", "DOB", #8/9/2021#,
+                            "EnrolmentLastUpdated", Date.Today, "Visible", True)
+        TestDatabase.Insert("Classifications", "ClassificationsGuid", nursery, "TypeID", CInt(TypeOfClassification.ClassType), "Code", "NUR", "Name", "Nursery", "Visible", True)
+        TestDatabase.Insert("Sessions", "SessionsGuid", fullDay, "ClassGuid", nursery, "Name", "Full Day", "Hours", 10D, "Cost", 100D, "Visible", True)
+        TestDatabase.Insert("BookingsTemplate", "BookingsTemplateGuid", Guid.NewGuid().ToString(), "ChildGuid", tom, "DayOfWeekNo", 2, "SessionGuid", fullDay)
+        TestDatabase.Insert("CCSEnrolments", "EnrolmentGuid", enrolment, "childGuid", tom, "enrolmentID", "ENR-1", "EntitlementMaximumHours", 12D)
         For Each day In {Monday, Monday.AddDays(2)}
-            Insert("AccountTransactions", "AccountTransactionsGuid", Guid.NewGuid().ToString(), "ChildGuid", tom, "FamilyGuid", smith, "YearWeek", Week,
-                   "TransDate", day, "EntryType", CInt(EntryTypes.Fees), "EntryGuid", fullDay, "SessionName", "Full Day", "SessionHours", 10D,
-                   "Amount", 100D, "FeeGenerated", True, "EnrolmentGuid", enrolment)
+            TestDatabase.Insert("AccountTransactions", "AccountTransactionsGuid", Guid.NewGuid().ToString(), "ChildGuid", tom, "FamilyGuid", smith, "YearWeek", Week,
+                                "TransDate", day, "EntryType", CInt(EntryTypes.Fees), "EntryGuid", fullDay, "SessionName", "Full Day", "SessionHours", 10D,
+                                "Amount", 100D, "FeeGenerated", True, "EnrolmentGuid", enrolment)
         Next
         Environment.SetEnvironmentVariable("PRINTER_FOLDER", printer)
     End Sub
@@ -50,16 +50,6 @@ Public Class ReportFormsTests
             form.Close()
         Next
         If Directory.Exists(printer) Then Directory.Delete(printer, True)
-    End Sub
-
-    Private Shared Sub Insert(table As String, ParamArray values As Object())
-        Dim cmd = gblDBConnector.GetCommand()
-        Dim names = Enumerable.Range(0, values.Length \ 2).Select(Function(i) CStr(values(2 * i))).ToArray()
-        cmd.CommandText = "Insert Into " & table & " (" & String.Join(", ", names) & ") Values (" & String.Join(", ", names.Select(Function(n) "?")) & ")"
-        For i = 0 To names.Length - 1
-            cmd.Parameters.Add(gblDBConnector.GetParameter(names(i), values(2 * i + 1)))
-        Next
-        gblDBConnector.ExecuteNonQuery(cmd, Nothing)
     End Sub
 
     ''' <summary>Answers each message box OK (or Yes).</summary>
@@ -132,8 +122,8 @@ Public Class ReportFormsTests
 
     <Fact>
     Public Sub TermRollMarksTheDaysBookedEachWeek()
-        Insert("AccountTransactions", "ChildGuid", tom, "FamilyGuid", smith, "YearWeek", "2411", "TransDate", Monday.AddDays(8), "EntryType", CInt(EntryTypes.Fees),
-               "EntryGuid", fullDay, "Absent", True)
+        TestDatabase.Insert("AccountTransactions", "ChildGuid", tom, "FamilyGuid", smith, "YearWeek", "2411", "TransDate", Monday.AddDays(8), "EntryType", CInt(EntryTypes.Fees),
+                            "EntryGuid", fullDay, "Absent", True)
         Dim control As New CrtlQuaterlyRollSelection("Term Roll")
         Dim lines = PrintRoll(control, Sub()
                                            control.txtStartWeek.Text = Week
@@ -150,7 +140,7 @@ Public Class ReportFormsTests
     <Fact>
     Public Sub ExcursionConfirmationsListTheSelectedFamiliesBookings()
         Dim zoo = Guid.NewGuid().ToString()
-        Insert("Classifications", "ClassificationsGuid", zoo, "TypeID", CInt(TypeOfClassification.ExcursionType), "Name", "Zoo Trip", "Visible", True)
+        TestDatabase.Insert("Classifications", "ClassificationsGuid", zoo, "TypeID", CInt(TypeOfClassification.ExcursionType), "Name", "Zoo Trip", "Visible", True)
         gblDBConnector.ExecuteNonQuery("Update AccountTransactions Set ExcursionGuid = '" & zoo & "', ExcursionAllocation = 3, ExcursionAllocationMax = 2 Where TransDate = #03/06/2024#")
         Dim control As New CrtlExcursionConfirmationsSelection("Excursion - Confirmations")
         Dim lines = PrintRoll(control, Sub()
@@ -174,8 +164,8 @@ Public Class ReportFormsTests
         clsCentreDetails.EmailAddress = "centre@wattle.test"
         Bootstrap.RegisterEmailServices()
         ' The print options take weeks up to 2252 only.
-        Insert("AccountTransactions", "AccountTransactionsGuid", Guid.NewGuid().ToString(), "ChildGuid", tom, "FamilyGuid", smith, "YearWeek", "2210",
-               "TransDate", clsYearWeekDates.GetMondayDateFromYW("2210"), "EntryType", CInt(EntryTypes.Fees), "EntryGuid", fullDay, "Amount", 100D)
+        TestDatabase.Insert("AccountTransactions", "AccountTransactionsGuid", Guid.NewGuid().ToString(), "ChildGuid", tom, "FamilyGuid", smith, "YearWeek", "2210",
+                            "TransDate", clsYearWeekDates.GetMondayDateFromYW("2210"), "EntryType", CInt(EntryTypes.Fees), "EntryGuid", fullDay, "Amount", 100D)
         Dim form = Shown(New frmExcursionPrintOptions With {.SelectedStartWeek = "2210", .SelectedEndWeek = "2210", .SelectedFamilyGuid = smith, .SelectedChildGuid = tom})
         form.txtFromWeekNo.Text = "2210"
         form.txtToWeekNo.Text = "2210"
@@ -185,9 +175,9 @@ Public Class ReportFormsTests
 
     <Fact>
     Public Sub FinancialSummaryCcsTotalsEachWeeksAccountSummaries()
-        Insert("AccountSummary", "ChildGuid", tom, "FamilyGuid", smith, "YearWeek", Week, "WeeklyFee", 200D, "CCSAmount", 120D, "SurchargesCCSNo", 15D,
-               "CreditsCCSYes", 5D, "AmountPaid", 50D, "RefundGiven", 10D, "AmountDue", 90D)
-        Insert("AccountSummary", "ChildGuid", amy, "FamilyGuid", jones, "YearWeek", Week, "WeeklyFee", 100D, "CCSAmount", 30D, "AmountDue", 70D)
+        TestDatabase.Insert("AccountSummary", "ChildGuid", tom, "FamilyGuid", smith, "YearWeek", Week, "WeeklyFee", 200D, "CCSAmount", 120D, "SurchargesCCSNo", 15D,
+                            "CreditsCCSYes", 5D, "AmountPaid", 50D, "RefundGiven", 10D, "AmountDue", 90D)
+        TestDatabase.Insert("AccountSummary", "ChildGuid", amy, "FamilyGuid", jones, "YearWeek", Week, "WeeklyFee", 100D, "CCSAmount", 30D, "AmountDue", 70D)
         Dim form = Shown(New frmFinancialSummaryCCS)
         form.txtStartYW.Text = "2409"
         form.txtEndYW.Text = Week
@@ -209,11 +199,11 @@ Public Class ReportFormsTests
 
     <Fact>
     Public Sub BondReportListsTheBondsStillHeld()
-        Insert("Bonds", "ChildGuid", tom, "EntryType", CInt(EntryTypes.BondInvoice), "BondsDate", Monday, "Bond", 300D)
-        Insert("Bonds", "ChildGuid", tom, "EntryType", CInt(EntryTypes.BondPayment), "BondsDate", Monday, "Payments", 200D)
-        Insert("Bonds", "ChildGuid", amy, "EntryType", CInt(EntryTypes.BondInvoice), "BondsDate", Monday, "Bond", 100D)
-        Insert("Bonds", "ChildGuid", amy, "EntryType", CInt(EntryTypes.BondPayment), "BondsDate", Monday, "Payments", 100D)
-        Insert("Bonds", "ChildGuid", amy, "EntryType", CInt(EntryTypes.BondRefund), "BondsDate", Monday.AddDays(1), "Payments", -100D)
+        TestDatabase.Insert("Bonds", "ChildGuid", tom, "EntryType", CInt(EntryTypes.BondInvoice), "BondsDate", Monday, "Bond", 300D)
+        TestDatabase.Insert("Bonds", "ChildGuid", tom, "EntryType", CInt(EntryTypes.BondPayment), "BondsDate", Monday, "Payments", 200D)
+        TestDatabase.Insert("Bonds", "ChildGuid", amy, "EntryType", CInt(EntryTypes.BondInvoice), "BondsDate", Monday, "Bond", 100D)
+        TestDatabase.Insert("Bonds", "ChildGuid", amy, "EntryType", CInt(EntryTypes.BondPayment), "BondsDate", Monday, "Payments", 100D)
+        TestDatabase.Insert("Bonds", "ChildGuid", amy, "EntryType", CInt(EntryTypes.BondRefund), "BondsDate", Monday.AddDays(1), "Payments", -100D)
         Dim form = Shown(New frmBondReport)
         form.dtpAsAt.Value = Monday.AddDays(7)
         Dim bond = Rows(PrintedOne(Sub() form.btnPrint.PerformClick()), "Bonds").Single()
@@ -226,8 +216,8 @@ Public Class ReportFormsTests
 
     <Fact>
     Public Sub BondWindowOpensOnTheChildAndPrintsItsRegister()
-        Insert("Bonds", "BondsGuid", Guid.NewGuid().ToString(), "ChildGuid", tom, "EntryType", CInt(EntryTypes.BondInvoice), "BondsDate", Monday, "Bond", 300D, "Comments", "Inv # 1")
-        Insert("Bonds", "BondsGuid", Guid.NewGuid().ToString(), "ChildGuid", tom, "EntryType", CInt(EntryTypes.BondPayment), "BondsDate", Monday.AddDays(1), "Payments", 200D, "Comments", "Rec # 1")
+        TestDatabase.Insert("Bonds", "BondsGuid", Guid.NewGuid().ToString(), "ChildGuid", tom, "EntryType", CInt(EntryTypes.BondInvoice), "BondsDate", Monday, "Bond", 300D, "Comments", "Inv # 1")
+        TestDatabase.Insert("Bonds", "BondsGuid", Guid.NewGuid().ToString(), "ChildGuid", tom, "EntryType", CInt(EntryTypes.BondPayment), "BondsDate", Monday.AddDays(1), "Payments", 200D, "Comments", "Rec # 1")
         Dim form = Shown(New frmBonds(Guid.Parse(tom), "Smith Tom"))
         Assert.Equal("Smith Tom", form.cmbChildren.Text)
         Dim register = Rows(PrintedOne(Sub() form.butPrintRegister.PerformClick()), "Bonds")
@@ -268,7 +258,7 @@ Public Class ReportFormsTests
 
     <Fact>
     Public Sub BirthdayListByClassShowsTheBirthdaysOfTheWeek()
-        Insert("Classifications", "TypeID", CInt(TypeOfClassification.AgeGroupType), "Code", "72", "Name", "Preschool", "Visible", True)
+        TestDatabase.Insert("Classifications", "TypeID", CInt(TypeOfClassification.AgeGroupType), "Code", "72", "Name", "Preschool", "Visible", True)
         Dim form = Shown(New FrmBirthdayListSelection)
         form.rdoByClass.Checked = True
         form.txtWeekNo.Text = Week
@@ -285,8 +275,8 @@ Public Class ReportFormsTests
 
     <Fact>
     Public Sub ImmunisationNotificationLogListsTheRemindersSentInTheRange()
-        Insert("ImmunisationLog", "ChildrenGuid", tom, "DateTimeSent", Date.Today.AddDays(-3).AddHours(9), "EmailAddress1", "ann@smith.test", "Subject", "Tom's MMR is due")
-        Insert("ImmunisationLog", "ChildrenGuid", amy, "DateTimeSent", Date.Today.AddDays(-60), "EmailAddress1", "bea@jones.test", "Subject", "Amy's DTPa is due")
+        TestDatabase.Insert("ImmunisationLog", "ChildrenGuid", tom, "DateTimeSent", Date.Today.AddDays(-3).AddHours(9), "EmailAddress1", "ann@smith.test", "Subject", "Tom's MMR is due")
+        TestDatabase.Insert("ImmunisationLog", "ChildrenGuid", amy, "DateTimeSent", Date.Today.AddDays(-60), "EmailAddress1", "bea@jones.test", "Subject", "Amy's DTPa is due")
         Dim form = Shown(New frmImmunisationNotificationLog)
         Dim lines = PrintedOne(Sub() form.butPrint.PerformClick())
         Assert.Equal("From " & Date.Today.AddMonths(-1).ToShortDateString() & " To " & Date.Today.ToShortDateString(), Value(lines, "txtReportRange"))
@@ -328,7 +318,7 @@ Public Class ReportFormsTests
 
     <Fact>
     Public Sub CovidSupportKeepsTheJobKeeperAmountAndPrintsTheWeeks()
-        Insert("AccountSummary", "ChildGuid", tom, "FamilyGuid", smith, "YearWeek", Week, "WeeklyFee", 200D, "CCSAmount", 120D)
+        TestDatabase.Insert("AccountSummary", "ChildGuid", tom, "FamilyGuid", smith, "YearWeek", Week, "WeeklyFee", 200D, "CCSAmount", 120D)
         Dim form = Shown(New frmCOVID_19Support)
         form.txtFromWeekNo.Text = Week
         form.txtToWeekNo.Text = "2411"
@@ -356,7 +346,7 @@ Public Class ReportFormsTests
 
     <Fact>
     Public Sub EndOfWeekCcsPrintsEachChildsWeek()
-        Insert("AccountSummary", "ChildGuid", tom, "FamilyGuid", smith, "YearWeek", Week, "WeeklyFee", 200D, "CCSAmount", 120D, "AmountPaid", 50D, "AmountDue", 80D)
+        TestDatabase.Insert("AccountSummary", "ChildGuid", tom, "FamilyGuid", smith, "YearWeek", Week, "WeeklyFee", 200D, "CCSAmount", 120D, "AmountPaid", 50D, "AmountDue", 80D)
         Dim form = Shown(New frmEOWSelectionCCS)
         form.txtStartYW.Text = Week
         form.txtEndYW.Text = Week
@@ -367,10 +357,10 @@ Public Class ReportFormsTests
     <Fact>
     Public Sub PaymentsReportListsTheWeeksReceiptsAndRefunds()
         Dim cash = Guid.NewGuid().ToString()
-        Insert("Classifications", "ClassificationsGuid", cash, "TypeID", CInt(TypeOfClassification.PaymentType), "Name", "Cash")
-        Insert("Receipt", "ReceiptNo", 7, "ReceiptDate", Monday, "YearWeek", Week, "TotalAmount", 55D, "PaymentTypeGuid", cash, "FamilyGuid", smith)
-        Insert("Refunds", "RefundNo", 3, "RefundDate", Monday.AddDays(1), "YearWeek", Week, "TotalAmount", 5D, "FamilyGuid", jones)
-        Insert("Receipt", "ReceiptNo", 8, "ReceiptDate", Monday.AddDays(7), "YearWeek", "2411", "TotalAmount", 20D, "PaymentTypeGuid", cash, "FamilyGuid", smith)
+        TestDatabase.Insert("Classifications", "ClassificationsGuid", cash, "TypeID", CInt(TypeOfClassification.PaymentType), "Name", "Cash")
+        TestDatabase.Insert("Receipt", "ReceiptNo", 7, "ReceiptDate", Monday, "YearWeek", Week, "TotalAmount", 55D, "PaymentTypeGuid", cash, "FamilyGuid", smith)
+        TestDatabase.Insert("Refunds", "RefundNo", 3, "RefundDate", Monday.AddDays(1), "YearWeek", Week, "TotalAmount", 5D, "FamilyGuid", jones)
+        TestDatabase.Insert("Receipt", "ReceiptNo", 8, "ReceiptDate", Monday.AddDays(7), "YearWeek", "2411", "TotalAmount", 20D, "PaymentTypeGuid", cash, "FamilyGuid", smith)
         Dim form = Shown(New frmPaymentReportSelection)
         form.txtStart.Text = Week
         form.txtEnd.Text = Week
@@ -381,9 +371,9 @@ Public Class ReportFormsTests
     <Fact>
     Public Sub SurchargesReportListsTheWeeksSurcharges()
         Dim late = Guid.NewGuid().ToString()
-        Insert("Classifications", "ClassificationsGuid", late, "TypeID", CInt(TypeOfClassification.SurchargeType), "Name", "Late Fee")
-        Insert("AccountTransactions", "ChildGuid", tom, "FamilyGuid", smith, "YearWeek", Week, "TransDate", Monday, "EntryType", CInt(EntryTypes.Surcharge),
-               "EntryGuid", late, "Amount", 12D, "Comments", "Late pickup")
+        TestDatabase.Insert("Classifications", "ClassificationsGuid", late, "TypeID", CInt(TypeOfClassification.SurchargeType), "Name", "Late Fee")
+        TestDatabase.Insert("AccountTransactions", "ChildGuid", tom, "FamilyGuid", smith, "YearWeek", Week, "TransDate", Monday, "EntryType", CInt(EntryTypes.Surcharge),
+                            "EntryGuid", late, "Amount", 12D, "Comments", "Late pickup")
         Dim form = Shown(New frmSurchargesReportSelection)
         form.txtStart.Text = Week
         form.txtEnd.Text = Week
@@ -393,8 +383,8 @@ Public Class ReportFormsTests
 
     <Fact>
     Public Sub PaymentActivityListsChildrenOwingWithNoRecentPayment()
-        Insert("AccountTransactions", "ChildGuid", tom, "FamilyGuid", smith, "TransDate", Monday, "EntryType", CInt(EntryTypes.Payment), "Amount", 50D, "Description", "Cash")
-        Insert("AccountSummary", "ChildGuid", tom, "FamilyGuid", smith, "YearWeek", Week, "AmountDue", 90D, "AmountPaid", 50D, "RefundGiven", 0D)
+        TestDatabase.Insert("AccountTransactions", "ChildGuid", tom, "FamilyGuid", smith, "TransDate", Monday, "EntryType", CInt(EntryTypes.Payment), "Amount", 50D, "Description", "Cash")
+        TestDatabase.Insert("AccountSummary", "ChildGuid", tom, "FamilyGuid", smith, "YearWeek", Week, "AmountDue", 90D, "AmountPaid", 50D, "RefundGiven", 0D)
         Dim form = Shown(New frmLastPaymentActiviy)
         Dim owing = Rows(PrintedOne(Sub() form.butPrintReport.PerformClick()), "LastPaymentActivity").Single()
         Assert.Equal({"Smith  Tom", "04/03/2024", Format(40D, "C2"), "06/03/2024"}, {owing("ChildsName"), owing("LastPaymentDate"), owing("AmountOutstanding"), owing("LastAttendanceDate")})
@@ -420,7 +410,7 @@ Public Class ReportFormsTests
 
     <Fact>
     Public Sub EmergencyListPrintsTheBookedChildrenOfTheClasses()
-        Insert("Children", "ChildrenGuid", Guid.NewGuid().ToString(), "FamilyGuid", jones, "Surname", "Jones", "FirstName", "Max", "Allergies", "Nuts", "Visible", True)
+        TestDatabase.Insert("Children", "ChildrenGuid", Guid.NewGuid().ToString(), "FamilyGuid", jones, "Surname", "Jones", "FirstName", "Max", "Allergies", "Nuts", "Visible", True)
         gblDBConnector.ExecuteNonQuery("Update Children Set Medication = 'Ventolin' Where FirstName = 'Tom'")
         Dim form = Shown(New frmEmergencyReport)
         form.txtWeekNo.Text = Week
@@ -442,7 +432,7 @@ Public Class ReportFormsTests
 
     <Fact>
     Public Sub WaitingListPrintsTheChildrenWaitingForTheClasses()
-        Insert("WaitingListDays", "ChildGuid", amy, "SessionGuid", fullDay, "DayNumber", 2)
+        TestDatabase.Insert("WaitingListDays", "ChildGuid", amy, "SessionGuid", fullDay, "DayNumber", 2)
         gblDBConnector.ExecuteNonQuery("Update Children Set WaitListDateApplied = #02/01/2024#, WaitListComments = 'Mondays please' Where FirstName = 'Amy'")
         Dim form = Shown(New frmWaitingListReport)
         form.lbClasses.SetSelected(0, True)
@@ -471,7 +461,7 @@ Public Class ReportFormsTests
 
     <Fact>
     Public Sub AttendanceByAgeGroupAndByChildCountTheWeeksAttendances()
-        Insert("Classifications", "TypeID", CInt(TypeOfClassification.AgeGroupType), "Code", "72", "Name", "Preschool", "Visible", True)
+        TestDatabase.Insert("Classifications", "TypeID", CInt(TypeOfClassification.AgeGroupType), "Code", "72", "Name", "Preschool", "Visible", True)
         Dim ages = Shown(New frmAttendanceByAgeGroupReport)
         ages.txtStartYW.Text = Week
         ages.txtEndYW.Text = Week
@@ -577,7 +567,7 @@ Public Class ReportFormsTests
 
         ' Tom, the only child of his school, is on the by-school roll each day he is booked.
         Dim school = Guid.NewGuid().ToString()
-        Insert("Classifications", "ClassificationsGuid", school, "TypeID", CInt(TypeOfClassification.SchoolsType), "Name", "Hill School", "Text1", "Gate 2", "Visible", True)
+        TestDatabase.Insert("Classifications", "ClassificationsGuid", school, "TypeID", CInt(TypeOfClassification.SchoolsType), "Name", "Hill School", "Text1", "Gate 2", "Visible", True)
         gblDBConnector.ExecuteNonQuery("Update Children Set SchoolGuid = '" & school & "' Where ChildrenGuid = '" & tom & "'")
         Dim bySchool As New CtrlDailyRollBySchoolSelection("Daily Roll By School")
         Dim schoolDays = Rows(PrintRoll(bySchool, Sub()

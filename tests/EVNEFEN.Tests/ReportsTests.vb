@@ -4,16 +4,6 @@
 ''' </summary>
 Public Class ReportsTests
 
-    Private Shared Sub Insert(table As String, ParamArray values As Object())
-        Dim cmd = gblDBConnector.GetCommand()
-        Dim names = Enumerable.Range(0, values.Length \ 2).Select(Function(i) CStr(values(2 * i))).ToArray()
-        cmd.CommandText = "Insert Into " & table & " (" & String.Join(", ", names) & ") Values (" & String.Join(", ", names.Select(Function(n) "?")) & ")"
-        For i = 0 To names.Length - 1
-            cmd.Parameters.Add(gblDBConnector.GetParameter(names(i), values(2 * i + 1)))
-        Next
-        gblDBConnector.ExecuteNonQuery(cmd, Nothing)
-    End Sub
-
     ''' <summary>The rows of one table in the printed document, as column name to text.</summary>
     Private Shared Function PrintedRows(lines As String(), table As String) As List(Of Dictionary(Of String, String))
         Dim start = Array.FindIndex(lines, Function(l) l.StartsWith(table & " ("))
@@ -31,13 +21,13 @@ Public Class ReportsTests
         TestDatabase.CreateCentre()
         Dim family = Guid.NewGuid().ToString(), child = Guid.NewGuid().ToString(), cash = Guid.NewGuid().ToString()
         Dim receipt1 = Guid.NewGuid().ToString(), receipt2 = Guid.NewGuid().ToString()
-        Insert("Families", "FamilyGuid", family, "GuardiansSurname", "Smith", "GuardiansFirstName", "Ann", "Visible", True)
-        Insert("Children", "ChildrenGuid", child, "Surname", "Smith", "Firstname", "Tom", "Visible", True)
-        Insert("Classifications", "ClassificationsGuid", cash, "Name", "Cash", "TypeID", CInt(TypeOfClassification.PaymentType))
-        Insert("Receipt", "ReceiptNo", 7, "ReceiptDate", #3/4/2024#, "TotalAmount", 55D, "ReceiptGUID", receipt1, "PaymentTypeGuid", cash, "FamilyGuid", family)
-        Insert("Receipt", "ReceiptNo", 8, "ReceiptDate", #3/11/2024#, "TotalAmount", 20D, "ReceiptGUID", receipt2, "PaymentTypeGuid", cash, "FamilyGuid", family)
-        Insert("AccountTransactions", "EntryGuid", receipt1, "ChildGuid", child, "FamilyGuid", family, "EntryType", CInt(EntryTypes.Payment), "Amount", 55D, "Comments", "March fees")
-        Insert("AccountTransactions", "EntryGuid", receipt2, "ChildGuid", child, "FamilyGuid", family, "EntryType", CInt(EntryTypes.Payment), "Amount", 20D, "Comments", "Excursion")
+        TestDatabase.Insert("Families", "FamilyGuid", family, "GuardiansSurname", "Smith", "GuardiansFirstName", "Ann", "Visible", True)
+        TestDatabase.Insert("Children", "ChildrenGuid", child, "Surname", "Smith", "Firstname", "Tom", "Visible", True)
+        TestDatabase.Insert("Classifications", "ClassificationsGuid", cash, "Name", "Cash", "TypeID", CInt(TypeOfClassification.PaymentType))
+        TestDatabase.Insert("Receipt", "ReceiptNo", 7, "ReceiptDate", #3/4/2024#, "TotalAmount", 55D, "ReceiptGUID", receipt1, "PaymentTypeGuid", cash, "FamilyGuid", family)
+        TestDatabase.Insert("Receipt", "ReceiptNo", 8, "ReceiptDate", #3/11/2024#, "TotalAmount", 20D, "ReceiptGUID", receipt2, "PaymentTypeGuid", cash, "FamilyGuid", family)
+        TestDatabase.Insert("AccountTransactions", "EntryGuid", receipt1, "ChildGuid", child, "FamilyGuid", family, "EntryType", CInt(EntryTypes.Payment), "Amount", 55D, "Comments", "March fees")
+        TestDatabase.Insert("AccountTransactions", "EntryGuid", receipt2, "ChildGuid", child, "FamilyGuid", family, "EntryType", CInt(EntryTypes.Payment), "Amount", 20D, "Comments", "Excursion")
 
         Dim printer = Path.Combine(Path.GetTempPath(), "evnefen-tests", Guid.NewGuid().ToString("N"))
         Environment.SetEnvironmentVariable("PRINTER_FOLDER", printer)

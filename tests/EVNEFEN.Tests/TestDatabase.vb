@@ -77,6 +77,17 @@ Public NotInheritable Class TestDatabase
         Assert.True(clsCentreDetails.RefreshCentreDetails())
     End Sub
 
+    ''' <summary>Inserts one row into the table: the values are column name and value pairs, sent as parameters.</summary>
+    Public Shared Sub Insert(table As String, ParamArray values As Object())
+        Dim cmd = gblDBConnector.GetCommand()
+        Dim names = Enumerable.Range(0, values.Length \ 2).Select(Function(i) CStr(values(2 * i))).ToArray()
+        cmd.CommandText = "Insert Into " & table & " (" & String.Join(", ", names) & ") Values (" & String.Join(", ", names.Select(Function(n) "?")) & ")"
+        For i = 0 To names.Length - 1
+            cmd.Parameters.Add(gblDBConnector.GetParameter(names(i), values(2 * i + 1)))
+        Next
+        gblDBConnector.ExecuteNonQuery(cmd, Nothing)
+    End Sub
+
     ''' <summary>
     ''' Waits, for at most the given seconds, until done, handling the test thread's window messages
     ''' meanwhile. A form made on the test thread puts its own synchronization context there, so the
