@@ -310,7 +310,7 @@ Public Class BirthdayListReport
                 objSheets.Cells(Lp, 4) = dr("FirstName").ToString
                 objSheets.Cells(Lp, 5) = dr("Gender").ToString
                 ' Formatting DBNull gives an empty string, so a missing DOB leaves the cell blank.
-                If CStr(String.Format("{0}", dr("DOB"))) > "" Then  'DOB will vary, test for empty 
+                If String.Format("{0}", dr("DOB")) > "" Then  'DOB will vary, test for empty 
                     objSheets.Cells(Lp, 6) = Format(dr("DOB"), "MM/dd/yyyy")
                 End If
 

@@ -219,7 +219,7 @@ Public MustInherit Class SessionCreator
                     MaxSessDuration = AddHourPart
                 End If
                 ' Caps are decimal hours, e.g. 3.5 is 3 h 30 min.
-                If SessHr.TotalHours > CDec(MaxSessDuration) Then
+                If SessHr.TotalHours > MaxSessDuration Then
                     SessHr = TimeSpan.FromHours(MaxSessDuration)
                 End If
                 .Item("SessionStartTime") = SessStart

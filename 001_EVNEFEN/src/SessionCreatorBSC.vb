@@ -78,7 +78,7 @@ Public Class SessionCreatorBSC
                     .Item("SessionType") = SessionTypeAddl
                     MaxSessDuration = AddHourPart
                 End If
-                If SessHr.TotalHours > CDec(MaxSessDuration) Then
+                If SessHr.TotalHours > MaxSessDuration Then
                     SessHr = TimeSpan.FromHours(MaxSessDuration)
                 End If
                 .Item("SessionStartTime") = SessEnd.Subtract(SessHr)

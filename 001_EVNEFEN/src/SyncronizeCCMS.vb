@@ -810,7 +810,7 @@ Public Class SyncronizeCCMS
         Dim yearweekFrom As Integer = NumCheck(fromYw)
         Dim yearweekTo As Integer = NumCheck(toYW)
         If yearweekFrom <= yearweekTo Then
-            For yw As Integer = CInt(yearweekFrom) To CInt(yearweekTo)
+            For yw As Integer = yearweekFrom To yearweekTo
                 Dim weeknum As String = CStr(yw)
                 Dim wkn As Integer = CInt(weeknum.Substring(weeknum.Length - 2, 2))
                 If wkn > 53 Then Continue For
@@ -1421,7 +1421,7 @@ Public Class SyncronizeCCMS
         Dim yearweekFrom As Integer = NumCheck(fromYW)
         Dim yearweekTo As Integer = NumCheck(toYW)
         If yearweekFrom <= yearweekTo Then
-            For yw As Integer = CInt(yearweekFrom) To CInt(yearweekTo)
+            For yw As Integer = yearweekFrom To yearweekTo
                 Dim weeknum As String = CStr(yw)
                 Dim wkn As Integer = CInt(weeknum.Substring(weeknum.Length - 2, 2))
                 If wkn > 53 Then Continue For

@@ -333,7 +333,7 @@ Public Class frmAccountEntryReceiptsViewer
 
                     Dim sqlC As String
                     sqlC = "Insert into DeletedRefunds ({0}) values ({1})"
-                    MakeSql(sqlC, "ModifiedOn", "'" & CStr(Today.ToString) & "'", , True)
+                    MakeSql(sqlC, "ModifiedOn", "'" & Today.ToString & "'", , True)
                     MakeSql(sqlC, "ModifiedBy", "'" & Strings.Mid(UserName, 1, 50) & "'", , False)
                     MakeSql(sqlC, "RefundNo", selNumber, , False)
                     MakeSql(sqlC, "RefundDate", "'" & CStr(DateCheck(datRow("TransDate"))) & "'", , False)
@@ -429,7 +429,7 @@ Public Class frmAccountEntryReceiptsViewer
 
             If gblDBConnector.GetDataTable("Select * From AccountTransactions Where EntryGuid = '" & selectedGuid & "'").Rows.Count = 0 Then
                 sqlC = "insert into AccountTransactions ({0}) values({1})"
-                MakeSql(sqlC, "ModifiedOn", "'" & CStr(Today.ToString) & "'", , True)
+                MakeSql(sqlC, "ModifiedOn", "'" & Today.ToString & "'", , True)
 
                 MakeSql(sqlC, "ChildGuid", "'" & mCurrChildGuid.ToString & "'")
                 MakeSql(sqlC, "FamilyGuid", "'" & mCurrFamilyGuid.ToString & "'")
@@ -511,7 +511,7 @@ Public Class frmAccountEntryReceiptsViewer
                         MakeSql(sqlR, "ReceiptGuid", "'" & receiptGuid & "'")
                         MakeSql(sqlR, "PaymentTypeGuid", "'" & paymentTypeGuid & "'")
                         MakeSql(sqlR, "Description", "'" & ReceiptDesc & "'")
-                        MakeSql(sqlR, "ModifiedON", "'" & CStr(Today.ToShortDateString) & "'")
+                        MakeSql(sqlR, "ModifiedON", "'" & Today.ToShortDateString & "'")
                         CleanSql(sqlR)
 
                         Try
@@ -564,7 +564,7 @@ Public Class frmAccountEntryReceiptsViewer
                     MakeSql(sqlRR, "RefundsGuid", "'" & refundTransGuid & "'")
                     MakeSql(sqlRR, "RefundTypeGuid", "'" & refundGuid & "'")
                     MakeSql(sqlRR, "Description", "'" & ReceiptDesc & "'")
-                    MakeSql(sqlRR, "ModifiedON", "'" & CStr(Today.ToShortDateString) & "'")
+                    MakeSql(sqlRR, "ModifiedON", "'" & Today.ToShortDateString & "'")
 
                     CleanSql(sqlRR)
 

@@ -52,49 +52,49 @@ Public Class frmDataEntrySurcharges
         d = clsYearWeekDates.GetMondayDateFromYW(mCurrYearWeek)
 
         ' The escaped slash prints a literal '/' whatever the machine's date separator is.
-        au.ValueList.Add(d, CStr(d.ToString("dd\/MM\/yyyy")))
-        au.ValueList.Add(d.AddDays(1), CStr(d.AddDays(1).ToString("dd\/MM\/yyyy")))
-        au.ValueList.Add(d.AddDays(2), CStr(d.AddDays(2).ToString("dd\/MM\/yyyy")))
-        au.ValueList.Add(d.AddDays(3), CStr(d.AddDays(3).ToString("dd\/MM\/yyyy")))
-        au.ValueList.Add(d.AddDays(4), CStr(d.AddDays(4).ToString("dd\/MM\/yyyy")))
-        au.ValueList.Add(d.AddDays(5), CStr(d.AddDays(5).ToString("dd\/MM\/yyyy")))
-        au.ValueList.Add(d.AddDays(6), CStr(d.AddDays(6).ToString("dd\/MM\/yyyy")))
+        au.ValueList.Add(d, d.ToString("dd\/MM\/yyyy"))
+        au.ValueList.Add(d.AddDays(1), d.AddDays(1).ToString("dd\/MM\/yyyy"))
+        au.ValueList.Add(d.AddDays(2), d.AddDays(2).ToString("dd\/MM\/yyyy"))
+        au.ValueList.Add(d.AddDays(3), d.AddDays(3).ToString("dd\/MM\/yyyy"))
+        au.ValueList.Add(d.AddDays(4), d.AddDays(4).ToString("dd\/MM\/yyyy"))
+        au.ValueList.Add(d.AddDays(5), d.AddDays(5).ToString("dd\/MM\/yyyy"))
+        au.ValueList.Add(d.AddDays(6), d.AddDays(6).ToString("dd\/MM\/yyyy"))
 
         Dim cr As GridEXColumn = grdCredit.RootTable.Columns("TransDate")
         cr.HasValueList = True
         cr.ValueList.Clear()
 
-        cr.ValueList.Add(d, CStr(d.ToString("dd\/MM\/yyyy")))
-        cr.ValueList.Add(d.AddDays(1), CStr(d.AddDays(1).ToString("dd\/MM\/yyyy")))
-        cr.ValueList.Add(d.AddDays(2), CStr(d.AddDays(2).ToString("dd\/MM\/yyyy")))
-        cr.ValueList.Add(d.AddDays(3), CStr(d.AddDays(3).ToString("dd\/MM\/yyyy")))
-        cr.ValueList.Add(d.AddDays(4), CStr(d.AddDays(4).ToString("dd\/MM\/yyyy")))
-        cr.ValueList.Add(d.AddDays(5), CStr(d.AddDays(5).ToString("dd\/MM\/yyyy")))
-        cr.ValueList.Add(d.AddDays(6), CStr(d.AddDays(6).ToString("dd\/MM\/yyyy")))
+        cr.ValueList.Add(d, d.ToString("dd\/MM\/yyyy"))
+        cr.ValueList.Add(d.AddDays(1), d.AddDays(1).ToString("dd\/MM\/yyyy"))
+        cr.ValueList.Add(d.AddDays(2), d.AddDays(2).ToString("dd\/MM\/yyyy"))
+        cr.ValueList.Add(d.AddDays(3), d.AddDays(3).ToString("dd\/MM\/yyyy"))
+        cr.ValueList.Add(d.AddDays(4), d.AddDays(4).ToString("dd\/MM\/yyyy"))
+        cr.ValueList.Add(d.AddDays(5), d.AddDays(5).ToString("dd\/MM\/yyyy"))
+        cr.ValueList.Add(d.AddDays(6), d.AddDays(6).ToString("dd\/MM\/yyyy"))
 
         Dim bcr As GridEXColumn = grdBond.RootTable.Columns("TransDate")
         bcr.HasValueList = True
         bcr.ValueList.Clear()
 
-        bcr.ValueList.Add(d, CStr(d.ToString("dd\/MM\/yyyy")))
-        bcr.ValueList.Add(d.AddDays(1), CStr(d.AddDays(1).ToString("dd\/MM\/yyyy")))
-        bcr.ValueList.Add(d.AddDays(2), CStr(d.AddDays(2).ToString("dd\/MM\/yyyy")))
-        bcr.ValueList.Add(d.AddDays(3), CStr(d.AddDays(3).ToString("dd\/MM\/yyyy")))
-        bcr.ValueList.Add(d.AddDays(4), CStr(d.AddDays(4).ToString("dd\/MM\/yyyy")))
-        bcr.ValueList.Add(d.AddDays(5), CStr(d.AddDays(5).ToString("dd\/MM\/yyyy")))
-        bcr.ValueList.Add(d.AddDays(6), CStr(d.AddDays(6).ToString("dd\/MM\/yyyy")))
+        bcr.ValueList.Add(d, d.ToString("dd\/MM\/yyyy"))
+        bcr.ValueList.Add(d.AddDays(1), d.AddDays(1).ToString("dd\/MM\/yyyy"))
+        bcr.ValueList.Add(d.AddDays(2), d.AddDays(2).ToString("dd\/MM\/yyyy"))
+        bcr.ValueList.Add(d.AddDays(3), d.AddDays(3).ToString("dd\/MM\/yyyy"))
+        bcr.ValueList.Add(d.AddDays(4), d.AddDays(4).ToString("dd\/MM\/yyyy"))
+        bcr.ValueList.Add(d.AddDays(5), d.AddDays(5).ToString("dd\/MM\/yyyy"))
+        bcr.ValueList.Add(d.AddDays(6), d.AddDays(6).ToString("dd\/MM\/yyyy"))
 
         Dim bondrefund As GridEXColumn = grdBondRefunds.RootTable.Columns("TransDate")
         bondrefund.HasValueList = True
         bondrefund.ValueList.Clear()
 
-        bondrefund.ValueList.Add(d, CStr(d.ToString("dd\/MM\/yyyy")))
-        bondrefund.ValueList.Add(d.AddDays(1), CStr(d.AddDays(1).ToString("dd\/MM\/yyyy")))
-        bondrefund.ValueList.Add(d.AddDays(2), CStr(d.AddDays(2).ToString("dd\/MM\/yyyy")))
-        bondrefund.ValueList.Add(d.AddDays(3), CStr(d.AddDays(3).ToString("dd\/MM\/yyyy")))
-        bondrefund.ValueList.Add(d.AddDays(4), CStr(d.AddDays(4).ToString("dd\/MM\/yyyy")))
-        bondrefund.ValueList.Add(d.AddDays(5), CStr(d.AddDays(5).ToString("dd\/MM\/yyyy")))
-        bondrefund.ValueList.Add(d.AddDays(6), CStr(d.AddDays(6).ToString("dd\/MM\/yyyy")))
+        bondrefund.ValueList.Add(d, d.ToString("dd\/MM\/yyyy"))
+        bondrefund.ValueList.Add(d.AddDays(1), d.AddDays(1).ToString("dd\/MM\/yyyy"))
+        bondrefund.ValueList.Add(d.AddDays(2), d.AddDays(2).ToString("dd\/MM\/yyyy"))
+        bondrefund.ValueList.Add(d.AddDays(3), d.AddDays(3).ToString("dd\/MM\/yyyy"))
+        bondrefund.ValueList.Add(d.AddDays(4), d.AddDays(4).ToString("dd\/MM\/yyyy"))
+        bondrefund.ValueList.Add(d.AddDays(5), d.AddDays(5).ToString("dd\/MM\/yyyy"))
+        bondrefund.ValueList.Add(d.AddDays(6), d.AddDays(6).ToString("dd\/MM\/yyyy"))
 
         ' CentreType decides which care types can be chosen. Type 1 offers ASC, BSC and VAC. Types
         ' 0, 4, 2 and 3 each offer one type. Any other value keeps the design-time list. The blank

@@ -330,7 +330,7 @@ Public Class frmEziUploadPayment
                             'No response from Ezidebit
 
                             Dim fam As String = Vars.gblDBConnector.GetSQLValue("Select GuardiansSurname From Families Where ID = " & CStr(FamilyID))
-                            MsgBox("No Response from Ezidebit for " & CStr(fam), MsgBoxStyle.OkOnly, "Upload Failed")
+                            MsgBox("No Response from Ezidebit for " & fam, MsgBoxStyle.OkOnly, "Upload Failed")
 
                         Else
                             DoneWithEzi = "Uploaded"
@@ -347,7 +347,7 @@ Public Class frmEziUploadPayment
                     Else
 
                         Dim FName As String = Vars.gblDBConnector.GetSQLValue("Select GuardiansSurname From Families Where ID = " & CStr(FamilyID))
-                        MsgBox("Response from Ezidebit is   (" & DoneWithEzi & ")   For " & CStr(FName), MsgBoxStyle.OkOnly, "No Response")
+                        MsgBox("Response from Ezidebit is   (" & DoneWithEzi & ")   For " & FName, MsgBoxStyle.OkOnly, "No Response")
 
                     End If
                     For Each pmnt As ChildPayment In Payments

@@ -239,113 +239,113 @@ Public Class frmImmunisationReport
             For Each item As String In arReqAgeGroups
                 Select Case idx
                     Case 1
-                        dr2("Age1") = dr(CStr(item))
+                        dr2("Age1") = dr(item)
                         If radReminders.Checked Then
                             ' A cell needs a reminder only if it is empty (DBNull or blank) and
                             ' the child's age in months has reached the heading's age. Cells
                             ' holding " X " trim to "X", so age groups a disease is not given at
                             ' never set the flag.
-                            If IsDBNull(dr(CStr(item))) OrElse IsNothing(dr(CStr(item))) OrElse dr(CStr(item)).ToString.Trim = "" Then
-                                If CalcHeadingAgeInMonths(CStr(item)) <= dr("CalculatedNoOfMonths") Then
+                            If IsDBNull(dr(item)) OrElse IsNothing(dr(item)) OrElse dr(item).ToString.Trim = "" Then
+                                If CalcHeadingAgeInMonths(item) <= dr("CalculatedNoOfMonths") Then
                                     dr2("NeedsToBeReminded") = "Y"
                                 End If
                             End If
                         End If
                     Case 2
-                        dr2("Age2") = dr(CStr(item))
+                        dr2("Age2") = dr(item)
                         If radReminders.Checked Then
-                            If IsDBNull(dr(CStr(item))) OrElse IsNothing(dr(CStr(item))) OrElse dr(CStr(item)).ToString.Trim = "" Then
-                                If CalcHeadingAgeInMonths(CStr(item)) <= dr("CalculatedNoOfMonths") Then
+                            If IsDBNull(dr(item)) OrElse IsNothing(dr(item)) OrElse dr(item).ToString.Trim = "" Then
+                                If CalcHeadingAgeInMonths(item) <= dr("CalculatedNoOfMonths") Then
                                     dr2("NeedsToBeReminded") = "Y"
                                 End If
                             End If
                         End If
                     Case 3
-                        dr2("Age3") = dr(CStr(item))
+                        dr2("Age3") = dr(item)
                         If radReminders.Checked Then
-                            If IsDBNull(dr(CStr(item))) OrElse IsNothing(dr(CStr(item))) OrElse dr(CStr(item)).ToString.Trim = "" Then
-                                If CalcHeadingAgeInMonths(CStr(item)) <= dr("CalculatedNoOfMonths") Then
+                            If IsDBNull(dr(item)) OrElse IsNothing(dr(item)) OrElse dr(item).ToString.Trim = "" Then
+                                If CalcHeadingAgeInMonths(item) <= dr("CalculatedNoOfMonths") Then
                                     dr2("NeedsToBeReminded") = "Y"
                                 End If
                             End If
                         End If
                     Case 4
-                        dr2("Age4") = dr(CStr(item))
+                        dr2("Age4") = dr(item)
                         If radReminders.Checked Then
-                            If IsDBNull(dr(CStr(item))) OrElse IsNothing(dr(CStr(item))) OrElse dr(CStr(item)).ToString.Trim = "" Then
-                                If CalcHeadingAgeInMonths(CStr(item)) <= dr("CalculatedNoOfMonths") Then
+                            If IsDBNull(dr(item)) OrElse IsNothing(dr(item)) OrElse dr(item).ToString.Trim = "" Then
+                                If CalcHeadingAgeInMonths(item) <= dr("CalculatedNoOfMonths") Then
                                     dr2("NeedsToBeReminded") = "Y"
                                 End If
                             End If
                         End If
                     Case 5
-                        dr2("Age5") = dr(CStr(item))
+                        dr2("Age5") = dr(item)
                         If radReminders.Checked Then
-                            If IsDBNull(dr(CStr(item))) OrElse IsNothing(dr(CStr(item))) OrElse dr(CStr(item)).ToString.Trim = "" Then
-                                If CalcHeadingAgeInMonths(CStr(item)) <= dr("CalculatedNoOfMonths") Then
+                            If IsDBNull(dr(item)) OrElse IsNothing(dr(item)) OrElse dr(item).ToString.Trim = "" Then
+                                If CalcHeadingAgeInMonths(item) <= dr("CalculatedNoOfMonths") Then
                                     dr2("NeedsToBeReminded") = "Y"
                                 End If
                             End If
                         End If
                     Case 6
-                        dr2("Age6") = dr(CStr(item))
+                        dr2("Age6") = dr(item)
                         If radReminders.Checked Then
-                            If IsDBNull(dr(CStr(item))) OrElse IsNothing(dr(CStr(item))) OrElse dr(CStr(item)).ToString.Trim = "" Then
-                                If CalcHeadingAgeInMonths(CStr(item)) <= dr("CalculatedNoOfMonths") Then
+                            If IsDBNull(dr(item)) OrElse IsNothing(dr(item)) OrElse dr(item).ToString.Trim = "" Then
+                                If CalcHeadingAgeInMonths(item) <= dr("CalculatedNoOfMonths") Then
                                     dr2("NeedsToBeReminded") = "Y"
                                 End If
                             End If
                         End If
                     Case 7
-                        dr2("Age7") = dr(CStr(item))
+                        dr2("Age7") = dr(item)
                         If radReminders.Checked Then
-                            If IsDBNull(dr(CStr(item))) OrElse IsNothing(dr(CStr(item))) OrElse dr(CStr(item)).ToString.Trim = "" Then
-                                If CalcHeadingAgeInMonths(CStr(item)) <= dr("CalculatedNoOfMonths") Then
+                            If IsDBNull(dr(item)) OrElse IsNothing(dr(item)) OrElse dr(item).ToString.Trim = "" Then
+                                If CalcHeadingAgeInMonths(item) <= dr("CalculatedNoOfMonths") Then
                                     dr2("NeedsToBeReminded") = "Y"
                                 End If
                             End If
                         End If
                     Case 8
-                        dr2("Age8") = dr(CStr(item))
+                        dr2("Age8") = dr(item)
                         If radReminders.Checked Then
-                            If IsDBNull(dr(CStr(item))) OrElse IsNothing(dr(CStr(item))) OrElse dr(CStr(item)).ToString.Trim = "" Then
-                                If CalcHeadingAgeInMonths(CStr(item)) <= dr("CalculatedNoOfMonths") Then
+                            If IsDBNull(dr(item)) OrElse IsNothing(dr(item)) OrElse dr(item).ToString.Trim = "" Then
+                                If CalcHeadingAgeInMonths(item) <= dr("CalculatedNoOfMonths") Then
                                     dr2("NeedsToBeReminded") = "Y"
                                 End If
                             End If
                         End If
                     Case 9
-                        dr2("Age9") = dr(CStr(item))
+                        dr2("Age9") = dr(item)
                         If radReminders.Checked Then
-                            If IsDBNull(dr(CStr(item))) OrElse IsNothing(dr(CStr(item))) OrElse dr(CStr(item)).ToString.Trim = "" Then
-                                If CalcHeadingAgeInMonths(CStr(item)) <= dr("CalculatedNoOfMonths") Then
+                            If IsDBNull(dr(item)) OrElse IsNothing(dr(item)) OrElse dr(item).ToString.Trim = "" Then
+                                If CalcHeadingAgeInMonths(item) <= dr("CalculatedNoOfMonths") Then
                                     dr2("NeedsToBeReminded") = "Y"
                                 End If
                             End If
                         End If
                     Case 10
-                        dr2("Age10") = dr(CStr(item))
+                        dr2("Age10") = dr(item)
                         If radReminders.Checked Then
-                            If IsDBNull(dr(CStr(item))) OrElse IsNothing(dr(CStr(item))) OrElse dr(CStr(item)).ToString.Trim = "" Then
-                                If CalcHeadingAgeInMonths(CStr(item)) <= dr("CalculatedNoOfMonths") Then
+                            If IsDBNull(dr(item)) OrElse IsNothing(dr(item)) OrElse dr(item).ToString.Trim = "" Then
+                                If CalcHeadingAgeInMonths(item) <= dr("CalculatedNoOfMonths") Then
                                     dr2("NeedsToBeReminded") = "Y"
                                 End If
                             End If
                         End If
                     Case 11
-                        dr2("Age11") = dr(CStr(item))
+                        dr2("Age11") = dr(item)
                         If radReminders.Checked Then
-                            If IsDBNull(dr(CStr(item))) OrElse IsNothing(dr(CStr(item))) OrElse dr(CStr(item)).ToString.Trim = "" Then
-                                If CalcHeadingAgeInMonths(CStr(item)) <= dr("CalculatedNoOfMonths") Then
+                            If IsDBNull(dr(item)) OrElse IsNothing(dr(item)) OrElse dr(item).ToString.Trim = "" Then
+                                If CalcHeadingAgeInMonths(item) <= dr("CalculatedNoOfMonths") Then
                                     dr2("NeedsToBeReminded") = "Y"
                                 End If
                             End If
                         End If
                     Case 12
-                        dr2("Age12") = dr(CStr(item))
+                        dr2("Age12") = dr(item)
                         If radReminders.Checked Then
-                            If IsDBNull(dr(CStr(item))) OrElse IsNothing(dr(CStr(item))) OrElse dr(CStr(item)).ToString.Trim = "" Then
-                                If CalcHeadingAgeInMonths(CStr(item)) <= dr("CalculatedNoOfMonths") Then
+                            If IsDBNull(dr(item)) OrElse IsNothing(dr(item)) OrElse dr(item).ToString.Trim = "" Then
+                                If CalcHeadingAgeInMonths(item) <= dr("CalculatedNoOfMonths") Then
                                     dr2("NeedsToBeReminded") = "Y"
                                 End If
                             End If

@@ -52,8 +52,8 @@ Public Class frmIndigenousReport
 		' The start is not compared with the end, so a start after the end makes the Between empty
 		' and the report blank.
 		If clsYearWeekDates.ValidateYearWeek(txtEndYW.Text) AndAlso clsYearWeekDates.ValidateYearWeek(txtStartYW.Text) Then
-			dtmStartDate = CDate(GetMondayDateFromYW(txtStartYW.Text))
-			dtmEndDate = CDate(GetMondayDateFromYW(txtEndYW.Text))
+			dtmStartDate = GetMondayDateFromYW(txtStartYW.Text)
+			dtmEndDate = GetMondayDateFromYW(txtEndYW.Text)
 			' The range covers whole weeks, from the start week's Monday through the end week's
 			' Sunday.
 			dtmEndDate = DateAdd(DateInterval.Day, 6, dtmEndDate)

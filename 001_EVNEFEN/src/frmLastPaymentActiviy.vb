@@ -21,7 +21,7 @@ Public Class frmLastPaymentActiviy
         Dim NoOfDaysSinceLastPayment As Integer = NumCheck(txtNumberOfDaysSincePayment.Text)
         ' The cutoff uses the date only, so time of day is ignored. For example, 28 days from 30
         ' June gives 2 June.
-        Dim LastPaymentDate As Date = CDate(Now).Date.AddDays(-NoOfDaysSinceLastPayment)
+        Dim LastPaymentDate As Date = Now.Date.AddDays(-NoOfDaysSinceLastPayment)
 
         Dim NoOfDaysSinceLastAttendance As Integer = NumCheck(txtNumberOfDaysSinceAttended.Text)
         Dim LastAttendanceDate As Date = Now.Date.AddDays(-NoOfDaysSinceLastAttendance)
