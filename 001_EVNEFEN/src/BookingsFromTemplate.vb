@@ -35,7 +35,7 @@ Public Class BookingsFromTemplate
                 ' (EntryType 2, FeeGenerated false), so billed rows survive a re-copy.
                 If (processeChildID.Contains(templateRow.Item("ChildID")) = False) Then
                     '//-- Make sure previously copied data is deleted
-                    gblDBConnector.ExecuteNonQuery("delete from Transactions where ChildID = " & CInt(templateRow.Item("ChildID")) & " and YearWeek = '" & Replace(yw, "'", "''") & "' and EntryType = " & 2 & " and FeeGenerated = " & gblDBConnector.GetBool(False))
+                    gblDBConnector.ExecuteNonQuery("delete from Transactions where ChildID = " & CInt(templateRow.Item("ChildID")) & " and YearWeek = '" & Replace(yw, "'", "''") & "' and EntryType = " & EntryTypes.Fees & " and FeeGenerated = " & gblDBConnector.GetBool(False))
                     processeChildID.Add(templateRow.Item("ChildID"))
                 End If
                 '//-- Now generate the new data
@@ -157,7 +157,7 @@ Public Class BookingsFromTemplate
                 bookingsRow.Item("Jet") = templateRow.Item("Jet")
                 ' EntryType 2 matches the delete filter, so a later copy of this week replaces
                 ' these rows while they are still unbilled.
-                bookingsRow.Item("EntryType") = 2
+                bookingsRow.Item("EntryType") = CInt(EntryTypes.Fees)
                 bookingsRow.Item("TransDate") = bDate
                 bookingsRow.Item("DayDisplayOrder") = GetVBDayNo(bDate)
                 bookingsRow.Item("DayOfWeekNo") = dowNo

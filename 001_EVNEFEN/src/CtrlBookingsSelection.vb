@@ -168,7 +168,7 @@ Public Class CtrlBookingsSelection
         & " Families.GuardiansFirstName, Families.GuardiansSurname, Families.EMail, Families.GuardiansHomePhone, Families.GuardiansMobilePhone,Families.PartnersFirstName, Families.PartnersSurname " _
         & " FROM(Children INNER JOIN ((AccountTransactions INNER JOIN Sessions On AccountTransactions.EntryGuid = Sessions.SessionsGuid) INNER JOIN Classifications " _
         & "On Sessions.ClassGuid = Classifications.ClassificationsGuid) On Children.ChildrenGuid = AccountTransactions.ChildGuid) INNER JOIN Families On Children.FamilyGuid = Families.FamilyGuid " _
-         & " WHERE AccountTransactions.EntryType = " & 2 & " and AccountTransactions.YearWeek = '" & Replace(SelectedWeek, "'", "''") & "' " _
+         & " WHERE AccountTransactions.EntryType = " & EntryTypes.Fees & " and AccountTransactions.YearWeek = '" & Replace(SelectedWeek, "'", "''") & "' " _
          & " " & strWhereClass & " and Children.Visible = -1  ORDER BY Classifications.Name, Children.Surname, Children.FirstName "
 
         objDataset = gblDBConnector.GetDataTable(strSQL)
@@ -293,7 +293,7 @@ Public Class CtrlBookingsSelection
          & " Families.GuardiansFirstName, Families.GuardiansSurname, Families.EMail, Families.GuardiansHomePhone, Families.GuardiansMobilePhone " _
          & " FROM(Children INNER JOIN ((Transactions INNER JOIN Sessions On Transactions.EntryID = Sessions.ID) INNER JOIN Classifications " _
          & "On Sessions.ClassID = Classifications.ID) On Children.ID = Transactions.ChildID) INNER JOIN Families On Children.FamilyID = Families.ID " _
-         & " WHERE Transactions.EntryType = " & 2 & " and Transactions.YearWeek = '" & Replace(SelectedWeek, "'", "''") & "' " _
+         & " WHERE Transactions.EntryType = " & EntryTypes.Fees & " and Transactions.YearWeek = '" & Replace(SelectedWeek, "'", "''") & "' " _
          & " and " & strWhere & " and Children.Visible = -1  ORDER BY Classifications.Name, Children.Surname, Children.FirstName "
 
         objDataset = gblDBConnector.GetDataTable(strSQL)

@@ -220,7 +220,7 @@ Public Class CtrlDailyRollBySchoolSelection : Implements IPrint
             "Classifications.Name as ClassName, Classifications_1.ClassificationsGUID, " &
             "Classifications_1.Name as SchoolName, Classifications_1.Text1 as SchoolMessage " &
             " FROM (((AccountTransactions INNER JOIN Children ON AccountTransactions.ChildGUID = Children.ChildrenGUID) INNER JOIN Sessions ON AccountTransactions.EntryGuid = Sessions.SessionsGUID) INNER JOIN Classifications ON Sessions.ClassGUID = Classifications.ClassificationsGUID) INNER JOIN Classifications AS Classifications_1 ON Children.SchoolGuid = Classifications_1.ClassificationsGUID " &
-            " WHERE AccountTransactions.EntryType  = " & 2 & " And AccountTransactions.YearWeek = '" & SelectedWeek & "' And AccountTransactions.TransDate In " & weekdays &
+            " WHERE AccountTransactions.EntryType  = " & EntryTypes.Fees & " And AccountTransactions.YearWeek = '" & SelectedWeek & "' And AccountTransactions.TransDate In " & weekdays &
             " And Classifications_1.ClassificationsGUID In " & SelectedSchoolsGuid &
             IIf(clsCentreDetails.CentreType = TypeOfCentre.OSHC, " And " & sqlTypeOfCare, "") &
             " Order By AccountTransactions.TransDate, Classifications_1.Name, Children.Surname, Children.Firstname "

@@ -141,7 +141,7 @@ Public Class CtrlDailyRollSelectionTest
    & " and Transactions.ChildID = Children.ID " _
    & " and Transactions.YearWeek = '" & SelectedWeek.Replace("'", "''") & "' " _
    & " and Transactions.DayOfWeekNo is Not Null " _
-   & "and EntryType =  " & 2 _
+   & "and EntryType =  " & EntryTypes.Fees _
    & " and Sessions.Name Not Like '%ISS%' " _
    & ClassListClause & OrderByClause
 
@@ -438,7 +438,7 @@ Public Class CtrlDailyRollSelectionTest
    & " and Transactions.ChildID = Children.ID " _
    & " and Transactions.YearWeek = '" & SelectedWeek.Replace("'", "''") & "' " _
    & " and Transactions.DayOfWeekNo is Not Null " _
-   & "and EntryType =  " & 2 _
+   & "and EntryType =  " & EntryTypes.Fees _
    & " and Sessions.Name Not Like '%ISS%' " _
    & ClassListClause & OrderByClause
 

@@ -30,7 +30,7 @@ Public Class FeeGenerator
             strProgressComment = "Attendance Uploaded - " & Vars.gblDBConnector.GetSQLValue("Select Firstname & '  ' & Surname as ChildFullName From Children Where ID = " & ChildID)
             Exit Sub
         End If
-        Dim td As DataTable = Vars.gblDBConnector.GetDataTable("Select * From Transactions Where YearWeek = '" & Replace(strYearWeek, "'", "''") & "' and ChildID =" & ChildID & " and EntryType = " & 2)
+        Dim td As DataTable = Vars.gblDBConnector.GetDataTable("Select * From Transactions Where YearWeek = '" & Replace(strYearWeek, "'", "''") & "' and ChildID =" & ChildID & " and EntryType = " & EntryTypes.Fees)
         For Each tr As DataRow In td.Rows
             ' A booking with no type of care stops the whole generation for this child before
             ' anything is saved.
@@ -111,7 +111,7 @@ Public Class FeeGenerator
         End If
 
         Dim da As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter("Select * From Transactions Where YearWeek = '" _
-               & Replace(strYearWeek, "'", "''") & "' and ChildID =" & ChildID & " and EntryType = " & 2, modPublicVars.gblConnectionString)
+               & Replace(strYearWeek, "'", "''") & "' and ChildID =" & ChildID & " and EntryType = " & EntryTypes.Fees, modPublicVars.gblConnectionString)
         Dim dbcb As OleDb.OleDbCommandBuilder = New OleDb.OleDbCommandBuilder(da)
         Dim ttable As DataTable = New DataTable
         ttable.TableName = "Transaction_Table"
@@ -254,7 +254,7 @@ Public Class FeeGenerator
         With TableOfChildren
             For Each row As DataRow In .Rows
                 tt = Vars.gblDBConnector.GetDataTable("select * From Transactions where ChildID = " & row("ID") & " and TOC = " & CInt(TOC) & " and YearWeek = '" _
-                                                      & Replace(YearWeekNo, "'", "''") & "' and EntryType = " & 2)
+                                                      & Replace(YearWeekNo, "'", "''") & "' and EntryType = " & EntryTypes.Fees)
 
 
                 With tt
@@ -461,7 +461,7 @@ Public Class FeeGenerator
             TransDa = Vars.gblDBConnector.BuildDataAdapter(cn, "select * from Transactions", "Transactions")
         End If
         Dim table As DataTable = Vars.gblDBConnector.GetDataTable("select * from Transactions where ChildID = " _
-            & childRow("ID") & " and TOC = " & CInt(toc) & " and YearWeek = '" & Replace(Weekno, "'", "''") & "' and EntryType = " & 2)
+            & childRow("ID") & " and TOC = " & CInt(toc) & " and YearWeek = '" & Replace(Weekno, "'", "''") & "' and EntryType = " & EntryTypes.Fees)
         table.TableName = "Transactions"
         ' The table is replaced on each call, so only this child's rows for this care type are
         ' present when Update runs.

@@ -107,7 +107,7 @@ Public Class PaymentManager
         ' EntryType 1 marks receipt entries. The filter and the value written below must stay
         ' equal, or a rerun adds a second entry for the same child and payment.
         command.CommandText = String.Format("Select * From AccountTransactions Where EntryType = {0} And ChildGuid = '{1}' And EziPaymentReference = '{2}'",
-                                             1, EscapeToSql(paymentItem.ChildGuid), EscapeToSql(receiptItem.EziPaymentReference))
+                                             CInt(EntryTypes.Payment), EscapeToSql(paymentItem.ChildGuid), EscapeToSql(receiptItem.EziPaymentReference))
 
         If Me.mTransaction IsNot Nothing Then
             command.Transaction = Me.mTransaction
@@ -139,7 +139,7 @@ Public Class PaymentManager
         ' Links the entry to its receipt by guid. SaveEziDebitReceipt must run first so that
         ' ReceiptGuid and ReceiptNo are set.
         rsAccountTransactionRow("EntryGuid") = receiptItem.ReceiptGuid
-        rsAccountTransactionRow("EntryType") = 1
+        rsAccountTransactionRow("EntryType") = CInt(EntryTypes.Payment)
         rsAccountTransactionRow("Amount") = paymentItem.Amount
         rsAccountTransactionRow("Description") = String.Format("Receipt #{0} ({1} Payment)", receiptItem.ReceiptNo, clsCentreDetails.PaymentGatewayType)
         rsAccountTransactionRow("EziPaymentReference") = receiptItem.EziPaymentReference
@@ -361,10 +361,9 @@ Public Class PaymentManager
 
     Private Function CreateRefundTransaction(ByVal refund As RefundDetails, ByVal refundItem As RefundDetailsItem) As Boolean
         Dim command As OleDbCommand = Me.mConnection.CreateCommand
-        ' {3} is an interpolated constant, so the filter reads EntryType = 3, matching the
-        ' value written below.
+        ' The filter reads EntryType = 3 (PaymentRefund), matching the value written below.
         command.CommandText =
-            $"Select * From AccountTransactions Where EntryType = {3} And ChildGuid = '{EscapeToSql(refundItem.ChildGuid)}' And EziPaymentReference = '{EscapeToSql(refund.PaymentReference)}'"
+            $"Select * From AccountTransactions Where EntryType = {CInt(EntryTypes.PaymentRefund)} And ChildGuid = '{EscapeToSql(refundItem.ChildGuid)}' And EziPaymentReference = '{EscapeToSql(refund.PaymentReference)}'"
 
         If Me.mTransaction IsNot Nothing Then
             command.Transaction = Me.mTransaction
@@ -396,7 +395,7 @@ Public Class PaymentManager
         rsAccountTransactionRow("TransDate") = refund.RefundDate
         ' CreateRefund must run first to set RefundGuid and RefundNumber.
         rsAccountTransactionRow("EntryGuid") = refund.RefundGuid
-        rsAccountTransactionRow("EntryType") = 3
+        rsAccountTransactionRow("EntryType") = CInt(EntryTypes.PaymentRefund)
         rsAccountTransactionRow("Amount") = refundItem.Amount
         rsAccountTransactionRow("Description") = $"Refund #{refund.RefundNumber} ({clsCentreDetails.PaymentGatewayType} refund)"
         rsAccountTransactionRow("EziPaymentReference") = refund.PaymentReference

@@ -399,7 +399,7 @@ RetrieveChildCCSInfoFromSubmittedOOSC:
                             estimateFeeRow("YearWeek") = yearWeek
                             estimateFeeRow("ChildGuid") = childGuid
                             estimateFeeRow("FamilyGuid") = familyGuid
-                            estimateFeeRow("EntryType") = 4
+                            estimateFeeRow("EntryType") = CInt(EntryTypes.CCB)
                             estimateFeeRow("CentreGuid") = clsCentreDetails.CentreGUID
                             estimateFeeRow("Description") = " ** Estimated Fee Relief"
                             estimateFeeRow("IsEstimatedFeeRelief") = True
@@ -559,7 +559,7 @@ RetrieveChildCCSInfoFromSubmittedOOSC:
                             estimateFeeRow("YearWeek") = yearWeek
                             estimateFeeRow("ChildGuid") = childGuid
                             estimateFeeRow("FamilyGuid") = familyGuid
-                            estimateFeeRow("EntryType") = 4
+                            estimateFeeRow("EntryType") = CInt(EntryTypes.CCB)
                             estimateFeeRow("CentreGuid") = clsCentreDetails.CentreGUID
                             estimateFeeRow("Description") = " ** Estimated Fee Relief"
                             estimateFeeRow("IsEstimatedFeeRelief") = True
@@ -616,7 +616,7 @@ RetrieveChildCCSInfoFromSubmittedOOSC:
     ''' </summary>
     Public Shared Sub AddRecordToNotEstimateFeeRelief(childGuid As String, familyGuid As String, yearWeek As String, description As String, Optional shouldSummariseAccount As Boolean = True)
         ' Select * makes NewRow carry every column, including ModifiedBy and GeneralReference.
-        Dim transactionsTable = Vars.gblDBConnector.GetDataTable(String.Format("Select * From AccountTransactions Where EntryType = {0} And ChildGuid = '{1}' And YearWeek = '{2}' And IsEstimatedFeeRelief = True", 4, SqlText(childGuid), SqlText(yearWeek)))
+        Dim transactionsTable = Vars.gblDBConnector.GetDataTable(String.Format("Select * From AccountTransactions Where EntryType = {0} And ChildGuid = '{1}' And YearWeek = '{2}' And IsEstimatedFeeRelief = True", CInt(EntryTypes.CCB), SqlText(childGuid), SqlText(yearWeek)))
         For Each row In transactionsTable.Rows
             CType(row, DataRow).Delete()
         Next
@@ -626,7 +626,7 @@ RetrieveChildCCSInfoFromSubmittedOOSC:
         feeReliefOn("YearWeek") = yearWeek
         feeReliefOn("ChildGuid") = childGuid
         feeReliefOn("FamilyGuid") = familyGuid
-        feeReliefOn("EntryType") = 4
+        feeReliefOn("EntryType") = CInt(EntryTypes.CCB)
         feeReliefOn("CentreGuid") = clsCentreDetails.CentreGUID
         feeReliefOn("TransDate") = clsYearWeekDates.GetMondayDateFromYW(yearWeek).AddDays(6)
         feeReliefOn("ModifiedBy") = clsCentreDetails.KMLoginFullName

@@ -197,7 +197,7 @@ Public Class ctrlWeeklyBySchoolSelection
                  " FROM((AccountTransactions INNER JOIN Children ON AccountTransactions.ChildGuid = Children.ChildrenGuid)" &
                  " INNER JOIN Sessions On AccountTransactions.EntryGuid = Sessions.SessionsGuid)" &
                  " INNER JOIN Classifications On Children.SchoolGuid = Classifications.ClassificationsGuid " &
-                 " WHERE AccountTransactions.EntryType  = " & 2 &
+                 " WHERE AccountTransactions.EntryType  = " & EntryTypes.Fees &
                  " And AccountTransactions.YearWeek = '" & SelectedWeek & "' " &
                  " And Classifications.TypeID  = " & 9 & "  and " & strWHERE &
                  " Order By Classifications.Name, Children.Surname, Children.Firstname "
@@ -754,7 +754,7 @@ Public Class ctrlWeeklyBySchoolSelection
             " Classifications.ID as SchoolID " &
             " FROM((Transactions INNER JOIN Children ON Transactions.ChildID = Children.ID)" &
             " INNER JOIN Sessions On Transactions.EntryID = Sessions.ID) INNER JOIN Classifications On Children.SchoolGuid = Classifications.ClassificationsGuid " &
-            " WHERE Transactions.EntryType  = " & 2 &
+            " WHERE Transactions.EntryType  = " & EntryTypes.Fees &
             " And Transactions.YearWeek = '" & SelectedWeek & "' " &
             " And Classifications.TypeID  = " & 9 & "  and " & strWHERE &
             " Order By Classifications.Name, Children.Surname, Children.Firstname "

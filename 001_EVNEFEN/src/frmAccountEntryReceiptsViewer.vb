@@ -480,7 +480,7 @@ Public Class frmAccountEntryReceiptsViewer
             If dtTrans.Rows.Count > 0 Then
                 Dim rowC As DataRow = dtTrans.Rows(0)
                 Dim summaryGuid As String = rowC("AccountTransactionsGuid")
-                If rowC("EntryType") = 1 Then
+                If rowC("EntryType") = CInt(EntryTypes.Payment) Then
                     Dim rHeader As DataTable = gblDBConnector.GetDataTable("Select * From Receipt Where ReceiptGuid = '" & selectedGuid & "'")
                     If rHeader.Rows.Count = 0 Then
                         Dim receiptGuid As String = System.Guid.NewGuid.ToString

@@ -341,7 +341,7 @@ Public Class frmAccountEntryWeek
         Dim r As DataRow = ds.Tables("AccountTransactions").NewRow
         r("KFundingScheme") = False
         r("ChildGuid") = ChildGUID.ToString
-        r("EntryType") = 2
+        r("EntryType") = CInt(EntryTypes.Fees)
         r("YearWeek") = strYearWeek
         r("EmptyAdded") = False
         r("FamilyGuid") = FamilyGUID.ToString

@@ -774,7 +774,7 @@ Public Class frmBooking
             row("FamilyGuid") = mCurrFamilyGuid
             row("Jet") = False
             row("KFundingScheme") = False
-            row("EntryType") = 2 'Booking
+            row("EntryType") = CInt(EntryTypes.Fees) 'Booking
 
             mDataset.Tables("CurrBookings").Rows.Add(row)
         End If
@@ -1513,7 +1513,7 @@ SkipSaving:
 
             nRow("Jet") = GetGridValue(templateRow.Cells("Jet").Value)
             nRow("KFundingScheme") = GetGridValue(templateRow.Cells("KFundingScheme").Value)
-            nRow("EntryType") = 2
+            nRow("EntryType") = CInt(EntryTypes.Fees)
 
             nRow("TransDate") = dt
             ' Monday-first Weekday plus one gives Monday = 2 through Sunday = 8. The same

@@ -396,7 +396,7 @@ Public Class frmCCSBooking
       dr("FamilyGuid") = mCurrFamilyGuid
       dr("CentreGuid") = clsCentreDetails.CentreGUID
       dr("KFundingScheme") = False
-      dr("EntryType") = 2
+      dr("EntryType") = CInt(EntryTypes.Fees)
       dr("ModifiedOn") = Date.Now
       dr("ModifiedBy") = Mid(clsCentreDetails.KMLoginFullName, 1, 50)
       dsBookings.Tables(WEEK_DISPLAY_TABLE_NAME).Rows.Add(dr)
@@ -881,7 +881,7 @@ Public Class frmCCSBooking
         Dim dr As DataRow = dsBookings.Tables("BookingsData").NewRow
         dr("YearWeek") = yw
         dr("KFundingScheme") = GetGridValue(templateRow.Cells("KFundingScheme").Value)
-        dr("EntryType") = 2
+        dr("EntryType") = CInt(EntryTypes.Fees)
         dr("TransDate") = dt
         dr("SessionTimeIN") = GetGridValue(templateRow.Cells("SessionTimeIN").Value)
         dr("SessionTimeOut") = GetGridValue(templateRow.Cells("SessionTimeOut").Value)

@@ -255,25 +255,25 @@ Public Class frmDataEntrySurcharges
         Dim dt As DataTable
         ' The year-week is quoted with single quotes doubled. The child ID is an Integer, so it
         ' cannot carry text into the query.
-        dt = Vars.gblDBConnector.GetDataTable("select * from Transactions where ChildID = " & mCurrChildID & " and YearWeek = '" & Replace(mCurrYearWeek, "'", "''") & "' and EntryType = " & 6)
+        dt = Vars.gblDBConnector.GetDataTable("select * from Transactions where ChildID = " & mCurrChildID & " and YearWeek = '" & Replace(mCurrYearWeek, "'", "''") & "' and EntryType = " & EntryTypes.Surcharge)
         dt.TableName = "Surcharge"
         data.Tables.Add(dt)
         grdSurcharges.DataSource = dt
 
         Dim dt1 As DataTable
-        dt1 = Vars.gblDBConnector.GetDataTable("select * from Transactions where ChildID = " & mCurrChildID & " and YearWeek = '" & Replace(mCurrYearWeek, "'", "''") & "' and EntryType = " & 7)
+        dt1 = Vars.gblDBConnector.GetDataTable("select * from Transactions where ChildID = " & mCurrChildID & " and YearWeek = '" & Replace(mCurrYearWeek, "'", "''") & "' and EntryType = " & EntryTypes.SurchargeRefund)
         dt1.TableName = "Credit"
         data.Tables.Add(dt1)
         grdCredit.DataSource = dt1
 
         Dim dt2 As DataTable
-        dt2 = Vars.gblDBConnector.GetDataTable("select * from Transactions where ChildID = " & mCurrChildID & " and YearWeek = '" & Replace(mCurrYearWeek, "'", "''") & "' and EntryType = " & 11)
+        dt2 = Vars.gblDBConnector.GetDataTable("select * from Transactions where ChildID = " & mCurrChildID & " and YearWeek = '" & Replace(mCurrYearWeek, "'", "''") & "' and EntryType = " & EntryTypes.BondInvoice)
         dt2.TableName = "Bonds"
         data.Tables.Add(dt2)
         grdBond.DataSource = dt2
 
         Dim dt3 As DataTable
-        dt3 = Vars.gblDBConnector.GetDataTable("select * from Transactions where ChildID = " & mCurrChildID & " and YearWeek = '" & Replace(mCurrYearWeek, "'", "''") & "' and EntryType = " & 12)
+        dt3 = Vars.gblDBConnector.GetDataTable("select * from Transactions where ChildID = " & mCurrChildID & " and YearWeek = '" & Replace(mCurrYearWeek, "'", "''") & "' and EntryType = " & EntryTypes.BondRefund)
         dt3.TableName = "BondRefunds"
         data.Tables.Add(dt3)
         grdBondRefunds.DataSource = dt3
@@ -382,7 +382,7 @@ Public Class frmDataEntrySurcharges
         currRow("CCB") = False
         currRow("Jet") = False
         currRow("YearWeek") = mCurrYearWeek
-        currRow("EntryType") = 6
+        currRow("EntryType") = CInt(EntryTypes.Surcharge)
         data.Tables("Surcharge").Rows.Add(currRow)
 
     End Sub
@@ -405,7 +405,7 @@ Public Class frmDataEntrySurcharges
         currRow("CCB") = False
         currRow("Jet") = False
         currRow("YearWeek") = mCurrYearWeek
-        currRow("EntryType") = 7
+        currRow("EntryType") = CInt(EntryTypes.SurchargeRefund)
         data.Tables("Credit").Rows.Add(currRow)
 
     End Sub
@@ -430,7 +430,7 @@ Public Class frmDataEntrySurcharges
         currRow("CCB") = False
         currRow("Jet") = False
         currRow("YearWeek") = mCurrYearWeek
-        currRow("EntryType") = 11
+        currRow("EntryType") = CInt(EntryTypes.BondInvoice)
         data.Tables("Bonds").Rows.Add(currRow)
     End Sub
 
@@ -454,7 +454,7 @@ Public Class frmDataEntrySurcharges
         currRow("CCB") = False
         currRow("Jet") = False
         currRow("YearWeek") = mCurrYearWeek
-        currRow("EntryType") = 12
+        currRow("EntryType") = CInt(EntryTypes.BondRefund)
         data.Tables("BondRefunds").Rows.Add(currRow)
 
     End Sub
@@ -867,7 +867,7 @@ Public Class frmDataEntrySurcharges
                     Dim sqlHours As String
                     ' GetBool supplies the connector's own literal for True, so the query works
                     ' whatever the database's boolean form is.
-                    sqlHours = " Select * From Transactions Where  ChildID = " & mCurrChildID & " and EntryType = " & 2 &
+                    sqlHours = " Select * From Transactions Where  ChildID = " & mCurrChildID & " and EntryType = " & EntryTypes.Fees &
                         " and TransDate = " & SqlDate(dr("TransDate")) & " and TOC = " & dr("TOC") & " and Jet = " & Vars.gblDBConnector.GetBool(True)
 
                     Dim aReader As IDataReader

@@ -391,7 +391,7 @@ Public Class frmDataEntryWeek
         ' filter on. FeeGenerated True keeps the row in the save.
         NewRow("CCBApprovalID") = DataEntryGenerator.GetApprovalID(toc)
         NewRow("ChildID") = mChildId
-        NewRow("EntryType") = 2
+        NewRow("EntryType") = CInt(EntryTypes.Fees)
         NewRow("YearWeek") = yw
         NewRow("EmptyAdded") = False
         NewRow("FamilyID") = mFamilyID

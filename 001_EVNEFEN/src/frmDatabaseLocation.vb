@@ -308,7 +308,7 @@ Public Class frmDatabaseLocation
                                         newRow("ChildID") = ChildID
                                         newRow("FamilyID") = bkRows(AR)("FamilyID")
                                         newRow("Jet") = bkRows(AR)("Jet").Value
-                                        newRow("EntryType") = 2
+                                        newRow("EntryType") = CInt(EntryTypes.Fees)
                                         newRow("TransDate") = TD
                                         newRow("DayDisplayOrder") = bkRows(AR)("DayDisplayOrder")
                                         newRow("DayOfWeekStr") = GetDayOfWeek(TD)

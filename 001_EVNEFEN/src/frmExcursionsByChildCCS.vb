@@ -109,7 +109,7 @@ Public Class frmExcursionsByChildCCS
                 sSQl = " Select * From AccountTransactions " _
                     & " Where ChildGuid = '" & SelectedChildGuid.ToString _
                     & "' And YearWeek Between  '" & FromYearWeek & "'  and '" & ToYearWeek _
-                    & "' And EntryType = " & 2 _
+                    & "' And EntryType = " & EntryTypes.Fees _
                     & " Order By TransDate "
 
                 dsExcursions.Tables.Clear()
@@ -513,7 +513,7 @@ Public Class frmExcursionsByChildCCS
                     mConnection.Open()
                     Using mAdapter As New OleDb.OleDbDataAdapter(" Select ID, AccountTransactionsGuid, BookingAllocation,BookingAllocationMax" _
                        & " From AccountTransactions " _
-                       & " Where EntryType = " & 2 & SessionSQL & " And " _
+                       & " Where EntryType = " & EntryTypes.Fees & SessionSQL & " And " _
                        & "  TransDate =  #" & BookingDate.ToString("MM\/dd\/yyyy") & "#" _
                        & " Order By BookingFormReceivedOn ", mConnection)
 
@@ -556,7 +556,7 @@ Public Class frmExcursionsByChildCCS
                     mConnection.Open()
                     Using mAdapter As New OleDb.OleDbDataAdapter(" Select ID, ExcursionAllocation, ExcursionAllocationMax " _
                        & " From AccountTransactions " _
-                       & " Where EntryType = " & 2 & SessionSQL & " And " _
+                       & " Where EntryType = " & EntryTypes.Fees & SessionSQL & " And " _
                        & "  TransDate =  #" & BookingDate.ToString("MM\/dd\/yyyy") & "# And ExcursionGuid = '" & ClassGuid.ToString & "'" _
                        & " Order By ExcursionFormReceivedOn ", mConnection)
 

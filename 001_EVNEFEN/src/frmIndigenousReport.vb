@@ -72,13 +72,13 @@ Public Class frmIndigenousReport
 						strSQL = " SELECT DISTINCT Children.IndigenousStatus, Children.Surname, Children.FirstName, Transactions.EntryType " &
 								" FROM Transactions" &
 								" INNER JOIN Children ON Transactions.ChildID = Children.ID " &
-								" WHERE Children.IndigenousStatus = '' and Transactions.YearWeek Between '" & Me.txtStartYW.Text.Replace("'", "''") & "' And '" & Me.txtEndYW.Text.Replace("'", "''") & "' AND Transactions.EntryType = " & 2 &
+								" WHERE Children.IndigenousStatus = '' and Transactions.YearWeek Between '" & Me.txtStartYW.Text.Replace("'", "''") & "' And '" & Me.txtEndYW.Text.Replace("'", "''") & "' AND Transactions.EntryType = " & EntryTypes.Fees &
 								" ORDER By Children.Surname, Children.FirstName  "
 					Else
 						strSQL = " SELECT DISTINCT Children.IndigenousStatus, Children.Surname, Children.FirstName, Transactions.EntryType " &
 								" FROM Transactions" &
 								" INNER JOIN Children ON Transactions.ChildID = Children.ID " &
-								" WHERE Children.IndigenousStatus = '" & strIndigStatus & "' and Transactions.YearWeek Between '" & Me.txtStartYW.Text.Replace("'", "''") & "' And '" & Me.txtEndYW.Text.Replace("'", "''") & "' AND Transactions.EntryType = " & 2 &
+								" WHERE Children.IndigenousStatus = '" & strIndigStatus & "' and Transactions.YearWeek Between '" & Me.txtStartYW.Text.Replace("'", "''") & "' And '" & Me.txtEndYW.Text.Replace("'", "''") & "' AND Transactions.EntryType = " & EntryTypes.Fees &
 								" ORDER By Children.Surname, Children.FirstName  "
 					End If
 				Else
@@ -86,13 +86,13 @@ Public Class frmIndigenousReport
 						strSQL = " SELECT DISTINCT Children.IndigenousStatus, Children.Surname, Children.FirstName, AccountTransactions.EntryType " &
 								" FROM AccountTransactions" &
 								" INNER JOIN Children ON AccountTransactions.ChildGUID = Children.ChildrenGUID " &
-								" WHERE Children.IndigenousStatus = '' and AccountTransactions.YearWeek Between '" & Me.txtStartYW.Text.Replace("'", "''") & "' And '" & Me.txtEndYW.Text.Replace("'", "''") & "' AND AccountTransactions.EntryType = " & 2 &
+								" WHERE Children.IndigenousStatus = '' and AccountTransactions.YearWeek Between '" & Me.txtStartYW.Text.Replace("'", "''") & "' And '" & Me.txtEndYW.Text.Replace("'", "''") & "' AND AccountTransactions.EntryType = " & EntryTypes.Fees &
 								" ORDER By Children.Surname, Children.FirstName  "
 					Else
 						strSQL = " SELECT DISTINCT Children.IndigenousStatus, Children.Surname, Children.FirstName, AccountTransactions.EntryType " &
 								" FROM AccountTransactions" &
 								" INNER JOIN Children ON AccountTransactions.ChildGUID = Children.ChildrenGUID " &
-								" WHERE Children.IndigenousStatus = '" & strIndigStatus & "' and AccountTransactions.YearWeek Between '" & Me.txtStartYW.Text.Replace("'", "''") & "' And '" & Me.txtEndYW.Text.Replace("'", "''") & "' AND AccountTransactions.EntryType = " & 2 &
+								" WHERE Children.IndigenousStatus = '" & strIndigStatus & "' and AccountTransactions.YearWeek Between '" & Me.txtStartYW.Text.Replace("'", "''") & "' And '" & Me.txtEndYW.Text.Replace("'", "''") & "' AND AccountTransactions.EntryType = " & EntryTypes.Fees &
 								" ORDER By Children.Surname, Children.FirstName  "
 					End If
 				End If

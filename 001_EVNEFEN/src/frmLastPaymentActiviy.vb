@@ -67,7 +67,7 @@ Public Class frmLastPaymentActiviy
                 Dim rPayment As OleDbDataReader = gblDBConnector.GetDataReader(
                     "Select Top 1 ChildGuid, TransDate, Amount, " &
                     "EntryType, Description From AccountTransactions " &
-                    "Where AccountTransactions.EntryType = " & 1 & " and ChildGuid = '" & rChildRow.Item("ChildrenGuid").ToString.Replace("'", "''") & "' " &
+                    "Where AccountTransactions.EntryType = " & EntryTypes.Payment & " and ChildGuid = '" & rChildRow.Item("ChildrenGuid").ToString.Replace("'", "''") & "' " &
                     "Order by Transdate Desc ", connection)
 
                 If rPayment.HasRows Then
@@ -111,7 +111,7 @@ Public Class frmLastPaymentActiviy
                                 Try
                                     dbc.Open()
 
-                                    Dim rAttendance As IDataReader = gblDBConnector.ExecuteQuery(("Select TransDate from AccountTransactions where EntryType = " & 2 &
+                                    Dim rAttendance As IDataReader = gblDBConnector.ExecuteQuery(("Select TransDate from AccountTransactions where EntryType = " & EntryTypes.Fees &
                                                                                                   " And ChildGuid = '" & rChildRow.Item("ChildrenGUID").ToString.Replace("'", "''") & "' and Absent = False and FeeGenerated = True order by TransDate DESC"), dbc)
 
                                     ' Only the first row is read, which is the latest attendance

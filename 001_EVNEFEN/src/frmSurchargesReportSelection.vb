@@ -306,11 +306,11 @@ Public Class frmSurchargesReportSelection
             ' 6 selects surcharges and 7 selects credits, matching the S/C split in the
             ' description routines.
             If rdoSurAndCredit.Checked Then
-                whereEntryType = "(EntryType = " & 6 & " or EntryType = " & 7 & ")"
+                whereEntryType = "(EntryType = " & EntryTypes.Surcharge & " or EntryType = " & EntryTypes.SurchargeRefund & ")"
             ElseIf rdoSur.Checked Then
-                whereEntryType = "EntryType = " & 6
+                whereEntryType = "EntryType = " & EntryTypes.Surcharge
             ElseIf rdoCredit.Checked Then
-                whereEntryType = "EntryType = " & 7
+                whereEntryType = "EntryType = " & EntryTypes.SurchargeRefund
             End If
 
 
@@ -364,11 +364,11 @@ Public Class frmSurchargesReportSelection
 
             Dim whereEntryType As String = ""
             If rdoSurAndCredit.Checked Then
-                whereEntryType = "(EntryType = " & 6 & " or EntryType = " & 7 & ")"
+                whereEntryType = "(EntryType = " & EntryTypes.Surcharge & " or EntryType = " & EntryTypes.SurchargeRefund & ")"
             ElseIf rdoSur.Checked Then
-                whereEntryType = "EntryType = " & 6
+                whereEntryType = "EntryType = " & EntryTypes.Surcharge
             ElseIf rdoCredit.Checked Then
-                whereEntryType = "EntryType = " & 7
+                whereEntryType = "EntryType = " & EntryTypes.SurchargeRefund
             End If
 
 
@@ -419,11 +419,11 @@ Public Class frmSurchargesReportSelection
 
             Dim whereEntryType As String = ""
             If rdoSurAndCredit.Checked Then
-                whereEntryType = "(EntryType = " & 6 & " or EntryType = " & 7 & ")"
+                whereEntryType = "(EntryType = " & EntryTypes.Surcharge & " or EntryType = " & EntryTypes.SurchargeRefund & ")"
             ElseIf rdoSur.Checked Then
-                whereEntryType = "EntryType = " & 6
+                whereEntryType = "EntryType = " & EntryTypes.Surcharge
             ElseIf rdoCredit.Checked Then
-                whereEntryType = "EntryType = " & 7
+                whereEntryType = "EntryType = " & EntryTypes.SurchargeRefund
             End If
 
 
@@ -477,11 +477,11 @@ Public Class frmSurchargesReportSelection
 
             Dim whereEntryType As String = ""
             If rdoSurAndCredit.Checked Then
-                whereEntryType = "(EntryType = " & 6 & " or EntryType = " & 7 & ")"
+                whereEntryType = "(EntryType = " & EntryTypes.Surcharge & " or EntryType = " & EntryTypes.SurchargeRefund & ")"
             ElseIf rdoSur.Checked Then
-                whereEntryType = "EntryType = " & 6
+                whereEntryType = "EntryType = " & EntryTypes.Surcharge
             ElseIf rdoCredit.Checked Then
-                whereEntryType = "EntryType = " & 7
+                whereEntryType = "EntryType = " & EntryTypes.SurchargeRefund
             End If
 
 

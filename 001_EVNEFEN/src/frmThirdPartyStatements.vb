@@ -121,7 +121,7 @@ Public Class frmThirdPartyStatements
             " Left JOIN Classifications ON ThirdParties.SuburbGuid = Classifications.ClassificationsGUID) " &
             " LEFT JOIN Classifications AS PaymentTypes ON AccountTransactions.EntryGuid = PaymentTypes.ClassificationsGUID " &
             " WHERE (( " & SelectedThirdParties & " and AccountTransactions.ThirdPartyAmount > 0 )  OR " &
-            "(" & SelectedThirdParties & " and AccountTransactions.EntryType = " & 16 & ")) " &
+            "(" & SelectedThirdParties & " and AccountTransactions.EntryType = " & EntryTypes.ThirdPartyPayment & ")) " &
             String.Format(" And (yearweek between '{0}' and '{1}' ) ", FromWeekNo, ToWeekNo) &
             " ORDER BY ThirdParties.Surname, ThirdParties.FirstName, Children.Surname, Children.FirstName, AccountTransactions.TransDate "
 
@@ -142,7 +142,7 @@ Public Class frmThirdPartyStatements
                 RunningBalanceId = 0
             End If
 
-            If dr("EntryType") = 16 Then
+            If dr("EntryType") = CInt(EntryTypes.ThirdPartyPayment) Then
                 dr("SessionName") = "   " & dr("PaymentDesc")
                 dr("ThirdPartyAmount") = 0
             Else
@@ -164,7 +164,7 @@ Public Class frmThirdPartyStatements
 
         strSelect = "SELECT DISTINCT ThirdParties.thirdPartiesGuid, ThirdParties.Title+' '+ThirdParties.Surname+' '+ThirdParties.FirstName AS ThirdPartyContact, ThirdParties.Organisation, ThirdParties.Email, Children.Surname+' '+Children.FirstName AS ChildsName, Children.ChildrenGUID
                     FROM (ThirdParties INNER JOIN AccountTransactions ON ThirdParties.thirdPartiesGuid = AccountTransactions.ThirdPartyGUID) INNER JOIN Children ON AccountTransactions.ChildGUID = Children.ChildrenGUID
-                  WHERE (( " & SelectedThirdParties & " And AccountTransactions.ThirdPartyAmount > 0 )  Or (" & SelectedThirdParties & " And AccountTransactions.EntryType = " & 16 & ")) " &
+                  WHERE (( " & SelectedThirdParties & " And AccountTransactions.ThirdPartyAmount > 0 )  Or (" & SelectedThirdParties & " And AccountTransactions.EntryType = " & EntryTypes.ThirdPartyPayment & ")) " &
         String.Format(" And (yearweek between '{0}' and '{1}' ) ", FromWeekNo, ToWeekNo)
 
         Dim dt As DataTable = Vars.gblDBConnector.GetDataTable(strSelect)

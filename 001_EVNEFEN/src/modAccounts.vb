@@ -868,31 +868,31 @@ Module modAccounts
                 Select Case dbRead1("PaymentType").ToString
 
                     Case "CCB Fee Reduction"
-                        EntryType = 4
+                        EntryType = EntryTypes.CCB
                         EntryID = 1
                         EntryAmount = DecCheck(dbRead1("SumOfGSTExclusiveAmount"))
                         Description = "Weekly CCB"
 
                     Case "CCR Payment"
-                        EntryType = 9
+                        EntryType = EntryTypes.CCR
                         EntryID = 1
                         EntryAmount = DecCheck(dbRead1("SumOfGSTExclusiveAmount"))
                         Description = "Weekly CCR"
 
                     Case "SCCB", "SCCB Service Level"
-                        EntryType = 5
+                        EntryType = EntryTypes.CCBSpecial
                         EntryID = 1
                         EntryAmount = DecCheck(dbRead1("SumOfGSTExclusiveAmount"))
                         Description = "Special CCB"
 
                     Case "JETCCFA"
-                        EntryType = 8
+                        EntryType = EntryTypes.CCBJet
                         EntryID = 1
                         EntryAmount = DecCheck(dbRead1("SumOfGSTExclusiveAmount"))
                         Description = "JET "
 
                     Case "GCCB"
-                        EntryType = 4
+                        EntryType = EntryTypes.CCB
                         EntryID = 4
                         EntryAmount = DecCheck(dbRead1("SumOfGSTExclusiveAmount"))
                         Description = "Grandparent Allowance"

@@ -751,7 +751,7 @@ Module modLibrary
         Dim cb As New OleDbConnection(gblConnectionString)
         cn = New OleDbDataAdapter("SELECT Transactions.*, Receipt.ReceiptNo " & _
                           "  From Transactions INNER JOIN Receipt ON Transactions.EntryID = Receipt.ID " & _
-                            " Where Transactions.EntryType = " & 1 & " and ChildID = " & inChildID & _
+                            " Where Transactions.EntryType = " & EntryTypes.Payment & " and ChildID = " & inChildID & _
                             " and Transactions.YearWeek Between '0027' and '5000' ORDER BY Transactions.TransDate  ", _
                             gblConnectionString)
         dtTrans = New DataTable
