@@ -117,7 +117,7 @@ Public Class BookingsFromTemplate
 
 
         '//-- Load the Session Types
-        bookingsTable = gblDBConnector.GetDataTable("Select Sessions.ID as SessionID, Sessions.Name as SessName,Classifications.Name as ClassName, Hours, Start,Finish,Cost,TypeOfCare  from Sessions,Classifications  where Classifications.ID = Sessions.ClassID and Classifications.TypeID = " & 1)
+        bookingsTable = gblDBConnector.GetDataTable("Select Sessions.ID as SessionID, Sessions.Name as SessName,Classifications.Name as ClassName, Hours, Start,Finish,Cost,TypeOfCare  from Sessions,Classifications  where Classifications.ID = Sessions.ClassID and Classifications.TypeID = " & TypeOfClassification.ClassType)
         bookingsTable.TableName = "Sessions"
         mDataset.Tables.Add(bookingsTable)
 

@@ -45,7 +45,7 @@ Public Class CtrlDailyRollBySchoolSelection : Implements IPrint
         lblTypeOfCare.Visible = clsCentreDetails.CentreType = TypeOfCentre.OSHC
         cmbTOC.Visible = clsCentreDetails.CentreType = TypeOfCentre.OSHC
 
-        sSQL = "select * from Classifications where TypeID = " & 9 & " order by Name"
+        sSQL = "select * from Classifications where TypeID = " & TypeOfClassification.SchoolsType & " order by Name"
 
         Dim dtSchools = gblDBConnector.GetDataTable(sSQL)
 

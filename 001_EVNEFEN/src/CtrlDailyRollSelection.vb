@@ -17,7 +17,7 @@ Public Class CtrlDailyRollSelection : Implements IPrint
     Private Sub CtrlDailyRollSelection_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         Dim dt As DataTable
-        dt = gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & 1 & " order by Name")
+        dt = gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & TypeOfClassification.ClassType & " order by Name")
         dt.TableName = "Class"
         dsReportDataSet.Tables.Add(dt)
         lbClasses.DataSource = dt

@@ -62,7 +62,7 @@ Public Class CtrlDailyRollSelectionTest
         ' The class list is the Classifications rows with TypeID 1, sorted by name.
         ' CreateReportDataAccount reads their ClassificationsGUID column and CreateReportData
         ' their ID.
-        Dim ClassificationsList As DataTable = gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & 1 & " order by Name")
+        Dim ClassificationsList As DataTable = gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & TypeOfClassification.ClassType & " order by Name")
         ClassificationsList.TableName = "Class"
         dsReportDataSet.Tables.Add(ClassificationsList)
         lbClasses.DataSource = ClassificationsList

@@ -18,7 +18,7 @@ Public Class CtrlSchoolTransport
 
         ' The list's ValueMember, ClassificationsGuid, is the value GetSelectedSchools quotes into
         ' the filter.
-        dt = gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & 9 & " order by Name")
+        dt = gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & TypeOfClassification.SchoolsType & " order by Name")
         dt.TableName = "Schools"
         dsReportDataSet.Tables.Add(dt)
         lbSchools.DataSource = dt

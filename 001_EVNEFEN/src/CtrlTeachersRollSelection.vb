@@ -126,7 +126,7 @@ Public Class CtrlTeachersRollSelection
 
         Dim dtClasses As DataTable
         ' Only classifications with TypeID 1 are listed, sorted by name.
-        dtClasses = gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & 1 & " order by Name")
+        dtClasses = gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & TypeOfClassification.ClassType & " order by Name")
 
         dtClasses.TableName = "Class"
         ' The class table is added to the report DataSet under the name "Class".

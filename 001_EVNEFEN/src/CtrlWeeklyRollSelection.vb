@@ -31,7 +31,7 @@ Public Class CtrlWeeklyRollSelection
 
         ' Later code reads "ID" and "ClassificationsGUID" from these rows through the list box's
         ' DataRowView items, so the select must return both columns.
-        dtList = Vars.gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & 1 & " order by Name")
+        dtList = Vars.gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & TypeOfClassification.ClassType & " order by Name")
         dtList.TableName = "Class"
         dsReportDataSet.Tables.Add(dtList)
 

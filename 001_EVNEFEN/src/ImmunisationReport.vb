@@ -82,7 +82,7 @@ Public Class ImmunisationReport
 
         ' Next we obtain a list of Classes used in Kindymanager
         ' These will be listed in the top line of the final report
-        gblDBConnector.FillDataTable(ClassesOfInterest, "SELECT Name as Disease, Text1 as AgeGroup FROM Classifications WHERE TypeID = " & 15 & " and Visible = -1 ORDER BY Code")
+        gblDBConnector.FillDataTable(ClassesOfInterest, "SELECT Name as Disease, Text1 as AgeGroup FROM Classifications WHERE TypeID = " & TypeOfClassification.ImmunisationType & " and Visible = -1 ORDER BY Code")
 
         ' Load up the Diseases and Age groups into Arraylists
         For Each r As DataRow In ClassesOfInterest.Rows
@@ -120,7 +120,7 @@ Public Class ImmunisationReport
                  " Classifications.Name AS ClassName, Classifications.TypeID  " & _
                  " FROM ((AccountTransactions INNER JOIN Sessions ON AccountTransactions.EntryGuid = Sessions.SessionsGuid) INNER JOIN Classifications ON Sessions.ClassGuid = Classifications.ClassificationsGuid) INNER JOIN Children ON AccountTransactions.ChildGuid = Children.ChildrenGuid " & _
                  " WHERE AccountTransactions.YearWeek = '" & Replace(SelectedWeekNumber, "'", "''") & "'" & _
-                 " And Classifications.TypeID = " & 1 & " " & _
+                 " And Classifications.TypeID = " & TypeOfClassification.ClassType & " " & _
                  " And Children.Visible = -1 and Classifications.ClassificationsGuid in (" & sqlClasses & ") ORDER BY [Surname]+' '+[Firstname] "
             Else
                 'This message applies to KindyManager V1.7
@@ -130,7 +130,7 @@ Public Class ImmunisationReport
                  " Classifications.Name AS ClassName, Classifications.TypeID  " & _
                  " FROM ((BookingDetails INNER JOIN Sessions ON BookingDetails.SessionID = Sessions.ID) INNER JOIN Classifications ON Sessions.ClassID = Classifications.ID) INNER JOIN Children ON BookingDetails.ChildID = Children.ID " & _
                  " WHERE BookingDetails.YearWeek = '" & Replace(SelectedWeekNumber, "'", "''") & "'" & _
-                 " And Classifications.TypeID = " & 1 & " " & _
+                 " And Classifications.TypeID = " & TypeOfClassification.ClassType & " " & _
                  " And Children.Visible = -1 and Classifications.ID in (" & sqlClasses & ") ORDER BY [Surname]+' '+[Firstname] "
             End If
         Else

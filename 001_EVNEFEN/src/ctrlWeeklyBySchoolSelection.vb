@@ -37,7 +37,7 @@ Public Class ctrlWeeklyBySchoolSelection
 
         ' Uses the same TypeID filter as the report queries, so the list offers only schools those
         ' queries can return.
-        Dim schools = gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & 9 & " order by Name")
+        Dim schools = gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & TypeOfClassification.SchoolsType & " order by Name")
         schools.TableName = "Schools"
         dsReportDataSet.Tables.Add(schools)
         ' Items bind as DataRowView, which the builders cast SelectedItems to.
@@ -199,7 +199,7 @@ Public Class ctrlWeeklyBySchoolSelection
                  " INNER JOIN Classifications On Children.SchoolGuid = Classifications.ClassificationsGuid " &
                  " WHERE AccountTransactions.EntryType  = " & EntryTypes.Fees &
                  " And AccountTransactions.YearWeek = '" & SelectedWeek & "' " &
-                 " And Classifications.TypeID  = " & 9 & "  and " & strWHERE &
+                 " And Classifications.TypeID  = " & TypeOfClassification.SchoolsType & "  and " & strWHERE &
                  " Order By Classifications.Name, Children.Surname, Children.Firstname "
 
         dtTransactions = gblDBConnector.GetDataTable(strsql)
@@ -493,7 +493,7 @@ Public Class ctrlWeeklyBySchoolSelection
          " INNER JOIN Classifications On Children.SchoolGuid = Classifications.ClassificationsGuid " &
          " WHERE AccountTransactions.EntryType  = 2 " &
          $" And AccountTransactions.YearWeek Between '{SelectedWeek}' and '{SelectedWeek2}'" &
-         " And Classifications.TypeID  = " & 9 & "  and " & strWHERE &
+         " And Classifications.TypeID  = " & TypeOfClassification.SchoolsType & "  and " & strWHERE &
          " Order By Classifications.Name, Children.Surname, Children.Firstname, AccountTransactions.TransDate "
 
         ' The week range is compared as text and includes both ends. If SelectedWeek2 is empty
@@ -756,7 +756,7 @@ Public Class ctrlWeeklyBySchoolSelection
             " INNER JOIN Sessions On Transactions.EntryID = Sessions.ID) INNER JOIN Classifications On Children.SchoolGuid = Classifications.ClassificationsGuid " &
             " WHERE Transactions.EntryType  = " & EntryTypes.Fees &
             " And Transactions.YearWeek = '" & SelectedWeek & "' " &
-            " And Classifications.TypeID  = " & 9 & "  and " & strWHERE &
+            " And Classifications.TypeID  = " & TypeOfClassification.SchoolsType & "  and " & strWHERE &
             " Order By Classifications.Name, Children.Surname, Children.Firstname "
 
         dtTransactions = gblDBConnector.GetDataTable(strsql)

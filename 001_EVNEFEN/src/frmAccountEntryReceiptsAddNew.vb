@@ -166,7 +166,7 @@ Public Class frmAccountEntryReceiptsAddNew
 
             'Load combo with Receipt Payment Types
             Dim dbResults As DataTable = Vars.gblDBConnector.GetDataTable("Select ID, Name As PayType, ClassificationsGuid FROM Classifications " & _
-                                                                "WHERE TypeID = " & 3 & "  and Visible = -1" & _
+                                                                "WHERE TypeID = " & TypeOfClassification.PaymentType & "  and Visible = -1" & _
                                                                 "  ORDER BY Name")
 
 
@@ -197,7 +197,7 @@ Public Class frmAccountEntryReceiptsAddNew
 
             'Load combo with Refund Types
             Dim dbResultsRT As DataTable = Vars.gblDBConnector.GetDataTable("Select ID, Name As RefundType, ClassificationsGuid FROM Classifications " & _
-                                                                "WHERE TypeID = " & 13 & "  and Visible = -1" & _
+                                                                "WHERE TypeID = " & TypeOfClassification.PaymentRefundType & "  and Visible = -1" & _
                                                                 "  ORDER BY Name")
 
 

@@ -588,7 +588,7 @@ Public Class frmBooking
         Dim dt As DataTable = Vars.gblDBConnector.GetDataTable("Select Sessions.ID as SessionID, Sessions.Name as SessName,Classifications.Code as ClassName, " &
                                                                "Classifications.TypeOfCare, " &
                                                                " Hours, Start,Finish,Cost, Sessions.SessionsGuid from Sessions,Classifications " &
-                                                               " where Classifications.ID = Sessions.ClassID and Classifications.TypeID = " & 1 & " " &
+                                                               " where Classifications.ID = Sessions.ClassID and Classifications.TypeID = " & TypeOfClassification.ClassType & " " &
                                                                " Order By Classifications.Name, Sessions.Name ")
         dt.TableName = "SessionsTable"
         dt.Columns.Add("SessionName", GetType(String))
@@ -614,7 +614,7 @@ Public Class frmBooking
     Private Sub LoadBusRunCombo()
         If UseTransportOption Then
             'Load Bus Run
-            Dim dt As DataTable = Vars.gblDBConnector.GetDataTable("Select ID as BusRunID, Code, Name from Classifications Where Classifications.TypeID = " & 19)
+            Dim dt As DataTable = Vars.gblDBConnector.GetDataTable("Select ID as BusRunID, Code, Name from Classifications Where Classifications.TypeID = " & TypeOfClassification.BusRunType)
             dt.TableName = "BusRunTable"
             mDataset.Tables.Add(dt)
             CType(grdBooking.DropDowns("DropDownBusRun"), Janus.Windows.GridEX.GridEX).SetDataBinding(mDataset, "BusRunTable")

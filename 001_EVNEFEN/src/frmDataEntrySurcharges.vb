@@ -212,7 +212,7 @@ Public Class frmDataEntrySurcharges
 
         ' A blank first row with no ID and no SubsidyValue lets the user clear the type. Picking
         ' it leaves no EntryID, which clears Amount in the grid and fails validation.
-        Dim dtSurchargeLookup As DataTable = Vars.gblDBConnector.GetDataTable("SELECT  ID, Name, SubsidyValue FROM Classifications WHERE Classifications.TypeID = " & 4 & " Order by Name ")
+        Dim dtSurchargeLookup As DataTable = Vars.gblDBConnector.GetDataTable("SELECT  ID, Name, SubsidyValue FROM Classifications WHERE Classifications.TypeID = " & TypeOfClassification.SurchargeType & " Order by Name ")
         Dim emptyRow As DataRow = dtSurchargeLookup.NewRow()
         emptyRow("Name") = ""
         emptyRow("SubsidyValue") = System.DBNull.Value
@@ -224,7 +224,7 @@ Public Class frmDataEntrySurcharges
         data.Tables.Add(dtSurchargeLookup)
         grdSurcharges.DropDowns(0).SetDataBinding(data, "SurchargeLookup")
 
-        Dim dtCreditLookup As DataTable = Vars.gblDBConnector.GetDataTable("SELECT  ID, Name, SubsidyValue FROM Classifications WHERE Classifications.TypeID = " & 12 & " Order by Name ")
+        Dim dtCreditLookup As DataTable = Vars.gblDBConnector.GetDataTable("SELECT  ID, Name, SubsidyValue FROM Classifications WHERE Classifications.TypeID = " & TypeOfClassification.SurchargeCreditType & " Order by Name ")
         emptyRow = dtCreditLookup.NewRow()
         emptyRow("Name") = ""
         emptyRow("SubsidyValue") = System.DBNull.Value
@@ -233,7 +233,7 @@ Public Class frmDataEntrySurcharges
         data.Tables.Add(dtCreditLookup)
         grdCredit.DropDowns(0).SetDataBinding(data, "CreditLookup")
 
-        Dim dtBondsLookup As DataTable = Vars.gblDBConnector.GetDataTable("SELECT  ID, Name, SubsidyValue FROM Classifications WHERE Classifications.TypeID = " & 17 & " Order by Name ")
+        Dim dtBondsLookup As DataTable = Vars.gblDBConnector.GetDataTable("SELECT  ID, Name, SubsidyValue FROM Classifications WHERE Classifications.TypeID = " & TypeOfClassification.BondType & " Order by Name ")
         emptyRow = dtBondsLookup.NewRow()
         emptyRow("Name") = ""
         emptyRow("SubsidyValue") = System.DBNull.Value
@@ -242,7 +242,7 @@ Public Class frmDataEntrySurcharges
         data.Tables.Add(dtBondsLookup)
         grdBond.DropDowns(0).SetDataBinding(data, "BondLookup")
 
-        Dim dtBondRefundsLookup As DataTable = Vars.gblDBConnector.GetDataTable("SELECT  ID, Name, SubsidyValue FROM Classifications WHERE Classifications.TypeID = " & 18 & " Order by Name ")
+        Dim dtBondRefundsLookup As DataTable = Vars.gblDBConnector.GetDataTable("SELECT  ID, Name, SubsidyValue FROM Classifications WHERE Classifications.TypeID = " & TypeOfClassification.BondRefundType & " Order by Name ")
         emptyRow = dtBondRefundsLookup.NewRow()
         emptyRow("Name") = ""
         emptyRow("SubsidyValue") = System.DBNull.Value

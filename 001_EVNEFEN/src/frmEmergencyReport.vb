@@ -36,7 +36,7 @@ Public Class frmEmergencyReport
         MyBase.OnLoad(e)
 
         'load classes
-        dim tblClass As DataTable = Vars.gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & 1 & " order by Name")
+        dim tblClass As DataTable = Vars.gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & TypeOfClassification.ClassType & " order by Name")
         tblClass.TableName = "Class"
         ds.Tables.Add(tblClass)
 

@@ -67,7 +67,7 @@ Public Class frmExcursionsByChildCCS
     Private Sub LoadSessionsCombo()
 
         Dim sSql = "Select Sessions.Name as SessName,Classifications.Code as ClassName, Hours, Start,Finish,Cost, Sessions.SessionsGuid, Classifications.TypeOfCare " _
-         & "from Sessions,Classifications  where Classifications.ClassificationsGUID = Sessions.ClassGUID and Classifications.TypeID = " & 1 & " and Sessions.Visible = -1 " _
+         & "from Sessions,Classifications  where Classifications.ClassificationsGUID = Sessions.ClassGUID and Classifications.TypeID = " & TypeOfClassification.ClassType & " and Sessions.Visible = -1 " _
          & "Order By Classifications.Name, Sessions.Name "
 
 
@@ -138,7 +138,7 @@ Public Class frmExcursionsByChildCCS
                 Dim sSqlSessions As String = " Select Sessions.SessionsGuid as SessionGuid, Sessions.Name as SessName,Classifications.Code as ClassName, Classifications.TypeOfCare, " _
                       & " Hours, Start, Finish, Cost " _
                       & " From Sessions, Classifications  " _
-                      & " Where Classifications.ClassificationsGuid = Sessions.ClassGuid and Classifications.TypeID = " & 1 & " and Sessions.Visible = -1 " _
+                      & " Where Classifications.ClassificationsGuid = Sessions.ClassGuid and Classifications.TypeID = " & TypeOfClassification.ClassType & " and Sessions.Visible = -1 " _
                       & " Order By Classifications.Name, Sessions.Name "
 
                 Dim SessionsTable As DataTable = gblDBConnector.GetDataTable(sSqlSessions)
@@ -160,7 +160,7 @@ Public Class frmExcursionsByChildCCS
 
                 'Grab Excursions Offered
                 Dim sSqlExcursions As String = " Select ClassificationsGuid as ExcursionGuid, Name as ExcursionName, SubsidyValue as Cost, CCSEligible " _
-                      & "  From Classifications   Where TypeID = " & 11 & " Order By Name "
+                      & "  From Classifications   Where TypeID = " & TypeOfClassification.ExcursionType & " Order By Name "
                 Dim ExcursionsTable As DataTable = gblDBConnector.GetDataTable(sSqlExcursions)
 
                 ExcursionsTable.TableName = "ExcursionsTable"

@@ -24,7 +24,7 @@ Public Class frmImmunisationReport
 
         ' TypeID 1 rows are the classes listed. The booking query below uses the same filter, so
         ' the two stay consistent.
-        Dim dtClasses As DataTable = gblDBConnector.GetDataTable("Select * from Classifications where TypeID = " & 1 & " order by Name")
+        Dim dtClasses As DataTable = gblDBConnector.GetDataTable("Select * from Classifications where TypeID = " & TypeOfClassification.ClassType & " order by Name")
         dtClasses.TableName = "Class"
         ds.Tables.Add(dtClasses)
 
@@ -100,7 +100,7 @@ Public Class frmImmunisationReport
         Dim c As Integer
 
         'Text1 = age group
-        Dim strSQL As String = "SELECT Name as Disease, Text1 as AgeGroup FROM Classifications WHERE TypeID = " & 15 & " ORDER BY Code"
+        Dim strSQL As String = "SELECT Name as Disease, Text1 as AgeGroup FROM Classifications WHERE TypeID = " & TypeOfClassification.ImmunisationType & " ORDER BY Code"
         gblDBConnector.FillDataTable(dtReqDiseasesAgeGroup, strSQL)
 
         ' Duplicates are removed while Code order is kept. That order decides the age-group
@@ -144,7 +144,7 @@ Public Class frmImmunisationReport
         strSQL = " SELECT DISTINCT [Surname]+' '+[Firstname] AS ChildName, Children.DOB,  Children.Visible, Children.ImmNotes, " & _
                  " BookingDetails.YearWeek,  Classifications.Name AS ClassName, Classifications.TypeID  " & _
                  " FROM ((BookingDetails INNER JOIN Sessions ON BookingDetails.SessionID = Sessions.ID) INNER JOIN Classifications ON Sessions.ClassID = Classifications.ID) INNER JOIN Children ON BookingDetails.ChildID = Children.ID " & _
-                 " WHERE BookingDetails.YearWeek = '" & SelectedWeek & "' And Classifications.TypeID = " & 1 & " " & _
+                 " WHERE BookingDetails.YearWeek = '" & SelectedWeek & "' And Classifications.TypeID = " & TypeOfClassification.ClassType & " " & _
                  " And Children.Visible = -1 and Classifications.ID in (" & ClassIDs & ") ORDER BY [Surname]+' '+[Firstname] "
 
         ' DISTINCT includes the class name, so a child booked into two selected classes gives one

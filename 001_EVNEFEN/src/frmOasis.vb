@@ -19,7 +19,7 @@ Public Class frmOasis
         Dim strSQL As String
 
         '   Retrieve Data Table from the Database Table
-        strSQL = "Select * from Classifications where TypeID = " & 1 & " order by Name"
+        strSQL = "Select * from Classifications where TypeID = " & TypeOfClassification.ClassType & " order by Name"
         thisTable = gblDBConnector.GetDataTable(strSQL)
 
         thisTable.TableName = "Class"

@@ -37,7 +37,7 @@ Public Class frmPaymentReportSelection
         ' An "ALL" row with a null ID is put first, but only when types exist. The filters
         ' recognise it by its text, not its value. AcceptChanges leaves it Unchanged like the
         ' loaded rows.
-        dt = Vars.gblDBConnector.GetDataTable("SELECT ID, Name as PayType FROM Classifications WHERE TypeID = " & 3 & " ORDER BY Name")
+        dt = Vars.gblDBConnector.GetDataTable("SELECT ID, Name as PayType FROM Classifications WHERE TypeID = " & TypeOfClassification.PaymentType & " ORDER BY Name")
         dt.TableName = "PayTypes"
         If dt.Rows.Count > 0 Then
             Dim drAny As DataRow
@@ -53,7 +53,7 @@ Public Class frmPaymentReportSelection
         cmbPaymentType.ValueMember = "ID"
 
         Dim dtRefund As DataTable
-        dtRefund = Vars.gblDBConnector.GetDataTable("SELECT ID, Name as RefundType FROM Classifications WHERE TypeID = " & 13 & " ORDER BY Name")
+        dtRefund = Vars.gblDBConnector.GetDataTable("SELECT ID, Name as RefundType FROM Classifications WHERE TypeID = " & TypeOfClassification.PaymentRefundType & " ORDER BY Name")
         dtRefund.TableName = "RefundTypes"
         If dtRefund.Rows.Count > 0 Then
             Dim drAny As DataRow
@@ -182,7 +182,7 @@ Public Class frmPaymentReportSelection
 
         ' Classifications of both TypeID 3 and 13 are loaded, the same TypeIDs the payment and
         ' refund type lists use, so descriptions resolve for receipts and refunds alike.
-        Vars.gblDBConnector.FillDataTable(ds.Classification, "select ID, ClassificationsGuid, Name as Description from Classifications where (TypeID = " & 3 & " or TypeID = " & 13 & ")")
+        Vars.gblDBConnector.FillDataTable(ds.Classification, "select ID, ClassificationsGuid, Name as Description from Classifications where (TypeID = " & TypeOfClassification.PaymentType & " or TypeID = " & TypeOfClassification.PaymentRefundType & ")")
 
     End Sub
     ''' <summary>

@@ -161,7 +161,7 @@ Public Class frmSurchargesReportSelection
 
 
         'CLASSIFICATIONS
-        gblDBConnector.FillDataTable(ds.Classification, "select ID, ClassificationsGuid, Name as Description, IncludesGST from Classifications where (TypeID = " & 4 & " or TypeID = " & 12 & ")")
+        gblDBConnector.FillDataTable(ds.Classification, "select ID, ClassificationsGuid, Name as Description, IncludesGST from Classifications where (TypeID = " & TypeOfClassification.SurchargeType & " or TypeID = " & TypeOfClassification.SurchargeCreditType & ")")
     End Sub
 
     ''' <summary>

@@ -57,7 +57,7 @@ Public Class frmWaitingListChildren
 
         LoadFamilyDropDown()
 
-        Dim dtPriority = gblDBConnector.GetDataTable("SELECT ClassificationsGuid, Name as PriorityName FROM Classifications WHERE TypeID = " & 10 & " ORDER BY Code")
+        Dim dtPriority = gblDBConnector.GetDataTable("SELECT ClassificationsGuid, Name as PriorityName FROM Classifications WHERE TypeID = " & TypeOfClassification.WaitingListPriorityType & " ORDER BY Code")
         dtPriority.TableName = "Priorities"
         ds.Tables.Add(dtPriority)
 

@@ -244,7 +244,7 @@ Public Class frmWaitingListEntry
     End Sub
 
     Private Sub LoadSessionsCombo()
-        dtSessions = Vars.gblDBConnector.GetDataTable("Select Sessions.Name as SessName,Classifications.Code as ClassName, Hours, Start,Finish,Cost, Sessions.SessionsGuid, Classifications.TypeOfCare from Sessions,Classifications  where Classifications.ClassificationsGUID = Sessions.ClassGUID and Classifications.TypeID = " & 1 & "  Order By Classifications.Name, Sessions.Name ")
+        dtSessions = Vars.gblDBConnector.GetDataTable("Select Sessions.Name as SessName,Classifications.Code as ClassName, Hours, Start,Finish,Cost, Sessions.SessionsGuid, Classifications.TypeOfCare from Sessions,Classifications  where Classifications.ClassificationsGUID = Sessions.ClassGUID and Classifications.TypeID = " & TypeOfClassification.ClassType & "  Order By Classifications.Name, Sessions.Name ")
         dtSessions.TableName = "SessionsTable"
         dtSessions.Columns.Add("SessionName", GetType(String))
         For Each r As DataRow In dtSessions.Rows
@@ -264,7 +264,7 @@ Public Class frmWaitingListEntry
 
     Private Sub LoadPriorityCombo()
 
-        dtPriorityCombo = Vars.gblDBConnector.GetDataTable("SELECT ClassificationsGuid, Name as PriorityName FROM Classifications WHERE TypeID = " & 10 & " ORDER BY Code")
+        dtPriorityCombo = Vars.gblDBConnector.GetDataTable("SELECT ClassificationsGuid, Name as PriorityName FROM Classifications WHERE TypeID = " & TypeOfClassification.WaitingListPriorityType & " ORDER BY Code")
         dtNewPriority = dtPriorityCombo.NewRow()
         dtPriorityCombo.Rows.InsertAt(dtNewPriority, 0)
 

@@ -11,7 +11,7 @@ Public Class frmWaitingListReport
     Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
         MyBase.OnLoad(e)
         'Populate class listing
-        Dim dtbClasses As DataTable = gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & 1 & " order by Name")
+        Dim dtbClasses As DataTable = gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & TypeOfClassification.ClassType & " order by Name")
         dtbClasses.TableName = "Class"
         ReportData.Tables.Add(dtbClasses)
         ' Binding to the DataTable makes each selected item a DataRowView, which the print code
@@ -19,7 +19,7 @@ Public Class frmWaitingListReport
         lbClasses.DataSource = dtbClasses
         lbClasses.DisplayMember = "Name"
         'Add priority codes
-        Dim dtbPriorities As DataTable = gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & 10 & " order by Name")
+        Dim dtbPriorities As DataTable = gblDBConnector.GetDataTable("select * from Classifications where TypeID = " & TypeOfClassification.WaitingListPriorityType & " order by Name")
         dtbPriorities.TableName = "Priorities"
         ReportData.Tables.Add(dtbPriorities)
 
