@@ -401,7 +401,7 @@ Partial Public Class frmFileCleanup
                 " (AccountTransactions INNER JOIN  " &
                 " Sessions ON AccountTransactions.EntryGuid = Sessions.SessionsGUID)  " &
                 " ON Classifications.ClassificationsGUID = Sessions.ClassGUID  " &
-                " Where EntryType = " & 2
+                " Where EntryType = " & EntryTypes.Fees
         Dim sessionsData As DataTable = gblDBConnector.GetDataTable(sessionSQL)
         Using cn = New OleDbConnection(gblConnectionString),
               da = New OleDbDataAdapter(

@@ -281,7 +281,7 @@ $"Select Distinct t.*
         Dim dtResults As DataTable = Vars.gblDBConnector.GetDataTable(sql)
 
         ' Ordered by TransDate so LastOrDefault below picks each child's latest EntryType 2 date.
-        Dim sqlStatement As String = "select TransDate, ChildGuid  from AccountTransactions where EntryType = " & 2 & " order by TransDate"
+        Dim sqlStatement As String = "select TransDate, ChildGuid  from AccountTransactions where EntryType = " & EntryTypes.Fees & " order by TransDate"
         accountTransactions = Vars.gblDBConnector.GetDataTable(sqlStatement)
 
 
