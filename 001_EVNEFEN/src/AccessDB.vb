@@ -426,9 +426,10 @@ Public Class AccessDB
             AddField("ModifiedBy", tblName, ColType.Text, False, 50, False, False, False)
 
         Catch ex As Exception
-            ' Any failure, including one already shown and rethrown above, ends here, and the
-            ' caller sees no exception.
+            ' Any failure, including one already shown and rethrown above, is reported here and
+            ' rethrown to the caller.
             MsgBox("Database needs to be opened Exclusively ", MsgBoxStyle.OkOnly, "DB Error ")
+            Throw
 
         End Try
     End Sub
@@ -485,13 +486,14 @@ Public Class AccessDB
             End Try
             ' This runs only after db and ws are closed, because AddField opens the same file
             ' exclusively with its own handle.
-            AddField("ModifiedOn", tblName, ColType.Date, False, 0, False, False, False)
-            AddField("ModifiedBy", tblName, ColType.Text, False, 50, False, False, False)
+            AddField(dbPath, "ModifiedOn", tblName, ColType.Date, False, 0, False, False, False)
+            AddField(dbPath, "ModifiedBy", tblName, ColType.Text, False, 50, False, False, False)
 
         Catch ex As Exception
-            ' Any failure, including one already shown and rethrown above, ends here, and the
-            ' caller sees no exception.
+            ' Any failure, including one already shown and rethrown above, is reported here and
+            ' rethrown to the caller.
             MsgBox("Database needs to be opened Exclusively ", MsgBoxStyle.OkOnly, "DB Error ")
+            Throw
 
         End Try
     End Sub
@@ -553,6 +555,7 @@ Public Class AccessDB
                         isFixed As Boolean, size As Integer, Required As Boolean, Indexed As Boolean, IsUnique As Boolean)
         Dim ws As DAO.Workspace = DirectCast(Microsoft.VisualBasic.Interaction.CreateObject(EngineName, ""), DAO.DBEngine).Workspaces(0)
         Dim db As DAO.Database = ws.OpenDatabase(dbPath, True)
+        Try
 
         Dim colType As DAO.DataTypeEnum
         Select Case vcolType
@@ -642,18 +645,20 @@ Public Class AccessDB
                 End If
             End With
         End If
+        Finally
         db.Close()
         ws.Close()
-
+        End Try
     End Sub
 
     ''' <summary>
-    ''' Drops a column, then the index named after it, which is how AddField names indexes. A
-    ''' missing column is a no-op, and a failed field delete is ignored.
+    ''' Drops the index named after a column, which is how AddField names indexes, then the column.
+    ''' A missing column is a no-op, and a failed field delete is rethrown.
     ''' </summary>
     Public Sub DeleteField(dbPath As String, colName As String, tblName As String)
         Dim ws As DAO.Workspace = DirectCast(Microsoft.VisualBasic.Interaction.CreateObject(EngineName, ""), DAO.DBEngine).Workspaces(0)
         Dim db As DAO.Database = ws.OpenDatabase(dbPath, True)
+        Try
 
 
         Dim t As DAO.TableDef = Nothing
@@ -676,13 +681,6 @@ Public Class AccessDB
 
         If f IsNot Nothing Then
 
-            Try
-
-                t.Fields.Delete(colName)
-
-            Catch ex As Exception
-
-            End Try
             Dim i As DAO.Index = Nothing
             Try
                 i = t.Indexes(colName)
@@ -692,10 +690,19 @@ Public Class AccessDB
             If i IsNot Nothing Then
                 t.Indexes.Delete(i.Name)
             End If
+            Try
+
+                t.Fields.Delete(colName)
+
+            Catch ex As Exception
+                Throw
+            End Try
 
         End If
+        Finally
         db.Close()
         ws.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -723,7 +730,7 @@ Public Class AccessDB
                 End Try
             Catch ex As Exception
                 MsgBox("Database needs to be opened Exclusively ", MsgBoxStyle.OkOnly, "DB Error ")
-
+                Throw
             End Try
         End If
 
@@ -800,13 +807,12 @@ Public Class AccessDB
         End If
         cmd.Connection = conn
         Try
-            Return cmd.ExecuteReader()
+            Return cmd.ExecuteReader(If(local, CommandBehavior.CloseConnection, CommandBehavior.Default))
         Catch ex As Exception
-            Throw
-        Finally
             If local Then
                 conn.Close()
             End If
+            Throw
         End Try
     End Function
 
@@ -820,13 +826,12 @@ Public Class AccessDB
         End If
         Dim cmd As New OleDbCommand(str, DirectCast(conn, OleDbConnection))
         Try
-            Return cmd.ExecuteReader()
+            Return cmd.ExecuteReader(If(local, CommandBehavior.CloseConnection, CommandBehavior.Default))
         Catch ex As Exception
-            Throw
-        Finally
             If local Then
                 conn.Close()
             End If
+            Throw
         End Try
     End Function
 
