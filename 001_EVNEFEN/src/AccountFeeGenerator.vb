@@ -58,8 +58,8 @@ Public Class AccountFeeGenerator
     ''' <summary>
     ''' Generates or removes session fees for one child and one week, only on rows whose TransDate
     ''' falls on a weekday whose property is set. With no weekday set, no transaction is touched,
-    ''' but the follow-up steps, summary and LastDay update still run. FeesGenerated accumulates
-    ''' across calls: generating adds the new amounts and removing subtracts the stored ones.
+    ''' but the follow-up steps and summary still run. FeesGenerated accumulates across calls:
+    ''' generating adds the new amounts and removing subtracts the stored ones of generated fees.
     ''' </summary>
     Public Sub GenerateFeesFor(ChildGUID As Guid, FamilyGUID As Guid, strYearWeek As String, Optional ByRef strComment As String = "", Optional ByRef strProgressComment As String = "", Optional ProcessEvent As String = "", Optional ByRef FeesGenerated As Decimal = 0)
         Dim myDayOfWeeks As New List(Of DayOfWeek)
@@ -212,8 +212,8 @@ Public Class AccountFeeGenerator
                             RaiseProgressMessage(strProgressComment)
                             Continue For
                         End If
+                        If dr("FeeGenerated") = True Then FeesGenerated = FeesGenerated - (decNewSessionCost + decNewExcursionCost)
                         dr("FeeGenerated") = False
-                        FeesGenerated = FeesGenerated - (decNewSessionCost + decNewExcursionCost)
                     ElseIf dr("FeeGenerated") = False And (ProcessEvent = "Generate" Or strComment = "Single Generate") Then
                         ' Get Rates...
 
@@ -278,7 +278,9 @@ Public Class AccountFeeGenerator
         daAccountSummary.Update(dsAccountSummary.Tables("AccountSummary_Table"))
         dsAccountSummary.AcceptChanges()
 
-        Vars.gblDBConnector.ExecuteNonQuery(String.Format("Update Children Set LastDay = {0} Where ChildrenGuid = '{1}'", SqlDate(dtDate), ChildGUID))
+        If dtDate <> Nothing Then
+            Vars.gblDBConnector.ExecuteNonQuery(String.Format("Update Children Set LastDay = {0} Where ChildrenGuid = '{1}' And (LastDay Is Null Or LastDay < {0})", SqlDate(dtDate), ChildGUID))
+        End If
     End Sub
 
     ''' <summary>
@@ -349,9 +351,9 @@ Public Class AccountFeeGenerator
         daAccountSummary.Fill(dtAccountSummary)
         dsAccountSummary.Tables.Add(dtAccountSummary)
 
-        ' The key on ChildGUID and YearWeek matches the filter of the select, which can return at
-        ' most one row per pair.
-        dtAccountSummary.PrimaryKey = {dtAccountSummary.Columns("ChildGUID"), dtAccountSummary.Columns("YearWeek")}
+        ' The key on ChildGUID and YearWeek matches the filter of the select. It is set only when
+        ' the select returned at most one row, as duplicated summaries for a week can exist.
+        If dtAccountSummary.Rows.Count <= 1 Then dtAccountSummary.PrimaryKey = {dtAccountSummary.Columns("ChildGUID"), dtAccountSummary.Columns("YearWeek")}
 
         Dim drAccountSummary As DataRow
 
