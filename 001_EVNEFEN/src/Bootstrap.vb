@@ -220,11 +220,11 @@ Public Class Bootstrap
         'Email services
         RegisterEmailServices()
 
-        'Execute startup processes
-        Await ExecuteStartupProcesses()
-
         'register dependency injection
         RegisterDependencyInjection()
+
+        'Execute startup processes
+        Await ExecuteStartupProcesses()
 
     End Function
 
