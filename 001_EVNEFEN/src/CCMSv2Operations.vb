@@ -142,7 +142,7 @@ Public Class CCMSv2Operations
                 For Each iSCaseClaimItem In oISCaseClaimResults.ListOfISCaseClaims.ISCaseClaim
                     ' filter just the week ending we want. 
 
-                    If iSCaseClaimItem.WeekEnding = WeekEndingDate.Date Then
+                    If WeekEndingDate = Date.MinValue OrElse iSCaseClaimItem.WeekEnding = WeekEndingDate.Date Then
                         SyncProcessISCaseClaim(dt, iSCaseClaimItem)
                     End If
                 Next
@@ -258,6 +258,7 @@ Public Class CCMSv2Operations
         ' Create connection to database.
         myC = New OleDb.OleDbConnection(modPublicVars.gblConnectionString)
         myC.Open()
+        Try
 
         Dim iCount As Integer = 0
 
@@ -329,6 +330,9 @@ Public Class CCMSv2Operations
             ' messages.
             MsgBox("No New Messages ", MsgBoxStyle.Information, "Messages")
         End If
+        Finally
+            myC.Dispose()
+        End Try
 
     End Function
 
@@ -365,6 +369,7 @@ Public Class CCMSv2Operations
         ' Create connection to database.
         myC = New OleDb.OleDbConnection(modPublicVars.gblConnectionString)
         myC.Open()
+        Try
 
         Dim iCount As Integer = 0
 
@@ -423,6 +428,9 @@ Public Class CCMSv2Operations
         Else
             MsgBox("No New Messages ", MsgBoxStyle.Information, TOC)
         End If
+        Finally
+            myC.Dispose()
+        End Try
 
     End Function
 
