@@ -135,11 +135,12 @@ Public Class CCSEntitlementClient
                 End Using
             End Using
 
-            ' A failed enrolment save is only reported, and the method still returns True.
+            ' A failed enrolment save is reported, and the method returns False.
             Try
                 DatabaseUtils.UpdateTableData(dtEnrolments, "CCSEnrolments", Nothing)
             Catch ex As Exception
                 progressAction?.Invoke($"Fail to update the CCS Enrolments: {ex.Message}")
+                Return False
             End Try
 
             Return True

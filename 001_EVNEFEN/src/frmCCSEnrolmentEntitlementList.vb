@@ -21,8 +21,9 @@ Public Class frmCCSEnrolmentEntitlementList
         pnTop.Enabled = False
         UseWaitCursor = True
         Try
-            Await New CCSEntitlementClient().SynchroniseChildrenEntitlements(Sub(message) lblProgress.Text = message)
-            lblProgress.Text = "Entitlements updated."
+            If Await New CCSEntitlementClient().SynchroniseChildrenEntitlements(Sub(message) lblProgress.Text = message) Then
+                lblProgress.Text = "Entitlements updated."
+            End If
             LoadEnrolments()
         Catch ex As Exception
             Me.ShowErrorMessage(ex, "Unsuccessful")
