@@ -469,19 +469,18 @@ Public Class CCSReportHelpers
             Dim dtStart As Date = subsidy.SessionReportStartDate
             Dim yearWeek As String = clsYearWeekDates.GetYWFromDate(dtStart)
 
-            ' Local rows for this enrolment and week are deleted before the child lookup. An
-            ' enrolment with no active child here loses its stored row and gets nothing in its
-            ' place.
-            For Each existingRow In dtSessionSubsidy.Select($"EnrolmentId = '{EscapeQuotes(subsidy.EnrolmentId)}' And YearWeek = '{yearWeek}'")
-                existingRow.Delete()
-            Next
-
             Dim rowChild As DataRow = dtChildrenEnrolments.Select($"EnrolmentId = '{EscapeQuotes(subsidy.EnrolmentId)}'").FirstOrDefault()
 
             If rowChild Is Nothing Then
                 progressUpdate($"Could not find child for enrolment {subsidy.EnrolmentId}.")
                 Continue For
             End If
+
+            ' Local rows for this enrolment and week are deleted after the child lookup. An
+            ' enrolment with no active child here keeps its stored row.
+            For Each existingRow In dtSessionSubsidy.Select($"EnrolmentId = '{EscapeQuotes(subsidy.EnrolmentId)}' And YearWeek = '{yearWeek}'")
+                existingRow.Delete()
+            Next
 
             progressUpdate($"Sync session of care for {subsidy.EnrolmentId} {yearWeek}")
 
@@ -569,10 +568,10 @@ Public Class CCSReportHelpers
 
                 ' Amounts are split by recipient, SERVIC or INDIVI. CCSAmount and ACCSAmount store
                 ' the totals for both recipients.
-                Dim ccsAmountService = sessionSubsidyCareDate.Entitlements.Where(Function(s) s.Type = "CCS" AndAlso s.Recipient = "SERVIC").Sum(Function(s) s.Amount)
-                Dim accsAmountService = sessionSubsidyCareDate.Entitlements.Where(Function(s) s.Type = "ACCS" AndAlso s.Recipient = "SERVIC").Sum(Function(s) s.Amount)
-                Dim ccsAmountIndividual = sessionSubsidyCareDate.Entitlements.Where(Function(s) s.Type = "CCS" AndAlso s.Recipient = "INDIVI").Sum(Function(s) s.Amount)
-                Dim accsAmountIndividual = sessionSubsidyCareDate.Entitlements.Where(Function(s) s.Type = "ACCS" AndAlso s.Recipient = "INDIVI").Sum(Function(s) s.Amount)
+                Dim ccsAmountService = If(sessionSubsidyCareDate Is Nothing, 0, sessionSubsidyCareDate.Entitlements.Where(Function(s) s.Type = "CCS" AndAlso s.Recipient = "SERVIC").Sum(Function(s) s.Amount))
+                Dim accsAmountService = If(sessionSubsidyCareDate Is Nothing, 0, sessionSubsidyCareDate.Entitlements.Where(Function(s) s.Type = "ACCS" AndAlso s.Recipient = "SERVIC").Sum(Function(s) s.Amount))
+                Dim ccsAmountIndividual = If(sessionSubsidyCareDate Is Nothing, 0, sessionSubsidyCareDate.Entitlements.Where(Function(s) s.Type = "CCS" AndAlso s.Recipient = "INDIVI").Sum(Function(s) s.Amount))
+                Dim accsAmountIndividual = If(sessionSubsidyCareDate Is Nothing, 0, sessionSubsidyCareDate.Entitlements.Where(Function(s) s.Type = "ACCS" AndAlso s.Recipient = "INDIVI").Sum(Function(s) s.Amount))
                 row("CCSAmountService") = ccsAmountService
                 row("ACCSAmountService") = accsAmountService
                 row("CCSAmountIndividual") = ccsAmountIndividual
@@ -819,8 +818,8 @@ Public Class CCSReportHelpers
                     sSessionSummary.ActualFeeCharged = CDbl(sessionReportCareDate.AmountCharged + sessionReportCareDate.OtherSubsidies.Sum(Function(o) o.AmountCharged))
                     sSessionSummary.HourlySessionFee = sSessionSummary.ActualFeeCharged / sSessionSummary.SessionHours
                     sSessionSummary.Description = sessionReportCareDate.SessionFeeDescription?.Split("@").FirstOrDefault()
-                    sSessionSummary.ChildCareSubsidyAmount = CDbl(sessionSubsidyCareDate.Entitlements.Where(Function(s) s.Type = "CCS").Sum(Function(s) s.Amount))
-                    sSessionSummary.AdditionalCCSAmount = CDbl(sessionSubsidyCareDate.Entitlements.Where(Function(s) s.Type = "ACCS").Sum(Function(s) s.Amount))
+                    sSessionSummary.ChildCareSubsidyAmount = CDbl(If(sessionSubsidyCareDate Is Nothing, 0, sessionSubsidyCareDate.Entitlements.Where(Function(s) s.Type = "CCS").Sum(Function(s) s.Amount)))
+                    sSessionSummary.AdditionalCCSAmount = CDbl(If(sessionSubsidyCareDate Is Nothing, 0, sessionSubsidyCareDate.Entitlements.Where(Function(s) s.Type = "ACCS").Sum(Function(s) s.Amount)))
                     sSessionSummary.ActualFeeLessSubsidyPaid = sSessionSummary.ActualFeeCharged - sSessionSummary.ChildCareSubsidyAmount - sSessionSummary.AdditionalCCSAmount
                     subsidyEntitlement.SessionsSummary.Add(sSessionSummary)
 
