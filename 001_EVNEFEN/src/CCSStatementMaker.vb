@@ -97,9 +97,9 @@ Public Class CCSStatementMaker
         ' Rows(0) throws if the family is missing. The right join keeps a family without a suburb,
         ' and its address fields then print blank.
         dr = gblDBConnector.GetDataTable(SQLFamily).Rows(0)
-        GuardiansName = String.Format("{0}", dr("GuardiansSurname")).Replace("'", "''") & " " _
-            & String.Format("{0}", dr("GuardiansFirstName")).Replace("'", "''")
-        GuardiansStreet = String.Format("{0}", dr("GuardiansStreet")).Replace("'", "''")
+        GuardiansName = String.Format("{0}", dr("GuardiansSurname")) & " " _
+            & String.Format("{0}", dr("GuardiansFirstName"))
+        GuardiansStreet = String.Format("{0}", dr("GuardiansStreet"))
         GuardiansSuburb = String.Format("{0}", dr("Suburb")) & "  " _
             & String.Format("{0}", dr("State")) & "  " _
             & String.Format("{0}", dr("PostCode"))
@@ -139,7 +139,7 @@ Public Class CCSStatementMaker
           SQLFamily = " Select * from AccountTransactions Where  " _
               & "(EntryType <> " & EntryTypes.Fees & " " _
               & "Or (FeeGenerated=-1 And EntryType= " & EntryTypes.Fees & ") )  " _
-              & " And  TransDate between #" & startDate.ToString("MM/dd/yyyy") & "# And #" & endDate.ToString("MM/dd/yyyy") & "# " _
+              & " And  TransDate between #" & startDate.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "# And #" & endDate.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "# " _
               & "And  ChildGUID  = '" & ChildsID & "'" _
               & " Order By TransDate "
           Dim dtTransactions = gblDBConnector.GetDataTable(SQLFamily)
@@ -154,7 +154,7 @@ Public Class CCSStatementMaker
             FamilyBalance += BalForward
             ' Every family has one opening row per child, dated at the first Monday. Its balance
             ' column is the brought-forward amount, and FamilyBalance already includes it.
-            AddRowInfo(startDate, "Opening Balance", WasAbsent, 0, 0, 0, 0, BalForward,
+            AddRowInfo(startDate, "Opening Balance", "", 0, 0, 0, 0, BalForward,
                        GuardiansName, GuardiansStreet, GuardiansSuburb, FirstChildBondDisplay,
                        FirstChildAbsencesDisplay, ChildsName, GuardiansBpay, FamilyBalance)
             Dim CCSHours As Decimal = 0
