@@ -41,10 +41,10 @@ Public MustInherit Class CentreSettingsManager
         If CInt(Vars.gblDBConnector.GetSQLValue($"Select Count(*) From CentreSettings Where `SettingsKey` = '{key?.EscapeToSql()}'")) = 0 Then
             Vars.gblDBConnector.ExecuteNonQuery($"Insert Into CentreSettings (CentreSettingsGuid, CentreGuid, SettingsKey, SettingsValue) Values ('{Guid.NewGuid.ToString()}','{clsCentreDetails.CentreGUID}', '{key?.EscapeToSql()}', '{value?.ToString.EscapeToSql()}')")
             ' The cache keeps the original object, while the database stores its string form.
-            _allSettings.Add(key, value)
+            If _allSettings IsNot Nothing Then _allSettings.Add(key, value)
         Else
             Vars.gblDBConnector.ExecuteNonQuery($"Update CentreSettings Set SettingsValue = '{value?.ToString.EscapeToSql()}' Where SettingsKey = '{key?.EscapeToSql()}'")
-            _allSettings(key) = value
+            If _allSettings IsNot Nothing Then _allSettings(key) = value
         End If
     End Sub
 
