@@ -46,9 +46,9 @@ Public Class CtrlAbsencesRollSelection
     End Sub
 
     Public Sub Print() Implements IPrint.Print
-        ' Only the length is checked here; the validity check and the table choice come from the
-        ' last TextChanged.
-        If Len(txtWeekNo.Text) <> 4 Then
+        ' TextChanged sets SelectedWeek only for a valid week, so a mismatch means the week was not
+        ' accepted; the table choice comes from the last TextChanged.
+        If Len(txtWeekNo.Text) <> 4 OrElse SelectedWeek <> txtWeekNo.Text Then
             MsgBox("Hey - Dont forget to enter a valid week number.", , "Week Number 1st")
             Exit Sub
         End If
@@ -61,11 +61,13 @@ Public Class CtrlAbsencesRollSelection
         SelectedWeek = txtWeekNo.Text
         ' isNewTransactionsTable was set when the week was typed, so it always matches the week in
         ' txtWeekNo.
+        dtReportDataTable = Nothing
         If isNewTransactionsTable Then
             CreateReportDataAccount()
         Else
             CreateReportData()
         End If
+        If dtReportDataTable Is Nothing Then Exit Sub
         Dim rptDocument As CrystalDecisions.CrystalReports.Engine.ReportDocument = New crtAbsencedRoll
         rptDocument.SetDataSource(dtReportDataTable)
         ' Formula text must be a Crystal string literal, so it is wrapped in single quotes with
@@ -145,6 +147,10 @@ Public Class CtrlAbsencesRollSelection
         Dim strClassesCriteria As String = ""
         Dim strOrderBy As String = ""
         If chkByClass.Checked Then
+            If Me.lbClasses.SelectedItems.Count = 0 Then
+                MsgBox("Please select at least one class")
+                Exit Sub
+            End If
             For Each drvClasses As DataRowView In Me.lbClasses.SelectedItems
                 ' The newer tables link classes by GUID, so each value is quoted; the older path
                 ' uses numeric IDs without quotes.
@@ -282,6 +288,10 @@ Public Class CtrlAbsencesRollSelection
         Dim strClassesCriteria As String = ""
         Dim strOrderBy As String = ""
         If chkByClass.Checked Then
+            If Me.lbClasses.SelectedItems.Count = 0 Then
+                MsgBox("Please select at least one class")
+                Exit Sub
+            End If
             For Each drvClasses As DataRowView In Me.lbClasses.SelectedItems
                 strClassesCriteria &= drvClasses.Item("ID") & ","
             Next

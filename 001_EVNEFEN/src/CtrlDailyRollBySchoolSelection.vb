@@ -64,8 +64,8 @@ Public Class CtrlDailyRollBySchoolSelection : Implements IPrint
     Public Sub Print() Implements IPrint.Print
 
         ' A week number is accepted only at exactly four characters. SelectedWeek is filled in
-        ' separately, by txtWeekNo_TextChanged.
-        If Len(txtWeekNo.Text) <> 4 Then
+        ' separately, by txtWeekNo_TextChanged, and stays empty for a week it refused.
+        If Len(txtWeekNo.Text) <> 4 Or SelectedWeek = "" Then
             MsgBox("Hey - Dont forget to enter a valid week number.", MsgBoxStyle.OkOnly, "Week Number 1st")
             Exit Sub
         End If

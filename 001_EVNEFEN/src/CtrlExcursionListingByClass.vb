@@ -47,8 +47,9 @@ Public Class CtrlExcursionListingByClass
     End Sub
 
     Public Sub Print() Implements IPrint.Print
-        ' Only the length is checked here. The week itself is validated when the text changes.
-        If Len(txtWeekNo.Text) <> 4 Then
+        ' The week itself is validated when the text changes, which leaves SelectedWeek empty
+        ' for a week it refused.
+        If Len(txtWeekNo.Text) <> 4 Or SelectedWeek = "" Then
             MsgBox("Hey - Dont forget to enter a valid week number.", MsgBoxStyle.OkOnly, "Week Number 1st")
             Exit Sub
         End If

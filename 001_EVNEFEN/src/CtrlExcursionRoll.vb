@@ -186,8 +186,8 @@ Public Class CtrlExcursionRoll
 
     Public Sub Print() Implements IPrint.Print
         ' Exactly four characters are required, although TextChanged accepts any length over
-        ' three.
-        If Len(txtWeekNo.Text) <> 4 Then
+        ' three, and the week must be valid.
+        If Len(txtWeekNo.Text) <> 4 Or Not clsYearWeekDates.ValidateYearWeek(txtWeekNo.Text) Then
             MsgBox("Hey - Dont forget to enter a valid week number.", MsgBoxStyle.OkOnly, "Week Number 1st")
             Return
         End If
