@@ -41,10 +41,15 @@ Public Class CtrlBookingsSelection
 
     Public Sub Print() Implements IPrint.Print
 
-        ' Only the length is checked here. Week validity is checked in txtWeekNo_TextChanged,
-        ' which leaves SelectedWeek empty when ValidateYearWeek fails.
-        If Len(txtWeekNo.Text) <> 4 Then
+        ' Week validity is checked in txtWeekNo_TextChanged, which leaves SelectedWeek empty when
+        ' ValidateYearWeek fails.
+        If Len(txtWeekNo.Text) <> 4 Or SelectedWeek = "" Then
             MsgBox("Hey - Dont forget to enter a valid week number.", , "Week Number 1st")
+            Exit Sub
+        End If
+
+        If lbClasses.SelectedItems.Count = 0 Then
+            MsgBox("Please select at least one class.", , "Classes")
             Exit Sub
         End If
 
