@@ -244,10 +244,10 @@ Public Class CtrlDailyRollSelection : Implements IPrint
             End If
 
             Try
-                ' DayOfWeekNo uses 1=Sun..7=Sat, so subtracting 2 gives the offset from Monday.
-                ' For example, 4 (Wed) gives dtMon + 2 and 1 (Sun) gives dtMon - 1. If formatting
+                ' DayOfWeekNo uses 1=Sun..7=Sat, so (n + 5) Mod 7 gives the offset from Monday.
+                ' For example, 4 (Wed) gives dtMon + 2 and 1 (Sun) gives dtMon + 6. If formatting
                 ' fails, mydayString keeps the previous row's text.
-                mydayString = Format(DateAdd(DateInterval.Day, NumCheck(row.Item("DayOfWeekNo")) - 2, dtMon), "ddd,  dd MMM  yyyy")
+                mydayString = Format(DateAdd(DateInterval.Day, (NumCheck(row.Item("DayOfWeekNo")) + 5) Mod 7, dtMon), "ddd,  dd MMM  yyyy")
             Catch ex As Exception
             End Try
             ' Absence is taken from the session type text in this path. The AccountTransactions
@@ -567,7 +567,7 @@ Public Class CtrlDailyRollSelection : Implements IPrint
         'Routine to print daily roll
 
         'Check week number
-        If Len(txtWeekNo.Text) <> 4 Then
+        If Len(txtWeekNo.Text) <> 4 Or SelectedWeek = "" Then
             MsgBox("Hey - Dont forget to enter a valid week number.", 0, "Week Number 1st")
             Exit Sub
         End If
@@ -657,7 +657,7 @@ Public Class CtrlDailyRollSelection : Implements IPrint
                 ' Visible columns are separated by a 56-unit gap.
                 Heading11.Width = Width1 * 55.8
                 Heading12.Width = Width1 * 55.8
-                rptUsed.DataDefinition.FormulaFields("Heading1").Text = "'" & dbNullCheck(row(0).Item("Heading1").ToString) & "'"
+                rptUsed.DataDefinition.FormulaFields("Heading1").Text = "'" & dbNullCheck(row(0).Item("Heading1").ToString).Replace("'", "''") & "'"
             End If
 
             Dim Heading21 As FieldObject = myreportSection.ReportObjects("Heading21")
@@ -679,7 +679,7 @@ Public Class CtrlDailyRollSelection : Implements IPrint
                 Heading22.Width = Width2 * 55.8
                 Heading21.Left = Heading11.Left + Heading11.Width + 56
                 Heading22.Left = Heading11.Left + Heading11.Width + 56
-                rptUsed.DataDefinition.FormulaFields("Heading2").Text = "'" & dbNullCheck(row(0).Item("Heading2").ToString) & "'"
+                rptUsed.DataDefinition.FormulaFields("Heading2").Text = "'" & dbNullCheck(row(0).Item("Heading2").ToString).Replace("'", "''") & "'"
             End If
 
 
@@ -699,7 +699,7 @@ Public Class CtrlDailyRollSelection : Implements IPrint
                 Heading32.Width = Width3 * 55.8
                 Heading31.Left = Heading21.Left + Heading21.Width + 56
                 Heading32.Left = Heading21.Left + Heading21.Width + 56
-                rptUsed.DataDefinition.FormulaFields("Heading3").Text = "'" & dbNullCheck(row(0).Item("Heading3").ToString) & "'"
+                rptUsed.DataDefinition.FormulaFields("Heading3").Text = "'" & dbNullCheck(row(0).Item("Heading3").ToString).Replace("'", "''") & "'"
             End If
 
 
@@ -719,7 +719,7 @@ Public Class CtrlDailyRollSelection : Implements IPrint
                 Heading42.Width = Width4 * 55.8
                 Heading41.Left = Heading31.Left + Heading31.Width + 56
                 Heading42.Left = Heading31.Left + Heading31.Width + 56
-                rptUsed.DataDefinition.FormulaFields("Heading4").Text = "'" & dbNullCheck(row(0).Item("Heading4").ToString) & "'"
+                rptUsed.DataDefinition.FormulaFields("Heading4").Text = "'" & dbNullCheck(row(0).Item("Heading4").ToString).Replace("'", "''") & "'"
             End If
 
             Dim Heading51 As FieldObject = myreportSection.ReportObjects("Heading51")
@@ -738,7 +738,7 @@ Public Class CtrlDailyRollSelection : Implements IPrint
                 Heading52.Width = Width5 * 55.8
                 Heading51.Left = Heading41.Left + Heading41.Width + 56
                 Heading52.Left = Heading41.Left + Heading41.Width + 56
-                rptUsed.DataDefinition.FormulaFields("Heading5").Text = "'" & dbNullCheck(row(0).Item("Heading5").ToString) & "'"
+                rptUsed.DataDefinition.FormulaFields("Heading5").Text = "'" & dbNullCheck(row(0).Item("Heading5").ToString).Replace("'", "''") & "'"
             End If
 
             Dim Heading61 As FieldObject = myreportSection.ReportObjects("Heading61")
@@ -757,7 +757,7 @@ Public Class CtrlDailyRollSelection : Implements IPrint
                 Heading62.Width = Width6 * 55.8
                 Heading61.Left = Heading51.Left + Heading51.Width + 56
                 Heading62.Left = Heading51.Left + Heading51.Width + 56
-                rptUsed.DataDefinition.FormulaFields("Heading6").Text = "'" & dbNullCheck(row(0).Item("Heading6").ToString) & "'"
+                rptUsed.DataDefinition.FormulaFields("Heading6").Text = "'" & dbNullCheck(row(0).Item("Heading6").ToString).Replace("'", "''") & "'"
             End If
 
             Dim Heading71 As FieldObject = myreportSection.ReportObjects("Heading71")
@@ -776,7 +776,7 @@ Public Class CtrlDailyRollSelection : Implements IPrint
                 Heading72.Width = Width7 * 55.8
                 Heading71.Left = Heading61.Left + Heading61.Width + 56
                 Heading72.Left = Heading61.Left + Heading61.Width + 56
-                rptUsed.DataDefinition.FormulaFields("Heading7").Text = "'" & dbNullCheck(row(0).Item("Heading7").ToString) & "'"
+                rptUsed.DataDefinition.FormulaFields("Heading7").Text = "'" & dbNullCheck(row(0).Item("Heading7").ToString).Replace("'", "''") & "'"
             End If
 
             Dim Heading81 As FieldObject = myreportSection.ReportObjects("Heading81")
@@ -795,7 +795,7 @@ Public Class CtrlDailyRollSelection : Implements IPrint
                 Heading82.Width = Width8 * 55.8
                 Heading81.Left = Heading71.Left + Heading71.Width + 56
                 Heading82.Left = Heading71.Left + Heading71.Width + 56
-                rptUsed.DataDefinition.FormulaFields("Heading8").Text = "'" & dbNullCheck(row(0).Item("Heading8").ToString) & "'"
+                rptUsed.DataDefinition.FormulaFields("Heading8").Text = "'" & dbNullCheck(row(0).Item("Heading8").ToString).Replace("'", "''") & "'"
             End If
 
 
@@ -810,6 +810,8 @@ Public Class CtrlDailyRollSelection : Implements IPrint
             Else
                 rptUsed.PrintOptions.PaperOrientation = CrystalDecisions.Shared.PaperOrientation.Landscape
             End If
+        ElseIf rdoPortrait.Checked Then
+            rptUsed.PrintOptions.PaperOrientation = CrystalDecisions.Shared.PaperOrientation.Portrait
         Else
             rptUsed.PrintOptions.PaperOrientation = CrystalDecisions.Shared.PaperOrientation.Landscape
         End If
