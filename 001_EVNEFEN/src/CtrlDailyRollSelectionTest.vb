@@ -17,8 +17,8 @@ Public Class CtrlDailyRollSelectionTest
     Dim MyUserSettings As clsUserDefaults
 
     Public Sub Print() Implements IPrint.Print
-        ' Only the length is checked here; validity is checked as the user types.
-        If Len(txtWeekNo.Text) <> 4 Then
+        ' Validity is checked as the user types, which leaves SelectedWeek empty for an invalid week.
+        If Len(txtWeekNo.Text) <> 4 Or SelectedWeek = "" Then
             MsgBox("Hey - Dont forget to enter a valid week number.", , "Week Number 1st")
             Exit Sub
         Else
@@ -191,9 +191,10 @@ Public Class CtrlDailyRollSelectionTest
 
 
             Try
-                ' DayOfWeekNo 2 lands on Monday here, so 4 gives Monday + 2, a Wednesday. If this
-                ' throws, DayDateString keeps the previous row's text, or "" on the first row.
-                DayDateString = Format(DateAdd(DateInterval.Day, NumCheck(TestDataRow("DayOfWeekNo")) - 2, ThisMondayDate), "ddd,  dd MMM  yyyy")
+                ' DayOfWeekNo uses 1=Sun..7=Sat, so (n + 5) Mod 7 gives the offset from Monday: 4 gives
+                ' Monday + 2, a Wednesday, and 1 (Sun) gives Monday + 6. If this throws,
+                ' DayDateString keeps the previous row's text, or "" on the first row.
+                DayDateString = Format(DateAdd(DateInterval.Day, (NumCheck(TestDataRow("DayOfWeekNo")) + 5) Mod 7, ThisMondayDate), "ddd,  dd MMM  yyyy")
             Catch ex As Exception
 
             End Try
@@ -235,12 +236,12 @@ Public Class CtrlDailyRollSelectionTest
 
         ' Then do fillers for each day - ROW - to even out the fill for each day of several lines.
         RowsPerLine = 6
-        ' This trailing fill always runs, even when the query returned nothing. With no rows the
-        ' count is 0, so 33 is capped to 6 and six filler rows with default date and empty class
-        ' name are added.
+        ' This trailing fill only adds rows when the query returned something. With no rows no
+        ' filler rows are added, so the table stays empty.
         FillerLinesNeeded = (RowHeight - LinesTotalledInRow Mod RowHeight)
 
         If FillerLinesNeeded > RowsPerLine Then FillerLinesNeeded = RowsPerLine
+        If dtReportDataTableTEST.Rows.Count = 0 Then FillerLinesNeeded = 0
         For count = 0 To FillerLinesNeeded - 1
             DailyRollReportData = dtReportDataTable.NewRow()
             DailyRollReportData.BookingDate = BookingDate
@@ -257,9 +258,8 @@ Public Class CtrlDailyRollSelectionTest
 
     Private Sub CreateReportDataAccount()
         Const cDateFormat As String = "ddd,  dd MMM  yyyy"
-        ' Every step of the build is inside this Try. On an error Print still goes on: if the
-        ' failure comes before the new table is created, it reuses the table it cleared at its
-        ' start.
+        ' Every step of the build is inside this Try. On an error the table is emptied, so Print
+        ' finds no rows and opens no report.
         Try
             Dim ThisMondayDate As Date = GetMondayDateFromYW(SelectedWeek)
             Dim DayDateString = ""
@@ -387,6 +387,7 @@ Public Class CtrlDailyRollSelectionTest
             FillerLinesNeeded = (RowHeight - LinesTotalledInRow Mod RowHeight)
 
             If FillerLinesNeeded > RowsPerLine Then FillerLinesNeeded = RowsPerLine
+            If dtReportDataTableTEST.Rows.Count = 0 Then FillerLinesNeeded = 0
             For count = 0 To FillerLinesNeeded - 1
                 DailyRollReportData = dtReportDataTable.NewRow()
                 DailyRollReportData.BookingDate = BookingDate
@@ -401,6 +402,7 @@ Public Class CtrlDailyRollSelectionTest
 
         Catch ex As Exception
             MsgBox(ex.Message)
+            If Not IsNothing(dtReportDataTable) Then dtReportDataTable.Clear()
         End Try
 
     End Sub
