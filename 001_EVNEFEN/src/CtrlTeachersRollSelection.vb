@@ -48,7 +48,7 @@ Public Class CtrlTeachersRollSelection
     Public Sub Print() Implements IPrint.Print
 
         ' Week numbers are four characters, as checked in txtWeekNo_TextChanged.
-        If Len(txtWeekNo.Text) <> 4 Then
+        If Len(txtWeekNo.Text) <> 4 Or SelectedWeek = "" Then
             MsgBox("Hey - Dont forget to enter a valid week number.", , "Week Number 1st")
             Exit Sub
         End If
@@ -64,6 +64,7 @@ Public Class CtrlTeachersRollSelection
         bSundaySelected = chkSunday.Checked
 
         SelectedWeek = txtWeekNo.Text
+        dtReportDataTable = Nothing
 
         ' isNewTransactionsTable is set in txtWeekNo_TextChanged according to the week entered.
         If isNewTransactionsTable = True Then
@@ -71,6 +72,7 @@ Public Class CtrlTeachersRollSelection
         Else
             CreateReportData()
         End If
+        If dtReportDataTable Is Nothing Then Exit Sub
 
         Dim crt As CrystalDecisions.CrystalReports.Engine.ReportDocument
         ' Any format other than "Teachers Roll" prints the food chart, and orientation is only
@@ -109,7 +111,7 @@ Public Class CtrlTeachersRollSelection
                         End If
                     End If
                     ' In automatic mode the PDF is written before the viewer opens.
-                    crt.ExportToDisk(CrystalDecisions.[Shared].ExportFormatType.PortableDocFormat, strReportFile)
+                    If strReportFile <> "" Then crt.ExportToDisk(CrystalDecisions.[Shared].ExportFormatType.PortableDocFormat, strReportFile)
                 End If
                 ' Shown modally and disposed once the viewer is closed.
                 Dim frmViewer As New frmReportsViewer(crt, strReportFormat)
@@ -117,6 +119,8 @@ Public Class CtrlTeachersRollSelection
                 frmViewer.Dispose()
             Catch ex As Exception
                 MsgBox(ex.Message)
+            Finally
+                crt.Dispose()
             End Try
         End If
 
@@ -209,6 +213,10 @@ Public Class CtrlTeachersRollSelection
             For Each ClassSelected As DataRowView In lbClasses.SelectedItems
                 sClassesFiltered &= "'" & ClassSelected("ClassificationsGUID") & "',"
             Next
+            If sClassesFiltered = "" Then
+                MsgBox("Please select at least one class")
+                Exit Sub
+            End If
             sClassesFiltered = " and ClassGUID in (" & sClassesFiltered.TrimEnd(",") & ")"
 
             ' DOB Desc lists the youngest children first within each day and class.
@@ -394,6 +402,10 @@ Public Class CtrlTeachersRollSelection
             For Each ClassSelected As DataRowView In lbClasses.SelectedItems
                 sClassesFiltered &= ClassSelected("ID") & ","
             Next
+            If sClassesFiltered = "" Then
+                MsgBox("Please select at least one class")
+                Exit Sub
+            End If
             sClassesFiltered = " and ClassID in (" & sClassesFiltered.TrimEnd(",") & ")"
 
             strOrderBy = " Order by Transactions.TransDate, Classifications.Name, Children.Surname, Children.Firstname"
@@ -452,9 +464,10 @@ Public Class CtrlTeachersRollSelection
                 End If
             End If
             Try
-                ' Turns the stored day number into a date, counting from the week's Monday. For
-                ' example, DayOfWeekNo 4 gives Monday + 2, which is Wednesday.
-                dtBookingDate = Format(DateAdd(DateInterval.Day, NumCheck(row("DayOfWeekNo")) - 2, dtKidsWeek), "ddd,  dd MMM  yyyy")
+                ' Turns the stored day number (1=Sun..7=Sat) into a date, counting from the week's
+                ' Monday. For example, DayOfWeekNo 4 gives Monday + 2, which is Wednesday, and 1
+                ' (Sun) gives Monday + 6.
+                dtBookingDate = Format(DateAdd(DateInterval.Day, (NumCheck(row("DayOfWeekNo")) + 5) Mod 7, dtKidsWeek), "ddd,  dd MMM  yyyy")
             Catch ex As Exception
             End Try
             drNewRow = dtReportDataTable.NewRow()
