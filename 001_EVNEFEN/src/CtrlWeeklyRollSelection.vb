@@ -50,9 +50,9 @@ Public Class CtrlWeeklyRollSelection
             Exit Sub
         End If
 
-        ' Only the length is checked here. The query uses SelectedWeek, which the week box handler
-        ' empties on each edit and sets again only after the text validates.
-        If Len(txtWeekNo.Text) <> 4 Then
+        ' The query uses SelectedWeek, which the week box handler empties on each edit and sets
+        ' again only after the text validates.
+        If Len(txtWeekNo.Text) <> 4 Or SelectedWeek = "" Then
             MsgBox("Hey - Dont forget to enter a valid week number.", , "Week Number 1st")
             Exit Sub
         End If
@@ -116,7 +116,7 @@ Public Class CtrlWeeklyRollSelection
     End Sub
 
     Private Sub PrintCheckListOnly()
-        If Len(txtWeekNo.Text) <> 4 Then
+        If Len(txtWeekNo.Text) <> 4 Or SelectedWeek = "" Or SelectedWeek2 = "" Then
             MsgBox("Hey - Dont forget to enter a valid week number.", , "Week Number ")
             Exit Sub
         End If
@@ -160,6 +160,7 @@ Public Class CtrlWeeklyRollSelection
         ' The week is cleared first, so partial or invalid text never leaves an earlier week
         ' selected.
         SelectedWeek = ""
+        isNewTransactionsTable = False
         ' Validation waits until four characters have been typed.
         If txtWeekNo.Text.Length > 3 Then
             If Not clsYearWeekDates.ValidateYearWeek(txtWeekNo.Text) Then
@@ -221,7 +222,7 @@ Public Class CtrlWeeklyRollSelection
         Dim MondaysDate As Date = GetMondayDateFromYW(txtWeekNo.Text)
         Dim WhereClause As String = ""
 
-        If chkAge.Checked Then
+        If chkAge.Checked AndAlso chkListFormat.Checked Then
             ' Sorting by age puts DOB ahead of class. Class names can then alternate from row to
             ' row, and every change runs the class-break code again. Padding is forced to 0 in
             ' list format, which is where the age option is shown.
