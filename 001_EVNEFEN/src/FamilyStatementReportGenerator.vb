@@ -75,7 +75,7 @@ Public MustInherit Class FamilyStatementReportGenerator
                                                                                yearWeekEnd,
                                                                                reportOptions))
                     Catch ex As Exception
-                        'Do-nothing
+                        Serilog.Log.Error(ex, "Entitlement for family {FamilyGuid} could not be built and is left out of the preview", familyDetails.FamilyGuid)
                     End Try
                 Next
 
