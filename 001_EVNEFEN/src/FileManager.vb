@@ -27,11 +27,12 @@ Public Class FileManager
     Private Sub ResolveRootFolder()
         Dim folder As String
         ' A rooted database path puts storage beside the database file, in a folder named after
-        ' the file without its extension; for example X:\Data\kindy.xml gives X:\Data\kindy.
+        ' the file without its extension; for example X:\Data\kindy.xml gives X:\Data\kindy. A file
+        ' with no extension has no such name beside it, so its own folder is used.
         If IO.Path.IsPathRooted(gblXMLDB.DatabaseLocation) Then
             ' For database network path
             Dim dbFile As New IO.FileInfo(gblXMLDB.DatabaseLocation)
-            folder = IO.Path.Combine(dbFile.DirectoryName, dbFile.Name.Replace(dbFile.Extension, ""))
+            folder = If(dbFile.Extension = "", dbFile.DirectoryName, IO.Path.Combine(dbFile.DirectoryName, IO.Path.GetFileNameWithoutExtension(dbFile.Name)))
         Else
 
             ' The root storage is in the %PROGRAMDATA%\KindyManager folder
