@@ -109,6 +109,8 @@ Public Class FrmRetrieveKMMessages
                 End With
             Next id
         End With
+        Me.KMMessagesTableAdapter.Update(Me.DsMessages.KMMessages)
+        Me.KMMessagesTableAdapter.Fill(Me.DsMessages.KMMessages)
         lblUpdatingMessage.Visible = False
     End Sub
 End Class

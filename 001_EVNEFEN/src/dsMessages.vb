@@ -1,3 +1,5 @@
+Imports System.Data.OleDb
+
 ''' <summary>Typed DataSet of the messages the maker posts to centres.</summary>
 Partial Public Class dsMessages
     Inherits TypedDataSetBase
@@ -80,6 +82,15 @@ Namespace dsMessagesTableAdapters
 
         Public Function Fill(dataTable As dsMessages.KMMessagesDataTable) As Integer
             Return FillTable(dataTable, "SELECT ID, MessageID, DatePosted, Category, Subject, Message, ExpiryDate, PCFrom, PCTo, HasBeenViewed FROM KMMessages ORDER BY DatePosted DESC")
+        End Function
+
+        Public Function Update(dataTable As dsMessages.KMMessagesDataTable) As Integer
+            Return UpdateTable(dataTable,
+                Command("INSERT INTO KMMessages (MessageID, DatePosted, Category, Subject, Message) VALUES (?, ?, ?, ?, ?)",
+                        Src("MessageID", OleDbType.VarWChar), Src("DatePosted", OleDbType.Date), Src("Category", OleDbType.VarWChar), Src("Subject", OleDbType.VarWChar), Src("Message", OleDbType.VarWChar)),
+                Command("UPDATE KMMessages SET MessageID = ?, DatePosted = ?, Category = ?, Subject = ?, Message = ? WHERE ID = ?",
+                        Src("MessageID", OleDbType.VarWChar), Src("DatePosted", OleDbType.Date), Src("Category", OleDbType.VarWChar), Src("Subject", OleDbType.VarWChar), Src("Message", OleDbType.VarWChar), Src("ID", OleDbType.Integer, DataRowVersion.Original)),
+                Command("DELETE FROM KMMessages WHERE ID = ?", Src("ID", OleDbType.Integer, DataRowVersion.Original)))
         End Function
     End Class
 End Namespace
