@@ -106,7 +106,7 @@ Public Class ImmunisationReport
             i += 1
         Next
 
-        If Trim(sqlClasses) = "" And PrintRange = "ALL" Then
+        If Trim(sqlClasses) = "" And PrintRange = "All" Then
             MsgBox("No Classes Selected", MsgBoxStyle.Exclamation, "Missing Something ?")
             Exit Sub
         End If
@@ -124,7 +124,7 @@ Public Class ImmunisationReport
                  " And Children.Visible = -1 and Classifications.ClassificationsGuid in (" & sqlClasses & ") ORDER BY [Surname]+' '+[Firstname] "
             Else
                 'This message applies to KindyManager V1.7
-                RSql = " SELECT DISTINCT [Surname]+' '+[Firstname] AS ChildName, Children.ID, Children.DOB, " & _
+                RSql = " SELECT DISTINCT [Surname]+' '+[Firstname] AS ChildName, Children.ID, Children.ChildrenGuid, Children.DOB, " & _
                  " Children.Visible, Children.ImmNotes, " & _
                  " BookingDetails.YearWeek, " & _
                  " Classifications.Name AS ClassName, Classifications.TypeID  " & _
@@ -164,7 +164,7 @@ Public Class ImmunisationReport
 
             ParentContactNo =
                 String.Format("Ph:({0})", ThisChildDetails.Select().FirstOrDefault()("GuardiansMobilePhone").ToString())
-            If ParentContactNo.Length < 3 Then
+            If ThisChildDetails.Select().FirstOrDefault()("GuardiansMobilePhone").ToString().Trim() = "" Then
                 ParentContactNo = String.Format("Ph:({0})", ThisChildDetails.Select().FirstOrDefault()("GuardiansHomePhone").ToString())
             End If
 
@@ -219,7 +219,7 @@ Public Class ImmunisationReport
                                     Else
                                         Try
                                             ' Age the Child is turning this week e.g.  24 Months
-                                            If IntMonthsOfAge > ag Then
+                                            If IntMonthsOfAge > CalcHeadingAgeInMonths(ag) Then
                                                 ' Add the Immunisation status from table Child_Immunisations
                                                 NewR(Age) = "No"
                                             End If
@@ -496,9 +496,9 @@ Public Class ImmunisationReport
         '1) Calculate raw number of month between the 2 dates         
         Dim dtOne As Date = New Date(inDate.Year, inDate.Month, inDate.Day)
         Dim dtTwo As Date = New Date(Today.Year, Today.Month, Today.Day)
-        Dim monthDiff As Integer = Math.Abs(dtTwo.Year - dtOne.Year)
-        Dim totalMonthDiff As Integer = (monthDiff * 12) + Math.Abs(dtTwo.Month - dtOne.Month)
-        Return "(" & Str(monthDiff) & "Yrs " & Str(Math.Abs(dtTwo.Month - dtOne.Month)) & "M)"
+        Dim totalMonthDiff As Integer = DateDiff(DateInterval.Month, dtOne, dtTwo)
+        Dim monthDiff As Integer = totalMonthDiff \ 12
+        Return "(" & Str(monthDiff) & "Yrs " & Str(totalMonthDiff Mod 12) & "M)"
 
     End Function
 
@@ -517,7 +517,7 @@ Public Class ImmunisationReport
         Dim IntegerVal As Integer
 
         If Integer.TryParse(Mid(NewString, 1, 2), IntegerVal) Then
-            If Mid(Trim(Mid(NewString, 3)), 1, 3) = "Y" Then
+            If Mid(Trim(Mid(NewString, 3)), 1, 1) = "Y" Then
                 IntegerVal = IntegerVal * 12
             End If
         ElseIf Integer.TryParse(Mid(NewString, 1, 1), IntegerVal) Then
