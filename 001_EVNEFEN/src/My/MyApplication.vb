@@ -109,7 +109,9 @@ Namespace My
                     '/////////////////////////////////////////////////////////////////
                 End If
             End If
-            CheckforUpdates(clsCentreDetails.DatabaseVersion)
+            If DBConnectionString <> "No" AndAlso Not e.Cancel Then
+                CheckforUpdates(clsCentreDetails.DatabaseVersion)
+            End If
         End Sub
         Private Sub CheckforUpdates(DBVersion As Decimal)
             Dim CheckVersion As Decimal = 7.15
@@ -137,7 +139,7 @@ Namespace My
             Dim MySet As New DataTable
             Dim Messages As DataTable
             Dim Message As DataRow
-            Dim MSQLConnection As OleDb.OleDbConnection
+            Dim MSQLConnection As OleDb.OleDbConnection = Nothing
             Dim cmdObj As OleDb.OleDbCommand
             gblMessagesFound = True
 
@@ -147,7 +149,7 @@ Namespace My
                 strSQL = "SELECT * FROM tblMessages"
                 strSQL &= " WHERE DatePosted Between '" & Format(Now.Date.AddDays(-6), "MM/dd/yyyy") & "' AND  '" & Format(Now.Date, "MM/dd/yyyy") & "'"
 
-                strSQL &= " AND tblMessages.Category = 'All' "
+                strSQL &= " AND (tblMessages.Category = 'All' "
 
                 Select Case clsCentreDetails.CentreType
                     Case 0
@@ -178,6 +180,7 @@ Namespace My
 
                 If clsCentreDetails.GroupCode > "" Then strSQL &= " OR (tblMessages.Category = 'Other'  AND tblMessages.GroupID    = '" & Replace(clsCentreDetails.GroupCode, "'", "''") & " ')"
                 If clsCentreDetails.PostCode > "" Then strSQL &= " OR (tblMessages.Category = 'Other'  AND '" & Replace(clsCentreDetails.PostCode, "'", "''") & "' Between tblMessages.PCFrom and tblMessages.PCTo )"
+                strSQL &= ")"
                 Messages = MyWS.GetMessages(strSQL).Tables(0)
 
                 For Each Message In Messages.Rows
@@ -190,7 +193,7 @@ Namespace My
 
                         If MySet.Rows.Count > 0 Then
                             strSQL = "UPDATE KMMessages SET Category = '" & Message.Item("Category").ToString.Replace("'", "''") & "'"
-                            strSQL &= ", DatePosted = '" & Message.Item("DatePosted") & "'"
+                            strSQL &= ", DatePosted = '" & Format(Message.Item("DatePosted"), "MM/dd/yyyy HH:mm:ss") & "'"
                             strSQL &= ", Subject = '" & Message.Item("Subject").ToString.Replace("'", "''") & "'"
                             strSQL &= ", Message = '" & Message.Item("Message").ToString.Replace("'", "''") & "'"
                             strSQL &= " WHERE MessageID = '" & Message.Item("MessageID").ToString.Replace("'", "''") & "'"
@@ -202,7 +205,7 @@ Namespace My
                             strSQL &= " VALUES("
                             strSQL &= "'" & Message.Item("MessageID").ToString.Replace("'", "''") & "'"                           'ID
                             strSQL &= ",'" & Message.Item("Category").ToString.Replace("'", "''") & "'"
-                            strSQL &= ",'" & Message.Item("DatePosted") & "'"
+                            strSQL &= ",'" & Format(Message.Item("DatePosted"), "MM/dd/yyyy HH:mm:ss") & "'"
                             strSQL &= ",'" & Message.Item("Subject").ToString.Replace("'", "''") & "'"   'Subject
                             strSQL &= ",'" & Message.Item("Message").ToString.Replace("'", "''") & "'"  'Message
                             strSQL &= ",'" & Message.Item("GroupID").ToString.Replace("'", "''") & "'"   'GroupID
@@ -210,7 +213,7 @@ Namespace My
                             If IsDBNull(Message.Item("ExpiryDate")) Then
                                 strSQL &= ",NULL"
                             Else
-                                strSQL &= ",'" & Message.Item("ExpiryDate") & "'"
+                                strSQL &= ",'" & Format(Message.Item("ExpiryDate"), "MM/dd/yyyy HH:mm:ss") & "'"
                             End If
                             strSQL &= ",'" & Message.Item("PCFrom").ToString.Trim.Replace("'", "''") & "'"
                             strSQL &= ",'" & Message.Item("PCTo").ToString.Trim.Replace("'", "''") & "'"
@@ -234,6 +237,8 @@ Namespace My
             Catch ex As Exception
                 MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Error While Trying to Open Messages")
                 gblMessagesFound = False
+            Finally
+                If MSQLConnection IsNot Nothing Then MSQLConnection.Dispose()
             End Try
         End Sub
 
