@@ -28,8 +28,8 @@ Public Class OasisApiClient
         ' "abc" the URL ends in "?x=ResetCentreData&key=abc".
         Dim ApiUrl = String.Format(String.Format("{0}{1}", API_BASE_URL, API_CLEAR_SAMPLE_DATA), ApiKey)
 
-        Dim Httpclient = New HttpClient()
-        Dim Response = Await Httpclient.GetAsync(ApiUrl)
+        Using Httpclient = New HttpClient()
+        Using Response = Await Httpclient.GetAsync(ApiUrl)
 
         ' Only 200 counts as success. Other statuses give False, while network failures propagate
         ' as exceptions.
@@ -38,6 +38,8 @@ Public Class OasisApiClient
         Else
             Return False
         End If
+        End Using
+        End Using
     End Function
 
     Public Async Function FetchWeeklyAttendance(ByVal weekNumber As String) As Threading.Tasks.Task(Of JArray)
@@ -50,8 +52,8 @@ Public Class OasisApiClient
         ' weekNumber "12" the query ends in "&weekno=12".
         Dim ApiUrl = String.Format(String.Format("{0}{1}", API_BASE_URL, API_FETCH_WEEKLY_ATTENDANCE), ApiKey, weekNumber)
 
-        Dim Httpclient = New HttpClient()
-        Dim Response = Await Httpclient.GetAsync(ApiUrl)
+        Using Httpclient = New HttpClient()
+        Using Response = Await Httpclient.GetAsync(ApiUrl)
 
         ' A 204 response gives an empty array, so callers see no error for a week without data.
         If Response.StatusCode = Net.HttpStatusCode.NoContent Then
@@ -71,6 +73,8 @@ Public Class OasisApiClient
             ' Any status other than 200 or 204 throws, including other 2xx codes.
             Throw New Exception(String.Format("Occurs an error to parse the selected week. The response is not well formatted or invalid. Status Code: {0}", Response.StatusCode))
         End If
+        End Using
+        End Using
     End Function
 
     Public Async Function UploadNextWeekAttendance(ByVal bookings As DataTable) As Threading.Tasks.Task(Of String)
@@ -80,11 +84,11 @@ Public Class OasisApiClient
         End If
 
         Dim ApiUrl = String.Format("{0}{1}", API_BASE_URL, API_UPLOAD_NEXT_WEEK_ATTENDANCE)
-        Dim Httpclient As New HttpClient()
+        Using Httpclient As New HttpClient()
         ' The body is written only while PostAsync sends it. Disposing the StreamWriter closes the
         ' stream, which tells PushStreamContent the body is finished, so the Using block is
         ' needed.
-        Dim Content As New PushStreamContent(Sub(stream, httpContext, transportContext)
+        Using Content As New PushStreamContent(Sub(stream, httpContext, transportContext)
                                                  Dim serializer As New JsonSerializer()
 
                                                  Using sw As New StreamWriter(stream)
@@ -104,6 +108,7 @@ Public Class OasisApiClient
 
         Dim Response As HttpResponseMessage
         Response = Await Httpclient.PostAsync(ApiUrl, Content)
+        Using Response
 
         ' Only 200 is accepted. The body is returned as a raw string and is not parsed.
         If Response.StatusCode <> Net.HttpStatusCode.OK Then
@@ -116,6 +121,9 @@ Public Class OasisApiClient
         ResponseBody = Await ResponseContent.ReadAsStringAsync()
 
         Return ResponseBody
+        End Using
+        End Using
+        End Using
 
     End Function
     ''' <summary>
@@ -124,8 +132,8 @@ Public Class OasisApiClient
     ''' </summary>
     Public Async Function UploadNextWeekAttendanceV2(ByVal bookingsPayload As JObject) As Threading.Tasks.Task(Of String)
         Dim ApiUrl = String.Format("{0}{1}", API_BASE_URL, API_UPLOAD_NEXT_WEEK_ATTENDANCE_V3)
-        Dim Httpclient As New HttpClient()
-        Dim Content As New PushStreamContent(Sub(stream, httpContext, transportContext)
+        Using Httpclient As New HttpClient()
+        Using Content As New PushStreamContent(Sub(stream, httpContext, transportContext)
                                                  Dim serializer As New JsonSerializer()
 
                                                  Using sw As New StreamWriter(stream)
@@ -136,6 +144,7 @@ Public Class OasisApiClient
 
         Dim Response As HttpResponseMessage
         Response = Await Httpclient.PostAsync(ApiUrl, Content)
+        Using Response
 
         If Response.StatusCode <> Net.HttpStatusCode.OK Then
             Throw New Exception("Bad content " & Response.ReasonPhrase)
@@ -147,6 +156,9 @@ Public Class OasisApiClient
         ResponseBody = Await ResponseContent.ReadAsStringAsync()
 
         Return ResponseBody
+        End Using
+        End Using
+        End Using
 
     End Function
 
@@ -156,8 +168,8 @@ Public Class OasisApiClient
     ''' </summary>
     Public Async Function SyncCurrentWeekAttendanceV2(ByVal bookingsPayload As JObject) As Threading.Tasks.Task(Of String)
         Dim ApiUrl = String.Format("{0}{1}", API_BASE_URL, API_SYNC_CURRENT_WEEK_ATTENDANCE_V3)
-        Dim Httpclient As New HttpClient()
-        Dim Content As New PushStreamContent(Sub(stream, httpContext, transportContext)
+        Using Httpclient As New HttpClient()
+        Using Content As New PushStreamContent(Sub(stream, httpContext, transportContext)
                                                  Dim serializer As New JsonSerializer()
 
                                                  Using sw As New StreamWriter(stream)
@@ -168,6 +180,7 @@ Public Class OasisApiClient
 
         Dim Response As HttpResponseMessage
         Response = Await Httpclient.PostAsync(ApiUrl, Content)
+        Using Response
 
         If Response.StatusCode <> Net.HttpStatusCode.OK Then
             Throw New Exception("Bad content " & Response.ReasonPhrase)
@@ -179,6 +192,9 @@ Public Class OasisApiClient
         ResponseBody = Await ResponseContent.ReadAsStringAsync()
 
         Return ResponseBody
+        End Using
+        End Using
+        End Using
     End Function
 
 
@@ -189,8 +205,8 @@ Public Class OasisApiClient
         End If
 
         Dim ApiUrl = String.Format("{0}{1}", API_BASE_URL, API_SYNC_CURRENT_WEEK_ATTENDANCE)
-        Dim Httpclient As New HttpClient()
-        Dim Content As New PushStreamContent(Sub(stream, httpContext, transportContext)
+        Using Httpclient As New HttpClient()
+        Using Content As New PushStreamContent(Sub(stream, httpContext, transportContext)
                                                  Dim serializer As New JsonSerializer()
 
                                                  Using sw As New StreamWriter(stream)
@@ -206,6 +222,7 @@ Public Class OasisApiClient
 
         Dim Response As HttpResponseMessage
         Response = Await Httpclient.PostAsync(ApiUrl, Content)
+        Using Response
 
         If Response.StatusCode <> Net.HttpStatusCode.OK Then
             Throw New Exception("Bad content " & Response.ReasonPhrase)
@@ -217,6 +234,9 @@ Public Class OasisApiClient
         ResponseBody = Await ResponseContent.ReadAsStringAsync()
 
         Return ResponseBody
+        End Using
+        End Using
+        End Using
     End Function
 
 
