@@ -86,9 +86,9 @@ Public Class OasisBookingListProvider
         ' data.
         If Uri.IsWellFormedUriString(signature, UriKind.Absolute) Then
             Dim stream = Await HttpUtils.LoadImageStream(signature)
-            frmSignatureDialog.ShowPictureFromStreamDialog(stream, title, "", "")
+            frmSignatureDialog.ShowPictureFromStreamDialog(stream, title, signedBy, contactNumber)
         Else
-            frmSignatureDialog.ShowPictureFromBase64Dialog(signature, title, "", "")
+            frmSignatureDialog.ShowPictureFromBase64Dialog(signature, title, signedBy, contactNumber)
         End If
     End Sub
 
