@@ -258,19 +258,19 @@ Public Class PaymentManager
         Try
 
             ' A committed or rolled-back transaction has no Connection, so only a transaction
-            ' still pending is committed here.
+            ' still pending is rolled back here.
             If Me.mTransaction?.Connection IsNot Nothing Then
-                Me.mTransaction.Commit()
+                Me.mTransaction.Rollback()
             End If
 
             If Me.mConnection IsNot Nothing AndAlso Me.mConnection.State = ConnectionState.Open Then
                 Me.mConnection.Close()
             End If
 
+        Catch ex As Exception
+        Finally
             Me.mTransaction?.Dispose()
             Me.mConnection?.Dispose()
-
-        Catch ex As Exception
         End Try
     End Sub
 
