@@ -105,10 +105,11 @@ Public MustInherit Class SessionCreator
                 NormalHourPart = NormalHrs
                 AddHourPart = AdditionalHrs
             Case "Nanny Std Hrs"
-                ' Only the normal name and cap are set here. SessionTypeAddl and AddHourPart keep
-                ' whatever an earlier call left.
+                ' Additional sessions use the same name, with the additional cap.
                 SessionTypeNormal = "Nanny Std Hrs"
+                SessionTypeAddl = "Nanny Std Hrs"
                 NormalHourPart = NormalHrs
+                AddHourPart = AdditionalHrs
             Case Else
                 SessionTypeNormal = "Hrs"
                 SessionTypeAddl = "Additional Hours"
@@ -168,10 +169,11 @@ Public MustInherit Class SessionCreator
         SessType = reader("SessionType").ToString
         SetSessionTypes(SessType)
 
-        ' AdditionalAbsenceReason is read only for these types; for any other type it keeps its
-        ' previous value.
+        ' AdditionalAbsenceReason is read only for these types; for any other type it is cleared.
         If SessType = "Hrs Additional Absence" OrElse SessType = "Pupil Free Day Add Absence" OrElse SessType = "Pupil Free Day Add Abs" Then
             AdditionalAbsenceReason = reader("AbsComments").ToString
+        Else
+            AdditionalAbsenceReason = Nothing
         End If
 
         ' Only the time of day of Arrival and Departure is used. The date comes from TransDate,
@@ -227,7 +229,7 @@ Public MustInherit Class SessionCreator
                 .Item("SessionHours") = ReturnHourAsString(SessHr)
                 .Item("SessionHoursNum") = SessHr.TotalHours
 
-                If SessType = "Pupil Free Day Absence" OrElse SessType = "Pupil Free Day Add Abs" OrElse SessType = "Hrs Absence" OrElse SessType = "Hrs Additional Absence" OrElse SessType = "Cessation of Care" Then
+                If SessType = "Pupil Free Day Absence" OrElse SessType = "Pupil Free Day Add Abs" OrElse SessType = "Pupil Free Day Add Absence" OrElse SessType = "Hrs Absence" OrElse SessType = "Hrs Additional Absence" OrElse SessType = "Cessation of Care" Then
                     .Item("AttendedHours") = "000:00"
                     .Item("AdditionalAbsenceReason") = AdditionalAbsenceReason
                 Else

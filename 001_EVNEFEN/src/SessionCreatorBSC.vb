@@ -39,6 +39,8 @@ Public Class SessionCreatorBSC
 
         If SessType = "Hrs Additional Absence" Then
             AdditionalAbsenceReason = reader("AbsComments").ToString
+        Else
+            AdditionalAbsenceReason = Nothing
         End If
 
         SessDir = New Date(CDate(reader("TransDate")).Year, CDate(reader("TransDate")).Month, CDate(reader("TransDate")).Day, CDate(reader("Arrival")).Hour, CDate(reader("Arrival")).Minute, 0)
@@ -86,7 +88,7 @@ Public Class SessionCreatorBSC
                 .Item("SessionHours") = ReturnHourAsString(SessHr)
                 .Item("SessionHoursNum") = SessHr.TotalHours
 
-                If SessType = "Pupil Free Day Absence" OrElse SessType = "Pupil Free Day Add Abs" OrElse SessType = "Hrs Absence" OrElse SessType = "Hrs Additional Absence" OrElse SessType = "Cessation of Care" Then
+                If SessType = "Pupil Free Day Absence" OrElse SessType = "Pupil Free Day Add Abs" OrElse SessType = "Pupil Free Day Add Absence" OrElse SessType = "Hrs Absence" OrElse SessType = "Hrs Additional Absence" OrElse SessType = "Cessation of Care" Then
                     .Item("AttendedHours") = "000:00"
                     .Item("AdditionalAbsenceReason") = AdditionalAbsenceReason
                 Else
