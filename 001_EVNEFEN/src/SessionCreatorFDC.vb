@@ -28,9 +28,11 @@ Public Class SessionCreatorFDC
 		sessionType = reader("SessionType").ToString
 		
 		SetSessionTypes(sessionType)
-		' The absence reason is read only for the additional-absence session types.
+		' The absence reason is read only for the additional-absence session types; for any other type it is cleared.
 		If sessionType.Equals("Std Hrs Additional Absence") Or sessionType.Equals("Std Hrs 24 Hr Care Add Abs")
 			AdditionalAbsenceReason = reader("AbsComments").ToString
+		Else
+			AdditionalAbsenceReason = Nothing
 		End If
 		
 		' The date comes from TransDate, while Arrival and Departure give only the hour and
@@ -99,7 +101,7 @@ Public Class SessionCreatorFDC
                 
                     ' Cut at 18:30 so the rest of the day is classified on the next pass.
                     sessionLength = endOfNormalTime.TimeOfDay.Subtract(thisSessionStartTime.TimeOfDay)
-                    additionalFlag = true
+                    additionalFlag = (hoursRemainDec <= 0)
                 ElseIf hoursRemainDec <= 0
                     hoursRemain = AddHourPart
                     additionalFlag = True
@@ -128,7 +130,7 @@ Public Class SessionCreatorFDC
 
                 ' Absence types record zero attended hours but still get session hours and a fee
                 ' share.
-                If sessionType.Equals("Pupil Free Day Absence") Or sessionType.Equals("Pupil Free Day Add Abs") _
+                If sessionType.Equals("Pupil Free Day Absence") Or sessionType.Equals("Pupil Free Day Add Abs") Or sessionType.Equals("Pupil Free Day Add Absence") _
                     Or sessionType.Equals("Hrs Absence") Or sessionType.Equals("Hrs Additional Absence") _
                     Or sessionType.Equals("Cessation of Care") _
                     Or sessionType.Equals("Std Hrs Additional Absence") Or sessionType.Equals("Std Hrs Absence") _
