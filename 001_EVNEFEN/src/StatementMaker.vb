@@ -31,6 +31,7 @@ Public Class StatementMaker
     Private mShowBond As Boolean
     Private mShowClass As Boolean
     Private mEmailErrors As Boolean
+    Private mLastExportOk As Boolean
     ''' <summary>
     ''' Session ID to class lookup filled by InitReport and used only when ShowClass is set.
     ''' </summary>
@@ -309,7 +310,7 @@ Public Class StatementMaker
 
         ' Crystal formula text is wrapped in single quotes so the formula reads it as a string
         ' constant.
-        rpt.DataDefinition.FormulaFields("SignatureTitle").Text = "'" & strSignatureTitle & "'"
+        rpt.DataDefinition.FormulaFields("SignatureTitle").Text = "'" & Replace(strSignatureTitle, "'", "''") & "'"
 
         rpt.DataDefinition.FormulaFields("FamilyStatement").Text = "'" & FamilyStatementHeader & "'"
 
@@ -739,10 +740,12 @@ Public Class StatementMaker
             Dim aSessions As New ArrayList
 
             OBdataview.DefaultView.Sort = "[FamilyID],[ChildsName],[TransDate]"
+            ' The sorted rows are taken once up front, so editing ChildsName below cannot move them.
+            Dim sortedRows As DataRow() = OBdataview.Select("", OBdataview.DefaultView.Sort)
             strSessionClass = ""
             For K = 0 To OBdataview.Rows.Count - 1
                 Dim objRowHolder As DataRow
-                objRowHolder = OBdataview.DefaultView.Item(K).Row
+                objRowHolder = sortedRows(K)
                 Dim currentID As Integer = objRowHolder("ChildID")
 
                 Call Guid.TryParse(objRowHolder("ChildrenGuid").ToString(), childGuid)
@@ -1031,7 +1034,7 @@ Public Class StatementMaker
 
     ''' <summary>
     ''' Creates EmailFolder if it is missing, then exports Rpt as a PDF to strPDFPath. Export errors
-    ''' are shown and not rethrown, so Print carries on with the email step.
+    ''' are shown and not rethrown, and Print skips the email step for that family.
     ''' </summary>
     Private Sub PrintReport(ByVal strPDFPath As String)
 
@@ -1051,9 +1054,11 @@ Public Class StatementMaker
             .FormatOptions = l_FormatOpts
         End With
 
+        mLastExportOk = False
         Try
             ' Export the report to the specified physical m_diskfilename
             Rpt.Export()
+            mLastExportOk = True
 
         Catch ex As Exception
 
@@ -1140,7 +1145,7 @@ Public Class StatementMaker
 
                             PrintReport(strNewReportPath)
 
-                            If ExportOption = "ToEmail" Then
+                            If ExportOption = "ToEmail" AndAlso mLastExportOk Then
 
                                 ' Addresses are trimmed and lowercased. An empty result means that
                                 ' address is not sent to.
