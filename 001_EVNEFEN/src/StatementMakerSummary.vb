@@ -118,7 +118,7 @@ Public Class StatementMakerSummary
         End If
 
         ' Formula text is a Crystal string literal, so the value is wrapped in single quotes.
-        Me.rpt.DataDefinition.FormulaFields("SignatureTitle").Text = "'" & sPosName & "'"
+        Me.rpt.DataDefinition.FormulaFields("SignatureTitle").Text = "'" & sPosName.Replace("'", "''") & "'"
 
         Me.rpt.DataDefinition.FormulaFields("FamilyStatement").Text = "'" & Me.FamilyStatementHeader & "'"
     End Sub
@@ -462,6 +462,7 @@ Public Class StatementMakerSummary
         Dim childID As Integer
         Dim childrenGuid As Guid
         Dim bondAmount As Decimal
+        Dim obList As New List(Of KeyValuePair(Of Integer, Decimal))
 
         Try
             lComm.Connection = lConn
@@ -477,6 +478,7 @@ Public Class StatementMakerSummary
                 lOB = Calc_OB(lSQLRdr.Item("ChildID"), dateOpening, DateAdd(DateInterval.Day, -1, FromDate))
                 childID = lSQLRdr.Item("ChildID")
                 Guid.TryParse(lSQLRdr.Item("ChildrenGuid").ToString, childrenGuid)
+                obList.Add(New KeyValuePair(Of Integer, Decimal)(childID, lOB))
 
                 Dim rows As DataRow()
                 rows = largeTable.Select("ChildID =" & lSQLRdr.Item("ChildID"))
@@ -684,13 +686,14 @@ Public Class StatementMakerSummary
             End If
 
             ' no transactions but has Ob value
-            If chkOBval AndAlso lOB <> 0 Then
-
+            If chkOBval Then
+              For Each kv As KeyValuePair(Of Integer, Decimal) In obList
+               If kv.Value <> 0 Then
 
                 Dim drs As EVNEFEN.FamilyStatementSummary.dtFamilyStatementSummaryRow = CType(ReportData, FamilyStatementSummary).dtFamilyStatementSummary.NewRow()
-                drs.Balance = lOB
+                drs.Balance = kv.Value
                 drs.CCB = 0
-                drs.CHILDID = sid
+                drs.CHILDID = kv.Key
                 drs.Fees = OpeningFees
                 drs.Hours = 0
                 drs.Paid = 0
@@ -702,7 +705,8 @@ Public Class StatementMakerSummary
                 drs.Item("Abs") = 0
 
                 CType(ReportData, FamilyStatementSummary).dtFamilyStatementSummary.Rows.Add(drs)
-
+               End If
+              Next
             End If
         Catch ex As Exception
             MsgBox("You Failed - Adding a new Row for OBs")
