@@ -770,6 +770,8 @@ Public Class SyncronizeCCMS
                 approvalid = clsCentreDetails.ServiceCCBApprovalIDASC
             Case 3
                 approvalid = clsCentreDetails.ServiceCCBApprovalIDVAC
+            Case 5
+                approvalid = clsCentreDetails.ServiceCCBApprovalIDOCC
             Case 8
                 approvalid = clsCentreDetails.ServiceCCBApprovalIDFDC
         End Select
@@ -1059,13 +1061,13 @@ Public Class SyncronizeCCMS
                                     ccbAttendanceID = ""
                                 End If
 
-                                ' This reads the permanent CCMSAttendance, not the temp table
-                                ' filled here, so the child is found only for attendances saved by
-                                ' an earlier run. An empty ccbAttendanceID matches nothing.
-                                selectSQL = "SELECT CCMSEnrolments.ChildID FROM (CCMSAttendance INNER JOIN CCMSEnrolments ON" & _
-" CCMSAttendance.FaCSIAEnrolmentID = CCMSEnrolments.FaCSIAEnrolmentID) INNER JOIN Children ON" & _
+                                ' This reads CCMSAttendanceTemp, which already holds the
+                                ' attendances saved in this run. An empty ccbAttendanceID matches
+                                ' nothing.
+                                selectSQL = "SELECT CCMSEnrolments.ChildID FROM (CCMSAttendanceTemp INNER JOIN CCMSEnrolments ON" & _
+" CCMSAttendanceTemp.FaCSIAEnrolmentID = CCMSEnrolments.FaCSIAEnrolmentID) INNER JOIN Children ON" & _
 " CCMSEnrolments.ChildID = Children.ID " & _
-" Where CCMSAttendance.FaCSIAAttendanceID = '" & SqlText(ccbAttendanceID) & "' "
+" Where CCMSAttendanceTemp.FaCSIAAttendanceID = '" & SqlText(ccbAttendanceID) & "' "
                                 child = gblDBConnector.GetSQLValue(selectSQL)
 
                                 tmpSQL = ""
@@ -1306,7 +1308,7 @@ Public Class SyncronizeCCMS
                 PaymentsOutput = MultiTryPaymentDL(PaymentsInterface, PaymentsInput)
                 moreData = PaymentsOutput.LastPage = "true"
                 Dim procCount As Integer
-                Dim conn3 As New OleDbConnection(gblConnectionString)
+                Using conn3 As New OleDbConnection(gblConnectionString)
                 conn3.Open()
 
                 ' FillSchema gives an empty table with the CCMSPayments schema, and the command
@@ -1330,8 +1332,7 @@ Public Class SyncronizeCCMS
                                 Dim rowCount As Object = gblDBConnector.GetSQLValue("select count(*) from CCMSPayments where PaymentLineItemID = '" & SqlText(PaymentsOutput.ListOfPayments(procIndex).PaymentLineItemId) & "'")
                                 ' With exactly one stored copy, only ClearingNumber and DatePaid
                                 ' are refreshed. With more than one, all copies are deleted and
-                                ' none is inserted in this pass, so a later download stores it
-                                ' once as new. With none, the row is inserted.
+                                ' the row is inserted once as new. With none, the row is inserted.
                                 If Not IsDBNull(rowCount) AndAlso CInt(rowCount) = 1 Then
                                     Dim sqlDatePaid As String
                                     ' An unset DatePaid is written as SQL null rather than the
@@ -1342,9 +1343,10 @@ Public Class SyncronizeCCMS
                                         sqlDatePaid = "#" & DateCheck(PaymentsOutput.ListOfPayments(procIndex).DatePaid).ToString("MM\/dd\/yyyy") & "#"
                                     End If
                                     gblDBConnector.ExecuteNonQuery("Update CCMSPayments SET ClearingNumber = '" & SqlText(dbNullCheck(PaymentsOutput.ListOfPayments(procIndex).ClearingNumber)) & "',DatePaid = " & sqlDatePaid & " where PaymentLineItemID = '" & SqlText(PaymentsOutput.ListOfPayments(procIndex).PaymentLineItemId) & "'")
-                                ElseIf Not IsDBNull(rowCount) AndAlso CInt(rowCount) > 1 Then
-                                    gblDBConnector.ExecuteNonQuery("delete from CCMSPayments where PaymentLineItemID = '" & SqlText(PaymentsOutput.ListOfPayments(procIndex).PaymentLineItemId) & "'")
                                 Else
+                                    If Not IsDBNull(rowCount) AndAlso CInt(rowCount) > 1 Then
+                                        gblDBConnector.ExecuteNonQuery("delete from CCMSPayments where PaymentLineItemID = '" & SqlText(PaymentsOutput.ListOfPayments(procIndex).PaymentLineItemId) & "'")
+                                    End If
                                     Dim thisPayment As DataRow = dt.NewRow()
 
                                     thisPayment("ChgDate") = Today
@@ -1397,12 +1399,14 @@ Public Class SyncronizeCCMS
                             Next
 
                         Catch ex As Exception
-                            ' An error inside a page is shown and the loop moves on to the next
-                            ' page. A failed query is rethrown instead and ends the download.
+                            ' An error inside a page is shown and then rethrown, which ends the
+                            ' download. A failed query is rethrown as well.
                             MsgBox(ex.Message & " " & ex.Source)
+                            Throw
                         End Try
                         dt.Dispose()
                     End Using
+                End Using
                 End Using
 
             Catch ex As Exception
@@ -1475,7 +1479,7 @@ Public Class SyncronizeCCMS
     ''' the other week walks.
     ''' </summary>
     Private Sub UpdateAccounts(ByVal fromYW As String, ByVal toYW As String)
-        If clsYearWeekDates.GetYWFromDate(Today) <= fromYW OrElse clsYearWeekDates.GetYWFromDate(Today) <= fromYW Then
+        If clsYearWeekDates.GetYWFromDate(Today) <= fromYW OrElse clsYearWeekDates.GetYWFromDate(Today) <= toYW Then
             Throw New Exception("Invalid year week. You cannot download payment for current or future week.")
         End If
 
