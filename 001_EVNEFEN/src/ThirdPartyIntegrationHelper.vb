@@ -15,8 +15,8 @@ From Children Where Visible = True and KindyHubFlag = True "
 
     End Function
     Shared Function GetGuardians() As DataTable
-        ' The inner join yields one row per flagged child, so a family with two such children
-        ' appears twice, and families without a matching suburb classification are left out.
+        ' One row per family with at least one flagged child; suburb details are empty when the
+        ' family has no matching suburb classification.
         Dim sql As String = "Select f.FamilyGuid as Id
 	,f.GuardiansFirstName
 	,f.GuardiansSurname
@@ -32,8 +32,8 @@ From Children Where Visible = True and KindyHubFlag = True "
 	,Cl.Name As Suburb
 	,Cl.Text1 As State 
 	,Cl.Text2 As PostCode
-	From (Families as f Inner Join Children as c On f.FamilyGuid = c.FamilyGuid) Inner Join Classifications as Cl on f.GuardiansSuburbGuid = Cl.ClassificationsGUID
-	Where c.Visible = True and c.KindyHubFlag = True "
+	From Families as f Left Join Classifications as Cl on f.GuardiansSuburbGuid = Cl.ClassificationsGUID
+	Where f.FamilyGuid In (Select c.FamilyGuid From Children as c Where c.Visible = True and c.KindyHubFlag = True) "
         Return gblDBConnector.GetDataTable(sql)
     End Function
     Shared Function GetBookings(fromYearWeek As String, toYearWeek As String) As DataTable
