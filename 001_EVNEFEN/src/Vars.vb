@@ -170,7 +170,18 @@ Public Module Vars
 #End Region
 
 #Region "Suburb Data"
+    Private Sub EnsureSuburbsLoaded()
+        If dsSuburb Is Nothing Then
+            Dim ds As New DataSet
+            Dim dt As DataTable = gblDBConnector.GetDataTable("Select * from Classifications where TypeID=" & TypeOfClassification.SuburbNamesType)
+            dt.TableName = "Suburbs"
+            ds.Tables.Add(dt)
+            dsSuburb = ds
+        End If
+    End Sub
+
     Public Function GetSuburbRowByName(ByVal suburb As String) As DataRow
+        EnsureSuburbsLoaded()
         Return GetSuburbRowByName(suburb, dsSuburb.Tables("Suburbs"))
     End Function
 
@@ -193,6 +204,7 @@ Public Module Vars
     End Function
 
     Public Function GetSuburbID(ByVal suburb As String, ByVal state As String, ByVal postcode As String) As Integer
+        EnsureSuburbsLoaded()
         Return GetSuburbID(suburb, state, postcode, dsSuburb, "Suburbs")
     End Function
 
@@ -251,7 +263,18 @@ Public Module Vars
 
 #Region "GuidID Data"
     '--------------------GUID----------------------
+    Private Sub EnsureReligionsLoaded()
+        If dsReligion Is Nothing Then
+            Dim ds As New DataSet
+            Dim dt As DataTable = gblDBConnector.GetDataTable("Select * from Classifications where TypeID=" & TypeOfClassification.ReligionType)
+            dt.TableName = "Religions"
+            ds.Tables.Add(dt)
+            dsReligion = ds
+        End If
+    End Sub
+
     Public Function GetReligionID(ByVal religion As String) As String
+        EnsureReligionsLoaded()
         Return GetReligionID(religion, dsReligion, "Religions")
     End Function
 
@@ -471,14 +494,11 @@ Public Module Vars
 #Disable Warning IDE1006 ' Naming Styles
     Public Function GetReligionList() As DataSet
 #Enable Warning IDE1006 ' Naming Styles
-        If dsReligion Is Nothing Then
-            Dim ds As New DataSet
-            Dim dt As DataTable = gblDBConnector.GetDataTable("Select * from Classifications where TypeID=" & TypeOfClassification.ReligionType & " and Visible = -1 ")
-            dt.TableName = "Religions"
-            ds.Tables.Add(dt)
-            dsReligion = ds
-        End If
-        GetReligionList = dsReligion
+        Dim ds As New DataSet
+        Dim dt As DataTable = gblDBConnector.GetDataTable("Select * from Classifications where TypeID=" & TypeOfClassification.ReligionType & " and Visible = -1 ")
+        dt.TableName = "Religions"
+        ds.Tables.Add(dt)
+        GetReligionList = ds
     End Function
 
     Public Sub AddReligion(ByVal name As String)
