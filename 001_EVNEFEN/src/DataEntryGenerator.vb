@@ -30,7 +30,7 @@ Public Class DataEntryGenerator
         result.StartWeek = clsYearWeekDates.AddToYW(clsYearWeekDates.AddToYW(currYW, -2), pageSize * pageNo)
         result.EndWeek = clsYearWeekDates.AddToYW(result.StartWeek, pageSize)
         Dim yy As Integer = CInt(Mid(result.StartWeek, 1, 2))
-        If Mid(result.StartWeek, 3, 2) > "27" Then
+        If Mid(result.StartWeek, 3, 2) >= "27" Then
             result.FinancialStartWeek = ZeroFill(yy, 2) & "27"
             result.FinancialEndWeek = ZeroFill(yy + 1, 2) & "26"
         Else

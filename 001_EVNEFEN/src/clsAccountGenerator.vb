@@ -149,9 +149,9 @@ Public Class clsAccountGenerator
                 Else
                     drEnrolment("latestStatus") = enrolment.Status
                     drEnrolment("latestStatusReason") = DBNull.Value
-                    ' This branch stores the offset's own clock time (.DateTime) and falls back to
-                    ' local Now. The history branch above stores UTC.
-                    drEnrolment("latestStatusDateTime") = If(enrolment.LastUpdatedDateTime, DateTime.Now).DateTime
+                    ' This branch also stores UTC and falls back to the current UTC time, like the
+                    ' history branch above.
+                    drEnrolment("latestStatusDateTime") = If(enrolment.LastUpdatedDateTime, DateTime.UtcNow).UtcDateTime
                 End If
 
                 ' This counts both newly inserted and updated enrolments.
@@ -410,7 +410,7 @@ Public Class clsAccountGenerator
             amountRunningBalance += rowAmountDue
             rowSummary("Balance") = amountRunningBalance
 
-            rowSummary("ISSRecordPresent") = BoolCheck(rowCol.FirstOrDefault(Function(row) row("ISSRecordPresent")))
+            rowSummary("ISSRecordPresent") = rowCol.Any(Function(row) BoolCheck(row("ISSRecordPresent")))
             rowSummary("KFundingSchemeAmount") = rowCol.Sum(Function(row) DecCheck(row("KFundingSchemeAmount")))
             rowSummary("ISHours") = rowCol.Sum(Function(row) DecCheck(row("WeeklyISHours")))
             ' Make any nil 0.00 decimals left blank
@@ -453,13 +453,13 @@ Public Class clsAccountGenerator
         End If
         result.StartWeek = iStartLoop
         result.EndWeek = clsYearWeekDates.AddToYW(iStartLoop, pageSize)
-        ' If Start week (iStartLoop) is > 27 then financial year starts in same year and ends in next year
-        If Mid(result.StartWeek, 3, 2) > "27" Then
+        ' If Start week (iStartLoop) is >= 27 then financial year starts in same year and ends in next year
+        If Mid(result.StartWeek, 3, 2) >= "27" Then
             result.FinancialStartWeek = Mid(iStartLoop, 1, 2) & "27"
-            result.FinancialEndWeek = Str(Int(Mid(iStartLoop, 1, 2) + 1)) & "26"
+            result.FinancialEndWeek = (CInt(Mid(iStartLoop, 1, 2)) + 1).ToString("00") & "26"
         Else
-            result.FinancialStartWeek = Str(Int(Mid(iStartLoop, 1, 2) - 1)) & "27"
-            result.FinancialEndWeek = Str(Mid(iStartLoop, 1, 2)) & "26"
+            result.FinancialStartWeek = (CInt(Mid(iStartLoop, 1, 2)) - 1).ToString("00") & "27"
+            result.FinancialEndWeek = Mid(iStartLoop, 1, 2) & "26"
         End If
         Return result
     End Function
