@@ -40,7 +40,7 @@ Public Class clsCCSCalculator
                         ' Example: cap 36, fortnight 50, this week 20 gives previous 30 and
                         ' effective 6.
                         Dim PreviousWeekHours = FortnighlyHours - HoursForSelectedWeek
-                        EffectiveHours = MaxHoursAllowed - PreviousWeekHours
+                        EffectiveHours = Math.Max(MaxHoursAllowed - PreviousWeekHours, 0D)
                         If MaxHoursAllowed <= EffectiveHours Then
                             EffectiveHours = MaxHoursAllowed
                         End If
@@ -377,7 +377,7 @@ RetrieveChildCCSInfoFromSubmittedOOSC:
                             Dim thirdPartyFeeAmount As Decimal = DecCheck(content("TotalThirdPartyAmount"))
                             ' Example: (100 session + 20 additional + 10 excursion - 10 third
                             ' party) / 10 hours = 12.0000 per hour.
-                            Dim amountPerHour As Decimal = Math.Round((DecCheck(content("TotalSessionAmount")) + additionalFeeAmount + excursionFeeAmount - thirdPartyFeeAmount) / remainingHoursForTransactionRow, 4)
+                            Dim amountPerHour As Decimal = Math.Round((DecCheck(content("TotalSessionAmount")) + additionalFeeAmount + excursionFeeAmount - thirdPartyFeeAmount) / DecCheck(content("TotalHours")), 4)
                             ' Continuing the example: min(12.20, 12.00) * 85% = 10.20, times 10
                             ' hours = 102.0000, minus 5% withholding = 96.9000.
                             Dim feeRelief = Math.Round(Math.Round(Math.Round(Math.Min(maxHourlyRate, amountPerHour) * (estimatedPercentage / 100), 2) * remainingHoursForTransactionRow, 4) * (1 - withholdingPercentage / 100), 4)
