@@ -24,6 +24,7 @@ Public Class clsCentreDetails
     'Add FDC Reg No 16/3/2021
     Public Shared RegistrationNoFDC As String
     Public Shared RegistrationNoPS As String
+    Public Shared RegistrationNoNAN As String
     Public Shared EnableInclusionSupport As Boolean
     Public Shared EMailReportsTo As String
 
@@ -362,7 +363,7 @@ Public Class clsCentreDetails
                 RegistrationNoFDC = dbNullCheck(dbr.Item("KM_RegoNoFDC"))
                 RegistrationNoPS = dbNullCheck(dbr.Item("KM_RegoNoPS"))
 
-                RegistrationNoPS = dbNullCheck(dbr.Item("KM_RegoNoNAN"))
+                RegistrationNoNAN = dbNullCheck(dbr.Item("KM_RegoNoNAN"))
 
                 KMStartWeek = dbNullCheck(dbr.Item("KM_StartWeek"))
                 CCMSTransactionsHaveAccurred = BoolCheck(dbr.Item("CCMSTransactionsHaveAccurred"))
@@ -474,7 +475,7 @@ Public Class clsCentreDetails
 
             ProgramVersion = GetProgramVersion()
             DatabaseVersion = dbNullCheck(dbr.Item("DatabaseVersion"))
-            BookingsUploadedDateUtc = If(IsDBNull(dbr.Item("BookingsUploadedDateUtc")), Nothing, DateCheck(dbr.Item("BookingsUploadedDateUtc")))
+            BookingsUploadedDateUtc = If(IsDBNull(dbr.Item("BookingsUploadedDateUtc")), CType(Nothing, Date?), DateCheck(dbr.Item("BookingsUploadedDateUtc")))
             EziDebitCustomerId = dbNullCheck(dbr.Item("EziDebitCustomerId"))
             EziDebitCustomerReference = dbNullCheck(dbr.Item("EziDebitCustomerReference"))
 
@@ -537,7 +538,7 @@ Public Class clsCentreDetails
 
     Public Shared ReadOnly Property IsSuperUser() As Boolean
         Get
-            Return IsIxririoPassword OrElse UCase(KMLoginPassword) = "SUPERUSER-PASSWORD"
+            Return IsIxririoPassword
         End Get
     End Property
 
