@@ -615,7 +615,7 @@ Public Class clsDAC
                 End While
             End With
         Catch ex As OleDbException
-
+            MsgBox(ex.ErrorCode & " " & ex.Message)
         End Try
         oComm.Connection.Close()
     End Function
