@@ -127,14 +127,15 @@ Public Class clsUserDefaults
             myOleDbCommand.Parameters.AddWithValue("@UserCurrentLocation", If(ScreenName, ""))
             myOleDbCommand.ExecuteNonQuery()
             InsertDefault = True
-            myOleDbCommand.Dispose()
-            myOleDbConnection.Dispose()
 
 
         Catch ex As Exception
 
             InsertDefault = False
 
+        Finally
+            myOleDbCommand.Dispose()
+            myOleDbConnection.Dispose()
         End Try
 
     End Function
@@ -162,6 +163,7 @@ Public Class clsUserDefaults
             "ModifiedBy = ? " &
             "Where UserCurrentLocation = ? "
 
+        Try
         myOleDbConnection.Open()
         myOleDbCommand.Connection = myOleDbConnection
         myOleDbCommand.CommandText = strSQL
@@ -180,8 +182,10 @@ Public Class clsUserDefaults
         End With
         myOleDbCommand.ExecuteNonQuery()
         UpdateDefault = True
+        Finally
         myOleDbCommand.Dispose()
         myOleDbConnection.Dispose()
+        End Try
 
     End Function
 
