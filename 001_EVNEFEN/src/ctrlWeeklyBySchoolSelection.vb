@@ -51,9 +51,9 @@ Public Class ctrlWeeklyBySchoolSelection
     Sub Print() Implements IPrint.Print
 
 
-        ' Only the length is checked here. A four-character entry that failed validation leaves
-        ' SelectedWeek empty, and the query then matches no week.
-        If Len(txtWeekNo.Text) <> 4 Then
+        ' A four-character entry that failed validation leaves SelectedWeek empty; the check list
+        ' also needs its To week.
+        If Len(txtWeekNo.Text) <> 4 Or SelectedWeek = "" Or (chkCheckListOnly.Checked And SelectedWeek2 = "") Then
             MsgBox("Hey - Dont forget to enter a valid week number.", , "Week Number 1st")
             Exit Sub
         End If
@@ -68,7 +68,7 @@ Public Class ctrlWeeklyBySchoolSelection
             rpt = New crtWeeklyRollBySchool()
         End If
 
-        rpt = New crtWeeklyRollBySchool
+        If rpt Is Nothing Then rpt = New crtWeeklyRollBySchool
 
         If chkPrintA3.Checked Then
             rpt = New crtWeeklyRollBySchoolA3()
@@ -121,6 +121,7 @@ Public Class ctrlWeeklyBySchoolSelection
             End If
 
             Dim startDate As Date = DateCheck(GetMondayDateFromYW(Me.txtWeekNo.Text))
+            Me.DisplayStartDate = startDate
 
             ' Shows Monday to Sunday: the Monday from GetMondayDateFromYW plus 6 days.
             Me.lblWeekEndingDate.Text = startDate & " - " & DateAdd(DateInterval.Day, 6, startDate)
@@ -180,6 +181,7 @@ Public Class ctrlWeeklyBySchoolSelection
         If strSelectedSchools = "" Then
             MsgBox("No Selected School", , "No School have been selected")
             strSelectedSchools = ""
+            Exit Sub
         End If
 
         strWHERE &= " SchoolGuid in (" & strSelectedSchools & ")"
@@ -228,9 +230,9 @@ Public Class ctrlWeeklyBySchoolSelection
                         If chkPageBreak.Checked Then
                             ' Pads the school's last page to a multiple of MaxPositions rows. With
                             ' 5 children this adds 12 - 5 = 7 blank rows, and with 25 it adds 12 -
-                            ' 1 = 11. With exactly 12 or 24 children it adds a full 12, since Mod
-                            ' gives 0.
-                            intNoOfBlankCells = MaxPositions - (intPosition Mod MaxPositions)
+                            ' 1 = 11. With exactly 12 or 24 children it adds none, since the
+                            ' outer Mod turns 12 into 0.
+                            intNoOfBlankCells = (MaxPositions - (intPosition Mod MaxPositions)) Mod MaxPositions
                         Else
                             intNoOfBlankCells = 0
                         End If
@@ -396,9 +398,8 @@ Public Class ctrlWeeklyBySchoolSelection
 
         'Need to add Blank Rows Here
         If chkPageBreak.Checked Then
-            ' This padding is for the last school. If the query returned no rows, intPosition is 0
-            ' and previousSchoolname is still "New", so 12 blank rows are added under that name.
-            intNoOfBlankCells = MaxPositions - (intPosition Mod MaxPositions)
+            ' This padding is for the last school. A full last page, or no rows at all, adds none.
+            intNoOfBlankCells = (MaxPositions - (intPosition Mod MaxPositions)) Mod MaxPositions
         Else
             intNoOfBlankCells = 0
         End If
@@ -474,6 +475,7 @@ Public Class ctrlWeeklyBySchoolSelection
         If strSelectedSchools = "" Then
             MsgBox("No Selected School", , "No School have been selected")
             strSelectedSchools = ""
+            Exit Sub
         End If
 
         strWHERE &= " SchoolGuid in (" & strSelectedSchools & ")"
@@ -496,8 +498,7 @@ Public Class ctrlWeeklyBySchoolSelection
          " And Classifications.TypeID  = " & TypeOfClassification.SchoolsType & "  and " & strWHERE &
          " Order By Classifications.Name, Children.Surname, Children.Firstname, AccountTransactions.TransDate "
 
-        ' The week range is compared as text and includes both ends. If SelectedWeek2 is empty
-        ' while SelectedWeek is set, no row falls between them.
+        ' The week range is compared as text and includes both ends.
         dtTransactions = gblDBConnector.GetDataTable(strsql)
 
         NewChild = dtReportDataTable.NewRow
@@ -519,8 +520,8 @@ Public Class ctrlWeeklyBySchoolSelection
                         'Need to add Blank Rows Here
                         If chkPageBreak.Checked Then
                             ' Same padding rule as the single-week sheet: 12 - (children Mod 12)
-                            ' rows.
-                            intNoOfBlankCells = MaxPositions - (intPosition Mod MaxPositions)
+                            ' rows, none for a full page.
+                            intNoOfBlankCells = (MaxPositions - (intPosition Mod MaxPositions)) Mod MaxPositions
                         Else
                             intNoOfBlankCells = 0
                         End If
@@ -667,7 +668,7 @@ Public Class ctrlWeeklyBySchoolSelection
 
         'Need to add Blank Rows Here
         If chkPageBreak.Checked Then
-            intNoOfBlankCells = MaxPositions - (intPosition Mod MaxPositions)
+            intNoOfBlankCells = (MaxPositions - (intPosition Mod MaxPositions)) Mod MaxPositions
         Else
             intNoOfBlankCells = 0
         End If
@@ -1025,6 +1026,7 @@ Public Class ctrlWeeklyBySchoolSelection
         Me.lblIncludeBlankPage.Visible = Not Me.chkCheckListOnly.Checked
         Me.chkBlankPage.Visible = Not Me.chkCheckListOnly.Checked
         Me.lblIncludeBlankPage.Visible = Not Me.chkCheckListOnly.Checked
+        If Me.chkCheckListOnly.Checked Then Me.chkBlankPage.Checked = False
         ' The check list takes a week range, so the To week fields show only in that mode.
         Me.lblWeekNo2.Visible = Me.chkCheckListOnly.Checked
         Me.txtWeekNo2.Visible = Me.chkCheckListOnly.Checked
