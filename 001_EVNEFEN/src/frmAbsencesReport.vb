@@ -67,7 +67,7 @@ Public Class frmAbsencesReport
         Dim crtAbsenceReport As crtAbsenceReport
 
         '  initialise all selected to False
-        For Each drLoop As DataRow In ds.ChildrenParent.Rows
+        For Each drLoop As DataRow In ds_CCS.ChildrenParent.Rows
             drLoop.Item("Selected") = False
         Next
 
@@ -84,9 +84,13 @@ Public Class frmAbsencesReport
             End If
         Next
 
-        ' The trailing comma is trimmed. With no child passing, the clause is "in ()". Example:
+        ' The trailing comma is trimmed. With no child passing, the clause matches no rows. Example:
         ' two children give "in ('a','b')".
-        ChildList = " and Children.ChildrenGUID in (" & ChildList.TrimEnd(",") & ")"
+        If ChildList = "" Then
+            ChildList = " and 1=0"
+        Else
+            ChildList = " and Children.ChildrenGUID in (" & ChildList.TrimEnd(",") & ")"
+        End If
 
         ' Ranges starting on or after 2 July 2018, at centres whose type is not 3, read
         ' AccountTransactions and CCSEnrolments into ds_CCS. Everything else reads Transactions
@@ -292,9 +296,8 @@ Public Class frmAbsencesReport
                         Row = ds.AbsenceAlert.NewAbsenceAlertRow
                         Row.Surname = row1.Item("Surname").ToString
                         Row.Firstname = row1.Item("Firstname").ToString
-                        ' Formatting and parsing back drops the time of day. The text is parsed
-                        ' with the current culture.
-                        Row.DateOfAbsence = CDate(CDate(row1.Item("TransDate")).ToString("dd\/MM\/yyyy"))
+                        ' Taking the date part drops the time of day.
+                        Row.DateOfAbsence = CDate(row1.Item("TransDate")).Date
                         Row.SessionType = row1.Item("SessionName").ToString
                         ds.AbsenceAlert.AddAbsenceAlertRow(Row)
                     Else
