@@ -68,6 +68,13 @@ Public Class frmAccountEntryPrintOptions
                         ' days.
                         lblToDate.Text = DateAdd(DateInterval.Day, 6, GetMondayDateFromYW(txtYW))
                 End Select
+            Else
+                Select Case sender.name
+                    Case "txtFromWeekNo"
+                        lblFromDate.Text = ""
+                    Case "txtToWeekNo"
+                        lblToDate.Text = ""
+                End Select
             End If
         Else
             Select Case sender.name
@@ -141,8 +148,8 @@ Public Class frmAccountEntryPrintOptions
         Try
             Dim FromDate = DateCheck(lblFromDate.Text)
             Dim ToDate = DateCheck(lblToDate.Text)
-            Dim guardianEmail = $"{txtGuardianEmail.Text}"
-            Dim partnerEmail = $"{txtPartnerEmail.Text}"
+            Dim guardianEmail = $"{guardianMail}"
+            Dim partnerEmail = $"{partnerMail}"
             Dim MyReporter As CCSFamilyStatementBase
             If chkSummary.Checked Then
                 MyReporter = New CCSStatementMakerSummary
@@ -162,7 +169,7 @@ Public Class frmAccountEntryPrintOptions
             Dim families As New Dictionary(Of Guid, String) From {{Guid.Parse(SingleFamilyGuid), "Family Name"}}
             MyReporter.PrintReport(families, txtFromWeekNo.Text, txtToWeekNo.Text, destination, AddressOf ProgressUpdateHandler, AddressOf OnSendEmailErrorHandler, guardianEmail, partnerEmail)
         Catch ex As Exception
-            Me.ShowErrorMessage(ex, "Unsuccessful")
+            Throw
         End Try
     End Sub
 
