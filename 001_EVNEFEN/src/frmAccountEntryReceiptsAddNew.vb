@@ -221,6 +221,7 @@ Public Class frmAccountEntryReceiptsAddNew
             Dim tCMD As New OleDb.OleDbCommand
             Dim tCNN As OleDb.OleDbConnection
             tCNN = New OleDb.OleDbConnection(gblConnectionString)
+            Try
             tCNN.Open()
             tCMD.Connection = tCNN
             tCMD.CommandText = "Select max(receiptno) from receipt"
@@ -239,6 +240,9 @@ Public Class frmAccountEntryReceiptsAddNew
                 mRefundNo += 1
             End If
             tRecReader2.Close()
+            Finally
+                tCNN.Dispose()
+            End Try
 
             ' Str puts a leading space before a positive number, so " 121" is shown. PrintReceipt
             ' reads it back through NumCheck.
@@ -382,6 +386,8 @@ Public Class frmAccountEntryReceiptsAddNew
 
                     Dim cmd As New OleDb.OleDbCommand
                     cmd.Connection = thisConnection
+                    Dim receiptTrans As OleDb.OleDbTransaction = thisConnection.BeginTransaction()
+                    cmd.Transaction = receiptTrans
 
                     'Save Receipt
                     newEntryGuid = Guid.NewGuid.ToString
@@ -422,6 +428,8 @@ Public Class frmAccountEntryReceiptsAddNew
 
                     Catch exdb As Exception
                         lblSaving.Visible = False
+                        btnSave.Enabled = True
+                        SaveError = True
                         MsgBox("Receipt Table Not Updated" & vbCrLf & exdb.Message.ToString, MsgBoxStyle.OkOnly, "Error Rec-22")
                         Exit Sub 'Abort
                     End Try
@@ -470,12 +478,16 @@ Public Class frmAccountEntryReceiptsAddNew
                                 sw.Stop() '  Stop the stopwatch, for now.
                                 Application.DoEvents()
                             Catch exdb As Exception
+                                receiptTrans.Rollback()
                                 lblSaving.Visible = False
+                                btnSave.Enabled = True
+                                SaveError = True
                                 MsgBox("Transaction Table Not Updated" & vbCrLf & exdb.Message.ToString, MsgBoxStyle.OkOnly, ChildName)
                                 Exit Sub 'Abort
                             End Try
                         End If
                     Next
+                    receiptTrans.Commit()
 
                 End Using
 
@@ -532,6 +544,7 @@ Public Class frmAccountEntryReceiptsAddNew
                                             ' child's name, and the loop carries on with the next
                                             ' child.
                                             MsgBox("Summary Table Not Updated - Receipts" & vbCrLf & ex2.Message.ToString, MsgBoxStyle.OkOnly, ChildName)
+                                            SaveError = True
 
                                         End Try
 
@@ -577,6 +590,8 @@ Public Class frmAccountEntryReceiptsAddNew
 
                     Dim cmd As New OleDb.OleDbCommand
                     cmd.Connection = thisConnection
+                    Dim refundTrans As OleDb.OleDbTransaction = thisConnection.BeginTransaction()
+                    cmd.Transaction = refundTrans
 
                     'Save Refund
                     newEntryGuid = Guid.NewGuid.ToString
@@ -609,6 +624,8 @@ Public Class frmAccountEntryReceiptsAddNew
 
                     Catch exdb As Exception
                         lblSaving.Visible = False
+                        btnSave.Enabled = True
+                        SaveError = True
                         MsgBox("Refund Table Not Updated" & vbCrLf & exdb.Message.ToString, MsgBoxStyle.OkOnly, "Error Ref-22")
                         Exit Sub 'Abort
                     End Try
@@ -618,10 +635,12 @@ Public Class frmAccountEntryReceiptsAddNew
                         ChildName = RowObj.Cells("Child").Value.ToString
                         ChildGuid = RowObj.Cells("ChildGuid").Value
                         Amount = RowObj.Cells("AmountPaid").Value
+                        transComments = RowObj.Cells("Comment").Value
                         ReceiptTotal = ReceiptTotal + Amount
 
                         ' Refund transactions use EntryType 3, where receipts use 1. An insert
-                        ' error here is not caught per row and falls through to the outer handler.
+                        ' error here is not caught per row and falls through to the outer handler,
+                        ' and closing the connection rolls back the refund and its earlier rows.
                         If Amount > 0 Then ' Save lines with Amounts > 0
 
                             Dim EntryGuid As String = Guid.NewGuid.ToString
@@ -650,6 +669,7 @@ Public Class frmAccountEntryReceiptsAddNew
                             Application.DoEvents()
                         End If
                     Next
+                    refundTrans.Commit()
                 End Using
 
                 ' The refunds grid has no total row, so every row is a child and no ChildGuid test
@@ -679,15 +699,18 @@ Public Class frmAccountEntryReceiptsAddNew
                                         SummaryRow.Item("FamilyGuid") = mFamilyGuid
                                         Ds.Tables("SummaryTable").Rows.Add(SummaryRow)
                                     End If
-                                    ' If the summary calculation fails, the message is shown, but
-                                    ' da.Update still runs on the row as it stands.
+                                    ' If the summary calculation fails, the message is shown and
+                                    ' this child's summary row is not written.
                                     Try
                                         modCCSCalc.SummariseAccountTransactions(SummaryRow("YearWeek"), Guid.Parse(ChildGuid), Guid.Parse(SummaryRow("FamilyGuid")), SummaryRow)
                                         modCCSCalc.CalculateAccountPaymentDue(SummaryRow)
 
                                     Catch exc As Exception
                                         lblSaving.Visible = False
+                                        btnSave.Enabled = True
                                         MsgBox(exc.Message, vbOKOnly)
+                                        SaveError = True
+                                        Continue For
                                     End Try
 
                                     Application.DoEvents()
