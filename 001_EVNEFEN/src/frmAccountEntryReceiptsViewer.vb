@@ -263,7 +263,7 @@ Public Class frmAccountEntryReceiptsViewer
 
                     If UserName.Trim.Length < 1 Then UserName = "*"
 
-                    SelectedFamily = SelectedFamily.Replace("'", "''")
+                    Dim familyName As String = SelectedFamily.Replace("'", "''")
                     childName = childName.Replace("'", "''")
                     UserName = UserName.Replace("'", "''")
 
@@ -277,7 +277,7 @@ Public Class frmAccountEntryReceiptsViewer
                     MakeSql(sqlC, "ReceiptDate", "'" & CStr(DateCheck(datRow("TransDate"))) & "'", , False)
                     MakeSql(sqlC, "ReceiptAmount", CStr(selAmount), , False)
                     MakeSql(sqlC, "ChildAmount", datRow("Amount"), , False)
-                    MakeSql(sqlC, "FamilyName", "'" & Strings.Mid(SelectedFamily, 1, 50) & "'", , False)
+                    MakeSql(sqlC, "FamilyName", "'" & Strings.Mid(familyName, 1, 50) & "'", , False)
                     MakeSql(sqlC, "ChildName", "'" & Strings.Mid(childName, 1, 50) & "'", , False)
                     MakeSql(sqlC, "Reference", "'" & reference & "'", , False)
                     MakeSql(sqlC, "DeletedReceiptsGUID", "'" & delReceiptGuid & "'", , False)
@@ -323,7 +323,7 @@ Public Class frmAccountEntryReceiptsViewer
                     Dim UserName As String = clsCentreDetails.KMLoginFullName
                     If UserName.Trim.Length < 1 Then UserName = "*"
 
-                    SelectedFamily = SelectedFamily.Replace("'", "''")
+                    Dim familyName As String = SelectedFamily.Replace("'", "''")
                     childName = childName.Replace("'", "''")
                     UserName = UserName.Replace("'", "''")
 
@@ -339,7 +339,7 @@ Public Class frmAccountEntryReceiptsViewer
                     MakeSql(sqlC, "RefundDate", "'" & CStr(DateCheck(datRow("TransDate"))) & "'", , False)
                     MakeSql(sqlC, "RefundAmount", CStr(selAmount), , False)
                     MakeSql(sqlC, "ChildAmount", datRow("Amount"), , False)
-                    MakeSql(sqlC, "FamilyName", "'" & Strings.Mid(SelectedFamily, 1, 50) & "'", , False)
+                    MakeSql(sqlC, "FamilyName", "'" & Strings.Mid(familyName, 1, 50) & "'", , False)
                     MakeSql(sqlC, "ChildName", "'" & Strings.Mid(childName, 1, 50) & "'", , False)
                     MakeSql(sqlC, "Reference", "'" & reference & "'", , False)
                     MakeSql(sqlC, "DeletedRefundsGUID", "'" & delRefundGuid & "'", , False)
@@ -459,6 +459,8 @@ Public Class frmAccountEntryReceiptsViewer
                     Application.DoEvents()
 
                 Catch ex As Exception
+                    MsgBox("Error - Transaction Not Recovered " & vbNewLine & ex.Message.ToString, vbOKOnly, "Error")
+                    Exit Sub
                 End Try
 
             End If
@@ -485,12 +487,12 @@ Public Class frmAccountEntryReceiptsViewer
                     If rHeader.Rows.Count = 0 Then
                         Dim receiptGuid As String = System.Guid.NewGuid.ToString
                         Dim receiptDate As Date = DateCheck(rowC("TransDate"))
-                        Dim receiptAmount As Decimal = DecCheck(rowC("Amount"))
+                        Dim receiptAmount As Decimal = DecCheck(dtTrans.Compute("Sum(Amount)", "EntryType = 1"))
                         Dim receiptNumber As Long = CLng(gblDBConnector.GetSQLValue("Select Max(ReceiptNo) From Receipt"))
                         receiptNumber = receiptNumber + 1
                         Dim paymentTypeGuid As String = ""
                         Dim paymentTypeCode As String = "AutoFix"
-                        Dim ReceiptDesc As String = "Refund Auto Recovery"
+                        Dim ReceiptDesc As String = "Receipt Auto Recovery"
                         paymentTypeGuid = gblDBConnector.GetSQLValue(String.Format("Select ClassificationsGuid From Classifications Where Code = '{0}' and TypeID = 3", paymentTypeCode))
                         If paymentTypeGuid = "" Then
 
@@ -521,8 +523,10 @@ Public Class frmAccountEntryReceiptsViewer
                             Application.DoEvents()
 
                         Catch ex As Exception
+                            MsgBox("Error - Receipt Not Recovered " & vbNewLine & ex.Message.ToString, vbOKOnly, "Error")
+                            Exit Sub
                         End Try
-                        gblDBConnector.ExecuteNonQuery("Update AccountTransactions Set EntryGuid = '" & receiptGuid & "' Where AccountTransactionsGuid = '" & summaryGuid & "'")
+                        gblDBConnector.ExecuteNonQuery("Update AccountTransactions Set EntryGuid = '" & receiptGuid & "' Where EntryGuid = '" & selectedGuid & "' and EntryType = 1")
                     End If
                 ElseIf rowC("EntryType") = EntryTypes.PaymentRefund Then
                     Dim rHeader As DataTable = gblDBConnector.GetDataTable("Select * From Refunds Where RefundsGuid = '" & selectedGuid & "'")
@@ -532,7 +536,7 @@ Public Class frmAccountEntryReceiptsViewer
                     Dim sqlRR As String
                     Dim refundTransGuid As String = selectedGuid
                     Dim refundDate As Date = DateCheck(rowC("TransDate"))
-                    Dim refundAmount As Decimal = DecCheck(rowC("Amount"))
+                    Dim refundAmount As Decimal = DecCheck(dtTrans.Compute("Sum(Amount)", "EntryType = 3"))
                     Dim ReceiptDesc As String = "Refund Auto Recovery"
                     Dim paymentTypeCode As String = "AutoFix"
 
@@ -548,8 +552,6 @@ Public Class frmAccountEntryReceiptsViewer
 
                         End If
 
-
-                    End If
 
                     refundNumber = gblDBConnector.GetSQLValue("Select Max(RefundNo) From Refunds")
                     refundNumber = refundNumber + 1
@@ -572,9 +574,13 @@ Public Class frmAccountEntryReceiptsViewer
                         gblDBConnector.ExecuteNonQuery(sqlRR)
                         Application.DoEvents()
                     Catch ex As Exception
+                        MsgBox("Error - Refund Not Recovered " & vbNewLine & ex.Message.ToString, vbOKOnly, "Error")
+                        Exit Sub
                     End Try
 
                     gblDBConnector.ExecuteNonQuery("Update AccountTransactions Set EntryGuid = '" & refundTransGuid & "' Where AccountTransactionsGuid = '" & summaryGuid & "'")
+
+                    End If
 
                 End If
 
