@@ -23,6 +23,7 @@ Public Class frmAccountEntryWeek
     Dim dtAdditionalFees As DataTable
     Dim dg As New clsAccountGenerator
     Private ds As New DataSet
+    Private mSaveFailed As Boolean
 
     ''' <summary>
     ''' Runs before OnLoad, which shows LocalFamilyPercentage and LocalFamilyMaximumHours in the
@@ -358,7 +359,7 @@ Public Class frmAccountEntryWeek
     Private Sub btnOk_Click(sender As Object, e As EventArgs) Handles btnOk.Click
         If CheckData() Then
             SaveToDb()
-            Me.Close()
+            If Not mSaveFailed Then Me.Close()
         End If
     End Sub
 
@@ -367,6 +368,7 @@ Public Class frmAccountEntryWeek
     ''' then fee relief and summaries are recalculated from the saved data.
     ''' </summary>
     Private Sub SaveToDb()
+        mSaveFailed = False
         Try
             Dim cn As IDbConnection = Vars.gblDBConnector.GetDbConnection()
             For Each r As DataRow In ds.Tables("AccountTransactions").Rows
@@ -473,6 +475,7 @@ Public Class frmAccountEntryWeek
             Next
 
         Catch ex As Exception
+            mSaveFailed = True
             ShowErrorMessage(Me, ex, "Unsuccessful")
         End Try
 
@@ -696,12 +699,12 @@ ContinueIRow:
             End If
 
             transRow("FeeGenerated") = False
-
-            If CheckData() Then
-                SaveToDb()
-                Me.Close()
-            End If
         Next
+
+        If CheckData() Then
+            SaveToDb()
+            If Not mSaveFailed Then Me.Close()
+        End If
     End Sub
 
     ''' <summary>
