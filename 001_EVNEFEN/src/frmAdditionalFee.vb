@@ -19,11 +19,12 @@ Public Class frmAdditionalFee
     ''' saving fails.
     ''' </summary>
     Public Shared Function OpenDialog(ds As DataSet, Optional row As DataRow = Nothing) As DialogResult
-        Dim f As New frmAdditionalFee()
-        f._ds = ds
-        f._selectedRow = row
+        Using f As New frmAdditionalFee()
+            f._ds = ds
+            f._selectedRow = row
 
-        Return f.ShowDialog()
+            Return f.ShowDialog()
+        End Using
     End Function
 
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
