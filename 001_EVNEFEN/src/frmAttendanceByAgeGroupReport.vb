@@ -29,18 +29,22 @@ Public Class frmAttendanceByAgeGroupReport
 
     Private Sub txtStartYW_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtStartYW.TextChanged
         If clsYearWeekDates.ValidateYearWeek(txtStartYW.Text) = False Then
-            MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
+            If Not txtStartYW.Focused Then
+                MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
+            End If
             lblStartDate.Text = ""
             Exit Sub
         End If
-        ' This runs on every text change, so the message can appear while a week is still being
-        ' typed.
+        ' This runs on every text change; while the box has the focus an invalid week only clears
+        ' the label, and Print gives the message.
         lblStartDate.Text = DateAdd(DateInterval.Day, 0, DateCheck(GetMondayDateFromYW(txtStartYW.Text)))
     End Sub
 
     Private Sub txtEndYW_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEndYW.TextChanged
         If clsYearWeekDates.ValidateYearWeek(txtEndYW.Text) = False Then
-            MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
+            If Not txtEndYW.Focused Then
+                MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
+            End If
             lblEndDate.Text = ""
             Exit Sub
         End If
@@ -155,6 +159,17 @@ Public Class frmAttendanceByAgeGroupReport
             End If
 
         Next
+
+        If lbAgeGroup.SelectedItems.Count > 0 Then
+            Dim selectedGroups As New System.Collections.Generic.List(Of String)
+            For Each item As DataRowView In lbAgeGroup.SelectedItems
+                selectedGroups.Add(item.Item("Name").ToString)
+            Next
+            For Each dro As DataRow In dttemp.Select()
+                If Not selectedGroups.Contains(dro.Item("AgeGroup").ToString) Then dro.Delete()
+            Next
+            dttemp.AcceptChanges()
+        End If
 
         ' The grouping loop below starts a new output row only when a key differs from the
         ' previous row, so rows must be adjacent by week, age group, class and session. AgeGroup
