@@ -33,11 +33,14 @@ Public Class frmAttendanceByChild
     End Sub
 
     ''' <summary>
-    ''' This runs on every keystroke, so partially typed weeks are validated too.
+    ''' This runs on every keystroke; while the box has the focus an invalid week only clears
+    ''' the label, and Print gives the message.
     ''' </summary>
     Private Sub txtStartYW_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtStartYW.TextChanged
         If clsYearWeekDates.ValidateYearWeek(txtStartYW.Text) = False Then
-            MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
+            If Not txtStartYW.Focused Then
+                MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
+            End If
             lblStartDate.Text = ""
         Else
 
@@ -49,7 +52,9 @@ Public Class frmAttendanceByChild
 
     Private Sub txtEndYW_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEndYW.TextChanged
         If clsYearWeekDates.ValidateYearWeek(txtEndYW.Text) = False Then
-            MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
+            If Not txtEndYW.Focused Then
+                MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
+            End If
             lblEndDate.Text = ""
         Else
             ' Monday plus 6 days gives the last day of the end week. The start label uses the
@@ -334,6 +339,9 @@ Public Class frmAttendanceByChild
 
             Dim frm As New frmReportsViewer(rpt, "Attendance Report")
             frm.ShowDialog()
+            frm.Dispose()
+            rpt.Close()
+            rpt.Dispose()
         Else
             MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
         End If
