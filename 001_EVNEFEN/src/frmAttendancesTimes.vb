@@ -201,13 +201,11 @@ Public Class frmAttendancesTimes
             If columnKey = "TimeIn" Then
                 If Not TimeSpan.TryParseExact(String.Format("{0}", gridRow.Cells("TimeIn").Value), "%h':'%m", Nothing, x) Then
                     gridRow.Cells("TimeIn").Value = DBNull.Value
-                    Return
                 End If
             End If
             If columnKey = "TimeOut" Then
                 If Not TimeSpan.TryParseExact(String.Format("{0}", gridRow.Cells("TimeOut").Value), "%h':'%m", Nothing, x) Then
                     gridRow.Cells("TimeOut").Value = DBNull.Value
-                    Return
                 End If
             End If
         ElseIf columnKey = "IsAbsent" Then
