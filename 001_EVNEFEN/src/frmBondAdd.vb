@@ -106,6 +106,7 @@ Public Class frmBondAdd
             End Select
         End If
         ReadCL.Close()
+        cnCL.Close()
         Using cn As _
                  New OleDbConnection(gblConnectionString)
             cn.Open()
@@ -115,7 +116,7 @@ Public Class frmBondAdd
             Dim SqlBond As String = "Insert into Bonds ({0}) values({1})"
             Dim ReceiptNo As String = ""
             Dim CommentDetail As String = ""
-            MakeSql(SqlBond, "ModifiedBy", "'" & clsCentreDetails.KMLoginFullName & "'", False, True)
+            MakeSql(SqlBond, "ModifiedBy", "'" & Replace(clsCentreDetails.KMLoginFullName, "'", "''") & "'", False, True)
             MakeSql(SqlBond, "ModifiedOn", "'" & Date.Now.ToString & "'", False, False)
             MakeSql(SqlBond, "ChildGuid", "'" & ChildGuid & "'", False, False)
             MakeSql(SqlBond, "FamilyGuid", "'" & FamilyGuid & "'", False, False)
@@ -189,6 +190,7 @@ Public Class frmBondAdd
             NewRefundNo = NumCheck(ReadCL.Item(0)) + 1
         End If
         ReadCL.Close()
+        cnCL.Close()
         Using cn As _
                  New OleDbConnection(gblConnectionString)
             cn.Open()
@@ -197,7 +199,7 @@ Public Class frmBondAdd
             Dim BondsGuid As String = System.Guid.NewGuid.ToString
             Dim SqlBond As String = "Insert into Bonds ({0}) values({1})"
             SqlBond = "Insert into Bonds ({0}) values({1})"
-            MakeSql(SqlBond, "ModifiedBy", "'" & clsCentreDetails.KMLoginFullName & "'", False, True)
+            MakeSql(SqlBond, "ModifiedBy", "'" & Replace(clsCentreDetails.KMLoginFullName, "'", "''") & "'", False, True)
             MakeSql(SqlBond, "ModifiedOn", "'" & Date.Now.ToString & "'", False, False)
             MakeSql(SqlBond, "ChildGuid", "'" & ChildGuid & "'", False, False)
             MakeSql(SqlBond, "FamilyGuid", "'" & FamilyGuid & "'", False, False)
@@ -213,6 +215,7 @@ Public Class frmBondAdd
                 cmd.ExecuteNonQuery()
             Catch ex As Exception
                 MsgBox("Bond Record Not Successful", MsgBoxStyle.OkOnly, "Update Error Err-BT02")
+                Exit Sub
             End Try
             Application.DoEvents()
         End Using
@@ -244,7 +247,7 @@ Public Class frmBondAdd
                 cmd.Connection = cn
                 ReceiptGuid = Guid.NewGuid.ToString
                 Dim sql2 As String = "insert into Receipt ({0}) values({1})"
-                MakeSql(sql2, "ModifiedBy", "'" & clsCentreDetails.KMLoginFullName & "'", False, True)
+                MakeSql(sql2, "ModifiedBy", "'" & Replace(clsCentreDetails.KMLoginFullName, "'", "''") & "'", False, True)
                 MakeSql(sql2, "ModifiedOn", "'" & Date.Now.ToString & "'", False, False)
                 MakeSql(sql2, "FamilyGuid", "'" & FamilyGuid & "'", False, False)
                 MakeSql(sql2, "FamilyID", FamilyID, False, False)
@@ -266,7 +269,7 @@ Public Class frmBondAdd
                     Application.DoEvents()
                     Application.DoEvents()
                     Try
-                        RecNo = NumCheck(Vars.gblDBConnector.GetSQLValue("Select Max(ID) as NewID From Receipt "))
+                        RecNo = NumCheck(Vars.gblDBConnector.GetSQLValue("Select ID as NewID From Receipt Where ReceiptGUID = '" & ReceiptGuid & "'"))
                     Catch ex As Exception
                         MsgBox("Error - Next Receipt ID" & vbCrLf & ex.Message.ToString, MsgBoxStyle.OkOnly, "Error BondRec-21")
                         Exit Sub
@@ -280,7 +283,7 @@ Public Class frmBondAdd
                 Dim sql3 As String = ""
                 If YearWeek > "1826" And RunOldReports() = False Then
                     sql3 = "insert into AccountTransactions ({0}) values({1})"
-                    MakeSql(sql3, "ModifiedBy", "'" & clsCentreDetails.KMLoginFullName & "'", False, True)
+                    MakeSql(sql3, "ModifiedBy", "'" & Replace(clsCentreDetails.KMLoginFullName, "'", "''") & "'", False, True)
                     MakeSql(sql3, "ModifiedOn", "'" & Date.Now.ToString & "'", False, False)
                     MakeSql(sql3, "ChildGuid", "'" & ChildGuid & "'", False, False)
                     MakeSql(sql3, "FamilyGuid", "'" & FamilyGuid & "'", False, False)
@@ -294,7 +297,7 @@ Public Class frmBondAdd
                     MakeSql(sql3, "CentreGUID", "'" & clsCentreDetails.CentreGUID & "'", False, False)
                 Else
                     sql3 = "insert into Transactions ({0}) values({1})"
-                    MakeSql(sql3, "ModifiedBy", "'" & clsCentreDetails.KMLoginFullName & "'", False, True)
+                    MakeSql(sql3, "ModifiedBy", "'" & Replace(clsCentreDetails.KMLoginFullName, "'", "''") & "'", False, True)
                     MakeSql(sql3, "ModifiedOn", "'" & Date.Now.ToString & "'", False, False)
                     MakeSql(sql3, "ChildGuid", "'" & ChildGuid & "'", False, False)
                     MakeSql(sql3, "FamilyGuid", "'" & FamilyGuid & "'", False, False)
@@ -415,7 +418,7 @@ Public Class frmBondAdd
 
             Try
                 Dim strSql As String = ("Insert into BondsDeleted ({0}) values({1})")
-                MakeSql(strSql, "ModifiedBy", "'" & clsCentreDetails.KMLoginFullName & "'", False, True)
+                MakeSql(strSql, "ModifiedBy", "'" & Replace(clsCentreDetails.KMLoginFullName, "'", "''") & "'", False, True)
                 MakeSql(strSql, "ModifiedOn", "'" & Date.Now.ToString & "'", False, False)
                 MakeSql(strSql, "ChildID", RowToDelete("ChildID"), False, False)
                 MakeSql(strSql, "ChildGuid", "'" & RowToDelete("ChildrenGuid").ToString & "'", False, False)
