@@ -310,6 +310,9 @@ Public Class frmBooking
                 ' the cost is determiened by Session ID
 
                 currAmount = 0
+                startdt = Nothing
+                finishdt = Nothing
+                newHours = 0
 
                 Dim rows() As DataRow = mDataset.Tables("SessionsTable").Select("SessionID  =" & newEntry)
                 If rows.Length > 0 Then
@@ -372,6 +375,9 @@ Public Class frmBooking
                 If newEntry <> currEntry Then
                     ' the cost is determiened by Session ID
                     currAmount = 0
+                    startdt = Nothing
+                    finishdt = Nothing
+                    newHours = 0
 
                     Dim rows() As DataRow = mDataset.Tables("SessionsTable").Select("SessionID  =" & newEntry)
                     If rows.Length > 0 Then
@@ -687,7 +693,7 @@ Public Class frmBooking
                             End If
                             If String.IsNullOrEmpty(String.Format("{0}", ccrow("EntryGuid"))) Then
                                 Dim entryId As String = String.Format("{0}", ccrow("EntryId"))
-                                ccrow("EntryGuid") = (From row As DataRow In mDataset.Tables("SessionsTable").Select($"SessionId = {entryId}") Select row("SessionsGuid")).FirstOrDefault()
+                                If Not String.IsNullOrEmpty(entryId) Then ccrow("EntryGuid") = (From row As DataRow In mDataset.Tables("SessionsTable").Select($"SessionId = {entryId}") Select row("SessionsGuid")).FirstOrDefault()
                             End If
                             ' Setting a column on an Unchanged row marks it Modified. Every live
                             ' row of the week is therefore written back on the next save.
@@ -867,6 +873,7 @@ Public Class frmBooking
         End If
 
         mDirty = True
+        CopyToMain(True)
         SaveToDB()
     End Sub
 
@@ -1256,15 +1263,14 @@ SkipSaving:
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
         CopyToMain(True)
         SaveToDB()
-        mDirty = False
     End Sub
 
     ''' <summary>
-    ''' CopyToMain is not run here, so current-week booking edits not yet copied are not included.
+    ''' The working week is copied first, so current-week booking edits are included.
     ''' </summary>
     Private Sub butSaveTemplate_Click_1(sender As Object, e As EventArgs) Handles butSaveTemplate.Click
+        CopyToMain(True)
         SaveToDB()
-        mDirty = False
     End Sub
 
 #End Region
@@ -1278,6 +1284,8 @@ SkipSaving:
         Dim lastY As Integer
 
         If Me.chkUseWeeklyRange.Checked Then
+            strStartYWForBookingTemplate = txtStartWeek.Text
+            strEndYWForBookingTemplate = txtEndWeek.Text
             If strStartYWForBookingTemplate < CentreYearWeek Then
                 myMsgBox = MsgBox("Bookings Prior to Your Current Week ", MsgBoxStyle.OkCancel, "Really?")
                 If myMsgBox = MsgBoxResult.Cancel Then
@@ -1288,8 +1296,6 @@ SkipSaving:
                 MsgBox("Bookings can not be created for weeks Greater than '2252'", , "End Week Greater than  Max Week Allowed")
                 Exit Sub
             End If
-            strStartYWForBookingTemplate = txtStartWeek.Text
-            strEndYWForBookingTemplate = txtEndWeek.Text
 
             Dim EndPage As Integer = CountNumberOfWeeks(strStartYWForBookingTemplate, strEndYWForBookingTemplate) + 7
             Dim startPage As Integer = CountNumberOfWeeks(CentreYearWeek, strStartYWForBookingTemplate)
@@ -1391,6 +1397,8 @@ SkipSaving:
         Dim lastY As Integer
 
         If Me.chkUseWeeklyRange.Checked Then
+            strStartYWForBookingTemplate = txtStartWeek.Text
+            strEndYWForBookingTemplate = txtEndWeek.Text
             If strStartYWForBookingTemplate < CentreYearWeek Then
                 myMsgBox = MsgBox("Bookings Prior to Your Current Week ", MsgBoxStyle.OkCancel, "Really?")
                 If myMsgBox = MsgBoxResult.Cancel Then
@@ -1401,8 +1409,6 @@ SkipSaving:
                 MsgBox("Bookings can not be created for weeks Greater than '2252'", , "End Week Greater than  Max Week Allowed")
                 Exit Sub
             End If
-            strStartYWForBookingTemplate = txtStartWeek.Text
-            strEndYWForBookingTemplate = txtEndWeek.Text
 
             Dim EndPage As Integer = CountNumberOfWeeks(strStartYWForBookingTemplate, strEndYWForBookingTemplate) + 7
             Dim startPage As Integer = CountNumberOfWeeks(CentreYearWeek, strStartYWForBookingTemplate)
@@ -1824,10 +1830,11 @@ SkipSaving:
     End Sub
 
     ''' <summary>
-    ''' Only added rows are matched, by TransactionsGuid. This needs CurrBookings to still be in
-    ''' mDataset.
+    ''' Only added rows are matched, by TransactionsGuid. Nothing is matched once CopyToMain has
+    ''' removed CurrBookings from mDataset.
     ''' </summary>
     Private Sub UpdateCurrentBookingsFromDatabase()
+        If Not mDataset.Tables.Contains("CurrBookings") Then Return
 
         Dim currBookings As EnumerableRowCollection(Of DataRow) = mDataset.Tables("CurrBookings").AsEnumerable()
         Dim dbBooking As EnumerableRowCollection(Of DataRow) = mDataset.Tables("BookingsData").AsEnumerable()
