@@ -58,6 +58,7 @@ Public Class frmBookingRequests
         Dim NewRow = sessionsDataTable.NewRow()
         NewRow("SessionID") = ""
         NewRow("SessionName") = "(Select)"
+        sessionsDataTable.Rows.InsertAt(NewRow, 0)
         sessionsDataTable.TableName = "SessionsTable"
         grdBookingRequests.DropDowns("DropDownSessions").DataSource = sessionsDataTable
         grdBookingRequests.DropDowns("DropDownSessions").AutoSizeColumns()
