@@ -116,9 +116,11 @@ Public Class frmBookingsIntergration
         UpdateLogStatus(String.Format("Found {0} guardians", guardians.Rows.Count))
 
         UpdateLogStatus("Getting bookings..")
-        ' This reads the text boxes from the worker thread. Their values were already validated in
+        ' This reads the text boxes through the UI dispatcher. Their values were already validated in
         ' the click handler before the task started.
-        Dim bookings As DataTable = ThirdPartyIntegrationHelper.GetBookings(txtFromYearWeek.Text, txtToYearWeek.Text)
+        Dim fromYearWeek As String = uiDispatcher.Invoke(Of String)(Function() txtFromYearWeek.Text)
+        Dim toYearWeek As String = uiDispatcher.Invoke(Of String)(Function() txtToYearWeek.Text)
+        Dim bookings As DataTable = ThirdPartyIntegrationHelper.GetBookings(fromYearWeek, toYearWeek)
         UpdateLogStatus(String.Format("Found {0} bookings", bookings.Rows.Count))
 
         ' Newtonsoft serialises each DataTable row as an object keyed by column name, keeping row
@@ -150,7 +152,7 @@ Public Class frmBookingsIntergration
             Sub()
                 Me.tbcUpload.Enabled = True
                 Me.UseWaitCursor = False
-                isRunning = True
+                isRunning = False
             End Sub
         )
 
