@@ -70,6 +70,8 @@ Public Class frmBookingsToOnlineRequests
 
     Private Async Sub butExportBookings_Click(sender As Object, e As EventArgs) Handles butExportBookings.Click
 
+        If isRunning Then Exit Sub
+
         ' Hides the result of any earlier upload before this one starts.
         lblStatus.Visible = False
 
@@ -94,6 +96,7 @@ Public Class frmBookingsToOnlineRequests
                                 Me.pgbExportProgressBar.Enabled = True
                             End Sub)
 
+        isRunning = True
         Dim sw As Stopwatch = New Stopwatch()
 
         Try
@@ -106,6 +109,7 @@ Public Class frmBookingsToOnlineRequests
             Me.ShowErrorMessage(ex, "Unsuccessful")
         Finally
             sw.Stop()
+            isRunning = False
 
             ' Runs on success and on failure. Setting Maximum and Value to 1 leaves a full bar
             ' once the marquee stops.
