@@ -14,15 +14,23 @@ Public Class frmCCMSEnrolmentAdv
     Dim dsPaymentsForReport As dsCCMSPayments = New dsCCMSPayments()
 
     Private Sub txtWeekNumber_TextChanged(sender As Object, e As EventArgs) Handles txtYearWeek.TextChanged
-        ' Runs on every text change, so the check and message also run on each keystroke of a
-        ' partial entry.
+        ' Runs on every text change, so the check runs on each keystroke of a partial entry. The
+        ' message is shown only when the box is not being typed in.
         If Not clsYearWeekDates.ValidateYearWeek(txtYearWeek.Text) Then
-            MsgBox("Not a Valid Week Number", , "Year Week Number")
+            If Not txtYearWeek.Focused Then
+                MsgBox("Not a Valid Week Number", , "Year Week Number")
+            End If
             lblDates.Text = ""
         Else
             ' The week runs from Monday to Monday plus 6 days, so the label spans Monday to Sunday
             ' of the entered week.
             lblDates.Text = DateCheck(GetMondayDateFromYW(txtYearWeek.Text)) & " - " & DateAdd(DateInterval.Day, 6, DateCheck(GetMondayDateFromYW(txtYearWeek.Text)))
+        End If
+    End Sub
+
+    Private Sub txtYearWeek_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtYearWeek.Validating
+        If txtYearWeek.Text <> "" AndAlso Not clsYearWeekDates.ValidateYearWeek(txtYearWeek.Text) Then
+            MsgBox("Not a Valid Week Number", , "Year Week Number")
         End If
     End Sub
 
@@ -142,7 +150,7 @@ Public Class frmCCMSEnrolmentAdv
         Dim rptByWeek As New crtCCMSPaymentsByWeek
         rptByWeek.SetDataSource(dsPayForReport)
         rptByWeek.DataDefinition.FormulaFields("CenterName").Text = "'" & clsCentreDetails.CentreName.Replace("'", "''") & "'"
-        rptByWeek.DataDefinition.FormulaFields("WeekNumber").Text = "For Week Number:  '" & txtYearWeek.Text & "   (" & lblDates.Text & ")'"
+        rptByWeek.DataDefinition.FormulaFields("WeekNumber").Text = "'For Week Number:  " & txtYearWeek.Text & "   (" & lblDates.Text & ")'"
         rptByWeek.DataDefinition.FormulaFields("TypeOfCare").Text = "''"
 
         Dim frmPayRep As frmReportsViewer
@@ -349,6 +357,7 @@ Public Class frmCCMSEnrolmentAdv
                     cmbClearingNumbers.DisplayMember = "ClearingNumber"
 
                 Catch ex As Exception
+                    dsPay = Nothing
                     MsgBox(ex.Message, , "Error Reading From Payments Table")
                 End Try
 
@@ -414,6 +423,7 @@ Public Class frmCCMSEnrolmentAdv
                     cmbChild.ValueMember = "ID"
 
                 Catch ex As Exception
+                    dsChildren = Nothing
                     MsgBox(ex.Message, , "Error Reading From Children Table")
                 End Try
 
