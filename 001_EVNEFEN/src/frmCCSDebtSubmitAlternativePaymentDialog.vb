@@ -30,12 +30,13 @@ Public Class frmCCSDebtSubmitAlternativePaymentDialog
     End Sub
 
     Public Shared Sub ShowSubmitDialog(totalAmount As Decimal, outstandingBalance As Decimal, serviceId As String)
-        Dim dlg As New frmCCSDebtSubmitAlternativePaymentDialog
-        dlg.txtTotalAmount.Text = String.Format("$ {0:n2}", totalAmount)
-        dlg.txtOutstandingBalance.Text = String.Format("$ {0:n2}", outstandingBalance)
-        dlg.mServiceId = serviceId
+        Using dlg As New frmCCSDebtSubmitAlternativePaymentDialog
+            dlg.txtTotalAmount.Text = String.Format("$ {0:n2}", totalAmount)
+            dlg.txtOutstandingBalance.Text = String.Format("$ {0:n2}", outstandingBalance)
+            dlg.mServiceId = serviceId
 
-        dlg.ShowDialog()
+            dlg.ShowDialog()
+        End Using
     End Sub
 
     Private Function IsFormValid() As Boolean
