@@ -266,7 +266,7 @@ Partial Public Class frmCCSEnrolmentArrangement
             ' Only the first error's message is checked for "Duplicate". The ID is the 11
             ' characters starting at "E800".
             Dim msg = response.Errors(0).Message
-            If msg.Contains("Duplicate") Then
+            If msg.Contains("Duplicate") AndAlso InStr(1, msg, "E800", vbTextCompare) > 0 Then
                 Dim pos1 = InStr(1, msg, "E800", vbTextCompare)
                 Dim msg1 = Mid(msg, pos1, 11)
                 MessageBox.Show($"Duplicate Enrolment ID   {msg1}   found in CCS system.  {Environment.NewLine}   Please try to submit again")
