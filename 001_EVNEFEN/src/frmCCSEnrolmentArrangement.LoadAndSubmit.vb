@@ -160,7 +160,7 @@ Partial Public Class frmCCSEnrolmentArrangement
     End Sub
 
     Private Shared Function ParseDate(text As String) As Date?
-        Dim value As Object = ParseFormattedDateOrDefault(text, Nothing, "dd/MM/yyyy")
+        Dim value As Object = ParseFormattedDateOrDefault(text, Nothing, "dd/MM/yyyy", "d/M/yyyy")
         Return If(value Is Nothing, CType(Nothing, Date?), CDate(value))
     End Function
 

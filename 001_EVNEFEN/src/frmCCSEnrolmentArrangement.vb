@@ -526,21 +526,21 @@ Partial Public Class frmCCSEnrolmentArrangement
         enrolmentRow("arrangementType") = cboxArrangementType.SelectedValue
         enrolmentRow("reasonForPEA") = reasonForPeaValue
 
-            enrolmentRow("arrangementStartDate") = ParseFormattedDateOrDefault(txtStartDate.Text, DBNull.Value, New String() {"dd/MM/yyyy"})
-            enrolmentRow("arrangementEndDate") = ParseFormattedDateOrDefault(Me.txtEndDate.Text, DBNull.Value, New String() {"dd/MM/yyyy"})
+            enrolmentRow("arrangementStartDate") = ParseFormattedDateOrDefault(txtStartDate.Text, DBNull.Value, New String() {"dd/MM/yyyy", "d/M/yyyy"})
+            enrolmentRow("arrangementEndDate") = ParseFormattedDateOrDefault(Me.txtEndDate.Text, DBNull.Value, New String() {"dd/MM/yyyy", "d/M/yyyy"})
 
             enrolmentRow("signingPartyIndividualLastName") = txtSigningPartyLastName.Text
         enrolmentRow("signingPartyIndividualFirstName") = txtSigningPartyFirstName.Text
         enrolmentRow("signingPartyOrganisationName") = txtSigningPartyOrganisation.Text
             enrolmentRow("individualLastName") = txtIndividualLastName.Text
             enrolmentRow("individualFirstName") = txtIndividualFirstName.Text
-            enrolmentRow("individualDateOfBirth") = ParseFormattedDateOrDefault(txtIndividualDateOfBirth.Text, DBNull.Value, New String() {"dd/MM/yyyy"})
+            enrolmentRow("individualDateOfBirth") = ParseFormattedDateOrDefault(txtIndividualDateOfBirth.Text, DBNull.Value, New String() {"dd/MM/yyyy", "d/M/yyyy"})
 
 
             enrolmentRow("individualCRN") = txtIndividualCRN.Text
         enrolmentRow("childLastName") = txtChildLastName.Text
         enrolmentRow("childFirstName") = txtChildFirstName.Text
-            enrolmentRow("childDateOfBirth") = ParseFormattedDateOrDefault(txtChildDateOfBirth.Text, DBNull.Value, New String() {"dd/MM/yyyy"})
+            enrolmentRow("childDateOfBirth") = ParseFormattedDateOrDefault(txtChildDateOfBirth.Text, DBNull.Value, New String() {"dd/MM/yyyy", "d/M/yyyy"})
             enrolmentRow("childCRN") = txtChildCRN.Text
         enrolmentRow("isChildInStateCare") = ckbIsChildInStateCare.Checked
         enrolmentRow("sessionIndicator") = cboxSessionIndicator.SelectedValue
