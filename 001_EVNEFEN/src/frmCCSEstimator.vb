@@ -40,13 +40,12 @@ Public Class frmCCSEstimator
             ' handler runs before the session table exists.
             cmbFinancialYear.SelectedIndex = 0
             financialYear = cmbFinancialYear.Text
+            objHourlyRate = clsCCSCalculator.CCSHourlyRateCaps.Item(financialYear)
+            Dim novar = If(IsSchoolAge, objHourlyRate.SchoolAgeCap, objHourlyRate.NonSchoolAgeCap)
+            txtGovHourlyRateCap.Text = novar
         Else
             txtGovHourlyRateCap.Text = 0
         End If
-
-        objHourlyRate = clsCCSCalculator.CCSHourlyRateCaps.Item(financialYear)
-        Dim novar = If(IsSchoolAge, objHourlyRate.SchoolAgeCap, objHourlyRate.NonSchoolAgeCap)
-        txtGovHourlyRateCap.Text = novar
 
 
         dt = gblDBConnector.GetDataTable("Select Sessions.ID as SessionID, Sessions.SessionsGuid as SessionsGuid, Sessions.Name as SessName," _
@@ -204,7 +203,6 @@ Public Class frmCCSEstimator
 
                 With objRow
                     .BeginEdit()
-                    .Cells("EntryGuid").Value = objRow.Cells("SessionName").Text
                     .Cells("TotalCost").Value = TotalSessionFees
                     .Cells("FeeRelief").Value = CalculatedFee
                     .Cells("WithHolding").Value = WithHold
