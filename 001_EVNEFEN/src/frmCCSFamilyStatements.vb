@@ -132,12 +132,16 @@ Public Class frmCCSFamilyStatements
     ''' It must set the same options as configReportAction in GenerateSinglePreview.
     ''' </summary>
     Private Sub SetReportOptions(options As SubsidyReport.SubsidyReportOptions)
-        options.ShowPayByBPAY = chkBpay.Checked
-        options.ShowBond = chkBond.Checked
-        options.ReportTitle = butReportHeading.Text
-        options.PrintAccountSummary = chkSummary.Checked
-        options.PrintAccountTransactions = chkTransactions.Checked
-        options.PrintStatementOfEntitlement = chkEntitlements.Checked
+        ' Email sends call this on pool threads, so the controls are read on the UI thread.
+        uiDispatcher.Invoke(
+            Sub()
+                options.ShowPayByBPAY = chkBpay.Checked
+                options.ShowBond = chkBond.Checked
+                options.ReportTitle = butReportHeading.Text
+                options.PrintAccountSummary = chkSummary.Checked
+                options.PrintAccountTransactions = chkTransactions.Checked
+                options.PrintStatementOfEntitlement = chkEntitlements.Checked
+            End Sub)
     End Sub
 
     ''' <summary>
@@ -786,7 +790,7 @@ Public Class frmCCSFamilyStatements
 
                             ' Wait blocks the pool thread, so the outer task ends only after the
                             ' send finishes and the batch await covers the actual sending.
-                            FamilyStatementReportGenerator.SendByMail(f, fromYw, toYw, AddressOf SetReportOptions, email, additionEmail, txtSubject.Text, txtMessage.Text).Wait()
+                            FamilyStatementReportGenerator.SendByMail(f, fromYw, toYw, AddressOf SetReportOptions, email, additionEmail, subject, message).Wait()
 
                             ProgressUpdateHandler($"Email sent to family {f.GuardianName}", 1)
                         Catch ex As Exception
