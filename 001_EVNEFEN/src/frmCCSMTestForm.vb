@@ -179,11 +179,15 @@ Public Class frmCCSMTestForm
         ' so only properties whose names match carry over and the rest keep their defaults.
         Dim client = New VALLANOR.CCS.Client.AuthClient(Newtonsoft.Json.JsonConvert.DeserializeObject(Of VALLANOR.CCS.Client.CCSServiceConfiguration)(Newtonsoft.Json.JsonConvert.SerializeObject(ServiceProvider.ServiceSettings)), New Net.Http.HttpClient())
 
-        ' The client comes from the Autofac container, and the query asks for at most 10
-        ' enrolments whose serviceID equals the centre's service ID.
-        Dim enrolments = Await Bootstrap.Container.Resolve(Of VALLANOR.CCS.Client.GenericCCSClient)().For(Of VALLANOR.CCS.Client.Entities.Enrolments.Enrolment)().FilterBy($"serviceID eq '{clsCentreDetails.CCSServiceID}'").Top(10).QueryAsync()
+        Try
+            ' The client comes from the Autofac container, and the query asks for at most 10
+            ' enrolments whose serviceID equals the centre's service ID.
+            Dim enrolments = Await Bootstrap.Container.Resolve(Of VALLANOR.CCS.Client.GenericCCSClient)().For(Of VALLANOR.CCS.Client.Entities.Enrolments.Enrolment)().FilterBy($"serviceID eq '{clsCentreDetails.CCSServiceID}'").Top(10).QueryAsync()
 
-        MessageBox.Show(enrolments.FirstOrDefault().EnrolmentId)
+            MessageBox.Show(enrolments.FirstOrDefault().EnrolmentId)
+        Catch ex As Exception
+            SetOutput(ex)
+        End Try
 
     End Sub
 End Class
