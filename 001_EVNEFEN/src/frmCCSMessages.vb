@@ -40,9 +40,10 @@ Public Class frmCCSMessages
     End Sub
 
     Private Sub RefreshNotifications(notifications As IList(Of Notification))
-        ' Nothing or an empty list returns before the grid is rebound, so the previous results
-        ' stay on screen.
+        ' Nothing or an empty list binds an empty table, so the previous results
+        ' are cleared from the screen.
         If notifications Is Nothing OrElse notifications.Count = 0 Then
+            gdNotifications.DataSource = CreateTableTemplate()
             MessageBox.Show("There are no notifications for this request.")
             Return
         End If
