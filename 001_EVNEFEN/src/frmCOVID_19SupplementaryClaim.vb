@@ -50,6 +50,7 @@ Public Class frmCOVID_19SupplementaryClaim
         ' "000" means that no row has been added to the totals yet, so nothing is written before
         ' the first real enrolment.
         Dim PreviousId As String = "000"
+        Dim PreviousWeek As String = ""
         Dim dHoursOfAttendance As Decimal
         Dim dHoursCharged As Decimal
         Dim dAbsentDays As Integer
@@ -64,7 +65,7 @@ Public Class frmCOVID_19SupplementaryClaim
                 If PreviousId <> "000" Then
                     If chkDetailed.Checked Then
                         bInsertRowInHoursTable = True
-                    ElseIf PreviousId <> row("EnrolmentID") Then
+                    ElseIf PreviousId <> row("EnrolmentID") OrElse PreviousWeek <> row("YearWeek").ToString Then
                         bInsertRowInHoursTable = True
                     Else
                         bInsertRowInHoursTable = False
@@ -88,6 +89,7 @@ Public Class frmCOVID_19SupplementaryClaim
                     End If
                 End If
                 PreviousId = row?("EnrolmentID")
+                PreviousWeek = row("YearWeek").ToString
                 ' Attendance is counted only when both sign times are present, but charged hours
                 ' and absences are counted for every row. For example, in at 08:00 and out at
                 ' 17:30 adds 9.5 hours.
