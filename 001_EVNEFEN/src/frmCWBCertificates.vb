@@ -274,7 +274,7 @@ Public Class frmCWBCertificates
                         .ChildDateOfBirth = childDob,
                         .ChildName = childName,
                         .StartDate = getSelectedCertificate.CertificateStartDate,
-                        .SubmittedOn = CDate($"{getSelectedCertificate.SubmissionDateTime:dd/MM/yyyy}"),
+                        .SubmittedOn = getSelectedCertificate.SubmissionDateTime.GetValueOrDefault().Date,
                         .WeeksAtRisk = getSelectedCertificate.WeeksAtRisk.ToString()
                     }
                     cu = frmCWBChildNoLongerAtRisk.ShowNoLongerAtRiskDialog(payload)
