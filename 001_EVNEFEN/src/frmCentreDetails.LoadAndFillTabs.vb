@@ -223,14 +223,14 @@ Partial Public Class frmCentreDetails
             txtGridColumnRatio.Text = 1
         End If
 
-        Me.chkDisplayCCMSToolBar.Checked = CBool(row("ShowCCMSToolBar"))
-        Me.chkDisplayCCSToolBar.Checked = CBool(row("ShowCCSToolBar"))
-        Me.chkEstimateCCS.Checked = CBool(row("EstimateCCS"))
+        Me.chkDisplayCCMSToolBar.Checked = BoolCheck(row("ShowCCMSToolBar"))
+        Me.chkDisplayCCSToolBar.Checked = BoolCheck(row("ShowCCSToolBar"))
+        Me.chkEstimateCCS.Checked = BoolCheck(row("EstimateCCS"))
         Me.chkEnableInclusionSupport.Checked = BoolCheck(row("EnableInclusionSupport"))
-        Me.chkUseTransport.Checked = row.IsNull("UseTransportOption")
-        Me.chkUseBirthdayReminders.Checked = row.IsNull("UseBirthdayReminders")
-        Me.chkUseImmunisationReminders.Checked = row.IsNull("UseImmunisationReminders")
-        Me.chkUseFamilyReminders.Checked = row.IsNull("UseFamilyReminders")
+        Me.chkUseTransport.Checked = BoolCheck(row("UseTransportOption"))
+        Me.chkUseBirthdayReminders.Checked = BoolCheck(row("UseBirthdayReminders"))
+        Me.chkUseImmunisationReminders.Checked = BoolCheck(row("UseImmunisationReminders"))
+        Me.chkUseFamilyReminders.Checked = BoolCheck(row("UseFamilyReminders"))
         'Display the database version
         Me.lblDatabaseVersion.Text = "Database Version: " & row("DatabaseVersion").ToString()
         Me.lblDatabaseVersion.Cursor.Tag = lblDatabaseVersion
