@@ -94,7 +94,7 @@ Partial Public Class frmCentreDetails
                 ' Each error is shown as "key - text". The text comes from the PRODA mapping when
                 ' the key is listed there, and the server's own message is used otherwise.
                 lblCCSRegistrationResponse.Text = String.Join(Environment.NewLine,
-                    response.ErrorMessage?.Select(Function(er) $"{er.Key} - {Constants.CCSConstants.PRODAErrorCodesMapping.GetOrDefault(er.Key, er.Value)}")
+                    If(response.ErrorMessage?.Select(Function(er) $"{er.Key} - {Constants.CCSConstants.PRODAErrorCodesMapping.GetOrDefault(er.Key, er.Value)}"), New String() {})
                     )
             End If
         Catch ex As Exception
@@ -131,7 +131,7 @@ Partial Public Class frmCentreDetails
             Else
                 lblCCSRegistrationResponse.ForeColor = Color.Red
                 lblCCSRegistrationResponse.Text = String.Join(Environment.NewLine,
-                    response.ErrorMessage?.Select(Function(er) $"{er.Key} - {Constants.CCSConstants.PRODAErrorCodesMapping.GetOrDefault(er.Key, er.Value)}")
+                    If(response.ErrorMessage?.Select(Function(er) $"{er.Key} - {Constants.CCSConstants.PRODAErrorCodesMapping.GetOrDefault(er.Key, er.Value)}"), New String() {})
                     )
             End If
         Catch ex As Exception
