@@ -52,9 +52,10 @@ Public Class frmChangedPercentages
 		pd.DocumentName = "Print of Changed Percentages"
 		Ratio = 1
 		CurrRow = 0
-		Dim dlg As New PrintPreviewDialog
-		dlg.Document = pd
-		dlg.ShowDialog()
+		Using dlg As New PrintPreviewDialog
+			dlg.Document = pd
+			dlg.ShowDialog()
+		End Using
 	End Sub
 
 	Private Sub pd_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles pd.PrintPage
