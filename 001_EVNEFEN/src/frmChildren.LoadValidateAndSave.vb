@@ -29,6 +29,8 @@ Partial Public Class frmChildren
                         FormStatus = "Saving"
                         SaveToDB()
                         FormStatus = "Saved"
+                    Else
+                        CancelRow = 0
                     End If
                 End If
                 ' Reset whether the user answered No, validation failed or the save finished, so
@@ -57,7 +59,7 @@ Partial Public Class frmChildren
 
         ' A count above 1 stops the load before the data set is cleared, so the screen keeps what
         ' it already had.
-        If gblDBConnector.GetSQLValue("Select Count(ID) From Children Where FamilyGUID = null < '0' ") > 1 Then
+        If gblDBConnector.GetSQLValue("Select Count(ID) From Children Where FamilyGUID Is Null And Visible = True ") > 1 Then
             MsgBox("File Cleanup Required")
             Exit Sub
         End If
@@ -436,10 +438,8 @@ Partial Public Class frmChildren
                         dr.Item("Allergies") = txtAllergies.Text
                         dr.Item("Notes") = txtNotes.Text
                         dr.Item("FamilyGuid") = cmbFamily.SelectedValue
-                        ' FamilyID is looked up only when NumCheck gives 0.
-                        If NumCheck(dr.Item("FamilyID")) = 0 Then
-                            dr.Item("FamilyID") = NumCheck(gblDBConnector.GetSQLValue("Select ID From Families Where FamilyGuid = '" & $"{cmbFamily.SelectedValue}".Replace("'", "''") & "'"))
-                        End If
+                        ' FamilyID is looked up from the selected family each time, so it matches FamilyGuid.
+                        dr.Item("FamilyID") = NumCheck(gblDBConnector.GetSQLValue("Select ID From Families Where FamilyGuid = '" & $"{cmbFamily.SelectedValue}".Replace("'", "''") & "'"))
                         dr.Item("CentreGuid") = clsCentreDetails.CentreGUID
                         ' Anything other than Male checked is stored as F.
                         If rdoMale.Checked = True Then dr.Item("Gender") = "M" Else dr.Item("Gender") = "F"
