@@ -507,10 +507,13 @@ Public Class frmClassificationCodes
                     Dim dbCon As IDbConnection = gblDBConnector.GetDbConnection
                     ' The adapter is built over the whole Classifications table and updates ds.
                     ' Only the rows changed here are written.
-                    Dim da As IDbDataAdapter = gblDBConnector.BuildDataAdapter(dbCon, _
-                                                                        "Select * from Classifications", "Classifications")
-                    da.Update(ds)
-                    dbCon.Close()
+                    Try
+                        Dim da As IDbDataAdapter = gblDBConnector.BuildDataAdapter(dbCon, _
+                                                                            "Select * from Classifications", "Classifications")
+                        da.Update(ds)
+                    Finally
+                        dbCon.Close()
+                    End Try
                 Else
                     ' With strings, > "" is true for any non-empty text.
                     If def > "" Then
@@ -519,10 +522,13 @@ Public Class frmClassificationCodes
                         ' Delete only marks the row. It leaves the database when da.Update runs.
                         drDel.Delete()
                         Dim dbCon As IDbConnection = gblDBConnector.GetDbConnection
-                        Dim da As IDbDataAdapter = gblDBConnector.BuildDataAdapter(dbCon, _
-                                                                            "Select * from Classifications", "Classifications")
-                        da.Update(ds)
-                        dbCon.Close()
+                        Try
+                            Dim da As IDbDataAdapter = gblDBConnector.BuildDataAdapter(dbCon, _
+                                                                                "Select * from Classifications", "Classifications")
+                            da.Update(ds)
+                        Finally
+                            dbCon.Close()
+                        End Try
                     End If
                 End If
             End If
