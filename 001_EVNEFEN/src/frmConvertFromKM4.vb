@@ -138,6 +138,7 @@ Public Class frmConvertFromKM4
             MsgBox("CentreDetails Set ProgramConverted ", , "Update Failed")
         End Try
 
+        cmd.Connection.Dispose()
         cmd.Dispose()
         cmd = Nothing
 
