@@ -425,8 +425,8 @@ Public Class frmCreditChecker
         parent.crn = row.Cells.Item("CRN").Value
         parent.first_name = row.Cells.Item("GuardiansFirstName").Value
         parent.last_name = row.Cells.Item("ParentSurname").Value
-        parent.home_phone = row.Cells.Item("GuardiansHomePhone").Value
-        parent.mobile_phone = row.Cells.Item("GuardiansMobilePhone").Value
+        parent.home_phone = dbNullCheck(row.Cells.Item("GuardiansHomePhone").Value)
+        parent.mobile_phone = dbNullCheck(row.Cells.Item("GuardiansMobilePhone").Value)
         parent.email = dbNullCheck(row.Cells.Item("EMail").Value)
         parent.medicare_number = dbNullCheck(row.Cells.Item("MedicareNo").Value)
         parent.health_care_number = dbNullCheck(row.Cells.Item("HealthCareNo").Value)
@@ -697,7 +697,13 @@ Public Class frmCreditChecker
                 lblMsg.Update()
                 ' Stops at the first failed batch. Batches already sent stay sent, and rows after
                 ' this one are neither validated nor uploaded.
-                upload_failure = Not UploadRows(upload_pending)
+                Try
+                    upload_failure = Not UploadRows(upload_pending)
+                Catch Ex As Exception
+                    upload_failure = True
+                    MsgBox(Ex.Message, vbExclamation, "Error")
+                    'This is probably a failure to connect to the server.
+                End Try
                 ' The buffer is emptied whether or not the batch succeeded.
                 upload_pending.Clear()
                 'exit processing if an upload fails.
