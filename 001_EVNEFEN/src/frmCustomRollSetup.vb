@@ -118,6 +118,7 @@ Public Class frmCustomRollSetup
             adpCustomReportTableAdapter.Update(dtCustomReportDataTable)
             dtCustomReportDataTable.AcceptChanges()
         Catch ex As Exception
+            MessageBox.Show("The settings could not be saved." & vbCrLf & ex.Message, "Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Application.DoEvents()
         DataGridView1.Rows(0).Cells(1).Selected = False
