@@ -35,6 +35,13 @@ Public Class frmDataEntryPrintOptions
                         ' Six days after the Monday gives the week's last day.
                         lblToDate.Text = DateAdd(DateInterval.Day, 6, GetMondayDateFromYW(WeekText))
                 End Select
+            Else
+                Select Case sender.name
+                    Case "txtFromWeekNo"
+                        lblFromDate.Text = ""
+                    Case "txtToWeekNo"
+                        lblToDate.Text = ""
+                End Select
             End If
         Else
             Select Case sender.name
