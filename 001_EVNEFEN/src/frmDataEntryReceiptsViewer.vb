@@ -208,9 +208,9 @@ Public Class frmDataEntryReceiptsViewer
             SelectedReceiptNumber = gdxRow.Cells("Number").Value
 
             FixPaymentDesciption = dbNullCheck(gdxRow.Cells("Description").Value)
-            ' The cell holds the dd/MM/yyyy text built in OnLoad. Assigning it to a Date converts
-            ' it with the current culture's rules.
-            FixDate = gdxRow.Cells("ReceiptDate").Value
+            ' The cell holds the dd/MM/yyyy text built in OnLoad. It is parsed with that exact
+            ' pattern, whatever the current culture.
+            FixDate = Date.ParseExact(CStr(gdxRow.Cells("ReceiptDate").Value), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
             FixReceiptAmount = gdxRow.Cells("TotalAmount").Value
             FixReceiptNumner = HiddenReceiptID
         End If
@@ -356,10 +356,11 @@ Public Class frmDataEntryReceiptsViewer
             If aRow.Cells("HiddenReceiptID").Value = SelectedNumber _
                And aRow.Cells("Type").Text = "Refund" Then
                 RecAmount = aRow.Cells("TotalAmount").Value
+                SelectedReceiptNumber = aRow.Cells("Number").Value
             End If
         Next
 
-        If MsgBox("Are you Sure you Wish to Delete Refund " & SelectedNumber, _
+        If MsgBox("Are you Sure you Wish to Delete Refund " & SelectedReceiptNumber, _
                         MsgBoxStyle.YesNo, "Delete") = MsgBoxResult.Yes Then
 
             lblUpdating.Visible = True
@@ -388,7 +389,7 @@ Public Class frmDataEntryReceiptsViewer
                 MakeSql(SQL, "ChgDate", "'" & Today.ToString() & "'", False, True)
                 MakeSql(SQL, "UsersName", "'" & Mid(UsersName, 1, 50) & "'", False, False)
 
-                MakeSql(SQL, "RefundNo", SelectedNumber, False, False)
+                MakeSql(SQL, "RefundNo", SelectedReceiptNumber, False, False)
                 MakeSql(SQL, "RefundDate", "'" & DateCheck(r.Item("TransDate")) & "'", False, False)
                 MakeSql(SQL, "RefundAmount", RecAmount, False, False)
 
@@ -485,12 +486,13 @@ Public Class frmDataEntryReceiptsViewer
         MakeSql(SQL, "[TransactionsGUID]", "'" & TransGUID & "'", False, False)
 
         CleanSql(SQL)
-        ' A failed insert is not reported. The form closes either way.
+        ' A failed insert is reported and the form stays open.
         Try
             gblDBConnector.ExecuteNonQuery(SQL)
             Application.DoEvents()
         Catch ex As Exception
-
+            MsgBox("Error - Transaction Not Added " & vbCrLf & ex.Message.ToString)
+            Exit Sub
         End Try
 
         Me.Close()
@@ -512,8 +514,8 @@ Public Class frmDataEntryReceiptsViewer
 
 
             Dim transTable As DataTable = gblDBConnector.GetDataTable("Select * From Transactions Where EntryID = " & trans & " and EntryType = 1")
-            ' Needs at least one receipt transaction with this EntryID. Only the first is
-            ' relinked, and its amount becomes the new receipt's total.
+            ' Needs at least one receipt transaction with this EntryID. All of them are
+            ' relinked, and their amounts together become the new receipt's total.
             Dim trow As DataRow = transTable.Rows(0)
             Dim TID As Long = trow.Item("ID")
 
@@ -525,7 +527,7 @@ Public Class frmDataEntryReceiptsViewer
 
                 Dim rGUID As String = System.Guid.NewGuid.ToString()
                 Dim rDate As Date = DateCheck(trow.Item("TransDate"))
-                Dim Amount As Decimal = DecCheck(trow.Item("Amount"))
+                Dim Amount As Decimal = DecCheck(transTable.Compute("Sum(Amount)", ""))
 
 
                 Dim SQL As String = "insert into Receipt ({0}) values({1})"
@@ -541,7 +543,8 @@ Public Class frmDataEntryReceiptsViewer
                     gblDBConnector.ExecuteNonQuery(SQL)
                     Application.DoEvents()
                 Catch ex As Exception
-
+                    MsgBox("Error - Receipt Not Added " & vbCrLf & ex.Message.ToString)
+                    Exit Sub
                 End Try
 
 
@@ -549,7 +552,7 @@ Public Class frmDataEntryReceiptsViewer
                 Dim NewReceiptID As Long = NumCheck(gblDBConnector.GetSQLValue("Select Max(ID) as NewID From Receipt "))
 
                 'update the reciept ID on the transaction record
-                gblDBConnector.ExecuteNonQuery("Update Transactions Set EntryID = " & NewReceiptID & " Where ID = " & TID)
+                gblDBConnector.ExecuteNonQuery("Update Transactions Set EntryID = " & NewReceiptID & " Where EntryID = " & trans & " and EntryType = 1")
 
                 'update the reciept number on the receipt
                 Dim ReceiptID As Long = gblDBConnector.GetSQLValue("Select Max(ReceiptNo) From Receipt")
