@@ -861,8 +861,8 @@ Public Class frmDataEntrySurcharges
 
                 ' A Jet surcharge needs a Jet attendance transaction (EntryType 2) for this child
                 ' on the same date with the same TOC. Only the Hours of the first matching row are
-                ' read. A missing row, null Hours or any error while reading leaves jetHours at 0,
-                ' which blocks the save below.
+                ' read. A missing row or null Hours leaves jetHours at 0, which blocks the save
+                ' below. An error while reading is shown to the user and also blocks the save.
                 If Not IsDBNull(dr("Jet")) AndAlso dr("Jet") Then
                     Dim sqlHours As String
                     ' GetBool supplies the connector's own literal for True, so the query works
@@ -884,6 +884,8 @@ Public Class frmDataEntrySurcharges
                             End If
                         End Using
                     Catch exException As Exception
+                        MsgBox("Could not read the Jet Hours for " & dr("TransDate") & vbCrLf & exException.Message)
+                        Return False
 
                     Finally
                         If (connection IsNot Nothing) Then connection.Close()
