@@ -27,6 +27,7 @@ Public Class frmDataEntryWeek
     Private mChildRow As DataRow
     Private EstimatedValues As modCCBCalc.clsEstimatedCCBFields
     Private HasHealthCareCard As Boolean
+    Private mSaveFailed As Boolean
 
     Private dtCCMS_Attendance As System.Data.DataTable
     Private dg As New DataEntryGenerator
@@ -403,11 +404,12 @@ Public Class frmDataEntryWeek
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
         If CheckData() Then
             SaveToDB()
-            Close()
+            If Not mSaveFailed Then Close()
         End If
     End Sub
 
     Private Sub SaveToDB()
+        mSaveFailed = False
 
         Try
 
@@ -551,6 +553,7 @@ Public Class frmDataEntryWeek
 
 
         Catch ex As Exception
+            mSaveFailed = True
             MsgBox(ex.Message)
         End Try
 
@@ -783,13 +786,14 @@ Public Class frmDataEntryWeek
             dr("FeeGenerated") = False
             If CheckData() Then
                 SaveToDB()
-                Close()
+                If Not mSaveFailed Then Close()
             End If
         End If
     End Sub
 
     Private Sub btnDeleteAll_Click(sender As System.Object, e As System.EventArgs) Handles btnDeleteAll.Click
-        ' Save and close run inside the loop, on the first row that is not an empty placeholder.
+        ' Every row that is not an empty placeholder is marked first; save and close then run once.
+        Dim RowMarked As Boolean = False
         For Each gr As GridEXRow In GridEX1.GetRows
             If gr IsNot Nothing AndAlso gr.DataRow IsNot Nothing AndAlso TypeOf (gr.DataRow) Is DataRowView Then
                 Dim dr As DataRow = CType(gr.DataRow, DataRowView).Row
@@ -803,12 +807,13 @@ Public Class frmDataEntryWeek
 
                 ' otherwise delete row
                 dr("FeeGenerated") = False
-                If CheckData() Then
-                    SaveToDB()
-                    Close()
-                End If
+                RowMarked = True
             End If
         Next
+        If RowMarked AndAlso CheckData() Then
+            SaveToDB()
+            If Not mSaveFailed Then Close()
+        End If
     End Sub
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
 
@@ -817,7 +822,7 @@ Public Class frmDataEntryWeek
             txtEstimatedCCB.Text = 9
             txtNominatedHours.Text = 8
             Dim DBConn As IDbConnection = gblDBConnector.GetDbConnection
-            Dim dr As IDataReader = gblDBConnector.GetDataReader("Select * From Children Where ID = " & mChildId, DBConn)
+            Using dr As IDataReader = gblDBConnector.GetDataReader("Select * From Children Where ID = " & mChildId, DBConn)
 
             If dr.Read Then
                 txtEstimatedCCB.Text = DecCheck(dr("EstimatedCCBPercentage"))
@@ -833,6 +838,7 @@ Public Class frmDataEntryWeek
                 txtSiblingInOtherCare.Text = NumCheck(dr("SiblingsInOtherCare"))
                 chkHigherJetRate.Checked = BoolCheck(dr("HigherJetRate"))
             End If
+            End Using
         End If
 
         ' Return to base class for processing
@@ -977,12 +983,14 @@ Public Class frmDataEntryWeek
         Catch ex As Exception
             MsgBox(ex.Message.ToString, , "Fix Transactions Failed")
             Exit Sub
+        Finally
+            db.Dispose()
         End Try
 
         ' After the direct fix, the normal save runs over the grid's rows.
         If CheckData() Then
             SaveToDB()
-            Close()
+            If Not mSaveFailed Then Close()
         End If
 
     End Sub
