@@ -52,6 +52,8 @@ Public Class frmDisplayVacanciesReturnMessage
         Dim ppvw As PrintPreviewDialog = New PrintPreviewDialog()
         ppvw.Document = pd
         ppvw.ShowDialog()
+        ppvw.Dispose()
+        pd.Dispose()
     End Sub
 
     Private Sub pd_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles pd.PrintPage
@@ -151,7 +153,7 @@ Public Class frmDisplayVacanciesReturnMessage
             If topMargin + rowHeight + rowHeight > e.PageBounds.Height Then
                 ' No room for another row, so remember where
                 ' to continue and set the flag for Has More Pages
-                CurrRow = RowNum - 1
+                CurrRow = RowNum
                 e.HasMorePages = True
                 Exit Sub
 
