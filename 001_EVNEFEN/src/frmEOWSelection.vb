@@ -4,19 +4,19 @@ Imports System.Data
 Imports EVNEFEN.clsYearWeekDates
 
 Public Class frmEOWSelection
-    Private Sub txtStartYW_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtStartYW.TextChanged
-        ' This runs on every keystroke, so a partly typed week shows the message before typing is
+    Private Sub txtStartYW_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtStartYW.Validated
+        ' This runs when the field is left, so a partly typed week is not checked before typing is
         ' finished.
         If Not clsYearWeekDates.ValidateYearWeek(txtStartYW.Text) Then
             MsgBox("Not a Valid Week Number", 0, "Year Week Number")
             lblStartDate.Text = ""
         Else
-            ' The label shows the Monday of this week plus six days.
-            lblStartDate.Text = DateAdd(DateInterval.Day, 6, DateCheck(GetMondayDateFromYW(txtStartYW.Text)))
+            ' The label shows the Monday of this week.
+            lblStartDate.Text = DateCheck(GetMondayDateFromYW(txtStartYW.Text))
         End If
     End Sub
 
-    Private Sub txtEndYW_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEndYW.TextChanged
+    Private Sub txtEndYW_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEndYW.Validated
         If Not clsYearWeekDates.ValidateYearWeek(txtEndYW.Text) Then
             MsgBox("Not a Valid Week Number", 0, "Year Week Number")
             lblEndDate.Text = ""
