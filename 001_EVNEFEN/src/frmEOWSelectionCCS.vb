@@ -7,11 +7,13 @@ Public Class frmEOWSelectionCCS
     Private AccountingFlagGuid As String
     Private Sub txtStartYW_TextChanged(sender As Object, e As EventArgs) Handles txtStartYW.TextChanged
         If clsYearWeekDates.ValidateYearWeek(txtStartYW.Text) = False Then
-            MsgBox("Not a Valid Week Number", , "Year Week Number")
+            If Not txtStartYW.Focused Then
+                MsgBox("Not a Valid Week Number", , "Year Week Number")
+            End If
             lblStartDate.Text = ""
         Else
-            ' The label shows the last day of the week, six days after its Monday.
-            lblStartDate.Text = DateAdd(DateInterval.Day, 6, DateCheck(GetMondayDateFromYW(txtStartYW.Text)))
+            ' The label shows the Monday of the week.
+            lblStartDate.Text = GetMondayDateFromYW(txtStartYW.Text)
         End If
 
 
@@ -19,7 +21,9 @@ Public Class frmEOWSelectionCCS
 
     Private Sub txtEndYW_TextChanged(sender As Object, e As EventArgs) Handles txtEndYW.TextChanged
         If clsYearWeekDates.ValidateYearWeek(txtEndYW.Text) = False Then
-            MsgBox("Not a Valid Week Number", , "Year Week Number")
+            If Not txtEndYW.Focused Then
+                MsgBox("Not a Valid Week Number", , "Year Week Number")
+            End If
             lblEndDate.Text = ""
         Else
             lblEndDate.Text = DateAdd(DateInterval.Day, 6, DateCheck(GetMondayDateFromYW(txtEndYW.Text)))
@@ -260,6 +264,8 @@ Public Class frmEOWSelectionCCS
             Dim reportViewer As New frmReportsViewer(rpt, "End of Week")
 
             reportViewer.ShowDialog()
+            reportViewer.Dispose()
+            rpt.Dispose()
 
 
         Else
