@@ -234,12 +234,12 @@ Public Class frmEziUploadPayment
                             lRow("Selected") AndAlso
                             Trim(lRow("EZIReference").ToString) <> "" Then
 
-                    ' The reference is the last two characters of CCMSLoginID plus a yyMMddhhmm
-                    ' stamp. "hh" is 12-hour, so 2:05 am and 2:05 pm both give "0205". Mid rejects
+                    ' The reference is the last two characters of CCMSLoginID plus a yyMMddHHmm
+                    ' stamp. "HH" is 24-hour, so 2:05 am gives "0205" and 2:05 pm gives "1405". Mid rejects
                     ' a start below 1, so a login ID shorter than 2 characters throws here.
                     If i = 0 Then
                         strEzipmntReference = Mid(clsCentreDetails.CCMSLoginID, Len(clsCentreDetails.CCMSLoginID) - 1, 2)
-                        strEzipmntReference = strEzipmntReference & Now.ToString("yyMMddhhmm")
+                        strEzipmntReference = strEzipmntReference & Now.ToString("yyMMddHHmm")
                     End If
 
                     i += 1
@@ -269,7 +269,9 @@ Public Class frmEziUploadPayment
                 End If
             End If
         Catch ex As Exception
-
+            MsgBox("Error: " & ex.Message, MsgBoxStyle.OkOnly, "Upload Failed")
+            FamiliesDataGridView.Refresh()
+            Exit Sub
         Finally
 
 
@@ -884,11 +886,11 @@ Public Class frmEziUploadPayment
         If Not cmbList.SelectedItem Is Nothing AndAlso Not cmbList.Text = "None" Then
             ' Wrapped in single quotes so Crystal treats the list name as a string literal. With
             ' "None", no list name is printed.
-            rpt.DataDefinition.FormulaFields("SelectedList").Text = "'" & cmbList.Text & "'"
+            rpt.DataDefinition.FormulaFields("SelectedList").Text = "'" & Replace(cmbList.Text, "'", "''") & "'"
         End If
 
 
-        rpt.DataDefinition.FormulaFields("CentreName").Text = "'" & clsCentreDetails.CentreName & "'"
+        rpt.DataDefinition.FormulaFields("CentreName").Text = "'" & Replace(clsCentreDetails.CentreName, "'", "''") & "'"
         Dim frm As New frmReportsViewer(rpt, "Ezi Debit Customers Upload List")
         frm.ShowDialog()
         frm.Dispose()
