@@ -126,7 +126,7 @@ Public Class frmEmailing
             If Not IsDBNull(Familyrow("PrintStatement")) AndAlso CBool(Familyrow("PrintStatement")) Then
                 Dim bIsValid As Boolean = False
 
-                Dim lcEmail As String = LCase(Familyrow("Email"))
+                Dim lcEmail As String = LCase(Familyrow("Email").ToString)
                 ' An address counts as valid when it is non-empty and contains "@"; nothing else
                 ' is checked.
                 If lcEmail.Length > 0 Then
@@ -137,8 +137,13 @@ Public Class frmEmailing
                 If bIsValid Then
                     If Not clsCentreDetails.EmailOutgoingPort <= 0 Then
                     End If
-                    ModEmail.SendMail(clsCentreDetails.EmailAddress, lcEmail, txtSubject.Text, txtMessage.Text, New String() {strPDFfilePath})
-                    Familyrow("Message") = "Sent"
+                    Try
+                        ModEmail.SendMail(clsCentreDetails.EmailAddress, lcEmail, txtSubject.Text, txtMessage.Text, New String() {strPDFfilePath})
+                        Familyrow("Message") = "Sent"
+                    Catch ex As Exception
+                        Familyrow("Message") = ex.Message
+                        banProbs = True
+                    End Try
                 End If
 
                 ' The partner address is tried only when both the checkbox and the family's
@@ -147,15 +152,20 @@ Public Class frmEmailing
                 If chkIncludePartnersEmail.Checked = True Then
                     bIsValid = False
                     If BoolCheck(Familyrow("IncludeEmail2")) = True Then
-                        Dim lcEmailP As String = LCase(Familyrow("Email2"))
+                        Dim lcEmailP As String = LCase(Familyrow("Email2").ToString)
                         If lcEmailP.Length > 0 Then
                             If InStr(lcEmailP, "@", CompareMethod.Text) <> 0 Then
                                 bIsValid = True
                             End If
                         End If
                         If bIsValid Then
-                            ModEmail.SendMail(clsCentreDetails.EmailAddress, lcEmailP, txtSubject.Text, txtMessage.Text, New String() {strPDFfilePath})
-                            Familyrow("Message") = "Sent x2"
+                            Try
+                                ModEmail.SendMail(clsCentreDetails.EmailAddress, lcEmailP, txtSubject.Text, txtMessage.Text, New String() {strPDFfilePath})
+                                Familyrow("Message") = "Sent x2"
+                            Catch ex As Exception
+                                Familyrow("Message") = ex.Message
+                                banProbs = True
+                            End Try
                         End If
                     End If
                 End If
@@ -348,6 +358,7 @@ Public Class frmEmailing
                         sVar = clsYearWeekDates.AddToYearWeek(clsCentreDetails.CentreYearWeek, -13)
                         txtActivitySince.Text = sVar
                     End If
+                    sVar = txtActivitySince.Text.Replace("'", "''")
 
                     Dim dt1 As DataTable = Vars.gblDBConnector.GetDataTable(String.Concat("Select distinct familyGuid from AccountTransactions where yearweek >= '" & sVar & "'"))
 
