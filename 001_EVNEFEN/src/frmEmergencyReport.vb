@@ -281,7 +281,7 @@ Public Class frmEmergencyReport
                     End If
                 End If
 
-                crtEmergency.ExportToDisk(ExportFormatType.PortableDocFormat, SaveTo)
+                If SaveTo <> "" Then crtEmergency.ExportToDisk(ExportFormatType.PortableDocFormat, SaveTo)
             End If
 
             ' The viewer is modal, and it opens in both manual and auto mode after any export.
@@ -289,6 +289,7 @@ Public Class frmEmergencyReport
             frmV.ShowDialog()
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Emergency Details Report")
         End Try
     End Sub
 
@@ -458,13 +459,14 @@ Public Class frmEmergencyReport
                         End If
                     End If
 
-                    crtEmergency.ExportToDisk(ExportFormatType.PortableDocFormat, SaveTo)
+                    If SaveTo <> "" Then crtEmergency.ExportToDisk(ExportFormatType.PortableDocFormat, SaveTo)
                 End If
 
                 Dim frmV As New frmReportsViewer(crtEmergency, "Emergency Details Report")
                 frmV.ShowDialog()
 
             Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Emergency Details Report")
             End Try
 
         Else
