@@ -1492,6 +1492,9 @@ Public Class frmEnrolments
     End Sub
 
     Private Sub dgvEnrolments_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvEnrolments.CellDoubleClick
+        If e.RowIndex < 0 Then
+            Exit Sub
+        End If
         If Not dgvEnrolments.Item("EnrolmentID", e.RowIndex).Value Is Nothing Then
             If dgvEnrolments.Item("EnrolmentID", e.RowIndex).Value.ToString <> "" Then
                 Dim f As New frmJFA(dgvEnrolments.Item("EnrolmentID", e.RowIndex).Value)
@@ -1591,6 +1594,7 @@ Public Class frmEnrolments
         ccbLoginID = clsCentreDetails.CCMSLoginID
         ccbPassword = clsCentreDetails.CCMSPassword
         Dim ISCaseFailure As Boolean = False
+        Dim syncIncomplete As Boolean = False
 
         Select Case clsCentreDetails.CentreType
             Case 0
@@ -1779,6 +1783,9 @@ Public Class frmEnrolments
 
                             oleDBCommand.ExecuteNonQuery()
 
+                            oleDBCommand.Connection.Close()
+                            oleDBCommand.Connection.Dispose()
+
                             CheckRows = existingFacsiaRegistrationsTable.Select("FaCSIAEnrolmentID = '" & output.ListOfEnrolments(currentIndex).FaCSIAEnrolmentId.ToString() & "'")
                         Catch ex As Exception
                             MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Duplicate Enrolment")
@@ -1834,7 +1841,7 @@ Public Class frmEnrolments
                         Dim ChildIDValue As Long
                         Dim FamilyIDValue As Long
 
-                        If InStr(temp, "KM-", CompareMethod.Text) > 0 And temp.Length < 18 Then
+                        If InStr(temp, "KM-", CompareMethod.Text) > 0 AndAlso temp.Length < 18 Then
                             ChildIDValue = NumCheck(Mid(temp, 4, InStr(temp, "Fam", CompareMethod.Text) - 4))
                             FamilyIDValue = NumCheck(Mid(temp, InStr(temp, "Fam", CompareMethod.Text) + 3))
 
@@ -1917,6 +1924,8 @@ Public Class frmEnrolments
                             oleDBCommand.Parameters.AddWithValue("?", If(ParentGuardianCRN, ""))
 
                             oleDBCommand.ExecuteNonQuery()
+                            oleDBCommand.Connection.Close()
+                            oleDBCommand.Connection.Dispose()
                             oleDBCommand.Dispose()
 
                             Dim secondTimer As Stopwatch = Stopwatch.StartNew()
@@ -1924,6 +1933,9 @@ Public Class frmEnrolments
                             secondTimer.Stop()
 
                         Catch ex As Exception
+                            MsgBox(ex.Message, , "Adding Family " & currentIndex)
+                            syncIncomplete = True
+                            Exit While
                         End Try
                         Application.DoEvents()
 
@@ -1966,6 +1978,8 @@ Public Class frmEnrolments
 
                             oleDBCommand.ExecuteNonQuery()
 
+                            oleDBCommand.Connection.Close()
+                            oleDBCommand.Connection.Dispose()
                             oleDBCommand.Dispose()
 
                             Dim secondTimer As Stopwatch = Stopwatch.StartNew()
@@ -1973,6 +1987,9 @@ Public Class frmEnrolments
                             secondTimer.Stop()
 
                         Catch ex As Exception
+                            MsgBox(ex.Message, , "Adding Child " & currentIndex)
+                            syncIncomplete = True
+                            Exit While
                         End Try
 
                         Application.DoEvents()
@@ -2179,6 +2196,7 @@ Public Class frmEnrolments
 
                         Catch ex As Exception
                             MsgBox(ex.Message, , "Modified Record " & currentIndex)
+                            syncIncomplete = True
                             Exit While
 
                         End Try
@@ -2259,6 +2277,7 @@ Public Class frmEnrolments
                     MsgBox("No Changes Found", , "All Good")
                 Else
                     MsgBox(output.ReturnMessage, , "Error while Reading CCMS Data")
+                    syncIncomplete = True
                 End If
                 Exit While
             End If
@@ -2281,8 +2300,10 @@ Public Class frmEnrolments
             MsgBox("There was an error updating ISS details")
         Else
             MsgBox("This Screen will now refresh", vbOKOnly, "Process Complete")
-            Vars.gblDBConnector.ExecuteNonQuery("Update CentreDetails Set EnrolmentUpdatedDate = #" & Today.ToString("MM\/dd\/yyyy") & "#")
-            clsCentreDetails.EnrolmentUpdatedDate = Today
+            If Not syncIncomplete Then
+                Vars.gblDBConnector.ExecuteNonQuery("Update CentreDetails Set EnrolmentUpdatedDate = #" & Today.ToString("MM\/dd\/yyyy") & "#")
+                clsCentreDetails.EnrolmentUpdatedDate = Today
+            End If
 
         End If
 
