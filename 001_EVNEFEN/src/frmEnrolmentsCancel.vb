@@ -92,7 +92,7 @@ Public Class frmEnrolmentsCancel
               "Where Type = ? and CCBApprovalID = ? " & _
               "and Children.Visible = " & Vars.gblDBConnector.GetBool(True) & " ORDER BY Children.Surname, Children.FirstName "
 
-        Dim cn As New OleDb.OleDbConnection(gblConnectionString)
+        Using cn As New OleDb.OleDbConnection(gblConnectionString)
         Dim da As New OleDb.OleDbDataAdapter(sql, cn)
         ' OLE DB binds "?" placeholders by position, not name, so these two must stay in the same
         ' order as in the WHERE clause. Before a filter is chosen the field is Nothing, so an
@@ -131,6 +131,7 @@ Public Class frmEnrolmentsCancel
             lvItem.SubItems.Add(ds.Tables("EnrolmentDetails").Rows(i)("RequestEnrolmentAdvance").ToString)
             lvEnrolments.Items.Add(lvItem)
         Next
+        End Using
     End Sub
 
     Private Sub btnCancelFaCSIAEnrolment_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelFaCSIAEnrolment.Click
