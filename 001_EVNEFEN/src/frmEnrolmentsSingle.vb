@@ -174,7 +174,7 @@ Public Class frmEnrolmentsSingle
                 Next
 
             Catch ex As Exception
-
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             End Try
 
         End With
@@ -182,10 +182,10 @@ Public Class frmEnrolmentsSingle
         dgvEnrolments.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
 
         ' The designer gave this column AllCellsExceptHeader, which would resize it to its
-        ' contents; with None the zero width holds and the child's name stays hidden.
+        ' contents; with None it is not resized, and hiding it keeps the child's name out of view.
         dgvEnrolments.Columns("Child").AutoSizeMode = DataGridViewAutoSizeColumnMode.None
 
-        dgvEnrolments.Columns("Child").Width = 0
+        dgvEnrolments.Columns("Child").Visible = False
 
     End Sub
 
