@@ -17,6 +17,7 @@ Public Class frmEntitlementAdjustmentsCreate
         Else
             strWhere = ""
             MsgBox("Please Select a Valid Week No:", MsgBoxStyle.OkOnly, "Really!!!")
+            Me.lblCurrentlyProcessing.Visible = False
             Exit Sub
         End If
 
@@ -47,10 +48,12 @@ Public Class frmEntitlementAdjustmentsCreate
     End Sub
     Private Sub txtYearWeek_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtYearWeek.TextChanged
 
-        ' This runs on every keystroke, so each text that fails validation shows the message and
-        ' clears the week-ending date.
+        ' This runs on every keystroke, so each text that fails validation clears the week-ending
+        ' date; the message shows only when the text changes while the box is not being typed in.
         If clsYearWeekDates.ValidateYearWeek(Me.txtYearWeek.Text) = False Then
-            MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
+            If Me.txtYearWeek.Focused = False Then
+                MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
+            End If
             Me.txtWeekEndingDate.Clear()
             Exit Sub
         End If
@@ -131,7 +134,7 @@ Public Class frmEntitlementAdjustmentsCreate
             Case 2
                 strMsg = clsCentreDetails.ServiceCCBApprovalIDOCC
             Case 1
-                ' If no care type is picked, strMsg stays empty and goes out as the approval ID.
+                ' If no care type is picked, the upload stops and asks for one.
                 Select Case cbTypeOfCare.Text
                     Case "BSC"
                         strMsg = clsCentreDetails.ServiceCCBApprovalIDBSC
@@ -139,6 +142,9 @@ Public Class frmEntitlementAdjustmentsCreate
                         strMsg = clsCentreDetails.ServiceCCBApprovalIDASC
                     Case "VAC"
                         strMsg = clsCentreDetails.ServiceCCBApprovalIDVAC
+                    Case Else
+                        MsgBox("Please Select a Type of Care", MsgBoxStyle.OkOnly, "Type of Care")
+                        Exit Sub
                 End Select
             Case 3
                 strMsg = clsCentreDetails.ServiceCCBApprovalIDPS
@@ -149,7 +155,7 @@ Public Class frmEntitlementAdjustmentsCreate
 
         Dim CCMSAutorisedMsg As String = ""
 
-        SetAuthorisedPersonDetails(strMsg, Nothing)
+        SetAuthorisedPersonDetails(strMsg, CCMSAutorisedMsg)
 
         ' we have the correct details for the Authorised Person
         If String.Compare(CCMSAutorisedMsg, "") > 0 Then
@@ -165,10 +171,9 @@ Public Class frmEntitlementAdjustmentsCreate
             Exit Sub
         End If
 
-        ' MultiSelect is off and selection is by cell, so SelectedCells(0) is the one cell the
-        ' user is on; the amount sent comes from that cell, while the check above reads
-        ' AmountPassed on the current row.
-        decEntitlementAdjustment = DecCheck(dgvAttendances.SelectedCells(0).Value)
+        ' The amount sent comes from AmountPassed on the current row, the same cell the check
+        ' above reads.
+        decEntitlementAdjustment = DecCheck(dgvAttendances.CurrentRow.Cells("AmountPassed").Value)
 
 
         Dim cpofrInterface As New CCMSCPOFRInterface.FaCSIAEntlAdjustCPOFR
