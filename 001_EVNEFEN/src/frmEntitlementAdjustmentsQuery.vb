@@ -17,12 +17,14 @@ Public Class frmEntitlementAdjustmentsQuery
     End Sub
 
     'Clear the textbox if a full year week has not been entered.
-    Private Sub txtYearWeek_TextChanged(sender As Object, e As EventArgs) Handles txtYearWeek.TextChanged
+    Private Sub txtYearWeek_TextChanged(sender As Object, e As EventArgs) Handles txtYearWeek.Leave
         'Check the YearWeek entered is a valid Year Week and load Monday Date
         If Not clsYearWeekDates.ValidateYearWeek(txtYearWeek.Text) Then
             ' Clearing the week ending here means LoadData then shows every week instead of a
             ' stale one.
-            MsgBox("Not a Valid Week Number", , "Year Week Number")
+            If txtYearWeek.Text <> "" Then
+                MsgBox("Not a Valid Week Number", , "Year Week Number")
+            End If
             txtWeekEndingDate.Clear()
         Else
             ' Week ending is the Monday of the entered year week plus 6 days, so a week whose
@@ -92,7 +94,7 @@ Public Class frmEntitlementAdjustmentsQuery
                         ' must have selection active
                         If iChildID > 0 Then
                             For Each DR In ds.Tables("EntitlementsTable").Rows
-                                If DR("ChildsID") <> iChildID Then
+                                If IsDBNull(DR("ChildsID")) OrElse DR("ChildsID") <> iChildID Then
                                     ' No Update follows, so Delete only marks the row and hides it
                                     ' from the bound grid; the database keeps it.
                                     DR.Delete()
@@ -256,7 +258,7 @@ Public Class frmEntitlementAdjustmentsQuery
                                                     ' the remaining adjustments are still processed.
                                                     da.Update(ds.Tables("EntitlementsTable"))
                                                 Catch ex As Exception
-                                                    MsgBox(ex)
+                                                    MsgBox(ex.ToString)
                                                 End Try
 
 
