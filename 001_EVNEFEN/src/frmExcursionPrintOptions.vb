@@ -378,12 +378,14 @@ Public Class frmExcursionPrintOptions
                 rptExcursionConfirmation.DataDefinition.FormulaFields.Item("CentreName").Text = "'" & clsCentreDetails.CentreName.Replace("'", "''") & "'"
                 rptExcursionConfirmation.DataDefinition.FormulaFields.Item("CentreAddress").Text = "'" & clsCentreDetails.Street.Replace("'", "''") & "'"
                 strCollection = clsCentreDetails.Suburb & " " & clsCentreDetails.State & " " & clsCentreDetails.PostCode
-                rptExcursionConfirmation.DataDefinition.FormulaFields.Item("CentreSuburb").Text = "'" & strCollection & "'"
+                rptExcursionConfirmation.DataDefinition.FormulaFields.Item("CentreSuburb").Text = "'" & strCollection.Replace("'", "''") & "'"
                 rptExcursionConfirmation.DataDefinition.FormulaFields.Item("CentrePhone").Text = "' Phone: " & clsCentreDetails.Phone & "'"
 
 
                 If dtReportDataTable IsNot Nothing Then
-                    If PrintType = "Email" Then
+                    If PrintType = "Email" AndAlso dtReportDataTable.Rows.Count = 0 Then
+                        MsgBox("There are no excursions to send for this family in the selected weeks", vbOKOnly, "Email")
+                    ElseIf PrintType = "Email" Then
 
                         '---------------------------------------------------------------------------------------------------
                         ' PDF File Creation
@@ -440,6 +442,8 @@ Public Class frmExcursionPrintOptions
                     End If
                 End If
 
+                rptExcursionConfirmation.Close()
+                rptExcursionConfirmation.Dispose()
                 dtReportDataTable.Dispose()
 
             End If
