@@ -231,7 +231,7 @@ Public Class frmExcursionsByChild
             End If
             dtNewAttendance.ImportRow(dr)
 
-            WeekDate = DateAdd(DateInterval.Day, 1, WeekDate)        ' move on 1 day
+            WeekDate = DateAdd(DateInterval.Day, 1, DateCheck(dr.Item("TransDate")).Date)        ' move on 1 day
         Next
 
         gridexBookings.DataSource = dtNewAttendance
@@ -241,12 +241,17 @@ Public Class frmExcursionsByChild
 
     Private Sub txtYearWeek_TextChanged(sender As Object, e As EventArgs) Handles txtYearWeek.TextChanged
         If ValidateYearWeek(txtYearWeek.Text) = False Then
-            MsgBox("Not a Valid Week Number", , "Year Week Number")
             lblYearWeek.Text = ""
         Else
             lblYearWeek.Text = DateAdd(DateInterval.Day, 6, DateCheck(GetMondayDateFromYW(txtYearWeek.Text)))
         End If
 
+    End Sub
+
+    Private Sub txtYearWeek_Leave(sender As Object, e As EventArgs) Handles txtYearWeek.Leave
+        If ValidateYearWeek(txtYearWeek.Text) = False Then
+            MsgBox("Not a Valid Week Number", , "Year Week Number")
+        End If
     End Sub
 
     Private Sub butRefresh_Click(sender As Object, e As EventArgs) Handles butRefresh.Click
@@ -337,6 +342,7 @@ Public Class frmExcursionsByChild
                         If ExcursionID > 0 Then
                             ' excusrion secific data
                             MakeSql(qry, "ExcursionID", ExcursionID, False, False)
+                            MakeSql(qry, "ExcursionCost", DecCheck(gbrow.Cells("ExcursionCost").Value), False, False)
                             ExcursionReceiveddate = CType(Format(gbrow.Cells("ExcursionFormReceivedOnDate").Value, "dd/MM/yyyy") _
                                           & " " & Format(gbrow.Cells("ExcursionFormReceivedOnTime").Value, "HH: mm: ss tt"), Date)
                             MakeSql(qry, "ExcursionFormReceivedOn", "'" & ExcursionReceiveddate.ToString("yyyy\/MM\/dd HH:mm:ss tt") & "'", False, False)
@@ -385,6 +391,16 @@ Public Class frmExcursionsByChild
                     MakeSql(qry, "Arrival", "'" & Replace(gbrow.Cells("Arrival").Value & "", "'", "''") & "'", True, False)
                     MakeSql(qry, "Departure", "'" & Replace(gbrow.Cells("Departure").Value & "", "'", "''") & "'", True, False)
                     MakeSql(qry, "Hours", gbrow.Cells("Hours").Value, True, False)
+                    MakeSql(qry, "BookingFormReceivedOn", "'" & BookingReceivedDate.ToString("yyyy\/MM\/dd HH:mm:ss tt") & "'", True, False)
+
+                    Dim TypeOfCareID As Integer = CType(NumCheck(gbrow.Cells("TOC").Value), Integer)
+                    Dim EnrolID As String = DataEntryGenerator.GetEnrolmentID(CType(SelectedChildID, Integer), DateCheck(gbrow.Cells("BookingDate").Value), TypeOfCareID)
+                    Dim ApprovalID As String = DataEntryGenerator.GetApprovalID(TypeOfCareID)
+                    MakeSql(qry, "TOC", TypeOfCareID, True, False)
+                    MakeSql(qry, "CCBApprovalID", "'" & ApprovalID & "'", True, False)
+                    MakeSql(qry, "EnrolmentID", "'" & EnrolID & "'", True, False)
+                    MakeSql(qry, "SessionName", "'" & Replace(gbrow.Cells("SessionName").Value & "", "'", "''") & "'", True, False)
+                    MakeSql(qry, "Description", "'" & Replace(gbrow.Cells("SessionName").Value & "", "'", "''") & "'", True, False)
 
                     If ExcursionID > 0 Then
                         ' Excursion specific data
@@ -445,6 +461,7 @@ Public Class frmExcursionsByChild
             ' make sure that two types of sessions are only found.
             ExcursionID = NumCheck(gbrow.Cells("EntryID").Value)
             SessionID = NumCheck(gbrow.Cells("ExcursionID").Value)
+            SessionIDs = ""
 
             If ExcursionID > 0 Then
                 SessionIDs = ""
@@ -564,6 +581,7 @@ Public Class frmExcursionsByChild
         If e.Column.Key = "EntryID" Then
             Dim grow1 As GridEXRow = gridexBookings.GetRow
             Dim entryid As String = gridexBookings.GetValue(e.Column)
+            If entryid = Nothing Then Exit Sub
             Dim SelectedDrows1() As DataRow
             SelectedDrows1 = dsExcursions.Tables("SessionsTable").Select("SessionID  =" & entryid)
             If SelectedDrows1.Length > 0 Then
@@ -595,7 +613,7 @@ Public Class frmExcursionsByChild
             gridexBookings.SetValue(gridexBookings.RootTable.Columns("BookingFormReceivedOnDate"), CurrentDateTime)
             gridexBookings.SetValue(gridexBookings.RootTable.Columns("BookingFormReceivedOnTime"), CurrentTime)
             ' if row not new then setrow to updated item
-            If grow1.Cells("RowStatus").Value = "Existing" Then
+            If grow1.Cells("RowStatus").Value = "Existing" OrElse grow1.Cells("RowStatus").Value = "Existing-Update" Then
                 gridexBookings.SetValue(gridexBookings.RootTable.Columns("RowStatus"), "Existing-Update")
             Else
                 gridexBookings.SetValue(gridexBookings.RootTable.Columns("RowStatus"), "New-Update")
@@ -643,7 +661,7 @@ Public Class frmExcursionsByChild
             If gbrow.Selected = True Then
                 ' no need to confirm
                 gridexBookings.SetValue(gridexBookings.RootTable.Columns("ExcursionID"), 0)
-                Dim ExcursionID As Long = gbrow.Cells("ID").Value
+                Dim ExcursionID As Long = NumCheck(gbrow.Cells("ID").Value)
                 gblDBConnector.ExecuteNonQuery(" Update Transactions Set  " _
                                                & "ExcursionID = null,  " _
                                                & "ExcursionAllocation = null,  " _
