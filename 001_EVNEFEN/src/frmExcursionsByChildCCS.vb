@@ -223,7 +223,7 @@ Public Class frmExcursionsByChildCCS
                         row("RowStatus") = "Existing"
 
                         row("BookingFormReceivedOnDate") = Format(DateCheck(row("BookingFormReceivedOn")), "dd/MM/yyyy")
-                        row("BookingFormReceivedOnTime") = Format(DateCheck(row("BookingFormReceivedOn")), "HH:mm:ss tt")
+                        row("BookingFormReceivedOnTime") = Format(DateCheck(row("BookingFormReceivedOn")), "hh:mm:ss tt")
 
                         Dim BStatus As String
 
@@ -278,10 +278,17 @@ Public Class frmExcursionsByChildCCS
     Private Sub txtYearWeek_TextChanged(sender As Object, e As EventArgs) Handles txtYearWeek.TextChanged
 
         If Not clsYearWeekDates.ValidateYearWeek(txtYearWeek.Text) Then
-            MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
             lblYearWeek.Text = ""
         Else
             lblYearWeek.Text = DateAdd(DateInterval.Day, 6, DateCheck(GetMondayDateFromYW(txtYearWeek.Text)))
+        End If
+
+    End Sub
+
+    Private Sub txtYearWeek_Leave(sender As Object, e As EventArgs) Handles txtYearWeek.Leave
+
+        If Not clsYearWeekDates.ValidateYearWeek(txtYearWeek.Text) Then
+            MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
         End If
 
     End Sub
@@ -324,9 +331,9 @@ Public Class frmExcursionsByChildCCS
         Dim EntryDate As Date
 
         EntryDate = Format(dtpDateOfExcursion.Value, "dd/MM/yyyy")
-        Dim EntryTime As Date = Format(dtpTimeOfExcursion.Value, "HH:mm:ss tt")
+        Dim EntryTime As Date = Format(dtpTimeOfExcursion.Value, "hh:mm:ss tt")
 
-        Dim EntryDateTime As Date = Format(EntryDate, "dd/MM/yyyy") & " " & Format(EntryTime, "HH: mm: ss tt")
+        Dim EntryDateTime As Date = Format(EntryDate, "dd/MM/yyyy") & " " & Format(EntryTime, "hh:mm:ss tt")
 
         Dim ListOfAllocations As New List(Of String)
 
@@ -372,6 +379,7 @@ Public Class frmExcursionsByChildCCS
 
                         If Not ExcursionGuid = Guid.Empty Then
                             MakeSql(sSQl, "ExcursionGuid", "'" & ExcursionGuid.ToString & "'", False, False)
+                            MakeSql(sSQl, "ExcursionCost", DecCheck(Row.Cells("ExcursionCost").Value), False, False)
                             ExcursionFormTime = Format(Row.Cells("ExcursionFormReceivedOnDate").Value, "dd/MM/yyyy") & " " & Format(Row.Cells("ExcursionFormReceivedOnTime").Value, "HH: mm: ss tt")
                             MakeSql(sSQl, "ExcursionFormReceivedOn", "'" & ExcursionFormTime.ToString("yyyy\/MM\/dd HH:mm:ss tt") & "'", False, False)
                             MakeSql(sSQl, "Description", SqlText(Row.Cells("ExcursionName").Value), False, False)
@@ -417,6 +425,8 @@ Public Class frmExcursionsByChildCCS
                     MakeSql(sSQl, "SessionTimeIN", SqlText(Row.Cells("SessionTimeIN").Value), True, False)
                     MakeSql(sSQl, "SessionTimeOut", SqlText(Row.Cells("SessionTimeOut").Value), True, False)
                     MakeSql(sSQl, "SessionHours", Row.Cells("SessionHours").Value, True, False)
+                    MakeSql(sSQl, "SessionName", SqlText(Row.Cells("SessionName").Value), True, False)
+                    MakeSql(sSQl, "BookingFormReceivedOn", "'" & BookingFormTime.ToString("yyyy\/MM\/dd HH:mm:ss tt") & "'", True, False)
                     MakeSql(sSQl, "EligibleForFeeRelief", CCSEligible, True, False)
                     If Not ExcursionGuid = Guid.Empty Then
                         MakeSql(sSQl, "ExcursionGuid", "'" & ExcursionGuid.ToString & "'", True, False)
@@ -485,6 +495,7 @@ Public Class frmExcursionsByChildCCS
         For Each Row As GridEXRow In gridexBookings.GetRows()
 
             'get guids
+            SessionSQL = ""
             ExcursionGuid = (GuidCheck(Row.Cells("EntryGuid").Value))
             ClassGuid = (GuidCheck(Row.Cells("ExcursionGuid").Value))
 
@@ -637,7 +648,7 @@ Public Class frmExcursionsByChildCCS
                 gridexBookings.SetValue(gridexBookings.RootTable.Columns("BookingFormReceivedOnDate"), EntryDate)
                 gridexBookings.SetValue(gridexBookings.RootTable.Columns("BookingFormReceivedOnTime"), EntryTime)
 
-                If Row.Cells("RowStatus").Value = "Existing" Then
+                If Row.Cells("RowStatus").Value = "Existing" OrElse Row.Cells("RowStatus").Value = "Existing-Update" Then
                     gridexBookings.SetValue(gridexBookings.RootTable.Columns("RowStatus"), "Existing-Update")
                 Else
                     gridexBookings.SetValue(gridexBookings.RootTable.Columns("RowStatus"), "New-Update")
