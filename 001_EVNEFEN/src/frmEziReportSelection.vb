@@ -143,7 +143,7 @@ Public Class frmEziReportSelection
             End If
 
 
-            If Trim(Row.EziBankFailedReason) = "" Then
+            If Trim(Row.EziBankFailedReason) = "" AndAlso Not Row.IsEziKMStatusNull Then
                 Row.EziBankFailedReason = Row.EziKMStatus
             End If
         Next
