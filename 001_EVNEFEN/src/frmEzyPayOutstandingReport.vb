@@ -134,7 +134,7 @@ Public Class frmEzyPayOutstandingReport
     End Function
 
     Private Async Function RequestLocationToSave() As Task(Of String)
-        Dim sfd As New SaveFileDialog()
+        Using sfd As New SaveFileDialog()
         ' Any tag other than "PDF" gets the CSV filter, so a new format needs its own branch here.
         If pnReportFormat.GetCheckedRadioButtonTagValue(Of String)(Nothing) = "PDF" Then
             sfd.Filter = "PDF File | *.pdf"
@@ -149,6 +149,7 @@ Public Class frmEzyPayOutstandingReport
                                                   End If
                                                   Return Nothing
                                               End Function)
+        End Using
     End Function
 
 End Class
