@@ -106,12 +106,14 @@ Public Class frmFamilyList
 
                 Dim cn As OleDbConnection
                 cn = New OleDbConnection(gblConnectionString)
+                conn = cn
                 cn.Open()
                 Dim cmd As OleDbCommand
                 cmd = New OleDbCommand("delete from ListFamily where ListID = " & ListID, cn)
                 cmd.ExecuteNonQuery()
                 cn.Close()
                 cn = Nothing
+                conn = Nothing
 
                 LoadList(SelectedListType)
             End If
