@@ -10,6 +10,7 @@ Public Class frmFamilyStatements
     Private conn As System.Data.OleDb.OleDbConnection
     Dim MyUserSettings As clsUserDefaults
     Dim PrintCCMSStatement As Boolean
+    Private ExportFailed As Boolean
 
     Private Sub FrmRptFamilyStatements_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim rowFamily As DataGridViewRow
@@ -378,7 +379,7 @@ Public Class frmFamilyStatements
         End If
 
         If chkEasyPay.Checked Then
-            rpt.ReportDefinition.ReportObjects("GroupFooterSection6").ObjectFormat.EnableSuppress = True
+            rpt.ReportDefinition.Sections("GroupFooterSection6").SectionFormat.EnableSuppress = True
         End If
 
         If chkShowFamilyReference.Checked = False Then
@@ -396,7 +397,7 @@ Public Class frmFamilyStatements
         End If
 
         ' The single quotes make the text a Crystal string literal.
-        rpt.DataDefinition.FormulaFields("SignatureTitle").Text = "'" + SignatoryName + "'"
+        rpt.DataDefinition.FormulaFields("SignatureTitle").Text = "'" + SignatoryName.Replace("'", "''") + "'"
 
         ' The same report object is reused for every family. The per-family tables are refilled in
         ' place below and the report refreshed before each export.
@@ -445,7 +446,7 @@ Public Class frmFamilyStatements
                             rptFileName = PDFPath & DsReports.dtFamilyStatementLarge.Rows(0).Item("GuardiansSurname") & "_" & DsReports.dtFamilyStatementLarge.Rows(0).Item("GuardiansFirstName") & ".pdf"
                             PrintReport(rptFileName)
 
-                            If ExportOption = "ToEmail" Then
+                            If ExportOption = "ToEmail" AndAlso Not ExportFailed Then
                                 Dim BuildMail As Boolean
                                 Dim EmailTo As String
 
@@ -459,18 +460,20 @@ Public Class frmFamilyStatements
                                 End If
 
                                 If BuildMail = True Then
+                                    Dim smtp As System.Net.Mail.SmtpClient = Nothing
+                                    Dim Email As System.Net.Mail.MailMessage = Nothing
                                     Try
                                         ' Port 25 unless the centre sets a positive port.
                                         Dim Port As Integer = 25
                                         If clsCentreDetails.EmailOutgoingPort > 0 Then
                                             Port = clsCentreDetails.EmailOutgoingPort
                                         End If
-                                        Dim smtp As New System.Net.Mail.SmtpClient(clsCentreDetails.EmailOutgoing, Port)
+                                        smtp = New System.Net.Mail.SmtpClient(clsCentreDetails.EmailOutgoing, Port)
                                         If clsCentreDetails.EmailSSL Then
                                             smtp.EnableSsl = True
                                         End If
 
-                                        Dim Email As New System.Net.Mail.MailMessage
+                                        Email = New System.Net.Mail.MailMessage
                                         Dim sender As System.Net.Mail.MailAddress = New System.Net.Mail.MailAddress(clsCentreDetails.EmailAddress)
                                         Dim recipient As System.Net.Mail.MailAddress = New System.Net.Mail.MailAddress(EmailTo)
 
@@ -506,15 +509,19 @@ Public Class frmFamilyStatements
                                         CheckForErrors = True
                                         Dim DsRows() As DataRow = DsReports.Families.Select("ID = " & drSelectedID.Item("SelectedID"))
                                         If DsRows.Length = 1 Then
-                                            ' Only the inner exception's text is recorded here. A
-                                            ' non-empty Message is what marks a row for retry.
+                                            ' The inner exception's text is recorded when there is
+                                            ' one. A non-empty Message is what marks a row for retry.
                                             If Not ex.InnerException Is Nothing Then
                                                 DsRows(0).Item("Message") = ex.InnerException.Message
                                                 butRetryEmails.Visible = True
                                             Else
-                                                DsRows(0).Item("Message") = "Sent"
+                                                DsRows(0).Item("Message") = ex.Message
+                                                butRetryEmails.Visible = True
                                             End If
                                         End If
+                                    Finally
+                                        If Email IsNot Nothing Then Email.Dispose()
+                                        If smtp IsNot Nothing Then smtp.Dispose()
                                     End Try
                                 End If
                             End If
@@ -529,7 +536,7 @@ Public Class frmFamilyStatements
             If ExportOption = "ToEmail" Then
                 FamiliesTableAdapter.DeleteReportSelection()
                 For Each drRow As DataGridViewRow In DgvFamilies.Rows
-                    If drRow.Cells("Message").Value > "" Then
+                    If Convert.ToString(drRow.Cells("Message").Value) > "" Then
                         FamiliesTableAdapter.InsertIntoReportSelection(Now.Date, 0, drRow.Cells("ID").Value)
                     End If
                 Next
@@ -602,7 +609,7 @@ Public Class frmFamilyStatements
 
     ''' <summary>
     ''' Exports the current rpt to a PDF at the given path, creating the output folder if needed. An
-    ''' export failure is shown and swallowed, so the caller carries on to the email step.
+    ''' export failure is shown and swallowed; the caller then skips the email step for that family.
     ''' </summary>
     Private Sub PrintReport(ByVal strPDFPath As String)
         Dim discOpts As New DiskFileDestinationOptions()
@@ -621,10 +628,12 @@ Public Class frmFamilyStatements
             .FormatOptions = crRtfWordFmtOpts
         End With
 
+        ExportFailed = False
         Try
             rpt.Export()
 
         Catch ex As System.Exception
+            ExportFailed = True
             MsgBox(ex.Message)
         End Try
 
