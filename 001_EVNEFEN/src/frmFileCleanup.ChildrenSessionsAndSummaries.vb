@@ -74,7 +74,7 @@ Partial Public Class frmFileCleanup
         sSQL &= "  (SELECT Classifications.ClassificationsGUID From  Classifications Where WaitingListDays.PriorityGuid = Classifications.ID) as GuidFromClassifications, "
         sSQL &= "  (SELECT Sessions.SessionsGUID From Sessions Where WaitingListDays.SessionID = Sessions.ID) as GuidFromSessions "
         sSQL &= " FROM WaitingListDays "
-        sSQL &= " WHERE WaitingListDays.ExistingChild  = True and IIf(WaitingListDays.ChildGuid is null, 0, len(CentreGuid)) = 0 "
+        sSQL &= " WHERE WaitingListDays.ExistingChild  = True and IIf(WaitingListDays.ChildGuid is null, 0, len(WaitingListDays.ChildGuid)) = 0 "
         ds = New DataSet
         Using cn As New OleDbConnection(gblConnectionString)
             cn.Open()
@@ -273,10 +273,11 @@ Partial Public Class frmFileCleanup
                 End Using
             End Using
         Catch ex As Exception
-
+            MsgBox(String.Concat("Summary Table Not Updated ", vbCrLf, ex.Message.ToString), , "Account Summary")
+            Exit Sub
         End Try
-        ' This line runs after the outer Catch as well, so the label reads "Complete" even when
-        ' the pass failed.
+        ' This line is skipped when the outer Catch runs, so the label reads "Complete" only when
+        ' the pass finished.
         lblCCBSummary.Text = "Complete"
     End Sub
 End Class
