@@ -158,7 +158,7 @@ Partial Public Class frmFileCleanup
                                 mDataset.Tables("SummaryTable").Rows.Add(row)
                             End If
                             ' Guid.Parse throws if either value is not a GUID string. The outer
-                            ' Catch then ignores the error and moves to the next child.
+                            ' Catch then shows the error and moves to the next child.
                             SummariseAccountTransactions(row("YearWeek"), Guid.Parse(childGuid), Guid.Parse(row("FamilyGuid")), row)
                             CalculateAccountPaymentDue(row)
                             ' Lets the form repaint during the long loop.
@@ -172,6 +172,7 @@ Partial Public Class frmFileCleanup
                         End Using
                     End Using
                 Catch ex As Exception
+                    MsgBox("Summary Table Not Updated - Receipts" & vbNewLine & ex.ToString, , yearWeek)
 
                 End Try
             Next
