@@ -79,7 +79,7 @@ Partial Public Class frmFileCleanup
         ' matching update.
         Dim ReligionPropertyExists = ChildrenTable.Columns.IndexOf("ReligionID") > 0
         Dim WaitListPriorityPropertyExists = ChildrenTable.Columns.IndexOf("WaitListPriority") > 0
-        Dim RefundTypePropertyExists = ChildrenTable.Columns.IndexOf("RefundType") > 0
+        Dim RefundTypePropertyExists = gblDBConnector.GetDataTable("Select top 1 * From Refunds ").Columns.IndexOf("RefundType") > 0
 
         Dim SuburbPropertyExists = ChildrenTable.Columns.IndexOf("SuburbID") > 0
 
@@ -383,9 +383,12 @@ Partial Public Class frmFileCleanup
 
         Next
         Dim DBConnection = gblDBConnector.GetDbConnection
-        Dim bookingTemplateDA = gblDBConnector.BuildDataAdapter(DBConnection, "select * from BookingsTemplate", "BookingsTemplate")
-        bookingTemplateDA.Update(ClassificationsTable)
-        DBConnection.Close()
+        Try
+            Dim bookingTemplateDA = gblDBConnector.BuildDataAdapter(DBConnection, "select * from BookingsTemplate", "BookingsTemplate")
+            bookingTemplateDA.Update(ClassificationsTable)
+        Finally
+            DBConnection.Close()
+        End Try
         lblBookingsTemplate.Text = "Completed"
     End Sub
     ''' <summary>
