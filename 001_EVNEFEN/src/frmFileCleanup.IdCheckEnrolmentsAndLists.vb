@@ -260,7 +260,7 @@ Partial Public Class frmFileCleanup
                                             UNION ALL
                                             select COUNT(*) as total
                                             from transactions t inner join sessions s on t.entryid = s.id
-                                            where t.entryguid <> s.sessionsguid and t.yearweek > '{START_WEEK_CHECK_TRANSACTIONS}') as x"
+                                            where t.entryguid <> s.sessionsguid and t.yearweek >= '{START_WEEK_CHECK_TRANSACTIONS}') as x"
 
                     Dim Transactions = CInt(cmd.ExecuteScalar)
 
