@@ -72,7 +72,11 @@ Partial Public Class frmFileCleanup
         End If
 
         If chkEziDebit.Checked = True Then
-            Await CheckEziDebit()
+            Try
+                Await CheckEziDebit()
+            Catch ex As Exception
+                Me.ShowErrorMessage(ex, "Unsuccessful")
+            End Try
         End If
         If chkCompact.Checked = True Then _tasks.Add(Function() CheckCompact())
         If chkBookingsTemple.Checked = True Then
