@@ -28,8 +28,8 @@ Public Class frmFinancialSummary
             lblStartDate.Text = ""
 
         Else
-            ' When the week is valid, the label shows six days after that week's Monday.
-            lblStartDate.Text = DateAdd(DateInterval.Day, 6, DateCheck(GetMondayDateFromYW(txtStartYW.Text)))
+            ' When the week is valid, the label shows that week's Monday.
+            lblStartDate.Text = DateCheck(GetMondayDateFromYW(txtStartYW.Text))
 
         End If
     End Sub
@@ -56,9 +56,9 @@ Public Class frmFinancialSummary
             ProgressBar1.Visible = True
             ' The loop is inclusive, so there are EndYW - cnt + 1 weeks and the bar runs from 0 to
             ' EndYW - cnt. For example, start 100 and end 103 give a maximum of 3, four weeks and
-            ' values 0 to 3. If the end is before the start, the maximum is negative and the
-            ' ProgressBar rejects it with an exception.
-            ProgressBar1.Maximum = EndYW - cnt
+            ' values 0 to 3. If the end is before the start, the maximum is held at 0 and no week
+            ' is queried.
+            ProgressBar1.Maximum = Math.Max(0, EndYW - cnt)
             ProgressBar1.Value = 0
             ProgressBar1.Visible = True
             lblProgress.Visible = True
@@ -267,6 +267,7 @@ Public Class frmFinancialSummary
 
                     End If
                 End If
+                rd.Close()
                 ' The counter advances outside the Read test, so the loop reaches the end week
                 ' whatever each query returns.
                 cnt = cnt + 1
