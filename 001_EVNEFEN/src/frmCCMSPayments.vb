@@ -9,11 +9,14 @@ Public Class frmCCMSPayments
     Private dsChildren As DataSet
 
     ''' <summary>
-    ''' This runs on every edit, so partly typed values are also checked and reported.
+    ''' This runs on every edit, so partly typed values are also checked; the message shows only
+    ''' when the box is not being typed in.
     ''' </summary>
     Private Sub txtWeekNumber_TextChanged(sender As Object, e As EventArgs) Handles txtYearWeek.TextChanged
         If Not clsYearWeekDates.ValidateYearWeek(txtYearWeek.Text) Then
-            MsgBox("Not a Valid Week Number", , "Year Week Number")
+            If Not txtYearWeek.Focused Then
+                MsgBox("Not a Valid Week Number", , "Year Week Number")
+            End If
             lblDates.Text = ""
         Else
             ' The range shown is Monday to Sunday: the Monday of the year-week plus 6 days.

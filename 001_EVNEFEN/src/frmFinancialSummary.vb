@@ -19,12 +19,14 @@ Public Class frmFinancialSummary
 
 
     ''' <summary>
-    ''' This runs on every edit, so a partly typed week number raises the message box before typing
-    ''' is finished.
+    ''' This runs on every edit; the message box shows only when the box is not being typed in, so
+    ''' a partly typed week number raises none.
     ''' </summary>
     Private Sub txtStartYW_TextChanged(sender As Object, e As EventArgs) Handles txtStartYW.TextChanged
         If Not clsYearWeekDates.ValidateYearWeek(txtStartYW.Text) Then
-            MsgBox("Not a Valid Week Number", vbOKOnly, "Year Week Number")
+            If Not txtStartYW.Focused Then
+                MsgBox("Not a Valid Week Number", vbOKOnly, "Year Week Number")
+            End If
             lblStartDate.Text = ""
 
         Else
@@ -36,7 +38,9 @@ Public Class frmFinancialSummary
 
     Private Sub txtEndYW_TextChanged(sender As Object, e As EventArgs) Handles txtEndYW.TextChanged
         If Not clsYearWeekDates.ValidateYearWeek(txtEndYW.Text) Then
-            MsgBox("Not a Valid Week Number", vbOKOnly, "Year Week Number")
+            If Not txtEndYW.Focused Then
+                MsgBox("Not a Valid Week Number", vbOKOnly, "Year Week Number")
+            End If
             lblEndDate.Text = ""
         Else
 

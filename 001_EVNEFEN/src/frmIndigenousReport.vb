@@ -22,12 +22,14 @@ Public Class frmIndigenousReport
 	End Sub
 
 	''' <summary>
-	''' This runs on every keystroke, so a half-typed week shows the message and blanks the label
-	''' until the value is valid.
+	''' This runs on every keystroke, so a half-typed week blanks the label until the value is
+	''' valid; the message shows only when the box is not being typed in.
 	''' </summary>
 	Private Sub txtStartYW_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtStartYW.TextChanged
 		If Not clsYearWeekDates.ValidateYearWeek(txtStartYW.Text) Then
-			MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
+			If Not txtStartYW.Focused Then
+				MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
+			End If
 			lblStartDate.Text = ""
 		Else
 			lblStartDate.Text = DateAdd(DateInterval.Day, 0, DateCheck(GetMondayDateFromYW(txtStartYW.Text)))
@@ -36,7 +38,9 @@ Public Class frmIndigenousReport
 
 	Private Sub txtEndYW_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtEndYW.TextChanged
 		If Not clsYearWeekDates.ValidateYearWeek(txtEndYW.Text) Then
-			MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
+			If Not txtEndYW.Focused Then
+				MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
+			End If
 			lblEndDate.Text = ""
 		Else
 			' The end label shows the Sunday of the end week, six days after its Monday.

@@ -33,10 +33,12 @@ Public Class frmNSWQueries
     End Sub
 
     Private Sub txtStartYW_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtStartYW.TextChanged
-        ' TextChanged fires on every keystroke, so a partly typed week shows this message and
-        ' clears the label the queries read.
+        ' TextChanged fires on every keystroke, so a partly typed week clears the label the queries
+        ' read; the message shows only when the box is not being typed in.
         If Not clsYearWeekDates.ValidateYearWeek(txtStartYW.Text) Then
-            MsgBox("Not a Valid Week Number", , "Year Week Number")
+            If Not txtStartYW.Focused Then
+                MsgBox("Not a Valid Week Number", , "Year Week Number")
+            End If
             lblStartDate.Text = ""
             Exit Sub
         End If
@@ -46,7 +48,9 @@ Public Class frmNSWQueries
 
     Private Sub txtEndYW_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtEndYW.TextChanged
         If Not clsYearWeekDates.ValidateYearWeek(txtEndYW.Text) Then
-            MsgBox("Not a Valid Week Number", , "Year Week Number")
+            If Not txtEndYW.Focused Then
+                MsgBox("Not a Valid Week Number", , "Year Week Number")
+            End If
             lblEndDate.Text = ""
             Exit Sub
         End If

@@ -56,7 +56,9 @@ Public Class frmNationalWorkforceCensus
     Private Sub txtReferenceWeek_TextChanged(sender As Object, e As EventArgs) Handles txtReferenceWeek.TextChanged
         ' An invalid entry leaves the previous week and dates in use.
         If Not clsYearWeekDates.ValidateYearWeek(txtReferenceWeek.Text) Then
-            MsgBox("Not a Valid Week Number", vbOKOnly, "Year Week Number")
+            If Not txtReferenceWeek.Focused Then
+                MsgBox("Not a Valid Week Number", vbOKOnly, "Year Week Number")
+            End If
             lblDisplayDates.Text = ""
             Exit Sub
         End If

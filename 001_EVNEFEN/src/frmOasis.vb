@@ -51,12 +51,14 @@ Public Class frmOasis
     End Sub
 
     ''' <summary>
-    ''' TextChanged fires on every keystroke, so each partial week typed is validated and can raise
-    ''' the message.
+    ''' TextChanged fires on every keystroke, so each partial week typed is validated; the message
+    ''' shows only when the box is not being typed in.
     ''' </summary>
     Private Sub txtStartYW_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtStartYW.TextChanged
         If clsYearWeekDates.ValidateYearWeek(txtStartYW.Text) = False Then
-            MsgBox("Not a Valid Week Number", vbOKOnly, "Year Week Number")
+            If Not txtStartYW.Focused Then
+                MsgBox("Not a Valid Week Number", vbOKOnly, "Year Week Number")
+            End If
             lblStartDate.Text = ""
         Else
             ' Adding 0 days leaves the Monday date unchanged; the label just shows that date.

@@ -116,14 +116,16 @@ Public Class frmOasisImport
     End Sub
 
     ''' <summary>
-    ''' Runs on every keystroke, so the message box appears for any half-typed value that fails
-    ''' validation. The designer's initial text also passes through here while the form is being
-    ''' constructed, which fills in the default week's dates.
+    ''' Runs on every keystroke; the message box appears for a value that fails validation only
+    ''' when the box is not being typed in. The designer's initial text also passes through here
+    ''' while the form is being constructed, which fills in the default week's dates.
     ''' </summary>
     Private Sub txtYearWeek_TextChanged(sender As Object, e As EventArgs) Handles txtYearWeek.TextChanged
 
         If Not ValidateYearWeek(txtYearWeek.Text) Then
-            MsgBox("Not a Valid Week Number", vbOKOnly, "Year Week Number")
+            If Not txtYearWeek.Focused Then
+                MsgBox("Not a Valid Week Number", vbOKOnly, "Year Week Number")
+            End If
             lblDisplayDate.Text = ""
             Return
         End If

@@ -54,7 +54,9 @@ Public Class frmOasisV2
         ' On an invalid week the day list keeps the previous week's days. Both upload paths
         ' validate the week again before using them.
         If Not clsYearWeekDates.ValidateYearWeek(txtStartYW.Text) Then
-            MsgBox("Not a Valid Week Number", , "Year Week Number")
+            If Not txtStartYW.Focused Then
+                MsgBox("Not a Valid Week Number", , "Year Week Number")
+            End If
             lblStartDate.Text = ""
             Return
         End If

@@ -22,7 +22,9 @@ Public Class frmPreSchoolHours
     ''' </summary>
     Private Sub txtStartYW_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtStartYW.TextChanged
         If Not clsYearWeekDates.ValidateYearWeek(txtStartYW.Text) Then
-            MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
+            If Not txtStartYW.Focused Then
+                MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
+            End If
             lblStartDate.Text = ""
             Exit Sub
         End If
@@ -31,7 +33,9 @@ Public Class frmPreSchoolHours
 
     Private Sub txtEndYW_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEndYW.TextChanged
         If Not clsYearWeekDates.ValidateYearWeek(txtEndYW.Text) Then
-            MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
+            If Not txtEndYW.Focused Then
+                MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
+            End If
             lblEndDate.Text = ""
             Exit Sub
         End If

@@ -152,7 +152,9 @@ Public Class frmQueryAttendance
     End Sub
     Private Sub txtYearWeek_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtYearWeek.TextChanged
         If Not clsYearWeekDates.ValidateYearWeek(Me.txtYearWeek.Text) Then
-            MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
+            If Not txtYearWeek.Focused Then
+                MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
+            End If
             Me.txtWeekEndingDate.Clear()
             Exit Sub
         Else
@@ -162,7 +164,9 @@ Public Class frmQueryAttendance
     Private Sub txtYearWeekEnd_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtYearWeekEnd.TextChanged
         If chkIncEndWeek.Checked Then
             If Not clsYearWeekDates.ValidateYearWeek(Me.txtYearWeekEnd.Text) Then
-                MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
+                If Not txtYearWeekEnd.Focused Then
+                    MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
+                End If
                 Me.txtWeekEndingDateEnd.Clear()
                 Exit Sub
             Else

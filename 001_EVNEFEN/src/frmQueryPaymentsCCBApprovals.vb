@@ -1098,7 +1098,9 @@ Public Class frmQueryPaymentsCCBApprovals
         Dim txtBoxName As String = sender.name.ToString
         If txtBoxName = "txtYearWeek" Then
             If clsYearWeekDates.ValidateYearWeek(txtYearWeek.Text) = False Then
-                MsgBox("Not a Valid Week Number", vbOKOnly, "Year Week Number")
+                If Not txtYearWeek.Focused Then
+                    MsgBox("Not a Valid Week Number", vbOKOnly, "Year Week Number")
+                End If
                 txtEndingDate.Clear()
                 Exit Sub
             Else 'From Previous Routine, Start Week Ending Date  
@@ -1106,7 +1108,9 @@ Public Class frmQueryPaymentsCCBApprovals
             End If
         ElseIf txtBoxName = "txtYearWeek2" Then
             If clsYearWeekDates.ValidateYearWeek(txtYearWeek2.Text) = False Then
-                MsgBox("Not a Valid Week Number", vbOKOnly, "Year Week Number")
+                If Not txtYearWeek2.Focused Then
+                    MsgBox("Not a Valid Week Number", vbOKOnly, "Year Week Number")
+                End If
                 txtEndingDate2.Clear()
                 Exit Sub
             Else 'From Previous Routine, Start Week Ending Date  

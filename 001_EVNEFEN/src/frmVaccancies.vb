@@ -326,7 +326,9 @@ Public Class frmVaccancies
     ''' </summary>
     Private Sub txtYearWeek_TextChanged(sender As Object, e As EventArgs) Handles txtWeekNo.TextChanged
         If clsYearWeekDates.ValidateYearWeek(txtWeekNo.Text) = False Then
-            MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
+            If Not txtWeekNo.Focused Then
+                MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
+            End If
 
             txtWeekEnding.Clear()
             SelectedYearWeek = ""
