@@ -303,6 +303,23 @@ Public Class BookingsFormsTests
         Assert.Equal(2, CInt(gblDBConnector.GetSQLValue("Select Count(*) From Children")))
     End Sub
 
+    ''' <summary>The Children window: closed with a change that Yes to saving cannot save, it stays open with the change.</summary>
+    <Fact>
+    Public Sub ChildRefusedOnSaveWhenClosingKeepsTheWindowOpen()
+        Using form As New frmChildren, timer As New Timer With {.Interval = 50}
+            form.Show()
+            Application.DoEvents()
+            form.DataGridView1.CurrentCell = form.DataGridView1.Rows(1).Cells(0)
+            form.txtChildFirstname.Text = "Cal"
+            form.txtDOB.Text = "01/02/2022"
+            AddHandler timer.Tick, Sub() TestDatabase.AnswerMessageBoxes("Yes")
+            timer.Start()
+            form.Close()
+            Assert.True(form.Visible)
+            Assert.Equal("Cal", form.txtChildFirstname.Text)
+        End Using
+    End Sub
+
     ''' <summary>The Children window's waiting-list days open with the dates and priority typed on its tab.</summary>
     <Fact>
     Public Sub WaitingListDaysOpenWithTheDatesAndPriorityTypedOnTheChildsTab()
@@ -347,6 +364,24 @@ Public Class BookingsFormsTests
         End Using
         Dim booked = Bookings().Rows.Cast(Of DataRow).Single()
         Assert.Equal({Monday.AddDays(2).ToString("d"), excursionGuid}, {CDate(booked("TransDate")).ToString("d"), CStr(booked("ExcursionGuid"))})
+    End Sub
+
+    ''' <summary>Excursions by Child: a booking whose session is changed twice before Save stays one booking.</summary>
+    <Fact>
+    Public Sub ExcursionsByChildKeepsOneBookingWhenItsSessionIsChangedTwice()
+        Dim classGuid = CStr(gblDBConnector.GetSQLValue("Select ClassGuid From Sessions"))
+        Sql($"Insert Into Sessions (SessionsGuid, ClassGuid, Name, Hours, Cost, Start, Finish, Visible) Values ('{Guid.NewGuid()}', '{classGuid}', 'Afternoon', 4, 50, #13:00:00#, #17:00:00#, True)")
+        Sql("Update Classifications Set Maximum = 20")
+        BookBothChildrenOnMonday()
+        Using form As New frmExcursionsByChildCCS
+            form.Show()
+            form.txtWeeks.Text = "1"
+            form.cmbChildren.SelectedValue = children(0)
+            Pick(Cells(form.gridexBookings), 0, "EntryGuid", "PRE - Afternoon")
+            Pick(Cells(form.gridexBookings), 0, "EntryGuid", "PRE - Morning")
+            form.butSaveSessions.PerformClick()
+        End Using
+        Assert.Equal(1, Bookings($"And ChildGuid = '{children(0)}'").Rows.Count)
     End Sub
 
 End Class

@@ -272,6 +272,75 @@ Public Class CcmsFormsTests
         Assert.Empty(messages)
     End Sub
 
+    ''' <summary>The Bookings window: a row inserted and saved before its session is picked does not stop the save.</summary>
+    <Fact>
+    Public Sub OldBookingRowSavedBeforeItsSessionIsPickedLeavesTheWindowWorking()
+        AddSession()
+        clsCentreDetails.CentreYearWeek = "1810"
+        gblChildGuid = Guid.Parse(CStr(gblDBConnector.GetSQLValue($"Select ChildrenGuid From Children Where ID = {childId}")))
+        Using booking As New frmBooking
+            booking.Show()
+            booking.btnBookingInsert.PerformClick()
+            booking.btnSave.PerformClick()
+        End Using
+        Assert.Empty(messages)
+    End Sub
+
+    ''' <summary>The Bookings window: a booking typed into the week is saved by the template's Save.</summary>
+    <Fact>
+    Public Sub OldBookingTypedIntoTheWeekIsSavedByTheTemplatesSave()
+        AddSession()
+        clsCentreDetails.CentreYearWeek = "1810"
+        gblChildGuid = Guid.Parse(CStr(gblDBConnector.GetSQLValue($"Select ChildrenGuid From Children Where ID = {childId}")))
+        Using booking As New frmBooking
+            booking.Show()
+            booking.btnBookingInsert.PerformClick()
+            Pick(Cells(booking.grdBooking), 0, "EntryID", "LDC - Morning")
+            Pick(Cells(booking.grdBooking), 0, "TransDate", clsYearWeekDates.GetMondayDateFromYW("1810").AddDays(1).ToString("dd\/MM\/yyyy"))
+            booking.butSaveTemplate.PerformClick()
+            Assert.Equal(1, CInt(gblDBConnector.GetSQLValue($"Select Count(*) From Transactions Where ChildID = {childId} And YearWeek = '1810'")))
+        End Using
+    End Sub
+
+    ''' <summary>The Bookings window: a booking of a session no longer listed is saved without the hours of the one before it.</summary>
+    <Fact>
+    Public Sub OldBookingOfAnUnlistedSessionIsSavedWithoutAnotherSessionsHours()
+        Dim sessionId = AddSession()
+        clsCentreDetails.CentreYearWeek = "1810"
+        gblChildGuid = Guid.Parse(CStr(gblDBConnector.GetSQLValue($"Select ChildrenGuid From Children Where ID = {childId}")))
+        For Each entry In {(sessionId, 6), (sessionId + 1, 7)}
+            gblDBConnector.ExecuteNonQuery($"Insert Into Transactions (ChildID, FamilyID, YearWeek, EntryType, EntryID, TransDate, DayOfWeekNo, FeeGenerated) Values ({childId}, {familyId}, '1810', 2, {entry.Item1}, #2018-03-0{entry.Item2}#, {entry.Item2 - 3}, False)")
+        Next
+        Using booking As New frmBooking
+            booking.Show()
+            booking.btnSave.PerformClick()
+        End Using
+        Assert.Equal(5D, CDec(gblDBConnector.GetSQLValue($"Select Hours From Transactions Where EntryID = {sessionId}")))
+        Assert.True(IsDBNull(gblDBConnector.GetSQLValue($"Select Hours From Transactions Where EntryID = {sessionId + 1}")))
+    End Sub
+
+    ''' <summary>Delete All on a week with two booked days takes the fee off both.</summary>
+    <Fact>
+    Public Sub OldWeekDeleteAllTakesTheFeeOffEveryDay()
+        AddSession()
+        For Each day In {"06/03/2018", "07/03/2018"}
+            Using week As New frmDataEntryWeek(childId, "1810", TypeOfCare.LongDayCare)
+                week.Show()
+                week.btnInsert.PerformClick()
+                Dim added = Cells(week.GridEX1).Rows.Cast(Of DataGridViewRow).First(Function(r) $"{r.Cells("TransDate").Value}" = "").Index
+                Pick(Cells(week.GridEX1), added, "EntryID", "Long Day - Morning")
+                Type(Cells(week.GridEX1), added, "TransDate", day)
+                week.btnOk.PerformClick()
+            End Using
+        Next
+        Using week As New frmDataEntryWeek(childId, "1810", TypeOfCare.LongDayCare)
+            week.Show()
+            week.btnDeleteAll.PerformClick()
+        End Using
+        Assert.Equal(0, CInt(gblDBConnector.GetSQLValue($"Select Count(*) From Transactions Where ChildID = {childId} And EntryType = 2 And FeeGenerated = True")))
+        Assert.Empty(messages)
+    End Sub
+
     <Fact>
     Public Sub EziDebitUploadSendsTheChildsBalance()
         clsCentreDetails.EziDigitalKey = "ccms-" & Guid.NewGuid().ToString("N")
@@ -496,6 +565,32 @@ Public Class CcmsFormsTests
     End Sub
 
     <Fact>
+    Public Sub APaymentStoredTwiceIsKeptOnceWhenSynchronised()
+        Dim yearWeek = clsYearWeekDates.GetYWFromDate(Today.AddDays(-7))
+        SendAttendance(CreateEnrolment(), yearWeek)
+        Call New SyncronizeCCMS().Syncronize(yearWeek, yearWeek)
+        Dim item = CStr(gblDBConnector.GetSQLValue($"Select Max(PaymentLineItemID) From CCMSPayments Where CCBApprovalId = '{approvalId}'"))
+        gblDBConnector.ExecuteNonQuery($"Insert Into CCMSPayments (PaymentLineItemID, CCBApprovalId, GSTExclusiveAmount) Values ('{item}', '{approvalId}', 95)")
+        Call New SyncronizeCCMS().Syncronize(yearWeek, yearWeek)
+        Assert.Equal(1, CInt(gblDBConnector.GetSQLValue($"Select Count(*) From CCMSPayments Where PaymentLineItemID = '{item}'")))
+    End Sub
+
+    ''' <summary>A pupil free day additional absence is split into sessions with no attended hours and its reason.</summary>
+    <Fact>
+    Public Sub PupilFreeDayAdditionalAbsenceSessionsAreAbsent()
+        Dim ds As New DataSet, sessions = gblDBConnector.GetDataTable("Select * From CCMSSessions Where 1 = 0"), day As New DataTable
+        sessions.TableName = "CCMSSessions"
+        sessions.Columns.Add("SessionHoursNum", GetType(Decimal))
+        ds.Tables.Add(sessions)
+        For Each c In {"SessionType", "AbsComments", "TransDate", "Arrival", "Departure", "Amount", "AttendedHours", "Hours", "ISCaseId", "JET", "PreSchoolHours"}
+            day.Columns.Add(c, GetType(Object))
+        Next
+        day.Rows.Add("Pupil Free Day Add Absence", "Sick", #3/4/2024#, #3/4/2024 8:00 AM#, #3/4/2024 4:00 PM#, 80, Nothing, 8, Nothing, False, Nothing)
+        Dim session = CType(New SessionCreatorLDC(ds).GetSessions(day.Rows(0), "LDC")(0), DataRow)
+        Assert.Equal("000:00 Sick", $"{session("AttendedHours")} {session("AdditionalAbsenceReason")}")
+    End Sub
+
+    <Fact>
     Public Sub AttendanceUploadIsRefusedOnceSupportHasExpired()
         ' The maker's admin server gives the support expiry date; its stand-in refuses (expired).
         Dim fetch = New AdminApiClient(Global.EVNEFEN.My.MySettings.Default.KM_AdminUrl).FetchCentreDetails(clsCentreDetails.CentreGUID)
@@ -603,6 +698,36 @@ Public Class CcmsFormsTests
         End Using
         Dim header = service.QueryCCBApproval(New CCBApprovalInterface.QueryCCBApproval_Input With {.CCBApprovalId = approvalId}).Approval.ListOfFeeHeaders.Single(Function(h) h.Current = "Y")
         Assert.Equal("S77 0-2 years 95", $"{header.MyChildContactPersonnelId} {header.ListOfFees.Single().AgeGroup} {header.ListOfFees.Single().RateMin}")
+    End Sub
+
+    <Fact>
+    Public Sub EntitlementAdjustmentsOfAnEnrolmentWithNoChildAreLeftOutWhenAChildIsPicked()
+        gblDBConnector.ExecuteNonQuery("Insert Into EntitlementAdjustments (EntitlementAdjustmentID, FaCSIAEnrolmentId) Values ('J1', 'E-UNKNOWN')")
+        Using adjustments As New frmEntitlementAdjustmentsQuery
+            adjustments.Show()
+            adjustments.cmbChildren.SelectedIndex = 1
+            adjustments.butRefresh.PerformClick()
+            Assert.Empty(DirectCast(adjustments.DataGridView1.DataSource, DataTable).Select())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EntitlementAdjustmentSendsTheAmountPassedOfTheRow()
+        Dim yearWeek = clsYearWeekDates.GetYWFromDate(Today.AddDays(-7))
+        TestDatabase.Insert("CCMSEnrolments", "FaCSIAEnrolmentID", "E1", "ChildID", childId, "CCBApprovalId", approvalId)
+        TestDatabase.Insert("CCMSAttendance", "FaCSIAEnrolmentID", "E1", "FaCSIAAttendanceID", "A1", "WeekEnding", clsYearWeekDates.GetMondayDateFromYW(yearWeek).AddDays(6))
+        TestDatabase.Insert("Approvals_Users", "CCBApprovalID", approvalId, "Firstname", If(clsCentreDetails.KMLoginFirstName, ""), "Lastname", If(clsCentreDetails.KMLoginLastName, ""),
+                            "IsCurrent", True, "IsAuthorisedPerson", True, "IsKeyPersonnel", False, "AuthorisationStatus", "Authorised", "SPPersonnelId", "S1")
+        Using create As New frmEntitlementAdjustmentsCreate
+            create.Show()
+            create.txtYearWeek.Text = yearWeek
+            create.cmdGetRecords.PerformClick()
+            create.dgvAttendances.Rows(0).Cells("AmountPassed").Value = 25
+            create.dgvAttendances.CurrentCell = create.dgvAttendances.Rows(0).Cells("Child")
+            create.butUpLoad.PerformClick()
+        End Using
+        Dim service As New CCMSCPOFRInterface.FaCSIAEntlAdjustCPOFR With {.Url = gblFaCSIA_URL}
+        Assert.Equal(25D, CDec(service.QueryEntlAdjust(New CCMSCPOFRInterface.QueryEntlAdjust_Input With {.CCBApprovalId = approvalId}).ListOfCPOFRs_Query.Single().AmountNotPassedOn))
     End Sub
 
 End Class

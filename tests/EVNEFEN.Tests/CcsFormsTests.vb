@@ -188,6 +188,23 @@ Public Class CcsFormsTests
     End Sub
 
     <Fact>
+    Public Sub ArrangementStartDateWithASingleDigitDayIsSaved()
+        AddChild()
+        Using list As New frmCCSEnrolments
+            list.Show()
+            list.cboChildren.SelectedValue = childGuid
+            list.btnNewEnrolment.PerformClick()
+            Dim arrangement = Application.OpenForms.OfType(Of frmCCSEnrolmentArrangement)().Last()
+            Application.DoEvents()
+            arrangement.cboxArrangementType.SelectedValue = "CWA"
+            arrangement.txtStartDate.Text = "7/7/2025"
+            arrangement.btnSave.PerformClick()
+            arrangement.Close()
+        End Using
+        Assert.Equal(#7/7/2025#, CDate(gblDBConnector.GetSQLValue($"Select arrangementStartDate From CCSEnrolments Where childGuid = '{childGuid}'")))
+    End Sub
+
+    <Fact>
     Public Sub EntitlementsOfTheEnrolmentsAreListed()
         Activate().Dispose()
         AddChild()

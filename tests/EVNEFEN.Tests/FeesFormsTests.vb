@@ -131,6 +131,38 @@ Public Class FeesFormsTests
     End Sub
 
     <Fact>
+    Public Sub EstimatedFeeReliefCountsOnlyTheHoursLeftAtTheSessionsHourlyFee()
+        Dim booked = BookChild()
+        gblDBConnector.ExecuteNonQuery($"Update Children Set ChildEstimatedHours = 5 Where ChildrenGuid = '{booked.Child}'")
+        Call New AccountFeeGenerator With {.Monday = True}.GenerateFeesForYearWeek(week)
+        ' $100 for 10 hours is $10 an hour: 50% of it for the 5 hours left, less the 5% withheld.
+        Assert.Equal(23.75D, DecCheck(Value($"Select Amount From AccountTransactions Where EntryType = {CInt(EntryTypes.CCB)} And ChildGuid = '{booked.Child}' And YearWeek = '{week}'")))
+    End Sub
+
+    <Fact>
+    Public Sub RemovingTheWeeksFeesAgainRemovesNothingAndKeepsTheChildsLastDay()
+        Dim booked = GenerateFees()
+        For Each removed In {-100D, 0D}
+            Using form As New frmGenerateFeeCCS
+                form.Show()
+                form.txtYearWeek.Text = week
+                form.chkMonday.Checked = True
+                form.butRemove.PerformClick()
+                Assert.Equal("Fees Generated  " & Format(removed, "C2"), form.lblFeesGenerated.Text)
+            End Using
+        Next
+        Assert.Equal(clsYearWeekDates.GetMondayDateFromYW(week), DateCheck(Value($"Select LastDay From Children Where ChildrenGuid = '{booked.Child}'")))
+    End Sub
+
+    <Fact>
+    Public Sub WeekWithADuplicatedSummaryIsSummarisedAgain()
+        Dim booked = GenerateFees()
+        TestDatabase.Insert("AccountSummary", "ChildGuid", booked.Child, "FamilyGuid", booked.Family, "YearWeek", week)
+        Call New AccountFeeGenerator().SummariseAccount(booked.Child, booked.Family, week)
+        Assert.Equal(100D, DecCheck(Value($"Select Top 1 WeeklyFee From AccountSummary Where ChildGuid = '{booked.Child}' And YearWeek = '{week}' Order By ID")))
+    End Sub
+
+    <Fact>
     Public Sub AccountShowsTheWeeksFeesAndSubsidyAndReceiptsAndRefundsChangeTheBalance()
         Dim booked = GenerateFees()
         TestDatabase.Insert("Classifications", "ClassificationsGuid", Guid.NewGuid().ToString(), "TypeID", CInt(TypeOfClassification.PaymentType), "Code", "CASH", "Name", "Cash", "Visible", True)
@@ -450,6 +482,23 @@ Public Class FeesFormsTests
     End Sub
 
     <Fact>
+    Public Sub GatewayPaymentThatFailsPartWaySavesNoReceipt()
+        Dim booked = GenerateFees()
+        TestDatabase.Insert("Classifications", "ClassificationsGuid", Guid.NewGuid().ToString(), "TypeID", 3, "Code", "Ezi", "Name", "Ezi Debit Payment", "Visible", True)
+        Dim details As New EziDebitPaymentDetails With {.FamilyGuid = booked.Family, .EziDebitPaymentReference = "PAY-1", .PaymentDate = Date.Today, .TotalAmount = 50D}
+        details.PaymentItens.Add(New EziDebitPaymentItem With {.ChildGuid = booked.Child, .ChildName = "Tom", .Amount = 50D})
+        Assert.Throws(Of InvalidOperationException)(Sub()
+                                                        Using manager As New PaymentManager
+                                                            ' The save stops after the child's entry, before the commit.
+                                                            AddHandler manager.ProgressStatus, Sub(message) If message = "Transaction updated." Then Throw New InvalidOperationException(message)
+                                                            manager.ProcessPayment(details)
+                                                        End Using
+                                                    End Sub)
+        Assert.Equal(0, NumCheck(Value("Select Count(*) From Receipt")))
+        Assert.Equal(0, NumCheck(Value($"Select Count(*) From AccountTransactions Where EntryType = {CInt(EntryTypes.Payment)} And ChildGuid = '{booked.Child}'")))
+    End Sub
+
+    <Fact>
     Public Sub ReceiptIsListedAndPrintedInTheReceiptsReport()
         Dim booked = GenerateFees()
         Dim cash = Guid.NewGuid().ToString(), receipt = Guid.NewGuid().ToString()
@@ -473,6 +522,28 @@ Public Class FeesFormsTests
             End Using
             Assert.Equal("Receipt Report", shown)
         End Using
+    End Sub
+
+    ''' <summary>A bond payment taken by a user whose name has an apostrophe is recorded.</summary>
+    <Fact>
+    Public Sub BondPaymentByAUserWithAnApostropheIsRecorded()
+        Dim booked = BookChild()
+        Dim user = {clsCentreDetails.KMLoginFirstName, clsCentreDetails.KMLoginLastName}
+        clsCentreDetails.KMLoginFirstName = "Pat"
+        clsCentreDetails.KMLoginLastName = "O'Brien"
+        Try
+            Using form As New frmBondAdd("Bond Payment", booked.Child, "Tom Smith", booked.Family), answerer As New System.Windows.Forms.Timer With {.Interval = 100}
+                AddHandler answerer.Tick, Sub() TestDatabase.AnswerMessageBoxes("OK")
+                answerer.Start()
+                form.Show()
+                form.txtAmount.Text = "150"
+                form.butSave.PerformClick()
+            End Using
+        Finally
+            clsCentreDetails.KMLoginFirstName = user(0)
+            clsCentreDetails.KMLoginLastName = user(1)
+        End Try
+        Assert.Equal(150D, DecCheck(Value($"Select Payments From Bonds Where ChildGuid = '{booked.Child}'")))
     End Sub
 
 End Class

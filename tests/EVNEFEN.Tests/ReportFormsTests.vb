@@ -187,6 +187,14 @@ Public Class ReportFormsTests
     End Sub
 
     <Fact>
+    Public Sub FinancialSummaryWithTheEndBeforeTheStartPrintsNoWeek()
+        Dim form = Shown(New frmFinancialSummary)
+        form.txtStartYW.Text = Week
+        form.txtEndYW.Text = clsYearWeekDates.AddToYW(Week, -1)
+        Assert.DoesNotContain(PrintedOne(Sub() form.btnPrint.PerformClick()), Function(l) l.StartsWith("Data ("))
+    End Sub
+
+    <Fact>
     Public Sub DailyFeesListTheFeesChargedOnTheDaysChosen()
         Dim form = Shown(New frmDailyFeesReport)
         form.dtpFromDate.Value = Monday.AddDays(1)
@@ -477,6 +485,21 @@ Public Class ReportFormsTests
     End Sub
 
     <Fact>
+    Public Sub AttendanceByAgeGroupCountsOnlyTheAgeGroupsPicked()
+        TestDatabase.Insert("Classifications", "TypeID", CInt(TypeOfClassification.AgeGroupType), "Code", "36", "Name", "Toddlers", "Visible", True)
+        TestDatabase.Insert("Classifications", "TypeID", CInt(TypeOfClassification.AgeGroupType), "Code", "72", "Name", "Preschool", "Visible", True)
+        TestDatabase.Insert("AccountTransactions", "AccountTransactionsGuid", Guid.NewGuid().ToString(), "ChildGuid", amy, "FamilyGuid", jones, "YearWeek", Week,
+                            "TransDate", Monday, "EntryType", CInt(EntryTypes.Fees), "EntryGuid", fullDay, "SessionName", "Full Day", "SessionHours", 10D,
+                            "Amount", 100D, "FeeGenerated", True)
+        Dim ages = Shown(New frmAttendanceByAgeGroupReport)
+        ages.txtStartYW.Text = Week
+        ages.txtEndYW.Text = Week
+        ages.lbAgeGroup.SetSelected(1, True)
+        Dim byAge = Rows(PrintedOne(Sub() ages.btnPrint.PerformClick()), "dtAttendances").Single()
+        Assert.Equal({"Toddlers", "1"}, {byAge("AgeGroup"), byAge("Mon")})
+    End Sub
+
+    <Fact>
     Public Sub PreSchoolHoursTotalEachChildsWeek()
         gblDBConnector.ExecuteNonQuery("Update AccountTransactions Set PreSchoolHours = 6, PreSchoolIndicator = 'PreSchool'")
         Dim form = Shown(New frmPreSchoolHours)
@@ -536,6 +559,19 @@ Public Class ReportFormsTests
         form.butDisplay.PerformClick()
         Dim enrolment = Rows(PrintedOne(Sub() form.butPrint.PerformClick()), "BCPSuppEverdence").Single()
         Assert.Equal({"ENR-1", "8.50", "20.00", "0"}, {"EnrolmentID", "HoursOfAttendance", "HoursCharged", "AbsentDays"}.Select(Function(c) enrolment(c)))
+    End Sub
+
+    <Fact>
+    Public Sub CovidSupplementaryClaimKeepsOneLinePerEnrolmentEachWeek()
+        TestDatabase.Insert("AccountTransactions", "AccountTransactionsGuid", Guid.NewGuid().ToString(), "ChildGuid", tom, "FamilyGuid", smith, "YearWeek", "2411",
+                            "TransDate", Monday.AddDays(7), "EntryType", CInt(EntryTypes.Fees), "EntryGuid", fullDay, "SessionName", "Full Day", "SessionHours", 10D,
+                            "Amount", 100D, "FeeGenerated", True, "EnrolmentGuid", enrolment)
+        Dim form = Shown(New frmCOVID_19SupplementaryClaim)
+        form.txtFromWeekNo.Text = Week
+        form.txtToWeekNo.Text = "2411"
+        form.butDisplay.PerformClick()
+        Dim lines = DirectCast(form.grdAttendances.DataSource, DataTable).Rows.Cast(Of DataRow)()
+        Assert.Equal({"ENR-1|20", "ENR-1|10"}, lines.Select(Function(r) $"{r("EnrolmentID")}|{r("HoursCharged"):0}"))
     End Sub
 
     ''' <summary>The rolls already on the selector print the week's booked children too.</summary>

@@ -286,6 +286,19 @@ Public Class SetupFormsTests
     End Sub
 
     <Fact>
+    Public Sub CentreDetailsKeepsTheTransportOptionWhenSaved()
+        TestDatabase.CreateCentre()
+        gblDBConnector.ExecuteNonQuery("Update CentreDetails Set UseTransportOption = True")
+        Using f As New frmCentreDetails
+            f.Show()
+            Assert.True(f.chkUseTransport.Checked)
+            f.txtMaxNumberOfChildren.Text = "40" : f.txtOpeningTime.Text = "07:00" : f.txtClosingTime.Text = "18:00"
+            Answering(Sub() f.btnSave.PerformClick())
+        End Using
+        Assert.True(BoolCheck(gblDBConnector.GetSQLValue("Select UseTransportOption From CentreDetails")))
+    End Sub
+
+    <Fact>
     Public Sub DatabaseMaintenanceTestsTheConnectionAndLinksATypedFile()
         TestDatabase.CreateCentre()
         Dim folder = Path.Combine(Path.GetTempPath(), "evnefen-link-" & Guid.NewGuid().ToString("N"))

@@ -130,6 +130,17 @@ Public Class StartToMenuTests
         End Using
     End Sub
 
+    ''' <summary>A family with two flagged children and no suburb is one guardian of the upload.</summary>
+    <Fact>
+    Public Sub KindyHubGuardiansListEachFamilyOfTheFlaggedChildrenOnce()
+        Dim family = Guid.NewGuid().ToString()
+        TestDatabase.Insert("Families", "FamilyGuid", family, "GuardiansSurname", "Ash", "GuardiansFirstName", "Ann", "Visible", True)
+        For Each name In {"Bea", "Cal"}
+            TestDatabase.Insert("Children", "ChildrenGuid", Guid.NewGuid().ToString(), "FamilyGuid", family, "FirstName", name, "Surname", "Ash", "Visible", True, "KindyHubFlag", True)
+        Next
+        Assert.Equal({family}, ThirdPartyIntegrationHelper.GetGuardians().Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("Id"))).ToArray())
+    End Sub
+
     <Fact>
     Public Sub CcsEstimatorOpensWithTheYearsHourlyRateCap()
         clsCCSCalculator.CCSHourlyRateCaps("2025-2026") = New AdminCCSHourlyRateCap With {.FinancialYear = "2025-2026", .NonSchoolAgeCap = 14.29D, .SchoolAgeCap = 12.51D}
@@ -138,6 +149,23 @@ Public Class StartToMenuTests
             form.Show()
             Assert.Equal(14.29D, CDec(form.txtGovHourlyRateCap.Text))
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub CcsEstimatorOpensWithoutHourlyRateCaps()
+        Dim caps = clsCCSCalculator.CCSHourlyRateCaps.ToList()
+        clsCCSCalculator.CCSHourlyRateCaps.Clear()
+        Try
+            Using form As New frmCCSEstimator
+                form.Show()
+                Assert.Equal(0D, CDec(form.txtGovHourlyRateCap.Text))
+                Assert.Single(form.GridEXDisplay.GetRows())
+            End Using
+        Finally
+            For Each cap In caps
+                clsCCSCalculator.CCSHourlyRateCaps(cap.Key) = cap.Value
+            Next
+        End Try
     End Sub
 
     <Fact>

@@ -32,6 +32,26 @@ Public Class UiTests
         End Using
     End Sub
 
+    ''' <summary>A refund saved with a comment typed on the child's row keeps that comment on its account line.</summary>
+    <Fact>
+    Public Sub RefundCommentTypedInTheGridIsSaved()
+        Dim familyGuid = AddFamily("Bea")
+        gblDBConnector.ExecuteNonQuery($"Insert Into Classifications (ClassificationsGuid, Code, Name, TypeID, Visible) Values ('{Guid.NewGuid()}', 'REF', 'Refund', {CInt(TypeOfClassification.PaymentRefundType)}, True)")
+        Using form As New frmAccountEntryReceiptsAddNew(Guid.Empty, clsYearWeekDates.GetYWFromDate(Date.Today), familyGuid), answerer As New Timer With {.Interval = 100}
+            AddHandler answerer.Tick, Sub() TestDatabase.AnswerMessageBoxes("OK")
+            answerer.Start()
+            form.Show()
+            Application.DoEvents()
+            form.TabControl1.SelectedTab = form.tbRefunds
+            form.cmbDate.SelectedIndex = 0
+            form.cmbRefundType.SelectedIndex = form.cmbRefundType.FindStringExact("Refund")
+            Type(Cells(form.grdRefunds), 0, "AmountPaid", "5")
+            Type(Cells(form.grdRefunds), 0, "Comment", "Overpaid fee")
+            form.btnSave.PerformClick()
+        End Using
+        Assert.Equal("Overpaid fee", CStr(gblDBConnector.GetSQLValue($"Select Comments From AccountTransactions Where FamilyGuid = '{familyGuid}' And EntryType = 3")))
+    End Sub
+
     ''' <summary>A day saved without its session is marked in the grid and not written; once its session is picked it is saved.</summary>
     <Fact>
     Public Sub WaitingListDayPickedInTheGridIsSaved()
