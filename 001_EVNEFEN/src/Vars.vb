@@ -344,13 +344,7 @@ Public Module Vars
 
 #Region "GetSuburbs and Religins"
     Public Function GetSuburbByID(ByVal id As Integer) As DataRow
-        If dsSuburb Is Nothing Then
-            Dim ds As New DataSet
-            Dim dt As DataTable = gblDBConnector.GetDataTable("Select * from Classifications where TypeID=" & TypeOfClassification.SuburbNamesType)
-            dt.TableName = "Suburbs"
-            ds.Tables.Add(dt)
-            dsSuburb = ds
-        End If
+        EnsureSuburbsLoaded()
         Dim dr As DataRow()
         dr = dsSuburb.Tables(0).Select("ID = " & id)
         If dr.Length = 1 Then
@@ -361,13 +355,7 @@ Public Module Vars
     End Function
 
     Public Function GetSuburbByGuid(ByVal guid As String) As DataRow
-        If dsSuburb Is Nothing Then
-            Dim ds As New DataSet
-            Dim dt As DataTable = gblDBConnector.GetDataTable("Select * from Classifications where TypeID=" & TypeOfClassification.SuburbNamesType)
-            dt.TableName = "Suburbs"
-            ds.Tables.Add(dt)
-            dsSuburb = ds
-        End If
+        EnsureSuburbsLoaded()
         Dim dr As DataRow()
         dr = dsSuburb.Tables(0).Select(String.Format("ClassificationsGuid = '{0}'", Replace(guid, "'", "''")))
         If dr.Length = 1 Then
@@ -435,13 +423,7 @@ Public Module Vars
 
 
     Public Function GetReligionByGuid(ByVal Guid As String) As DataRow
-        If dsReligion Is Nothing Then
-            Dim ds As New DataSet
-            Dim dt As DataTable = gblDBConnector.GetDataTable("Select * from Classifications where TypeID=" & TypeOfClassification.ReligionType)
-            dt.TableName = "Religions"
-            ds.Tables.Add(dt)
-            dsReligion = ds
-        End If
+        EnsureReligionsLoaded()
         Dim dr As DataRow()
         dr = dsReligion.Tables(0).Select("ClassificationsGuid = '" & Replace(Guid, "'", "''") & "'")
         If dr.Length = 1 Then
@@ -452,13 +434,7 @@ Public Module Vars
     End Function
 
     Public Function GetReligionByID(ByVal GuidID As String) As DataRow
-        If dsReligion Is Nothing Then
-            Dim ds As New DataSet
-            Dim dt As DataTable = gblDBConnector.GetDataTable("Select * from Classifications where TypeID=" & TypeOfClassification.ReligionType)
-            dt.TableName = "Religions"
-            ds.Tables.Add(dt)
-            dsReligion = ds
-        End If
+        EnsureReligionsLoaded()
         Dim dr As DataRow()
         dr = dsReligion.Tables(0).Select("ClassificationsGuid = '" & Replace(GuidID, "'", "''") & "'")
         If dr.Length = 1 Then
@@ -469,13 +445,7 @@ Public Module Vars
     End Function
 
     Public Function GetReligion(ByVal religion As String) As DataRow
-        If dsReligion Is Nothing Then
-            Dim ds As New DataSet
-            Dim dt As DataTable = gblDBConnector.GetDataTable("Select * from Classifications where TypeID=" & TypeOfClassification.ReligionType)
-            dt.TableName = "Religions"
-            ds.Tables.Add(dt)
-            dsReligion = ds
-        End If
+        EnsureReligionsLoaded()
         Dim dr As DataRow()
 
         religion = UCase(Trim(religion))
@@ -503,13 +473,7 @@ Public Module Vars
 
     Public Sub AddReligion(ByVal name As String)
         Dim dr As DataRow
-        If dsReligion Is Nothing Then
-            Dim ds As New DataSet
-            Dim dt As DataTable = gblDBConnector.GetDataTable("Select * from Classifications where TypeID=" & TypeOfClassification.ReligionType)
-            dt.TableName = "Religions"
-            ds.Tables.Add(dt)
-            dsReligion = ds
-        End If
+        EnsureReligionsLoaded()
         dr = GetReligion(name)
         If dr Is Nothing Then
             dr = dsReligion.Tables(0).NewRow

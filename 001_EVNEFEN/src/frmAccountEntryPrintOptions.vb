@@ -56,26 +56,17 @@ Public Class frmAccountEntryPrintOptions
 
     Private Sub txtFromWeekNo_TextChanged(sender As Object, e As EventArgs) Handles txtFromWeekNo.TextChanged, txtToWeekNo.TextChanged
         Dim txtYW As String = sender.Text.ToString
-        If txtYW.Trim.Length = 4 Then
-            ' This is a text comparison on a four-character year-week, with both ends excluded.
-            ' For example, "0802" and "2251" pass, while "0801" does not.
-            If txtYW > "0801" And txtYW < "2252" Then
-                Select Case sender.name
-                    Case "txtFromWeekNo"
-                        lblFromDate.Text = GetMondayDateFromYW(txtYW)
-                    Case "txtToWeekNo"
-                        ' The To label shows the Sunday ending that week, which is Monday plus 6
-                        ' days.
-                        lblToDate.Text = DateAdd(DateInterval.Day, 6, GetMondayDateFromYW(txtYW))
-                End Select
-            Else
-                Select Case sender.name
-                    Case "txtFromWeekNo"
-                        lblFromDate.Text = ""
-                    Case "txtToWeekNo"
-                        lblToDate.Text = ""
-                End Select
-            End If
+        ' This is a text comparison on a four-character year-week, with both ends excluded.
+        ' For example, "0802" and "2251" pass, while "0801" does not.
+        If txtYW.Trim.Length = 4 AndAlso txtYW > "0801" AndAlso txtYW < "2252" Then
+            Select Case sender.name
+                Case "txtFromWeekNo"
+                    lblFromDate.Text = GetMondayDateFromYW(txtYW)
+                Case "txtToWeekNo"
+                    ' The To label shows the Sunday ending that week, which is Monday plus 6
+                    ' days.
+                    lblToDate.Text = DateAdd(DateInterval.Day, 6, GetMondayDateFromYW(txtYW))
+            End Select
         Else
             Select Case sender.name
                 Case "txtFromWeekNo"

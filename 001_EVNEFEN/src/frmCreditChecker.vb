@@ -441,6 +441,17 @@ Public Class frmCreditChecker
         parent.postcode = row.Cells.Item("Text2").Value
     End Sub
 
+    ''' <summary>Uploads one batch; a failed or refused upload gives True, and an exception is shown.</summary>
+    Private Function UploadFailed(rows As ArrayList) As Boolean
+        Try
+            Return Not UploadRows(rows)
+        Catch Ex As Exception
+            MsgBox(Ex.Message, vbExclamation, "Error")
+            'This is probably a failure to connect to the server.
+            Return True
+        End Try
+    End Function
+
     'Validations
     'Fees must always be a valid number
     'Balance must equal Fees - Payments
@@ -697,13 +708,7 @@ Public Class frmCreditChecker
                 lblMsg.Update()
                 ' Stops at the first failed batch. Batches already sent stay sent, and rows after
                 ' this one are neither validated nor uploaded.
-                Try
-                    upload_failure = Not UploadRows(upload_pending)
-                Catch Ex As Exception
-                    upload_failure = True
-                    MsgBox(Ex.Message, vbExclamation, "Error")
-                    'This is probably a failure to connect to the server.
-                End Try
+                upload_failure = UploadFailed(upload_pending)
                 ' The buffer is emptied whether or not the batch succeeded.
                 upload_pending.Clear()
                 'exit processing if an upload fails.
@@ -718,13 +723,7 @@ Public Class frmCreditChecker
         If upload_pending.Count > 0 Then
             lblMsg.Text = "Uploading rec " & rowCounter & "/" & total_rows
             lblMsg.Update()
-            Try
-                upload_failure = Not UploadRows(upload_pending)
-            Catch Ex As Exception
-                upload_failure = True
-                MsgBox(Ex.Message, vbExclamation, "Error")
-                'This is probably a failure to connect to the server.
-            End Try
+            upload_failure = UploadFailed(upload_pending)
             upload_pending.Clear()
         End If
 

@@ -26,23 +26,14 @@ Public Class frmDataEntryPrintOptions
     ''' </summary>
     Private Sub txtFromWeekNo_TextChanged(sender As Object, e As EventArgs) Handles txtFromWeekNo.TextChanged, txtToWeekNo.TextChanged
         Dim WeekText As String = sender.Text.ToString
-        If WeekText.Trim.Length = 4 Then
-            If WeekText > "0801" And WeekText < "2252" Then
-                Select Case sender.name
-                    Case "txtFromWeekNo"
-                        lblFromDate.Text = GetMondayDateFromYW(WeekText)
-                    Case "txtToWeekNo"
-                        ' Six days after the Monday gives the week's last day.
-                        lblToDate.Text = DateAdd(DateInterval.Day, 6, GetMondayDateFromYW(WeekText))
-                End Select
-            Else
-                Select Case sender.name
-                    Case "txtFromWeekNo"
-                        lblFromDate.Text = ""
-                    Case "txtToWeekNo"
-                        lblToDate.Text = ""
-                End Select
-            End If
+        If WeekText.Trim.Length = 4 AndAlso WeekText > "0801" AndAlso WeekText < "2252" Then
+            Select Case sender.name
+                Case "txtFromWeekNo"
+                    lblFromDate.Text = GetMondayDateFromYW(WeekText)
+                Case "txtToWeekNo"
+                    ' Six days after the Monday gives the week's last day.
+                    lblToDate.Text = DateAdd(DateInterval.Day, 6, GetMondayDateFromYW(WeekText))
+            End Select
         Else
             Select Case sender.name
                 Case "txtFromWeekNo"

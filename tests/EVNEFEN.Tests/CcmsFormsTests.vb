@@ -123,11 +123,16 @@ Public Class CcmsFormsTests
         Return CInt(gblDBConnector.GetSQLValue("Select Max(ID) From Sessions"))
     End Function
 
+    ''' <summary>The Bookings window opens on week 1810 for the test's child.</summary>
+    Private Sub ChooseTheChildOnWeek1810()
+        clsCentreDetails.CentreYearWeek = "1810"
+        gblChildGuid = Guid.Parse(CStr(gblDBConnector.GetSQLValue($"Select ChildrenGuid From Children Where ID = {childId}")))
+    End Sub
+
     <Fact>
     Public Sub OldBookingsTemplateIsSavedAndBooksAWeek()
         Dim sessionId = AddSession()
-        clsCentreDetails.CentreYearWeek = "1810"
-        gblChildGuid = Guid.Parse(CStr(gblDBConnector.GetSQLValue($"Select ChildrenGuid From Children Where ID = {childId}")))
+        ChooseTheChildOnWeek1810()
         Dim hung As Boolean
         Using mdi As New Form With {.IsMdiContainer = True, .ClientSize = New Drawing.Size(1400, 1000)}, watch As New Windows.Forms.Timer With {.Interval = 45000}
             mdi.Show()
@@ -263,8 +268,7 @@ Public Class CcmsFormsTests
         ' The row has its day (Tuesday is 3 as the window's CCMS import numbers days), and the Bookings window
         ' saves that week.
         Assert.Equal("3", $"{gblDBConnector.GetSQLValue($"Select DayOfWeekNo From Transactions Where ChildID = {childId} And YearWeek = '1810'")}")
-        clsCentreDetails.CentreYearWeek = "1810"
-        gblChildGuid = Guid.Parse(CStr(gblDBConnector.GetSQLValue($"Select ChildrenGuid From Children Where ID = {childId}")))
+        ChooseTheChildOnWeek1810()
         Using booking As New frmBooking
             booking.Show()
             booking.btnSave.PerformClick()
@@ -276,8 +280,7 @@ Public Class CcmsFormsTests
     <Fact>
     Public Sub OldBookingRowSavedBeforeItsSessionIsPickedLeavesTheWindowWorking()
         AddSession()
-        clsCentreDetails.CentreYearWeek = "1810"
-        gblChildGuid = Guid.Parse(CStr(gblDBConnector.GetSQLValue($"Select ChildrenGuid From Children Where ID = {childId}")))
+        ChooseTheChildOnWeek1810()
         Using booking As New frmBooking
             booking.Show()
             booking.btnBookingInsert.PerformClick()
@@ -290,8 +293,7 @@ Public Class CcmsFormsTests
     <Fact>
     Public Sub OldBookingTypedIntoTheWeekIsSavedByTheTemplatesSave()
         AddSession()
-        clsCentreDetails.CentreYearWeek = "1810"
-        gblChildGuid = Guid.Parse(CStr(gblDBConnector.GetSQLValue($"Select ChildrenGuid From Children Where ID = {childId}")))
+        ChooseTheChildOnWeek1810()
         Using booking As New frmBooking
             booking.Show()
             booking.btnBookingInsert.PerformClick()
@@ -306,8 +308,7 @@ Public Class CcmsFormsTests
     <Fact>
     Public Sub OldBookingOfAnUnlistedSessionIsSavedWithoutAnotherSessionsHours()
         Dim sessionId = AddSession()
-        clsCentreDetails.CentreYearWeek = "1810"
-        gblChildGuid = Guid.Parse(CStr(gblDBConnector.GetSQLValue($"Select ChildrenGuid From Children Where ID = {childId}")))
+        ChooseTheChildOnWeek1810()
         For Each entry In {(sessionId, 6), (sessionId + 1, 7)}
             gblDBConnector.ExecuteNonQuery($"Insert Into Transactions (ChildID, FamilyID, YearWeek, EntryType, EntryID, TransDate, DayOfWeekNo, FeeGenerated) Values ({childId}, {familyId}, '1810', 2, {entry.Item1}, #2018-03-0{entry.Item2}#, {entry.Item2 - 3}, False)")
         Next

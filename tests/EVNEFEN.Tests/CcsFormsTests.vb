@@ -83,18 +83,24 @@ Public Class CcsFormsTests
         Next
     End Sub
 
+    ''' <summary>The arrangement window that the enrolments list's New opens for the child, as a complying written arrangement.</summary>
+    Private Function NewArrangement(list As frmCCSEnrolments) As frmCCSEnrolmentArrangement
+        list.Show()
+        list.cboChildren.SelectedValue = childGuid
+        list.btnNewEnrolment.PerformClick()
+        Dim arrangement = Application.OpenForms.OfType(Of frmCCSEnrolmentArrangement)().Last()
+        Application.DoEvents()
+        arrangement.cboxArrangementType.SelectedValue = "CWA"
+        Return arrangement
+    End Function
+
     ''' <summary>
     ''' From the enrolments list: a new complying written arrangement for the child, its sessions
     ''' generated from the bookings template, submitted; gives the enrolment ID shown.
     ''' </summary>
     Private Function SubmitEnrolment() As String
         Using list As New frmCCSEnrolments
-            list.Show()
-            list.cboChildren.SelectedValue = childGuid
-            list.btnNewEnrolment.PerformClick()
-            Dim arrangement = Application.OpenForms.OfType(Of frmCCSEnrolmentArrangement)().Last()
-            Application.DoEvents()
-            arrangement.cboxArrangementType.SelectedValue = "CWA"
+            Dim arrangement = NewArrangement(list)
             arrangement.btnGeneAutom.PerformClick()
             arrangement.txtStartDate.Text = $"{Monday(5):dd/MM/yyyy}"
             arrangement.btnSubmit.PerformClick()
@@ -191,12 +197,7 @@ Public Class CcsFormsTests
     Public Sub ArrangementStartDateWithASingleDigitDayIsSaved()
         AddChild()
         Using list As New frmCCSEnrolments
-            list.Show()
-            list.cboChildren.SelectedValue = childGuid
-            list.btnNewEnrolment.PerformClick()
-            Dim arrangement = Application.OpenForms.OfType(Of frmCCSEnrolmentArrangement)().Last()
-            Application.DoEvents()
-            arrangement.cboxArrangementType.SelectedValue = "CWA"
+            Dim arrangement = NewArrangement(list)
             arrangement.txtStartDate.Text = "7/7/2025"
             arrangement.btnSave.PerformClick()
             arrangement.Close()
