@@ -66,10 +66,11 @@ Public Class frmGenerateFee
             MsgBox("Fees Generated after Week 1826 need to be Generated in the new CCS system", vbOKOnly, "Week No After 1826")
             Exit Sub
         End If
+        txtYearWeek.Enabled = False
         If b.Text = "Remove" Then
             RemoveFees = "RemoveFees"
-            ' One button is hidden and the other disabled for the run, so the DoEvents calls below
-            ' cannot start a second run.
+            ' One button is hidden and the other disabled for the run, along with the week box, so the
+            ' DoEvents calls below cannot start a second run.
             btnGenerate.Visible = False
             butRemove.Enabled = False
         Else
@@ -119,6 +120,7 @@ Public Class frmGenerateFee
         ' The centre week moves on after a removal as well as after generation.
         clsCentreDetails.CentreYearWeek = DataEntryGenerator.GetNextYearWeek(fg.Weekno)
         gblDBConnector.ExecuteNonQuery("update CentreDetails set YearWeek = " & clsCentreDetails.CentreYearWeek)
+        txtYearWeek.Enabled = True
         If b.Text = "Remove" Then
             butRemove.Enabled = True
             butRemove.Text = "Finished"

@@ -65,6 +65,7 @@ Public Class frmGenerateFeeCCS
         Dim removeFees As Boolean = b Is butRemove
         btnGenerate.Enabled = False
         butRemove.Enabled = False
+        txtYearWeek.Enabled = False
 
         fg = New AccountFeeGenerator With {
             .Monday = chkMonday.Checked,
@@ -92,9 +93,11 @@ Public Class frmGenerateFeeCCS
             ShowErrorMessage(Me, ex, "Unsuccessful")
             btnGenerate.Enabled = True
             butRemove.Enabled = True
+            txtYearWeek.Enabled = True
             Exit Sub
         End Try
         b.Enabled = True
+        txtYearWeek.Enabled = True
         b.Text = "Finished"
     End Sub
 
