@@ -259,23 +259,28 @@ Public Class frmGlobalBookingsUpdate2
                 'Delete Existing Fees
                 lngChildID = CLng(row.Cells("ChildID").Value)
 
-                ' Only fee rows with FeeGenerated = 0 are deleted; rows already marked generated
-                ' in the range are kept.
+                ' Only fee rows with FeeGenerated = 0 are deleted, and only in weeks that hold no
+                ' generated row; weeks with a generated row are kept as they are.
                 Dim strDelete As String = "Delete From Transactions Where ChildID = " & lngChildID _
-                                          & "  and YearWeek Between ? and ? and FeeGenerated = 0 and EntryType = " & CInt(EntryTypes.Fees)
+                                          & "  and YearWeek Between ? and ? and FeeGenerated = 0 and EntryType = " & CInt(EntryTypes.Fees) _
+                                          & "  and YearWeek Not In (Select T2.YearWeek From Transactions As T2 Where T2.ChildID = ? and T2.FeeGenerated = -1)"
 
 
                 Dim cn As New OleDbConnection(gblConnectionString)
+                Try
                 cn.Open()
 
                 Dim cmd As New OleDbCommand(strDelete, cn)
-                ' OleDb parameters are positional, so the names are ignored and FromWeek must be
-                ' added before ToWeek to match the two ? marks.
+                ' OleDb parameters are positional, so the names are ignored and FromWeek, ToWeek
+                ' and ChildID must be added in the order of the three ? marks.
                 cmd.Parameters.AddWithValue("@FromWeek", FromWeekNo)
                 cmd.Parameters.AddWithValue("@ToWeek", ToWeek)
+                cmd.Parameters.AddWithValue("@ChildID", lngChildID)
                 cmd.ExecuteNonQuery()
                 cmd.Dispose()
+                Finally
                 cn.Dispose()
+                End Try
 
                 'get the User's template for the week day selected
                 Dim dtTemplate As DataTable = gblDBConnector.GetDataTable("Select b.*, 
@@ -289,15 +294,6 @@ Public Class frmGlobalBookingsUpdate2
                 TransDate = txtFromWeek.Text
 
                 Application.DoEvents()
-
-                ' Only the From week is checked. If any fee for that week is already generated,
-                ' the whole range is skipped for this child, and its earlier non-generated fees
-                ' stay deleted.
-                Dim NoOfGeneratedFees As Integer = CInt(NumCheck(gblDBConnector.GetSQLValue(" Select Count(ID) as NoOfGenerateFess From Transactions Where ChildID = " _
-                                                                     & lngChildID & "  and YearWeek = '" & Replace(TransDate, "'", "''") & "' and FeeGenerated = -1 ")))
-
-                'No fees generated
-                If NoOfGeneratedFees <= 0 Then
 
                     Using cn1 As OleDbConnection = New OleDbConnection(gblConnectionString)
                         Using ds As DataSet = New DataSet
@@ -313,6 +309,11 @@ Public Class frmGlobalBookingsUpdate2
                                     ' <= "1803" is true, and AddToYW steps it through the year
                                     ' end.
                                     While TransDate <= ToWeek
+                                        ' Each week is checked; a week that already holds a generated fee is skipped.
+                                        Dim NoOfGeneratedFees As Integer = CInt(NumCheck(gblDBConnector.GetSQLValue(" Select Count(ID) as NoOfGenerateFess From Transactions Where ChildID = " _
+                                                                     & lngChildID & "  and YearWeek = '" & Replace(TransDate, "'", "''") & "' and FeeGenerated = -1 ")))
+                                        'No fees generated
+                                        If NoOfGeneratedFees <= 0 Then
                                         'did it so that both Care and NonCare Bookings could be made in the same transaction
                                         For Each drWeekBookings In dtTemplate.Rows
                                             'NO MORE IN THE BOOKING RECORD
@@ -374,16 +375,16 @@ Public Class frmGlobalBookingsUpdate2
                                         ' are no longer pending, so the next week's batch does not
                                         ' insert them again.
                                         adpTrans.Update(ds, "Transactions")
+
+                                        ' The child's row in dtListOfChildren is found by ChildID.
+                                        ' An existing comment is not overwritten.
+                                        Dim drListChild As DataRow = dtListOfChildren.Select("ChildID = " & lngChildID)(0)
+                                        If dbNullCheck(drListChild("Comments")) = "" Then
+                                            drListChild("Comments") = "Updated"
+                                        End If
+                                        End If
                                         TransDate = clsYearWeekDates.AddToYW(TransDate, 1)
                                         Application.DoEvents()
-
-                                        ' RowIndex is used to index dtListOfChildren, which
-                                        ' matches only while the grid shows the table's rows in
-                                        ' their original order. An existing comment is not
-                                        ' overwritten.
-                                        If dbNullCheck(dtListOfChildren.Rows(row.RowIndex)("Comments")) = "" Then
-                                            dtListOfChildren.Rows(row.RowIndex)("Comments") = "Updated"
-                                        End If
 
                                     End While
 
@@ -393,8 +394,6 @@ Public Class frmGlobalBookingsUpdate2
                         End Using
 
                     End Using
-
-                End If
 
             End If
 
