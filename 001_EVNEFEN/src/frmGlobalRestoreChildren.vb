@@ -62,6 +62,7 @@ Public Class frmGlobalRestoreChildren
         Dim strSql As String = ""
 
         dbCommand = New OleDb.OleDbCommand(strSql, New OleDb.OleDbConnection(gblConnectionString))
+        Try
         dbCommand.Connection.Open()
         dbCommand.CommandType = CommandType.Text
 
@@ -98,9 +99,11 @@ Public Class frmGlobalRestoreChildren
 
         Next
 
+        Finally
         dbCommand.Connection.Dispose()
         dbCommand.Dispose()
         dbCommand = Nothing
+        End Try
     End Sub
 
 
@@ -142,6 +145,7 @@ Public Class frmGlobalRestoreChildren
         Dim ChildGuid As String
         Dim strSql As String = ""
         Dim dbCommand As New OleDb.OleDbCommand(strSql, New OleDb.OleDbConnection(gblConnectionString))
+        Try
         dbCommand.Connection.Open()
         dbCommand.CommandType = CommandType.Text
 
@@ -180,9 +184,11 @@ Public Class frmGlobalRestoreChildren
                 End If
             End If
         Next
+        Finally
         dbCommand.Connection.Dispose()
         dbCommand.Dispose()
         dbCommand = Nothing
+        End Try
     End Sub
 
     ''' <summary>
