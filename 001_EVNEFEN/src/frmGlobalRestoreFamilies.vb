@@ -51,6 +51,7 @@ Public Class frmGlobalRestoreFamilies
         Dim myConnection As OleDbConnection = New OleDbConnection(gblConnectionString)
         Dim myCommand As OleDbCommand = New OleDbCommand(sqlString, myConnection)
 
+        Try
         myCommand.Connection.Open()
         myCommand.CommandType = CommandType.Text
 
@@ -71,7 +72,9 @@ Public Class frmGlobalRestoreFamilies
             End If
         Next SelectedRow
 
+        Finally
         myCommand.Connection.Dispose() : myCommand.Dispose()
+        End Try
 
     End Sub
 
@@ -120,6 +123,7 @@ Public Class frmGlobalRestoreFamilies
         Dim myConnection As OleDbConnection = New OleDbConnection(gblConnectionString)
         Dim myCommand As OleDbCommand = New OleDbCommand(sqlString, myConnection)
 
+        Try
         myCommand.Connection.Open()
         myCommand.CommandType = CommandType.Text
 
@@ -142,7 +146,7 @@ Public Class frmGlobalRestoreFamilies
                     formatStylebad.BackColor = Color.Red
                     GridEX1.GetRow(SelectedRow.Position).RowStyle = formatStylebad
                     Application.DoEvents()
-                ElseIf CLng(gblDBConnector.GetSQLValue("Select ID From Children Where Visible = -1 and FamilyGuid = '" & Replace(FamilyGuid, "'", "''") & "'")) > 0 Then
+                ElseIf CLng(gblDBConnector.GetSQLValue("Select ID From Children Where Visible = " & gblDBConnector.GetBool(True) & " and FamilyGuid = '" & Replace(FamilyGuid, "'", "''") & "'")) > 0 Then
                     sqlString = "Update Families Set Visible = " & gblDBConnector.GetBool(True) & "  Where FamilyGuid  = ?"
                     myCommand.CommandText = sqlString
                     myCommand.Parameters.Clear()
@@ -176,7 +180,9 @@ Public Class frmGlobalRestoreFamilies
             End If
         Next SelectedRow
 
+        Finally
         myCommand.Connection.Dispose() : myCommand.Dispose()
+        End Try
 
     End Sub
 
