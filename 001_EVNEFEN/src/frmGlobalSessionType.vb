@@ -9,6 +9,7 @@ Public Class frmGlobalSessionType
         ' new type's sessions. The check skips the changes made during Load.
         If loadComplete Then
             GridEX1.ClearItems()
+            loadSessionsList()
         End If
     End Sub
 
@@ -46,7 +47,6 @@ Public Class frmGlobalSessionType
         If clsCentreDetails.CentreType = 1 Then 'beforeAfter School Care than
             lblTypeOfCare.Visible = True
             cmbTypeOfCare.Visible = True
-            cmbTypeOfCare.Items.Clear()
             cmbTypeOfCare.SelectedIndex = -1
         Else
             lblTypeOfCare.Visible = False
