@@ -42,6 +42,8 @@ Public Class frmJFA
             ' text.
             Me.Label1.Text = "JFA Records - as of when last Synchronized"
         Catch ex As Exception
+        Finally
+            If drChild IsNot Nothing Then drChild.Close()
             cnSelect.Close()
         End Try
     End Sub
