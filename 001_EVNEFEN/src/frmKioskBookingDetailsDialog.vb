@@ -33,6 +33,7 @@ Public Class frmKioskBookingDetailsDialog
         ' The resize runs on the calling thread. Only the assignment to the PictureBox is
         ' marshalled to the UI thread.
         Dim imgResult As Bitmap = ImageUtils.ResizeImage(image, picBox.Width, picBox.Height)
+        image.Dispose()
         uiDispatcher.Invoke(Sub() picBox.Image = imgResult)
     End Sub
 
@@ -278,22 +279,25 @@ Public Class frmKioskBookingDetailsDialog
                                                                                                                          ' Result rethrows a failed download, which faults
                                                                                                                          ' this continuation. A null stream leaves the
                                                                                                                          ' picture blank.
-                                                                                                                         Dim stream = taskResult.Result
-                                                                                                                         If stream IsNot Nothing Then SetSignatureImage(Image.FromStream(stream), Me.picSignIn)
+                                                                                                                         Using stream = taskResult.Result
+                                                                                                                             If stream IsNot Nothing Then SetSignatureImage(Image.FromStream(stream), Me.picSignIn)
+                                                                                                                         End Using
                                                                                                                      End Sub))
             End If
 
             If (Not String.IsNullOrEmpty(mBookingItem.SignOutSignature)) Then
                 loadSignatureTasks.Add(mProvider.DownloadSignatureAsStream(mBookingItem.SignOutSignature).ContinueWith(Sub(taskResult As Task(Of IO.Stream))
-                                                                                                                          Dim stream = taskResult.Result
-                                                                                                                          If stream IsNot Nothing Then SetSignatureImage(Image.FromStream(stream), Me.picSignOut)
+                                                                                                                          Using stream = taskResult.Result
+                                                                                                                              If stream IsNot Nothing Then SetSignatureImage(Image.FromStream(stream), Me.picSignOut)
+                                                                                                                          End Using
                                                                                                                       End Sub))
             End If
 
             If (Not String.IsNullOrEmpty(mBookingItem.AbsentSignature)) Then
                 loadSignatureTasks.Add(mProvider.DownloadSignatureAsStream(mBookingItem.AbsentSignature).ContinueWith(Sub(taskResult As Task(Of IO.Stream))
-                                                                                                                          Dim stream = taskResult.Result
-                                                                                                                          If stream IsNot Nothing Then SetSignatureImage(Image.FromStream(stream), Me.picAbsent)
+                                                                                                                          Using stream = taskResult.Result
+                                                                                                                              If stream IsNot Nothing Then SetSignatureImage(Image.FromStream(stream), Me.picAbsent)
+                                                                                                                          End Using
                                                                                                                       End Sub))
             End If
 
