@@ -48,8 +48,8 @@ Public Class frmKioskSingleUpdate
         txtStartYearWeek.Text = MIN_YEAR_WEEK
         txtEndYearWeek.Text = MAX_YEAR_WEEK
 
-        ' The first load runs off the UI thread; RefreshBookings hands the grid update back
-        ' through uiDispatcher.
+        ' The first load runs off the UI thread; RefreshBookings reads the year-week boxes and
+        ' hands the grid update back through uiDispatcher.
         Task.Run(AddressOf RefreshBookings)
     End Sub
 
@@ -150,7 +150,7 @@ Public Class frmKioskSingleUpdate
                                             Order By t.YearWeek, c.Surname, c.Firstname, t.TransDate"
 
     Private Sub RefreshBookings()
-        Dim selectWhereClausure = BuildSelectWhereClausure()
+        Dim selectWhereClausure As String = uiDispatcher.Invoke(Of String)(Function() BuildSelectWhereClausure())
         Dim query As String = Nothing
         If Not String.IsNullOrEmpty(selectWhereClausure) Then
             query = String.Format(SELECT_BOOKINGS_QUERY, $" And {selectWhereClausure}")
@@ -324,7 +324,7 @@ Public Class frmKioskSingleUpdate
             Dim uploadResponse = Await adminClient.UploadBookings(authToken, uploadDataTable, KioskUtils.GenerateHash(uploadDataTable))
             ' The recursive filter picks out every object in the response, at any depth, whose
             ' hasError is true.
-            Dim errors = uploadResponse.SelectTokens("@..[?(@.hasError==true)]")
+            Dim errors = uploadResponse.SelectTokens("$..[?(@.hasError==true)]")
             If errors.Count > 0 Then
                 Dim loggedErrorMessage As New List(Of String)
                 For Each child As JToken In errors
