@@ -1196,7 +1196,7 @@ Public Class frmEnrolments
 
                         Dim isEndDateRequired As Boolean = dbNullCheck(row.Cells(colEnrolmentType).Value) = "Formal"
 
-                        If Not (isEndDateRequired And DateCheckMax(row.Cells(colEndDate).Value) < CDate(dtpEnrolmentStartDate.Value.ToString("dd\/MM\/yyyy"))) Then
+                        If Not (isEndDateRequired And DateCheckMax(row.Cells(colEndDate).Value) < dtpEnrolmentStartDate.Value.Date) Then
 
                             ExitCode = False
                             lblReturnMessage.ForeColor = Color.Red

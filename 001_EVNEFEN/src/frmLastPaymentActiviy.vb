@@ -119,7 +119,7 @@ Public Class frmLastPaymentActiviy
                                     If rAttendance.Read Then
                                         Dim testdate As Date = rAttendance(0)
 
-                                        AwayChildRecondTransDate = CDate(testdate.ToString("dd\/MM\/yyyy"))
+                                        AwayChildRecondTransDate = testdate.Date
 
                                         ' Attendance on or after the cutoff day excludes the
                                         ' child.
