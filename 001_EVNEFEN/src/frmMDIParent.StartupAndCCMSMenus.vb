@@ -70,6 +70,8 @@ Partial Public Class frmMDIParent
             ' second login while the first is showing.
             mTimer.Enabled = False
             LaunchInactive()
+            lastActivity = Now.Ticks
+            mTimer.Enabled = True
         End If
 
 
