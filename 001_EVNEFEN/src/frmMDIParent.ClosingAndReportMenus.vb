@@ -344,6 +344,7 @@ Partial Public Class frmMDIParent
             ' OpenOrCreate adds to an existing zip or makes a new one. CreatePart throws if a part
             ' of that name is already there, and that exception is swallowed.
             ExistingPackage = CType(Package.Open(ZipFileName, IO.FileMode.OpenOrCreate), ZipPackage)
+            Using ExistingPackage
 
             ' The whole database file is read into memory before it is written.
             Dim bites As Byte() = IO.File.ReadAllBytes(dbFilenameandLocation)
@@ -353,6 +354,7 @@ Partial Public Class frmMDIParent
             s.Write(bites, 0, bites.Length)
             ' Closing the package flushes the new part and the zip to disk.
             ExistingPackage.Close()
+            End Using
         Catch ex As Exception
 
         End Try
@@ -392,6 +394,7 @@ Partial Public Class frmMDIParent
                 Try
                     Using archive As System.IO.Compression.ZipArchive = ZipFile.Open(ZipName, System.IO.Compression.ZipArchiveMode.Create)
                         archive.CreateEntryFromFile(gblXMLDB.DatabaseLocation, IO.Path.GetFileName(gblXMLDB.DatabaseLocation), CompressionLevel.Optimal)
+                        WereHistoryLocationExists = True
                     End Using
                 Catch ex As Exception
 
@@ -404,8 +407,10 @@ Partial Public Class frmMDIParent
                 ' Update mode opens the zip or creates it when missing, so this covers both a zip
                 ' without the entry and a failed create above.
                 archive = ZipFile.Open(ZipName, System.IO.Compression.ZipArchiveMode.Update)
+                Using archive
                 archive.CreateEntryFromFile(gblXMLDB.DatabaseLocation, IO.Path.GetFileName(gblXMLDB.DatabaseLocation))
                 archive.Dispose()
+                End Using
             End If
         Catch ex As Exception
             MsgBox(ex.Message.ToString, MsgBoxStyle.OkOnly, "Didnt Work 1")
