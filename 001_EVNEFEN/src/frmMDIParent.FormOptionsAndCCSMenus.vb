@@ -100,9 +100,9 @@ Partial Public Class frmMDIParent
     End Sub
 
     Private Sub CheckVersionUpdateToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CheckVersionUpdateToolStripMenuItem.Click
-        ' Environment.CurrentDirectory is the process working directory, which is not necessarily
-        ' the folder that holds the executable.
-        Dim UpdateFile As String = $"{Environment.CurrentDirectory}{System.IO.Path.DirectorySeparatorChar}Update.exe"
+        ' Application.StartupPath is the folder that holds the executable, whatever the process
+        ' working directory is.
+        Dim UpdateFile As String = $"{System.Windows.Forms.Application.StartupPath}{System.IO.Path.DirectorySeparatorChar}Update.exe"
         If System.IO.File.Exists(UpdateFile) Then
             ' If Update.exe is not found, the click does nothing and shows no message.
             Diagnostics.Process.Start(UpdateFile)
@@ -237,8 +237,8 @@ Partial Public Class frmMDIParent
     End Sub
 
     Private Sub UpdateDatabaseToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UpdateDatabaseToolStripMenuItem.Click
+        frmUpdateDataStructure.MdiParent = Me
         frmUpdateDataStructure.Show()
-        frmFileCleanup.MdiParent = Me
     End Sub
 
     Private Sub tbsCCSEnrolmentsNew_Click(sender As Object, e As EventArgs) Handles tbsCCSEnrolmentsNew.Click
@@ -298,6 +298,8 @@ Partial Public Class frmMDIParent
 
 #Region "Status Bar"
 
+    Private Shared statusMessageVersion As Integer
+
     ''' <summary>
     ''' Precondition: the shared uiDispatcher must already be assigned. Invoke runs the update on
     ''' the UI thread and blocks the caller until it has run.
@@ -315,11 +317,11 @@ Partial Public Class frmMDIParent
         ' An omitted duration is TimeSpan.Zero, so an explicit zero duration also becomes the
         ' 5-second default.
         If duration = Nothing Then duration = TimeSpan.FromSeconds(5)
+        Dim version As Integer = Threading.Interlocked.Increment(statusMessageVersion)
         Instance.UpdateStripStatusMessage(message)
-        ' The continuation runs on a thread-pool thread, which is why clearing goes through
-        ' UpdateStripStatusMessage and the dispatcher. Each call schedules its own clear after its
-        ' own duration.
-        Task.Delay(duration).ContinueWith(Sub() Instance.UpdateStripStatusMessage(""))
+        ' The continuation runs on a thread-pool thread, which is why clearing goes through the
+        ' dispatcher. A clear is skipped once a newer message has been shown.
+        Task.Delay(duration).ContinueWith(Sub() Instance.uiDispatcher.Invoke(Sub() If version = statusMessageVersion Then Instance.StripStatusLabel.Text = ""))
     End Sub
 
 #End Region
