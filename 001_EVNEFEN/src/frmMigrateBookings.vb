@@ -55,6 +55,11 @@ Public Class frmMigrateBookings
         lblUserMessage.Text = ""
     End Sub
 
+    Private Function AccessDate(value As Date) As String
+        If value.Date = Date.MinValue Then Return value.ToString("HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
+        Return value.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
+    End Function
+
     Private Sub butSelectAll_Click(sender As Object, e As EventArgs) Handles butSelectAll.Click
 
         ' Select or clear all rows.
@@ -120,7 +125,7 @@ Public Class frmMigrateBookings
                  " SessionTimeIN,  SessionTimeOut,  SessionName,  EntryGuid , " & _
                  " ExcursionGuid,  ExcursionFormReceivedOn,  ExcursionAllocation,  ExcursionAllocationMax,  ExcursionCost, " & _
                  " BookingFormReceivedOn, BookingAllocation,  BookingAllocationMax  ) " & _
-                 "Values ( #" & Date.Now() & "#,  " & _
+                 "Values ( #" & AccessDate(Date.Now()) & "#,  " & _
                  " '" & String.Format("{0}", clsCentreDetails.KMLoginFullName).Replace("'", "''") & "','" & row("TransactionsGUID") & "',  " & _
                  "'" & row("ChildGUID") & "',         " & _
                  "'" & row("FamilyGUID") & "',        " & _
@@ -129,16 +134,16 @@ Public Class frmMigrateBookings
                  " #" & transDate & "#,  " & EntryTypes.Fees & ",   " & _
                  DecCheck(fee) & ",        " & _
                  DecCheck(row("Hours")) & ",  " & _
-                 " #" & defStartTime & "#,  " & _
-                 " #" & defEndTime & "#, " & _
+                 " #" & AccessDate(defStartTime) & "#,  " & _
+                 " #" & AccessDate(defEndTime) & "#, " & _
                  "'" & String.Format("{0}", row("SessionName")).Replace("'", "''") & "',       " & _
                  "'" & row("EntryGuid") & "', " & _
                  "'" & row("ExcursionGuid") & "', " & _
-                 " #" & DateCheck(row("ExcursionFormReceivedOn")) & "#," & _
+                 " #" & AccessDate(DateCheck(row("ExcursionFormReceivedOn"))) & "#," & _
                  NumCheck(row("ExcursionAllocation")) & ", " & _
                  NumCheck(row("ExcursionAllocationMax")) & ", " & _
                  DecCheck(row("ExcursionCost")) & ", " & _
-                 " #" & DateCheck(row("BookingFormReceivedOn")) & "#," & _
+                 " #" & AccessDate(DateCheck(row("BookingFormReceivedOn"))) & "#," & _
                  NumCheck(row("BookingAllocation")) & ", " & _
                  NumCheck(row("BookingAllocationMax")) & " " & _
                  ")")
