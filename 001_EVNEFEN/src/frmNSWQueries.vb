@@ -101,7 +101,8 @@ Public Class frmNSWQueries
 
         Dim sqlIndigenous As String = " Select DISTINCT Children.ID, Children.Surname, Children.Firstname, IndigenousStatus " & _
                            " From Children INNER Join AccountTransactions On Children.ChildrenGUID = AccountTransactions.ChildGUID " & _
-                           " Where (((AccountTransactions.EntryType) = 2) and (IndigenousStatus = 'Aboriginal Not TS Islander' or  IndigenousStatus = 'Aboriginal and TS Islander') ) " & _
+                           " Where (((AccountTransactions.EntryType) = 2) and (IndigenousStatus = 'Aboriginal Not TS Islander' or  IndigenousStatus = 'Aboriginal and TS Islander') and Children.dob <= " & _
+                               SqlDate(DateCheck(My5YearDate)) & ") " & _
                            " Group By Children.ID, Children.Surname, Children.Firstname, AccountTransactions.TransDate, Children.IndigenousStatus " & _
                            " HAVING (((AccountTransactions.TransDate) Between " & _
                                SqlDate(DateCheck(lblStartDate.Text)) & " And " & _
