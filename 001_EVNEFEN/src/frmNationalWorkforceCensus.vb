@@ -42,7 +42,11 @@ Public Class frmNationalWorkforceCensus
             If IsDate(Row.item("DOB")) Then
                 ' Age is whole months to the week's last day divided by 12, truncated. For
                 ' example, 41 months gives 3.41, which lands in row 3.
-                iAge = Int(DateDiff(DateInterval.Month, Row.item("DOB"), SelectWeekEndingDate) / 12)
+                Dim iMonths As Long = DateDiff(DateInterval.Month, Row.item("DOB"), SelectWeekEndingDate)
+                If CDate(Row.item("DOB")).Day > SelectWeekEndingDate.Day Then iMonths -= 1
+                iAge = Fix(iMonths / 12)
+            Else
+                Continue For
             End If
             ' Row 12 counts children aged 12 and any older age.
             If iAge > 12 Then
