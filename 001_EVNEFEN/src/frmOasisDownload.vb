@@ -194,6 +194,7 @@ Public Class frmOasisDownload
 
                 UpdateStatus("  Generating transaction record.")
                 currentTransactionRow = dtCurrentSessions.NewRow()
+                currentTransactionRow.Item("AccountTransactionsGuid") = Guid.NewGuid().ToString()
                 currentTransactionRow.Item("ChildGuid") = childGuid
                 currentTransactionRow.Item("FamilyGuid") = currentChildRow("FamilyGuid")
                 ' The week comes from the booking's own period_week_year, not from SelectedWeek.
@@ -229,7 +230,7 @@ Public Class frmOasisDownload
             currentTransactionRow.Item("Absent") = booked
             ' Storing software_reference here lets the next run match this row by guid, even if
             ' its session or date changes later.
-            currentTransactionRow.Item("AccountTransactionsGuid") = volseBookingId
+            If Not String.IsNullOrEmpty(volseBookingId) Then currentTransactionRow.Item("AccountTransactionsGuid") = volseBookingId
             currentTransactionRow.Item("SignedTimeIn") = If(dropTime.HasValue, CObj(dropTime.Value), DBNull.Value)
             currentTransactionRow.Item("SignedTimeOut") = If(pickupTime.HasValue, CObj(pickupTime.Value), DBNull.Value)
             currentTransactionRow.Item("SignatureIn") = dropSignature
