@@ -113,6 +113,8 @@ Public Class frmOasisImport
         ' butImport_Click treats empty combo text as no class chosen.
         cmbClasses.Text = ""
 
+        MyBase.OnLoad(e)
+
     End Sub
 
     ''' <summary>
@@ -152,6 +154,7 @@ Public Class frmOasisImport
         ImportForYearWeek = txtYearWeek.Text
 
         ImportedAttendances = OasisGetModifiedAttendances(ImportForYearWeek)
+        If IsNothing(ImportedAttendances) Then Return False
 
         ' String columns that hold the child and session IDs parsed from software_ref in
         ' butImport_Click. They are added before the rows are read, so every row carries them.
@@ -196,13 +199,15 @@ Public Class frmOasisImport
         GridEX1.RootTable.Columns(6).Caption = "Friday     " & FriDate
 
         ImportForYearWeek = txtYearWeek.Text
-        If cmbClasses.Text = "" Then
+        SelectedClassID = CType(cmbClasses.SelectedValue, Int64)
+        If cmbClasses.Text = "" OrElse SelectedClassID < 1 Then
             MsgBox("Opps - Did we forget to select a Class?", vbOKOnly, "Class Not Selected")
             Return
         End If
+        TypeOfCareForSelectedClass = gblDBConnector.GetSQLValue("Select TypeOfCare From Classifications Where ID = " & SelectedClassID)
 
-        ' The week text is quoted by doubling apostrophes. SelectedClassID comes from the last
-        ' dropdown close or the KM Data button, not from the combo text checked above.
+        ' The week text is quoted by doubling apostrophes. SelectedClassID is read from the
+        ' combo's selected value above.
         Dim KMTransactionsTable As DataTable = gblDBConnector.GetDataTable(" SELECT" &
                                                                                  " Transactions.ChildID,      Transactions.EntryID,         Transactions.EntryType," &
                                                                                  "  Transactions.TransDate,  Transactions.SessionName, Transactions.YearWeek," &
@@ -245,7 +250,7 @@ Public Class frmOasisImport
         Dim ClassName As String = ""
 
         ' Builds one grid row per child from consecutive transactions. The previous child's row is
-        ' written only when ChildID changes, so this depends on the ORDER BY keeping a child's
+        ' written when ChildID changes and after the loop, so this depends on the ORDER BY keeping a child's
         ' rows together.
         For Each row In KMTransactionsTable.Rows
             ' ChildID starts at 0, so the first transaction only starts accumulating. The ChildID
@@ -348,12 +353,43 @@ Public Class frmOasisImport
 
         Next
 
+        If ChildID > 0 Then
+            'Load the data into the table for display
+            Dim LastRow As DataRow = DataTableForGrid.NewRow
+            LastRow.Item("ChildID") = ChildID
+            LastRow.Item("Childsname") = ChildName
+            LastRow.Item("Monday") = Monday
+            LastRow.Item("Tuesday") = Tuesday
+            LastRow.Item("Wednesday") = Wednesday
+            LastRow.Item("Thursday") = Thursday
+            LastRow.Item("Friday") = Friday
+            LastRow.Item("ClassRoom") = ClassName
+            LastRow.Item("AttendanceID") = AttendanceID
+            LastRow.Item("MondayID") = MondayID
+            LastRow.Item("TuesdayID") = TuesdayID
+            LastRow.Item("WednesdayID") = WednesdayID
+            LastRow.Item("ThursdayID") = ThursdayID
+            LastRow.Item("FridayID") = FridayID
+            LastRow.Item("MondaySessionType") = MondaySessionType
+            LastRow.Item("TuesdaySessionType") = TuesdaySessionType
+            LastRow.Item("WednesdaySessionType") = WednesdaySessionType
+            LastRow.Item("ThursdaySessionType") = ThursdaySessionType
+            LastRow.Item("FridaySessionType") = FridaySessionType
+            LastRow.Item("MondayCellColour") = MondayCellColour
+            LastRow.Item("TuesdayCellColour") = TuesdayCellColour
+            LastRow.Item("WednesdayCellColour") = WednesdayCellColour
+            LastRow.Item("ThursdayCellColour") = ThursdayCellColour
+            LastRow.Item("FridayCellColour") = FridayCellColour
+            DataTableForGrid.Rows.Add(LastRow)
+        End If
+
         'Get Oasis data here and add to the Datagrid so user can see both side by side as a comparison
         ' ORiginally planned to directly amend the KM data but Oasis has "Full Data"" and "Differential Data - Deltas"
         ' As Long as the User always posts Data to Oasis from KM, Since the time of the last delivery of Full data from Oasis, then
         ' it is sufficient to simply add the changed data to the display grid and let the user Change KM to match Oasis.
 
         Dim ModifiedOasisDataReturned As Boolean = ImportOasisAttendances()
+        If IsNothing(ImportedAttendances) Then ImportedAttendances = New DataTable
 
         Dim KMChildID As Int64 = 0  ' To be pulled out of the  software_ref Oasis field
         Dim KMAttendanceID As Int64 = 0    ' To be pulled out of the  software_ref Oasis field
@@ -459,7 +495,7 @@ Public Class frmOasisImport
     ''' Turns a KM session type and an Oasis booked code into a colour name that
     ''' GridEX1_FormattingRow maps to a cell back colour. Contains is a substring test, so an empty
     ''' OasisField, or any run of letters such as "MT", counts as found in "MTWTF". An empty Oasis
-    ''' code under "Hrs" therefore returns Green. The later empty-field checks are reached only in
+    ''' code under "Hrs" skips the Contains test and returns Red. The other later empty-field checks are reached only in
     ''' the "" case, where the empty test comes first. An empty string is returned when nothing
     ''' matches, and the cell then keeps its default colour.
     ''' </summary>
@@ -476,7 +512,7 @@ Public Class frmOasisImport
         Dim ReturnColour As String = ""
         Select Case KMField
             Case "Hrs"
-                If WednesDayOasisField.Contains(OasisField) Then
+                If OasisField <> "" AndAlso WednesDayOasisField.Contains(OasisField) Then
                     ReturnColour = KMHoursPresentColour
                     Exit Select
                 End If
@@ -593,6 +629,8 @@ Public Class frmOasisImport
                 SetCellBackColor(e.Row.Cells("Tuesday"), Color.Blue)
             Case "White"
                 SetCellBackColor(e.Row.Cells("Tuesday"), Color.White)
+            Case "Yellow"
+                SetCellBackColor(e.Row.Cells("Tuesday"), Color.Yellow)
         End Select
 
         Select Case e.Row.Cells("WednesdayCellColour").Text
@@ -604,6 +642,8 @@ Public Class frmOasisImport
                 SetCellBackColor(e.Row.Cells("Wednesday"), Color.Blue)
             Case "White"
                 SetCellBackColor(e.Row.Cells("Wednesday"), Color.White)
+            Case "Yellow"
+                SetCellBackColor(e.Row.Cells("Wednesday"), Color.Yellow)
         End Select
 
         Select Case e.Row.Cells("ThursdayCellColour").Text
@@ -615,6 +655,8 @@ Public Class frmOasisImport
                 SetCellBackColor(e.Row.Cells("Thursday"), Color.Blue)
             Case "White"
                 SetCellBackColor(e.Row.Cells("Thursday"), Color.White)
+            Case "Yellow"
+                SetCellBackColor(e.Row.Cells("Thursday"), Color.Yellow)
         End Select
 
 
@@ -627,6 +669,8 @@ Public Class frmOasisImport
                 SetCellBackColor(e.Row.Cells("Friday"), Color.Blue)
             Case "White"
                 SetCellBackColor(e.Row.Cells("Friday"), Color.White)
+            Case "Yellow"
+                SetCellBackColor(e.Row.Cells("Friday"), Color.Yellow)
         End Select
 
     End Sub
@@ -855,6 +899,34 @@ Public Class frmOasisImport
             End Select
 
         Next
+        If ChildID > 0 Then
+            'Load the data into the table for display
+            Dim LastRow As DataRow = DataTableForGrid.NewRow
+            LastRow.Item("ChildID") = ChildID
+            LastRow.Item("Childsname") = ChildName
+            LastRow.Item("Monday") = Monday
+            LastRow.Item("Tuesday") = Tuesday
+            LastRow.Item("Wednesday") = Wednesday
+            LastRow.Item("Thursday") = Thursday
+            LastRow.Item("Friday") = Friday
+            LastRow.Item("AttendanceID") = AttendanceID
+            LastRow.Item("MondayID") = MondayID
+            LastRow.Item("TuesdayID") = TuesdayID
+            LastRow.Item("WednesdayID") = WednesdayID
+            LastRow.Item("ThursdayID") = ThursdayID
+            LastRow.Item("FridayID") = FridayID
+            LastRow.Item("MondaySessionType") = MondaySessionType
+            LastRow.Item("TuesdaySessionType") = TuesdaySessionType
+            LastRow.Item("WednesdaySessionType") = WednesdaySessionType
+            LastRow.Item("ThursdaySessionType") = ThursdaySessionType
+            LastRow.Item("FridaySessionType") = FridaySessionType
+            LastRow.Item("MondayCellColour") = MondayCellColour
+            LastRow.Item("TuesdayCellColour") = TuesdayCellColour
+            LastRow.Item("WednesdayCellColour") = WednesdayCellColour
+            LastRow.Item("ThursdayCellColour") = ThursdayCellColour
+            LastRow.Item("FridayCellColour") = FridayCellColour
+            DataTableForGrid.Rows.Add(LastRow)
+        End If
         KMTransactionsTable.Dispose()
         GridEX1.DataSource = DataTableForGrid
     End Sub
@@ -925,7 +997,7 @@ Public Class frmOasisImport
 
                                 End If
                                 If GridRow.Cells("Monday").Text = "" Then
-                                    GridRow.Cells("Monday").Text = "Extra Day" & vbCrLf & "Absent"
+                                    GridRow.Cells("Monday").Text = "Extra Day"
                                     GridRow.Cells("Monday").Text += vbCrLf & "Absent"
                                     SetCellBackColor(GridRow.Cells("Monday"), KMHoursPresentColour)
                                 End If
