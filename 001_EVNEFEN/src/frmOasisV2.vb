@@ -216,7 +216,7 @@ Public Class frmOasisV2
         Get
             ' The null-conditional covers a missing text box. An empty entry then falls back to
             ' the centre's current year week.
-            Dim yw As String = Me.txtStartYW?.Text.Replace(" ", "")
+            Dim yw As String = uiDispatcher.Invoke(Of String)(Function() Me.txtStartYW?.Text.Replace(" ", ""))
             Dim CurrentWeek As String = clsCentreDetails.CentreYearWeek
             yw = If(String.IsNullOrEmpty(yw), CurrentWeek, yw)
             ' Year weeks are compared as strings, so the order matches week order only when both
@@ -231,7 +231,7 @@ Public Class frmOasisV2
     End Property
     Public ReadOnly Property TransactionGuidColumn As String
         Get
-            Dim yw As String = Me.txtStartYW?.Text.Replace(" ", "")
+            Dim yw As String = uiDispatcher.Invoke(Of String)(Function() Me.txtStartYW?.Text.Replace(" ", ""))
             Dim CurrentWeek As String = clsCentreDetails.CentreYearWeek
             yw = If(String.IsNullOrEmpty(yw), CurrentWeek, yw)
             If yw < "1827" Then
@@ -247,14 +247,14 @@ Public Class frmOasisV2
         ' The format gives an Access date literal in fixed year-month-day order, so the filter
         ' does not depend on regional date settings. Both callers check that at least one day is
         ' ticked, since an empty list would give "In ()".
-        Dim sqlCriteriaDates = String.Format(" t.TransDate In ({0})",
+        Dim sqlCriteriaDates = uiDispatcher.Invoke(Of String)(Function() String.Format(" t.TransDate In ({0})",
                                              String.Join(",",
                                                          chkDates.CheckedItems.OfType(Of CheckBoxViewItem)() _
-                                                         .Select(Function(item) DirectCast(item.Item, Date).ToString("#yyyy-MM-dd#"))))
-        Dim yw As String = txtStartYW.Text.Replace("'", "''")
+                                                         .Select(Function(item) DirectCast(item.Item, Date).ToString("#yyyy-MM-dd#")))))
+        Dim yw As String = uiDispatcher.Invoke(Of String)(Function() txtStartYW.Text.Replace("'", "''"))
 
         Dim sAllIDs As String = ""
-        For Each drv As DataRowView In lbClasses.SelectedItems
+        For Each drv As DataRowView In uiDispatcher.Invoke(Of List(Of DataRowView))(Function() lbClasses.SelectedItems.Cast(Of DataRowView)().ToList())
             ' Values are concatenated into the SQL text, so single quotes are doubled, as for the
             ' year week above.
             sAllIDs &= String.Format("'{0}'", $"{drv("ClassificationsGuid")}".Replace("'", "''")) & ","
@@ -409,7 +409,7 @@ Public Class frmOasisV2
 
         ' Only the current calendar week is synchronised. Any other week, earlier or later, goes
         ' through the upload call.
-        If txtStartYW.Text <> currentYearWeek Then
+        If uiDispatcher.Invoke(Of String)(Function() txtStartYW.Text) <> currentYearWeek Then
             UpdateStatus("Uploading the bookings")
             result = Await oasisClient.UploadNextWeekAttendanceV2(jAttendances)
         Else
@@ -447,7 +447,7 @@ Public Class frmOasisV2
     Public Async Function AddDeletedRecords(localBookings As List(Of OasisBookingEntity)) As Task
 
         'Get a list of deleted bookings
-        Dim mockJSON2 As JArray = Await oasisClient.FetchWeeklyAttendance(txtStartYW.Text)
+        Dim mockJSON2 As JArray = Await oasisClient.FetchWeeklyAttendance(uiDispatcher.Invoke(Of String)(Function() txtStartYW.Text))
         ' Set whenever the server returns any booking for the week, whether or not any turn out
         ' deleted.
         OasisServerHaveBookings = mockJSON2.Any()
