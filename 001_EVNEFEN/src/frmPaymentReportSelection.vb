@@ -122,7 +122,7 @@ Public Class frmPaymentReportSelection
             Else
                 dt = Vars.gblDBConnector.GetDataTable("select max(refundno) from refunds")
             End If
-            If dt.Rows.Count > 0 Then
+            If dt.Rows.Count > 0 AndAlso Not IsDBNull(dt.Rows(0)(0)) Then
                 txtEnd.Text = dt.Rows(0)(0).ToString
             Else
                 txtEnd.Text = 0
@@ -210,7 +210,7 @@ Public Class frmPaymentReportSelection
                         prow.PaymentType = "DELETED DESCRIPTION"
                     End If
                     ' Set Summary Table
-                    dr = ds.PaymentSummary.Select("PaymentType = '" + prow.PaymentType.ToString + "'")
+                    dr = ds.PaymentSummary.Select("PaymentType = '" + prow.PaymentType.ToString.Replace("'", "''") + "'")
                     If dr.Length > 0 Then
                         If IsDBNull(dr(0)("Amount")) Then dr(0)("Amount") = 0
                         dr(0)("Amount") = dr(0)("Amount") + prow.Amount
@@ -259,7 +259,7 @@ Public Class frmPaymentReportSelection
                 End If
             End If
             ' Set Summary Table
-            dr = ds.PaymentSummary.Select("PaymentType = '" + prow.PaymentType.ToString + "'")
+            dr = ds.PaymentSummary.Select("PaymentType = '" + prow.PaymentType.ToString.Replace("'", "''") + "'")
             If dr.Length > 0 Then
                 If IsDBNull(dr(0)("Amount")) Then dr(0)("Amount") = 0
                 dr(0)("Amount") = dr(0)("Amount") + prow.Amount
@@ -395,7 +395,7 @@ Public Class frmPaymentReportSelection
             + " TotalAmount as Amount, PaymentType as PaymentTypeID, 'P' as PaymentRefund, PaymentTypeGuid as PaymentTypeGuid " _
             + " from Receipt, Families where " _
             + " Receipt.FamilyGuid = Families.FamilyGuid " _
-            + " and  ReceiptDate >= #" + DateFromStr(txtStart.Text).ToString("MM\/dd\/yyyy") + "# and ReceiptDate <= #" + DateFromStr(txtEnd.Text).ToString("MM\/dd\/yyyy") + "# " + sqlFamil
+            + " and  ReceiptDate >= #" + DateFromStr(txtStart.Text).ToString("MM\/dd\/yyyy") + "# and ReceiptDate <= #" + DateFromStr(txtEnd.Text).ToString("MM\/dd\/yyyy") + "# " + sqlFamil + PaymentTypeFilter()
         End If
         If rdoOptionPaymentsAndRefunds.Checked = True Then
             sqlSelect = sqlSelect + ") union ("
@@ -405,7 +405,7 @@ Public Class frmPaymentReportSelection
             + " TotalAmount as Amount, RefundType as PaymentTypeID,  'R' as PaymentRefund,  RefundTypeGuid as PaymentTypeGuid  " _
             + " from Refunds, Families where " _
             + " Refunds.FamilyGuid = Families.FamilyGuid " _
-            + " and  RefundDate >= #" + DateFromStr(txtStart.Text).ToString("MM\/dd\/yyyy") + "# and RefundDate <= #" + DateFromStr(txtEnd.Text).ToString("MM\/dd\/yyyy") + "#" + sqlFamil + " "
+            + " and  RefundDate >= #" + DateFromStr(txtStart.Text).ToString("MM\/dd\/yyyy") + "# and RefundDate <= #" + DateFromStr(txtEnd.Text).ToString("MM\/dd\/yyyy") + "#" + sqlFamil + RefundTypeFilter() + " "
         End If
         If rdoOptionPaymentsAndRefunds.Checked = True Then
             sqlSelect = sqlSelect + ") "
@@ -457,7 +457,7 @@ Public Class frmPaymentReportSelection
             + " TotalAmount as Amount, PaymentType as PaymentTypeID, 'P' as PaymentRefund " _
             + " from Receipt, Families where " _
             + " Receipt.FamilyGuid = Families.FamilyGuid " _
-            + " and  ReceiptNo >= " + txtStart.Text + " and ReceiptNo <= " + txtEnd.Text + " " + sqlFamil
+            + " and  ReceiptNo >= " + txtStart.Text + " and ReceiptNo <= " + txtEnd.Text + " " + sqlFamil + PaymentTypeFilter()
         End If
         If rdoOptionPaymentsAndRefunds.Checked = True Then
             sqlSelect = sqlSelect + ") union ("
@@ -467,7 +467,7 @@ Public Class frmPaymentReportSelection
             + " TotalAmount as Amount, RefundType as PaymentTypeID,  'R' as PaymentRefund " _
             + " from Refunds, Families where " _
             + " Refunds.FamilyGuid = Families.FamilyGuid " _
-            + " and  RefundNo >= " + txtStart.Text + " and RefundNo <= " + txtEnd.Text + sqlFamil + " "
+            + " and  RefundNo >= " + txtStart.Text + " and RefundNo <= " + txtEnd.Text + sqlFamil + RefundTypeFilter() + " "
         End If
         If rdoOptionPaymentsAndRefunds.Checked = True Then
             sqlSelect = sqlSelect + ") "
@@ -710,7 +710,7 @@ Public Class frmPaymentReportSelection
             + " TotalAmount as Amount, PaymentType as PaymentTypeID,Receipt.BankID,Receipt.Drawer,'P' as PaymentRefund " _
             + " from Receipt, Families where " _
             + " Receipt.FamilyID = Families.ID " _
-            + " and  ReceiptDate >= #" + DateFromStr(txtStart.Text).ToString("MM\/dd\/yyyy") + "# and ReceiptDate <= #" + DateFromStr(txtEnd.Text).ToString("MM\/dd\/yyyy") + "# " + sqlFamil
+            + " and  ReceiptDate >= #" + DateFromStr(txtStart.Text).ToString("MM\/dd\/yyyy") + "# and ReceiptDate <= #" + DateFromStr(txtEnd.Text).ToString("MM\/dd\/yyyy") + "# " + sqlFamil + PaymentTypeFilter()
         End If
         If rdoOptionPaymentsAndRefunds.Checked Then
             sqlSelect = sqlSelect + ") union ("
@@ -720,7 +720,7 @@ Public Class frmPaymentReportSelection
             + " TotalAmount as Amount, RefundType as PaymentTypeID, 0 as BankID, '' as Drawer, 'R' as PaymentRefund " _
             + " from Refunds, Families where " _
             + " Refunds.FamilyID = Families.ID " _
-            + " and  RefundDate >= #" + DateFromStr(txtStart.Text).ToString("MM\/dd\/yyyy") + "# and RefundDate <= #" + DateFromStr(txtEnd.Text).ToString("MM\/dd\/yyyy") + "#" + sqlFamil + " "
+            + " and  RefundDate >= #" + DateFromStr(txtStart.Text).ToString("MM\/dd\/yyyy") + "# and RefundDate <= #" + DateFromStr(txtEnd.Text).ToString("MM\/dd\/yyyy") + "#" + sqlFamil + RefundTypeFilter() + " "
         End If
         If rdoOptionPaymentsAndRefunds.Checked Then
             sqlSelect = sqlSelect + ") "
@@ -776,7 +776,7 @@ Public Class frmPaymentReportSelection
             + " TotalAmount as Amount, PaymentType as PaymentTypeID,Receipt.BankID,Receipt.Drawer,'P' as PaymentRefund " _
             + " from Receipt, Families where " _
             + " Receipt.FamilyID = Families.ID " _
-            + " and  ReceiptNo >= " + txtStart.Text + " and ReceiptNo <= " + txtEnd.Text + " " + sqlFamil
+            + " and  ReceiptNo >= " + txtStart.Text + " and ReceiptNo <= " + txtEnd.Text + " " + sqlFamil + PaymentTypeFilter()
         End If
         If rdoOptionPaymentsAndRefunds.Checked Then
             sqlSelect = sqlSelect + ") union ("
@@ -786,7 +786,7 @@ Public Class frmPaymentReportSelection
             + " TotalAmount as Amount, RefundType as PaymentTypeID, 0 as BankID, '' as Drawer, 'R' as PaymentRefund " _
             + " from Refunds, Families where " _
             + " Refunds.FamilyID = Families.ID and " _
-            + " RefundNo >= " + txtStart.Text + " and RefundNo <= " + txtEnd.Text + sqlFamil + " "
+            + " RefundNo >= " + txtStart.Text + " and RefundNo <= " + txtEnd.Text + sqlFamil + RefundTypeFilter() + " "
         End If
         If rdoOptionPaymentsAndRefunds.Checked Then
             sqlSelect = sqlSelect + ") "
@@ -809,4 +809,18 @@ Public Class frmPaymentReportSelection
         Dim frmView As New frmReportsViewer(oReport, "Payment Report")
         frmView.ShowDialog()
     End Sub
+
+    Private Function PaymentTypeFilter() As String
+        If rdoOptionPaymentsOnly.Checked AndAlso cmbPaymentType.Text <> "ALL" Then
+            Return " and PaymentType = " & cmbPaymentType.SelectedValue
+        End If
+        Return ""
+    End Function
+
+    Private Function RefundTypeFilter() As String
+        If rdoOptionRefundsOnly.Checked AndAlso cmbRefundType.Text <> "ALL" Then
+            Return " and RefundType = " & cmbRefundType.SelectedValue
+        End If
+        Return ""
+    End Function
 End Class
