@@ -50,7 +50,7 @@ Public Class frmQKFS
             Select Case sender.name
                 Case "txtFromWeek"
                     lblDisplayFrom.Text = ""
-                Case "txtToWeekNo"
+                Case "txtToWeek"
                     lblDisplayTo.Text = ""
             End Select
         End If
@@ -95,9 +95,9 @@ Public Class frmQKFS
 		And PreSchoolHours > 0 
 		And FeeGenerated = -1 
 		And yearweek BETWEEN '{4}' and '{5}' 
-	    group by YearWeek, ChildGuid, Classifications.Name, Sessions.SessionsGuid, Classifications.ClassificationsGuid {6} 
+	    group by YearWeek, ChildGuid, Classifications.Name, Classifications.ClassificationsGuid {6} 
         ) as t
-        GROUP BY YearWeek, NameofClass, ClassGuid {7} ", Family, ClassFilter, Me.HealthCareCardFilter, Me.IndigenousStatus, FromWeekNo, ToWeekNo, Family2, Family2)
+        GROUP BY YearWeek, NameofClass, ClassGuid {7} ", Family, ClassFilter, Me.HealthCareCardFilter, Me.IndigenousStatus, FromWeekNo, ToWeekNo, Family2, "")
 
         Dim dt As DataTable = gblDBconnector.GetDataTable(SQler)
 
@@ -108,7 +108,8 @@ Public Class frmQKFS
         For Each dr In dt.Rows
 
             ' Values must follow the grid column order: week, children, hours, class, button.
-            Me.DataGridView1.Rows.Add(New Object() {dr.item("yearweek"), dr.item("NumberOfChildren"), dr.item("SignedHours"), dr.item("NameofClass"), "Details"})
+            Dim RowIndex As Integer = Me.DataGridView1.Rows.Add(New Object() {dr.item("yearweek"), dr.item("NumberOfChildren"), dr.item("SignedHours"), dr.item("NameofClass"), "Details"})
+            Me.DataGridView1.Rows(RowIndex).Tag = dr.item("ClassGuid")
 
         Next
 
@@ -122,8 +123,8 @@ Public Class frmQKFS
 
             Dim SQL As String = String.Format("SELECT TransDate, Surname + ' ' + Firstname as ChildsName, IIf(SignedTimeIn is null  Or SignedTimeOut is null, Null, IIF(Round((SignedTimeOut - SignedTimeIn) * 24, 2) > PreSchoolHours, PreSchoolHours, Round((SignedTimeOut - SignedTimeIn) * 24, 2))) as  ActualAttendance, Absent, IndigenousStatus, HealthCareNo 
                               From  (Children INNER JOIN AccountTransactions ON Children.ChildrenGUID = AccountTransactions.ChildGUID) INNER JOIN Families ON AccountTransactions.FamilyGUID = Families.FamilyGUID  
-                              Where  EntryType = 2 and PreSchoolHours > 0 and FeeGenerated = True  and yearweek = '{0}' {1} {2}
-                              Order BY Surname, Firstname, Transdate", WeekSelected, Me.IndigenousStatus, Me.HealthCareCardFilter)
+                              Where  EntryType = 2 and PreSchoolHours > 0 and FeeGenerated = True  and yearweek = '{0}' {1} {2} and AccountTransactions.EntryGuid IN (Select SessionsGuid From Sessions Where ClassGuid = '{3}')
+                              Order BY Surname, Firstname, Transdate", WeekSelected, Me.IndigenousStatus, Me.HealthCareCardFilter, DataGridView1.Rows(e.RowIndex).Tag)
 
             Dim dt As DataTable = gblDBconnector.GetDataTable(SQL)
 
