@@ -37,7 +37,7 @@ Public Class frmQueryAttendance
             lblWeekEndingEnd.Visible = True
             txtYearWeek.Text = clsCentreDetails.CCMSStartWeek
             txtYearWeekEnd.Text = clsYearWeekDates.getYearWeekNumber(Date.Today, -1)
-            txtWeekEndingDateEnd.Text = DateAdd(DateInterval.Day, 6, DateCheck(GetMondayDateFromYW("1752")))
+            txtWeekEndingDateEnd.Text = DateAdd(DateInterval.Day, 6, DateCheck(GetMondayDateFromYW(txtYearWeekEnd.Text)))
         End If
     End Sub
 
@@ -434,6 +434,7 @@ Public Class frmQueryAttendance
             .ExecuteNonQuery()
             .CommandText = sqlStr
             .ExecuteNonQuery()
+            .Connection.Dispose()
             .Dispose()
         End With
 
@@ -751,7 +752,7 @@ Public Class frmQueryAttendance
                                                                                     daSessionUpdate.Update(dsSessionsUpdate, "tblSessions")
                                                                                     dsSessionsUpdate.Tables("tblSessions").AcceptChanges()
                                                                                 Catch ex As Exception
-                                                                                    dtSessionsUpdate.Rows.Add(drNewRow)
+                                                                                    dtSessionsUpdate.RejectChanges()
                                                                                     daSessionUpdate.Update(dsSessionsUpdate, "tblSessions")
                                                                                     dsSessionsUpdate.Tables("tblSessions").AcceptChanges()
 
@@ -1144,6 +1145,7 @@ Public Class frmQueryAttendance
                                                                     .ExecuteNonQuery()
                                                                     .CommandText = DeleteSessionSQL
                                                                     .ExecuteNonQuery()
+                                                                    .Connection.Dispose()
                                                                     .Dispose()
                                                                 End With
 
@@ -1271,7 +1273,7 @@ Public Class frmQueryAttendance
                                                                     .Connection.Open()
                                                                     .CommandType = CommandType.Text
                                                                     .CommandText = sql
-                                                                    .Parameters.AddWithValue("@AttendanceID", AttendanceID1)
+                                                                    .Parameters.AddWithValue("@AttendanceID", cmdText)
                                                                     .Parameters.AddWithValue("@YearWeek", YearWeek1)
                                                                     .ExecuteNonQuery()
                                                                     System.Windows.Forms.Application.DoEvents()
@@ -1288,7 +1290,7 @@ Public Class frmQueryAttendance
                                                                     .Connection.Open()
                                                                     .CommandType = CommandType.Text
                                                                     .CommandText = sql1
-                                                                    .Parameters.AddWithValue("@AttendanceID", AttendanceID1)
+                                                                    .Parameters.AddWithValue("@AttendanceID", cmdText)
                                                                     .Parameters.AddWithValue("@YearWeek", YearWeek1)
                                                                     .ExecuteNonQuery()
                                                                     System.Windows.Forms.Application.DoEvents()
@@ -1394,7 +1396,6 @@ Public Class frmQueryAttendance
                                                             dtSessionsSchema.Rows.Add(SessionrdrNewRow)
 
                                                         Catch ex As Exception
-                                                            dtSessionsSchema.Rows.Add(SessionrdrNewRow)
                                                             daSessions.Update(dsSessionsSchema, "tblSessions")
                                                             dsSessionsSchema.Tables("tblSessions").AcceptChanges()
                                                             MsgBox(ex.Message, , "Error 2 Updating Sessions")
