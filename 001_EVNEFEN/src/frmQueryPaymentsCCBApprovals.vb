@@ -197,8 +197,7 @@ Public Class frmQueryPaymentsCCBApprovals
 
                 Select Case ReceivePaymentsOutput.ReturnMessage
                     Case "OK"
-                        Dim connection As OleDb.OleDbConnection
-                        connection = New OleDb.OleDbConnection(gblConnectionString)
+                        Using connection As New OleDb.OleDbConnection(gblConnectionString)
                         connection.Open()
                         ' Each page reloads the whole CCMSPayments table so the lookups see the
                         ' rows written by earlier pages.
@@ -321,6 +320,7 @@ Public Class frmQueryPaymentsCCBApprovals
                                 dtCCMSPayments.Dispose()
                             End Using 'dsCCMSPayments
                         End Using 'dataAdapter
+                        End Using 'connection
                     Case "No records found"
                         FinishedReading = True
                     Case Else
@@ -396,8 +396,7 @@ Public Class frmQueryPaymentsCCBApprovals
 
                 Select Case ReceivePaymentsOutput.ReturnMessage
                     Case "OK"
-                        Dim connection As OleDb.OleDbConnection
-                        connection = New OleDb.OleDbConnection(gblConnectionString)
+                        Using connection As New OleDb.OleDbConnection(gblConnectionString)
                         connection.Open()
 
                         Using dsCCMSPayments As New DataSet("Payments")
@@ -462,6 +461,7 @@ Public Class frmQueryPaymentsCCBApprovals
                             End Try
                             dtCCMSPayments.Dispose()
                         End Using 'dsCCMSPayments
+                        End Using 'connection
                     Case "No records found"
                         FinishedReading = True
                     Case Else
@@ -581,9 +581,9 @@ Public Class frmQueryPaymentsCCBApprovals
             If StartYearWeek <= EndYearWeek Then
                 For YW As Integer = StartYearWeek To EndYearWeek
                     ' Week codes are looped as integers, and any value whose last two digits
-                    ' exceed 53 is skipped. For example, 1750 to 1805 posts 1750 to 1753, then
-                    ' 1801 to 1805. ZeroFill restores the four-digit text.
-                    If CInt(CStr(YW).Substring(CStr(YW).Length - 2, 2)) <= 53 Then modAccounts.UpdatePayments(ZeroFill(CStr(YW), 4), lvPayments, lblRecordsProcessed)
+                    ' are 00 or exceed 53 is skipped. For example, 1750 to 1805 posts 1750 to
+                    ' 1753, then 1801 to 1805. ZeroFill restores the four-digit text.
+                    If CInt(CStr(YW).Substring(CStr(YW).Length - 2, 2)) >= 1 AndAlso CInt(CStr(YW).Substring(CStr(YW).Length - 2, 2)) <= 53 Then modAccounts.UpdatePayments(ZeroFill(CStr(YW), 4), lvPayments, lblRecordsProcessed)
                 Next
             Else
                 MsgBox("Start Date must be less than End Date")
@@ -803,8 +803,8 @@ Public Class frmQueryPaymentsCCBApprovals
                                         Case "SCCB"
                                             TOC = 5
                                             rcd1 = 1
-                                            PaymentCCBSpecial = DecCheck(IDReader("SumOfGSTExclusiveAmount"))
-                                            CreditAmount = PaymentCCBSpecial
+                                            CreditAmount = DecCheck(IDReader("SumOfGSTExclusiveAmount"))
+                                            PaymentCCBSpecial = PaymentCCBSpecial + CreditAmount
                                             TransDescription = "Special CCB"
 
                                         Case "JETCCFA"
@@ -818,12 +818,13 @@ Public Class frmQueryPaymentsCCBApprovals
                                         Case "GCCB"
                                             TOC = 4
                                             rcd1 = 4
-                                            PaymentCCBSpecial = DecCheck(IDReader("SumOfGSTExclusiveAmount"))
-                                            CreditAmount = PaymentCCBSpecial
+                                            CreditAmount = DecCheck(IDReader("SumOfGSTExclusiveAmount"))
+                                            PaymentCCBSpecial = PaymentCCBSpecial + CreditAmount
                                             TransDescription = "Grandparent Allowance"
 
 
                                         Case Else
+                                            CreditAmount = 0
                                             MsgBox("Different Payment Type")
                                     End Select
 
@@ -907,7 +908,7 @@ Public Class frmQueryPaymentsCCBApprovals
                                     ' For example, WeeklyFee 100, Surcharges 10, Excursions 5,
                                     ' Credits 20 and CCBAmount 60, with no JET or special amount,
                                     ' give AmountDue 35.
-                                    drSummary(0).Item("AmountDue") = DecCheck(drSummary(0).Item("WeeklyFee")) + DecCheck(drSummary(0).Item("Surcharges")) + DecCheck(drSummary(0).Item("Excursions")) - DecCheck(drSummary(0).Item("Credits")) - DecCheck(drSummary(0).Item("CCBAmount")) - DecCheck(drSummary(0).Item("JetAmount")) - DecCheck(drSummary(0).Item("CCBSpecial"))
+                                    drSummary(0).Item("AmountDue") = DecCheck(drSummary(0).Item("WeeklyFee")) + DecCheck(drSummary(0).Item("Surcharges")) + Math.Max(DecCheck(drSummary(0).Item("Excursions")), 0D) - DecCheck(drSummary(0).Item("Credits")) - DecCheck(drSummary(0).Item("CCBAmount")) - DecCheck(drSummary(0).Item("JetAmount")) - DecCheck(drSummary(0).Item("CCBSpecial"))
                                     CCBArrayUpdate = " Update CCBSummary Set  " _
                          & "CCBAmount = " & drSummary(0).Item("CCBAmount") & ", " _
                          & "JetAmount = " & drSummary(0).Item("JetAmount") & ", " _
@@ -922,7 +923,7 @@ Public Class frmQueryPaymentsCCBApprovals
                                     drSummary(0).Item("CCBAmountBefore") = PaymentCCBAmount
                                     drSummary(0).Item("CCBSpecialBefore") = PaymentCCBSpecial
                                     drSummary(0).Item("JetAmountBefore") = PaymentJetAmount
-                                    drSummary(0).Item("AmountDueBefore") = DecCheck(drSummary(0).Item("WeeklyFeeBefore")) + DecCheck(drSummary(0).Item("SurchargesBefore")) + DecCheck(drSummary(0).Item("ExcursionsBefore")) - DecCheck(drSummary(0).Item("CreditsBefore")) - DecCheck(drSummary(0).Item("CCBAmountBefore")) - DecCheck(drSummary(0).Item("JetAmountBefore")) - DecCheck(drSummary(0).Item("CCBSpecialBefore"))
+                                    drSummary(0).Item("AmountDueBefore") = DecCheck(drSummary(0).Item("WeeklyFeeBefore")) + DecCheck(drSummary(0).Item("SurchargesBefore")) + Math.Max(DecCheck(drSummary(0).Item("ExcursionsBefore")), 0D) - DecCheck(drSummary(0).Item("CreditsBefore")) - DecCheck(drSummary(0).Item("CCBAmountBefore")) - DecCheck(drSummary(0).Item("JetAmountBefore")) - DecCheck(drSummary(0).Item("CCBSpecialBefore"))
                                     CCBArrayUpdate = " Update CCBSummary Set  " _
                          & "CCBAmountBefore = " & drSummary(0).Item("CCBAmountBefore") & ", " _
                          & "JetAmountBefore = " & drSummary(0).Item("JetAmountBefore") & ", " _
@@ -937,7 +938,7 @@ Public Class frmQueryPaymentsCCBApprovals
                                     drSummary(0).Item("CCBAmountAfter") = PaymentCCBAmount
                                     drSummary(0).Item("CCBSpecialAfter") = PaymentCCBSpecial
                                     drSummary(0).Item("JetAmountAfter") = PaymentJetAmount
-                                    drSummary(0).Item("AmountDueAfter") = DecCheck(drSummary(0).Item("WeeklyFeeAfter")) + DecCheck(drSummary(0).Item("SurchargesAfter")) + DecCheck(drSummary(0).Item("ExcursionsAfter")) - DecCheck(drSummary(0).Item("CreditsAfter")) - DecCheck(drSummary(0).Item("CCBAmountAfter")) - DecCheck(drSummary(0).Item("JetAmountAfter")) - DecCheck(drSummary(0).Item("CCBSpecialAfter"))
+                                    drSummary(0).Item("AmountDueAfter") = DecCheck(drSummary(0).Item("WeeklyFeeAfter")) + DecCheck(drSummary(0).Item("SurchargesAfter")) + Math.Max(DecCheck(drSummary(0).Item("ExcursionsAfter")), 0D) - DecCheck(drSummary(0).Item("CreditsAfter")) - DecCheck(drSummary(0).Item("CCBAmountAfter")) - DecCheck(drSummary(0).Item("JetAmountAfter")) - DecCheck(drSummary(0).Item("CCBSpecialAfter"))
                                     CCBArrayUpdate = " Update CCBSummary Set  " _
          & "CCBAmountAfter = " & drSummary(0).Item("CCBAmountAfter") & ", " _
          & "JetAmountAfter = " & drSummary(0).Item("JetAmountAfter") & ", " _
@@ -952,7 +953,7 @@ Public Class frmQueryPaymentsCCBApprovals
                                     drSummary(0).Item("CCBAmountVac") = PaymentCCBAmount
                                     drSummary(0).Item("CCBSpecialVac") = PaymentCCBSpecial
                                     drSummary(0).Item("JetAmountVac") = PaymentJetAmount
-                                    drSummary(0).Item("AmountDueVac") = DecCheck(drSummary(0).Item("WeeklyFeeVac")) + DecCheck(drSummary(0).Item("SurchargesVac")) + DecCheck(drSummary(0).Item("ExcursionsVac")) - DecCheck(drSummary(0).Item("CreditsVac")) - DecCheck(drSummary(0).Item("CCBAmountVac")) - DecCheck(drSummary(0).Item("JetAmountVac")) - DecCheck(drSummary(0).Item("CCBSpecialVac"))
+                                    drSummary(0).Item("AmountDueVac") = DecCheck(drSummary(0).Item("WeeklyFeeVac")) + DecCheck(drSummary(0).Item("SurchargesVac")) + Math.Max(DecCheck(drSummary(0).Item("ExcursionsVac")), 0D) - DecCheck(drSummary(0).Item("CreditsVac")) - DecCheck(drSummary(0).Item("CCBAmountVac")) - DecCheck(drSummary(0).Item("JetAmountVac")) - DecCheck(drSummary(0).Item("CCBSpecialVac"))
 
                                     CCBArrayUpdate = " Update CCBSummary Set  " _
          & "CCBAmountVac = " & drSummary(0).Item("CCBAmountVac") & ", " _
@@ -981,6 +982,8 @@ Public Class frmQueryPaymentsCCBApprovals
                                     daUpdate.Update(dsCCBSummary, "CCBSummary")
                                     dsCCBSummary.Tables("CCBSummary").AcceptChanges()
                                 Catch ex As Exception
+                                    dsCCBSummary.Tables("CCBSummary").RejectChanges()
+                                    MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Error While Updating CCBSummary Table")
                                 Finally
                                     cmdExec3.Connection.Close()
                                     cmdExec3.Connection.Dispose()
@@ -1086,6 +1089,7 @@ Public Class frmQueryPaymentsCCBApprovals
         If Not RunAutoUpdate Then MsgBox(NewRecordsCounter & " New Records Retrieved", vbOKOnly, "Download Complete")
         ' Reloads from the start week, which may have just moved earlier.
         LoadListView(txtYearWeek.Text)
+        butDownloadPayments.Enabled = True
 
 
     End Sub
