@@ -36,15 +36,15 @@ Public Class frmQuerySessions
             dgvSessions.Rows(i).Cells("SessionDate").Value = Format$((ds.Tables(0).Rows(i)("SessionDate")), "dd\/MM\/yyyy")
             dgvSessions.Rows(i).Cells("SessionType").Value = ds.Tables(0).Rows(i)("SessionType")
             dgvSessions.Rows(i).Cells("SessionHours").Value = ds.Tables(0).Rows(i)("SessionHours")
-            ' "hh" is the 12-hour clock, so 14:30 shows as 02:30.
-            dgvSessions.Rows(i).Cells("SessionStartTime").Value = Format$((ds.Tables(0).Rows(i)("SessionStartTime")), "hh:mm")
-            dgvSessions.Rows(i).Cells("SessionEndTime").Value = Format$((ds.Tables(0).Rows(i)("SessionEndTime")), "hh:mm")
+            ' "HH" is the 24-hour clock, so 14:30 shows as 14:30.
+            dgvSessions.Rows(i).Cells("SessionStartTime").Value = Format$((ds.Tables(0).Rows(i)("SessionStartTime")), "HH:mm")
+            dgvSessions.Rows(i).Cells("SessionEndTime").Value = Format$((ds.Tables(0).Rows(i)("SessionEndTime")), "HH:mm")
             dgvSessions.Rows(i).Cells("AttendedHours").Value = ds.Tables(0).Rows(i)("AttendedHours")
             dgvSessions.Rows(i).Cells("FeeCharged").Value = ds.Tables(0).Rows(i)("FeeCharged")
             dgvSessions.Rows(i).Cells("AdditionalAbsenceReason").Value = ds.Tables(0).Rows(i)("AdditionalAbsenceReason")
             dgvSessions.Rows(i).Cells("JFASession").Value = ds.Tables(0).Rows(i)("JFASession")
-            dgvSessions.Rows(i).Cells("TimeIn1").Value = Format$((ds.Tables(0).Rows(i)("TimeIn1")), "hh:mm")
-            dgvSessions.Rows(i).Cells("TimeOut1").Value = Format$((ds.Tables(0).Rows(i)("TimeOut1")), "hh:mm")
+            dgvSessions.Rows(i).Cells("TimeIn1").Value = Format$((ds.Tables(0).Rows(i)("TimeIn1")), "HH:mm")
+            dgvSessions.Rows(i).Cells("TimeOut1").Value = Format$((ds.Tables(0).Rows(i)("TimeOut1")), "HH:mm")
             dgvSessions.Rows(i).Cells("PreSchoolIndicator").Value = ds.Tables(0).Rows(i)("PreSchoolIndicator")
             dgvSessions.Rows(i).Cells("PreSchoolHours").Value = ds.Tables(0).Rows(i)("PreSchoolHours")
         Next
