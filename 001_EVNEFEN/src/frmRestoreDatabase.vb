@@ -45,6 +45,7 @@ Public Class frmRestoreDatabase
         selectedFilePath = ""
         databaseFileName = ""
         btnRestoreDatabase.Enabled = False
+        butRestoreCCMSDetails.Enabled = False
         lblFileLocation.Text = ""
 
         Application.DoEvents()
@@ -193,12 +194,13 @@ Public Class frmRestoreDatabase
         Catch exc As Exception
             UpdateRestoreStatus("Error to create the backup file, the database might be in use. Check the log.")
             ' Nothing is restored if the live file could not be moved aside.
+            btnRestoreDatabase.Enabled = True
             Exit Sub
         End Try
 
         UpdateRestoreStatus("Restoring the database...")
         Try
-            If selectedFilePath.EndsWith(".zip") Then
+            If selectedFilePath.EndsWith(".zip", StringComparison.OrdinalIgnoreCase) Then
                 Using zipFile = New ZipArchive(File.OpenRead(selectedFilePath))
                     zipFile.Entries.Where(Function(f) f.Name = databaseFileName).FirstOrDefault().ExtractToFile(gblXMLDB.DatabaseLocation)
                 End Using
@@ -210,6 +212,9 @@ Public Class frmRestoreDatabase
         Catch ex As Exception
             UpdateRestoreStatus($"Fail to restore the database. {ex.Message}")
             ' On failure the saved copy is moved back to the live path.
+            If File.Exists(gblXMLDB.DatabaseLocation) Then
+                File.Delete(gblXMLDB.DatabaseLocation)
+            End If
             File.Move(bkpPath, gblXMLDB.DatabaseLocation)
         Finally
             btnRestoreDatabase.Enabled = True
@@ -248,7 +253,10 @@ Public Class frmRestoreDatabase
         ' "kindy_ccms_restore.accdb".
         Dim tempDbPath = Path.Combine(Path.GetDirectoryName(gblXMLDB.DatabaseLocation), $"{gblXMLDB.DatabaseName.Replace(".accdb", "")}_ccms_restore.accdb")
 
-        If selectedFilePath.EndsWith(".zip") Then
+        If selectedFilePath.EndsWith(".zip", StringComparison.OrdinalIgnoreCase) Then
+            If File.Exists(tempDbPath) Then
+                File.Delete(tempDbPath)
+            End If
             Using zipFile = New ZipArchive(File.OpenRead(selectedFilePath))
                 ' For a zip source this file must not already exist, since ExtractToFile does not
                 ' overwrite; the database-file branch does overwrite.
@@ -261,13 +269,14 @@ Public Class frmRestoreDatabase
         UpdateRestoreStatus("CCMS Database restored successfully.")
 
         Dim connString As String = String.Format(DB_CONNECTION_STRING_FORMAT, tempDbPath)
-        Dim tempCon As OleDbConnection = New OleDbConnection(connString)
-        Dim oleDbDataAdapter As OleDbDataAdapter = New OleDbDataAdapter("Select * From CentreDetails", tempCon)
-
-        tempCon.Open()
-
         Dim table As DataTable = New DataTable()
-        oleDbDataAdapter.Fill(table)
+        Using tempCon As OleDbConnection = New OleDbConnection(connString)
+            Dim oleDbDataAdapter As OleDbDataAdapter = New OleDbDataAdapter("Select * From CentreDetails", tempCon)
+
+            tempCon.Open()
+
+            oleDbDataAdapter.Fill(table)
+        End Using
 
         ' Only the first CentreDetails row of the backup is read.
         Dim newRow As DataRow = table.Select("").FirstOrDefault()
