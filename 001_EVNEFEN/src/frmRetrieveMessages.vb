@@ -7,7 +7,8 @@ Public Class frmRetrieveMessages
     Private SelectedCCBApprovalID As String
 
     Private Sub RetrieveMessagesSince(dateFrom As Date)
-        Dim intNoOfDays As Integer = txtNumberOfDays.Text
+        Dim intNoOfDays As Integer
+        If Not Integer.TryParse(txtNumberOfDays.Text, intNoOfDays) Then intNoOfDays = 0
 
         If intNoOfDays >= 0 Then
 
@@ -58,7 +59,8 @@ Public Class frmRetrieveMessages
     Private Sub butRetrieveMessages_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles butRetrieveMessages.Click
 
 
-        Dim intNoOfDays As Integer = txtNumberOfDays.Text
+        Dim intNoOfDays As Integer
+        If Not Integer.TryParse(txtNumberOfDays.Text, intNoOfDays) Then intNoOfDays = 0
 
         If intNoOfDays >= 0 Then
             Dim dtmDateofCoverage As Date = DateAdd(DateInterval.Day, -intNoOfDays, Today)
@@ -116,7 +118,7 @@ Public Class frmRetrieveMessages
         lvMessages.Items.Clear()
         Dim strSQL As String = "SELECT Format([Generated],'dd/mm/yyyy') AS GenDate, Source, MessageID, CCMSMessages.Type , Format([DateOfEffect],'dd/mm/yyyy') as DateEffected, Comments, " & _
         " ChildFirstName & ' ' & ChildLastName as ChildName   FROM CCMSMessages Left Join CCMSEnrolments on " & _
-        " (CCMSMessages.SourceID = CCMSEnrolments.FaCSIAEnrolmentID) Order by Generated Desc"
+        " (CCMSMessages.Source = 'Enrolment' and CCMSMessages.SourceID = CCMSEnrolments.FaCSIAEnrolmentID) Order by Generated Desc"
         clsDAC.oLVSix(lvMessages, strSQL, "TXT", "GenDate", "Source", "MessageID", "Type", "DateEffected", "Comments", "ChildName", gblConnectionString)
     End Sub
 
@@ -204,12 +206,12 @@ Public Class frmRetrieveMessages
 
         Try
 
-            datResult = ws.GetMessages("Select RegistrationNoLDC From KMCustomers Where CCMSLoginID = '" & Replace(clsCentreDetails.CCMSLoginID, "'", "''") & "'").Tables(0)
+            datResult = ws.GetMessages("Select RegistrationNoLDC, RegistrationNoBSC, RegistrationNoASC, RegistrationNoVAC From KMCustomers Where CCMSLoginID = '" & Replace(clsCentreDetails.CCMSLoginID, "'", "''") & "'").Tables(0)
 
             ws.Dispose()
             If datResult.Rows.Count > 0 Then
 
-                strSQL = "Update CentreDetails Set " & strSQL = strSQL & "  KM_RegoNoLDC = '" & datResult.Rows(0).Item("RegistrationNoLDC") & "'"
+                strSQL = "Update CentreDetails Set " & "  KM_RegoNoLDC = '" & datResult.Rows(0).Item("RegistrationNoLDC") & "'"
                 strSQL = strSQL & ", KM_RegoNoBSC = '" & datResult.Rows(0).Item("RegistrationNoBSC") & "'"
                 strSQL = strSQL & ", KM_RegoNoASC = '" & datResult.Rows(0).Item("RegistrationNoASC") & "'"
                 strSQL = strSQL & ", KM_RegoNoVAC = '" & datResult.Rows(0).Item("RegistrationNoVAC") & "'"
@@ -229,6 +231,8 @@ Public Class frmRetrieveMessages
         Catch Excep As Exception
 
             MsgBox(Excep.Message)
+        Finally
+            cnnDatabase.Dispose()
         End Try
     End Sub
 
@@ -241,18 +245,18 @@ Public Class frmRetrieveMessages
         centreGuid = CType(IIf((centreGuid.Trim.Length = 0), Guid.NewGuid.ToString, centreGuid), String)
 
         Dim strSQL As String = ("Insert into KMCustomers(")
-        strSQL += "CustomerGUID,Company,CentreType,CCBApprovalIDLDC,CCBApprovalIDBSC,CCBApprovalIDASC,CCBApprovalIDVAC,CCBApprovalIDOCC,CCBApprovalIDLDC )"
+        strSQL += "CustomerGUID,Company,CentreType,CCBApprovalIDLDC,CCBApprovalIDBSC,CCBApprovalIDASC,CCBApprovalIDVAC,CCBApprovalIDOCC,CCBApprovalIDFDC )"
 
         strSQL += " Values"
 
-        strSQL = strSQL + " ('" & clsCentreDetails.CentreGUID & "'"
+        strSQL = strSQL + " ('" & centreGuid & "'"
         strSQL = strSQL + " ,'" & clsCentreDetails.CentreName.ToString.Replace("'", "''") & "'"
-        strSQL = strSQL + " ,'" & clsCentreDetails.CentreType & "')"
-        strSQL = strSQL + " ,'" & clsCentreDetails.ServiceCCBApprovalIDLDC & "')"
-        strSQL = strSQL + " ,'" & clsCentreDetails.ServiceCCBApprovalIDBSC & "')"
-        strSQL = strSQL + " ,'" & clsCentreDetails.ServiceCCBApprovalIDASC & "')"
-        strSQL = strSQL + " ,'" & clsCentreDetails.ServiceCCBApprovalIDVAC & "')"
-        strSQL = strSQL + " ,'" & clsCentreDetails.ServiceCCBApprovalIDOCC & "')"
+        strSQL = strSQL + " ,'" & clsCentreDetails.CentreType & "'"
+        strSQL = strSQL + " ,'" & clsCentreDetails.ServiceCCBApprovalIDLDC & "'"
+        strSQL = strSQL + " ,'" & clsCentreDetails.ServiceCCBApprovalIDBSC & "'"
+        strSQL = strSQL + " ,'" & clsCentreDetails.ServiceCCBApprovalIDASC & "'"
+        strSQL = strSQL + " ,'" & clsCentreDetails.ServiceCCBApprovalIDVAC & "'"
+        strSQL = strSQL + " ,'" & clsCentreDetails.ServiceCCBApprovalIDOCC & "'"
         strSQL = strSQL + " ,'" & clsCentreDetails.ServiceCCBApprovalIDFDC & "')"
 
         strResult = ws.RunQuery(strSQL)
