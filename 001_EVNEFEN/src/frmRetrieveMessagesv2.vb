@@ -21,7 +21,7 @@ Public Class frmRetrieveMessagesv2
         sSQL = "SELECT Format([Generated],'dd/mm/yyyy') AS GenDate, Source, MessageID, CCMSMessages.Type , " & _
                                 "Format([DateOfEffect],'dd/mm/yyyy') as DateEffected, Comments, " & _
                                 " ChildFirstName & ' ' & ChildLastName as ChildName   FROM CCMSMessages " & _
-                                "Left Join CCMSEnrolments on  (CCMSMessages.SourceID = CCMSEnrolments.FaCSIAEnrolmentID) " & _
+                                "Left Join CCMSEnrolments on  (CCMSMessages.Source = 'Enrolment' and CCMSMessages.SourceID = CCMSEnrolments.FaCSIAEnrolmentID) " & _
                                 "Order by Generated Desc"
         clsDAC.oLVSix(lvMessages, sSQL, "TXT", "GenDate", "Source", "MessageID", "Type", "DateEffected", "Comments", "ChildName", gblConnectionString)
     End Sub
@@ -84,6 +84,9 @@ Public Class frmRetrieveMessagesv2
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            oOleDbConnection.Dispose()
+            ows.Dispose()
         End Try
     End Sub
     Private Sub UploadNewCentreDetails()
@@ -130,7 +133,7 @@ Public Class frmRetrieveMessagesv2
     End Sub
     Private Async Sub RetrieveMessagesSince(dateFrom As Date)
         Dim numOfDays As Integer
-        numOfDays = txtNumberOfDays.Text
+        If Not Integer.TryParse(txtNumberOfDays.Text, numOfDays) Then numOfDays = 0
         If numOfDays < 0 Then Exit Sub
         DateAdd(DateInterval.Day, -numOfDays, Today)
         Await ccmsOperations.RetrieveMessagesByDate(dateFrom, Today)
@@ -140,7 +143,7 @@ Public Class frmRetrieveMessagesv2
 
     Private Async Sub butRetrieveMessages_Click(sender As Object, e As EventArgs) Handles butRetrieveMessages.Click
         Dim numOfDays As Integer
-        numOfDays = txtNumberOfDays.Text
+        If Not Integer.TryParse(txtNumberOfDays.Text, numOfDays) Then numOfDays = 0
         If numOfDays < 0 Then Exit Sub
         DateAdd(DateInterval.Day, -numOfDays, Today)
         Await ccmsOperations.RetrieveMessages("Your Centre")
