@@ -39,6 +39,12 @@ Public Class frmSchools
 
         Dim dt As DataTable = ds.Tables("Classifications")
 
+        ' Len of an empty box is 0; "Abcd" (4 characters) passes, "Abc" is rejected.
+        If Len(txtDescription.Text) < 4 Then
+            MsgBox("Please enter a valid name greater than 4 characters")
+            Exit Sub
+        End If
+
         If selectedRow Is Nothing Then
             selectedRow = dt.NewRow()
             selectedRow("ClassificationsGuid") = Guid.NewGuid().ToString()
@@ -46,11 +52,6 @@ Public Class frmSchools
             selectedRow("Visible") = True
             dt.Rows.Add(selectedRow)
 
-        End If
-        ' Len of an empty box is 0; "Abcd" (4 characters) passes, "Abc" is rejected.
-        If Len(txtDescription.Text) < 4 Then
-            MsgBox("Please enter a valid name greater than 4 characters")
-            Exit Sub
         End If
 
         selectedRow("Code") = txtShortCode.Text
