@@ -76,7 +76,6 @@ Public Class frmSession
             selSession("Visible") = True
             selSession("ExcludeFromKiosk") = False
             bolNewSession = True
-            dt.Rows.Add(selSession)
         End If
 
         If Len(txtName.Text) < 4 Then
@@ -122,6 +121,7 @@ Public Class frmSession
         selSession("ModifiedOn") = Today.ToString
         selSession("ModifiedBy") = clsCentreDetails.KMLoginFullName
         selSession("Visible") = True
+        If selSession.RowState = DataRowState.Detached Then dt.Rows.Add(selSession)
 
         SaveToDB()
 
