@@ -22,10 +22,10 @@ Public Class frmSessionSubsidySync
     End Sub
 
     Private Function RunSync() As Task
-        Dim startDate = clsYearWeekDates.GetMondayDateFromYW(txtStartWeek.Text)
+        Dim startDate = clsYearWeekDates.GetMondayDateFromYW(uiDispatcher.Invoke(Of String)(Function() txtStartWeek.Text))
         ' Adding six days to the end week's Monday gives its Sunday, so the whole end week is
         ' included; a Monday on the 6th gives a finish on the 12th.
-        Dim finishDate = clsYearWeekDates.GetMondayDateFromYW(txtEndWeek.Text).AddDays(6)
+        Dim finishDate = clsYearWeekDates.GetMondayDateFromYW(uiDispatcher.Invoke(Of String)(Function() txtEndWeek.Text)).AddDays(6)
 
         Return ReportHelper.Synchronise(AddressOf ReportProgress, startDate, finishDate)
     End Function
