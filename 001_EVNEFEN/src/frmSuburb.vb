@@ -26,6 +26,10 @@ Public Class frmSuburb
     End Sub
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Dim dt As DataTable = ds.Tables("Classifications")
+        If Len(txtSuburb.Text) < 4 Then
+            MsgBox("Please enter a valid name greater than 4 characters")
+            Return
+        End If
         If selectedRow Is Nothing Then
             selectedRow = dt.NewRow
             ' A new row gets its own GUID key and the current centre, and starts visible.
@@ -33,10 +37,6 @@ Public Class frmSuburb
             selectedRow("CentreGuid") = clsCentreDetails.CentreGUID
             selectedRow("Visible") = True
             dt.Rows.Add(selectedRow)
-        End If
-        If Len(txtSuburb.Text) < 4 Then
-            MsgBox("Please enter a valid name greater than 4 characters")
-            Return
         End If
         selectedRow("Name") = Me.txtSuburb.Text
         selectedRow("Text1") = Me.txtState.Text
