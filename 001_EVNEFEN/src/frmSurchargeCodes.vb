@@ -30,17 +30,17 @@ Public Class frmSurchargeCodes
     End Sub
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Dim dt As DataTable = ds.Tables("Classifications")
+        ' Only the description is checked; the code and cost are saved as entered.
+        If Len(txtDescription.Text) < 4 Then
+            MsgBox("Please enter a valid name greater than 4 characters")
+            Return
+        End If
         If selectedRow Is Nothing Then
             selectedRow = dt.NewRow
             selectedRow("ClassificationsGuid") = Guid.NewGuid.ToString
             selectedRow("CentreGuid") = clsCentreDetails.CentreGUID
             selectedRow("Visible") = True
             dt.Rows.Add(selectedRow)
-        End If
-        ' Only the description is checked; the code and cost are saved as entered.
-        If Len(txtDescription.Text) < 4 Then
-            MsgBox("Please enter a valid name greater than 4 characters")
-            Return
         End If
         selectedRow("Code") = Me.txtShortCode.Text
         selectedRow("Name") = Me.txtDescription.Text
