@@ -207,11 +207,11 @@ Public Class frmSurchargesReportSelection
                 drSurchargeCreditType = ds.PaymentSummary.Select("PaymentType = '" & PaymentType & "'")
                 If drSurchargeCreditType.Length > 0 Then
                     If IsDBNull(drSurchargeCreditType(0).Item("Amount")) Then drSurchargeCreditType(0).Item("Amount") = 0
-                    drSurchargeCreditType(0).Item("Amount") = drSurchargeCreditType(0).Item("Amount") + row.Amount
+                    If Not row.IsAmountNull() Then drSurchargeCreditType(0).Item("Amount") = drSurchargeCreditType(0).Item("Amount") + row.Amount
                 Else
                     Dim PaymentSummaryRow As dsPaymentsReport.PaymentSummaryRow
                     PaymentSummaryRow = ds.PaymentSummary.NewPaymentSummaryRow
-                    PaymentSummaryRow.Amount = row.Amount
+                    If Not row.IsAmountNull() Then PaymentSummaryRow.Amount = row.Amount
                     PaymentSummaryRow.PaymentType = row.SurchargeCreditType.ToString
                     ds.PaymentSummary.AddPaymentSummaryRow(PaymentSummaryRow)
                 End If
@@ -219,7 +219,7 @@ Public Class frmSurchargesReportSelection
                 If rdoWeek.Checked Then
                     row.GroupField = "Week " & row.YearWeek
                 ElseIf rdoDate.Checked Then
-                    row.GroupField = "Date " & row.PayDate.ToString("dd\/MM\/yyyy")
+                    row.GroupField = "Date " & row.PayDate.ToString("yyyy\/MM\/dd")
                 End If
 
             End If
@@ -249,10 +249,10 @@ Public Class frmSurchargesReportSelection
             If drSurchargeCreditType.Length > 0 Then
                 If Not IsDBNull(drSurchargeCreditType(0).Item("IncludesGST")) Then
                     If CType(drSurchargeCreditType(0).Item("IncludesGST"), Boolean) Then
-                        ' Amount is divided by 1.1 and rounded to cents. For example, 110 gives
-                        ' 100.00 and a negated credit of 110 gives -100.00. When the
+                        ' Amount is divided by 11 and rounded to cents. For example, 110 gives
+                        ' 10.00 and a negated credit of 110 gives -10.00. When the
                         ' classification is missing or IncludesGST is null, GST is left as it was.
-                        row.GST = CDec(Math.Round(CDbl(row.Amount) / 1.1, 2))
+                        If Not row.IsAmountNull() Then row.GST = CDec(Math.Round(CDbl(row.Amount) / 11, 2))
                     End If
                 End If
             End If
@@ -261,12 +261,12 @@ Public Class frmSurchargesReportSelection
             Dim paymentTypeData() As DataRow = ds.PaymentSummary.Where(Function(row1) (String.Compare(String.Format("{0}", row1!PaymentType), row.SurchargeCreditType, StringComparison.OrdinalIgnoreCase) = 0)).ToArray
             If paymentTypeData.Length > 0 Then
                 If IsDBNull(paymentTypeData(0).Item("Amount")) Then paymentTypeData(0).Item("Amount") = 0
-                paymentTypeData(0).Item("Amount") = paymentTypeData(0).Item("Amount") + row.Amount
+                If Not row.IsAmountNull() Then paymentTypeData(0).Item("Amount") = paymentTypeData(0).Item("Amount") + row.Amount
 
             Else
                 Dim PaymentSummaryRow As dsPaymentsReport.PaymentSummaryRow
                 PaymentSummaryRow = ds.PaymentSummary.NewPaymentSummaryRow
-                PaymentSummaryRow.Amount = row.Amount
+                If Not row.IsAmountNull() Then PaymentSummaryRow.Amount = row.Amount
                 PaymentSummaryRow.PaymentType = row.SurchargeCreditType.ToString
                 ds.PaymentSummary.AddPaymentSummaryRow(PaymentSummaryRow)
 
