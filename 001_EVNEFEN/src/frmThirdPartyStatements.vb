@@ -130,7 +130,7 @@ Public Class frmThirdPartyStatements
         Dim daThirdPartyStatements As New OleDbDataAdapter(strSelect, gblConnectionString)
 
         daThirdPartyStatements.Fill(dtThirdPartyStatements)
-        Dim RunningBalanceId = 0
+        Dim RunningBalanceId As Decimal = 0
         Dim RunningBalanceGuid = ""
         For Each dr As DataRow In dtThirdPartyStatements.Rows
 
@@ -185,6 +185,7 @@ Public Class frmThirdPartyStatements
                 NewRw("ThirdPartyGuid") = dr("ThirdPartiesGuid")
                 NewRw("Organisation") = dr("Organisation")
                 NewRw("ThirdPartyContact") = dr("ThirdPartyContact")
+                NewRw("Email") = dr("Email")
                 NewRw("ChildrenGUID") = dr("ChildrenGUID")
                 NewRw("ChildsName") = dr("ChildsName")
                 NewRw("TransDate") = d1.AddDays(-1)
@@ -243,14 +244,23 @@ Public Class frmThirdPartyStatements
         Dim EmailError As Boolean = False
         If strAction = "PDF" Or strAction = "Email" Then
 
+            Dim DoneThirdParties As New HashSet(Of String)
             For Each dtrow As DataRow In dtThirdPartyStatements.Rows
+                If Not DoneThirdParties.Add($"{dtrow!ThirdPartyGuid}") Then Continue For
                 strPDFFileName = strPath & dtrow!Organisation & ".pdf"
+                ' Each statement holds only this third party's rows.
+                Dim dsParty As dsThirdPartyStatements = CType(dsClone.Copy(), dsThirdPartyStatements)
+                For Each PartyRow As DataRow In dsParty.dtThirdParties.Select()
+                    If $"{PartyRow!ThirdPartyGuid}" <> $"{dtrow!ThirdPartyGuid}" Then PartyRow.Delete()
+                Next
+                dsParty.AcceptChanges()
+                Rpt.SetDataSource(dsParty)
+                PrintToPDF(strPDFFileName)
                 If strAction = "Email" Then
                     ' check if email available and skip if not.
 
                     Dim emailAdd As String = $"{dtrow("Email")}"
                     emailAdd = Trim(emailAdd).ToLower
-                    PrintToPDF(strPDFFileName)
                     Try
 
                         ' The previous message is cleared before sending, so a successful send
