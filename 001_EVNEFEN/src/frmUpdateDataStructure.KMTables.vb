@@ -973,7 +973,7 @@ Partial Public Class frmUpdateDataStructure
             .AddField("MaximumHrsForSetting", "ISCaseHours", ColType.Text, False, 6, False, False, False)
             .AddField("DayHours", "ISCaseHours", ColType.Text, False, 10, False, False, False)
             .AddField("ServiceId", "ISCaseHours", ColType.Text, False, 50, False, False, False)
-            .AddField("ISCaseHoursGuid", "ISCaseHours", ColType.Text, False, 15, False, False, False)
+            .AddField("ISCaseHoursGuid", "ISCaseHours", ColType.Text, False, 50, False, False, False)
 
 
             .CreateTable("ISCasePaymentType")
@@ -1229,7 +1229,7 @@ Partial Public Class frmUpdateDataStructure
 
             .CreateTable("ReportSelection")
 
-            .AddField("ReportSelectionGuid", "ReportSelection", ColType.Text, False, 1, False, False, False)
+            .AddField("ReportSelectionGuid", "ReportSelection", ColType.Text, False, 50, False, False, False)
             .AddField("SelectedID", "ReportSelection", ColType.Long, False, 0, False, False, False)
 
             .CreateTable("SchoolTransport")
