@@ -197,7 +197,7 @@ Public Class frmEnrolmentsCancel
                     'EnrolmentID
                     Select Case lvItem.SubItems(12).Text 'To alter the Enrolment ID for Informal Enrolment
                         Case "Informal"
-                            success = EnrolmentsCancel(lvItem.SubItems(2).Text, txtCCBApprovalID.Text, NameOfTable)
+                            success = EnrolmentsCancel(txtCCBApprovalID.Text, lvItem.SubItems(2).Text, NameOfTable)
                             If success Then
                                 If success = blnEnrolment = True Then
                                     lvItem.BackColor = Color.LightGreen
@@ -207,7 +207,7 @@ Public Class frmEnrolmentsCancel
                             End If
                             txtReturnMessage.Text = gblEnrolmentReturnMessage
                         Case ""
-                            success = EnrolmentsCancel(lvItem.SubItems(2).Text, txtCCBApprovalID.Text, NameOfTable)
+                            success = EnrolmentsCancel(txtCCBApprovalID.Text, lvItem.SubItems(2).Text, NameOfTable)
                             If success Then
                                 If success = blnEnrolment = True Then
                                     lvItem.BackColor = Color.LightGreen
@@ -219,7 +219,7 @@ Public Class frmEnrolmentsCancel
                     End Select
 
                 Case "AMEP/Other", "Service SCCB"
-                    success = EnrolmentsCancel(lvItem.SubItems(2).Text, txtCCBApprovalID.Text, NameOfTable)
+                    success = EnrolmentsCancel(txtCCBApprovalID.Text, lvItem.SubItems(2).Text, NameOfTable)
                     If success Then
                         If success = blnEnrolment = True Then
                             lvItem.BackColor = Color.LightGreen

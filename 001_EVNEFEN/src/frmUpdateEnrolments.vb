@@ -118,6 +118,7 @@ Public Class frmUpdateEnrolments
 
 
         myConn = New OleDb.OleDbConnection(gblConnectionString)
+        Try
         oleDbDataAdpt = New OleDb.OleDbDataAdapter(DetailQuery, myConn)
         ' OLE DB ignores parameter names, so these must be added as Type then ServiceType to match
         ' the order of the ?s.
@@ -182,8 +183,10 @@ Public Class frmUpdateEnrolments
             lvEnrolments.Items.Add(lvi)
         Next
 
-        myConn.Close()
-        myConn.Dispose()
+        Finally
+            myConn.Close()
+            myConn.Dispose()
+        End Try
 
 
     End Sub
@@ -231,14 +234,14 @@ Public Class frmUpdateEnrolments
 
                         Case "Informal"
 
-                            bIsItOK = EnrolmentsCancel(lvi.SubItems(2).Text,
-                                                   txtCCBApprovalID.Text,
+                            bIsItOK = EnrolmentsCancel(txtCCBApprovalID.Text,
+                                                   lvi.SubItems(2).Text,
                                                     "CCMSEnrolments")
 
-                        Case ""
+                        Case Else
 
-                            bIsItOK = EnrolmentsCancel(lvi.SubItems(2).Text,
-                                                   txtCCBApprovalID.Text,
+                            bIsItOK = EnrolmentsCancel(txtCCBApprovalID.Text,
+                                                   lvi.SubItems(2).Text,
                                                     "CCMSEnrolments")
 
                     End Select
@@ -257,8 +260,8 @@ Public Class frmUpdateEnrolments
                     End If
 
                 Case "AMEP/Other", "Service SCCB"
-                    bIsItOK = EnrolmentsCancel(lvi.SubItems(2).Text,
-                                              txtCCBApprovalID.Text,
+                    bIsItOK = EnrolmentsCancel(txtCCBApprovalID.Text,
+                                              lvi.SubItems(2).Text,
                                                "CCMSEnrolments")
                     If bIsItOK = True Then
 
@@ -485,7 +488,8 @@ Public Class frmUpdateEnrolments
                 SelectedChildID,
                 SelectedFamilyID)) Then
 
-            i = 0
+            i = If(blnUpdateGuardianDOB Or blnUpdateGuardianCRN, 1, 0) + If(blnUpdateChildDOB Or blnUpdateChildCRN, 2, 0) +
+                If(chkUpdateStartDate.Checked, 4, 0) + If(chkUpdateEndDate.Checked, 8, 0) + If(chkClearEndDate.Checked, 16, 0)
 
             Select Case i
                 Case 1, 3, 5, 7, 9, 11, 13, 15
@@ -625,6 +629,7 @@ Public Class frmUpdateEnrolments
     ''' reset the end-date ticks.
     ''' </summary>
     Private Sub lvEnrolments_KeyUp(sender As Object, e As KeyEventArgs) Handles lvEnrolments.KeyUp
+        If lvEnrolments.SelectedItems.Count = 0 Then Exit Sub
         FillFormData()
     End Sub
 
@@ -721,7 +726,7 @@ Public Class frmUpdateEnrolments
             gblEnrolmentReturnMessage = ""
             bReadyToSend = True
 
-            If IsDBNull(formalEntry.SubItems(2).Text) Then
+            If Trim(formalEntry.SubItems(2).Text) = "" Then
                 gblEnrolmentReturnMessage = "Enrolment ID is Blank - Refresh From Government Computer"
                 bReadyToSend = False
             End If
@@ -737,19 +742,19 @@ Public Class frmUpdateEnrolments
                 bReadyToSend = False
             End If
 
-            If IsDBNull(formalEntry.SubItems(3).Text) Then
+            If Trim(formalEntry.SubItems(3).Text) = "" Then
                 gblEnrolmentReturnMessage = "Child CRN Missing"
                 bReadyToSend = False
             End If
 
-            If IsDBNull(formalEntry.SubItems(5).Text) Then
+            If Trim(formalEntry.SubItems(5).Text) = "" Then
 
                 gblEnrolmentReturnMessage = "Guardian CRN Missing"
                 bReadyToSend = False
             End If
 
             ' A row that fails a check ends the run, and rows after it are not sent.
-            If bReadyToSend = False Then Exit Sub
+            If bReadyToSend = False Then Exit For
 
             returnMessage = EnrolmentsFormalise(CLng(formalEntry.SubItems(21).Text),
                                                 "Formal",
