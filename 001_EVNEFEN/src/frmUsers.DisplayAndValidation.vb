@@ -141,16 +141,22 @@ Partial Public Class frmUsers
 
         If Not dr2.IsNull("IsContact") Then
             If dr2.Item("IsContact") = True Then chkIsContact.Checked = True Else chkIsContact.Checked = False
+        Else
+            chkIsContact.Checked = False
         End If
 
 
         If Not dr2.IsNull("IsKeyPersonnel") Then
             If dr2.Item("IsKeyPersonnel") = True Then chkKeyPerson.Checked = True Else chkKeyPerson.Checked = False
+        Else
+            chkKeyPerson.Checked = False
         End If
 
 
         If Not dr2.IsNull("IsAuthorisedPerson") Then
             If dr2.Item("IsAuthorisedPerson") = True Then chkAuthorisedPerson.Checked = True Else chkAuthorisedPerson.Checked = False
+        Else
+            chkAuthorisedPerson.Checked = False
         End If
 
         txtCCMSPersonnelId.Text = dr2("CCMSPersonnelId").ToString
@@ -275,6 +281,7 @@ Partial Public Class frmUsers
             If chkFamilyDetails.Checked Then
                 dr("Families") = True
             Else
+                dr("Families") = False
 
             End If
 
@@ -354,9 +361,12 @@ Partial Public Class frmUsers
                                                                  connection), OleDbDataReader)
                     While reader.Read
                         MsgBox("Username and Password Already In Use", , "Select a Different Login")
+                        reader.Close()
+                        connection.Dispose()
                         Exit Sub
                     End While
                     reader.Close()
+                    connection.Dispose()
                 End If
                 Try
                     Dim connection As System.Data.IDbConnection = Vars.gblDBConnector.GetDbConnection
@@ -364,6 +374,7 @@ Partial Public Class frmUsers
                     da.Update(ds)
                 Catch ex As Exception
                     MsgBox(ex.Message)
+                    Exit Sub
                 End Try
 
                 If blnIsAdd Then       ''add blank entry to dt
@@ -452,6 +463,7 @@ Partial Public Class frmUsers
 
         If txtAuthorisedPersonFirstname.Text.Contains("-") Then
             MsgBox("Invalid Charactor Found", , "Error in Firstname")
+            Exit Sub
 
         End If
         CCBApprovalInput.AuthorisedPersonFirstName = txtAuthorisedPersonFirstname.Text
@@ -587,7 +599,7 @@ Partial Public Class frmUsers
                             Exit Function
                         End If
 
-                        If txtPhoneNumber.ToString.Length = 0 Then
+                        If txtPhoneNumber.Text.Length = 0 Then
                             txtPhoneNumber.BackColor = ErrorColour()
                             txtPhoneNumber.Focus()
                             ValidateUserEntry = False
