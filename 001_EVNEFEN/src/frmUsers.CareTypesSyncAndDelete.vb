@@ -23,7 +23,7 @@ Partial Public Class frmUsers
             txtAuthorisedPersonFirstname.Clear()
             txtAuthorisedPersonLastname.Clear()
             txtAuthorisedPersonID.Clear()
-            lblUnAuthorisedMessage.Visible = False
+            lblUnAuthorisedMessage.Visible = True
 
         Else
             txtAuthorisedPersonFirstname.Text = clsCentreDetails.AuthorisedPersonnelFirstName
@@ -45,7 +45,7 @@ Partial Public Class frmUsers
             txtAuthorisedPersonFirstname.Clear()
             txtAuthorisedPersonLastname.Clear()
             txtAuthorisedPersonID.Clear()
-            lblUnAuthorisedMessage.Visible = False
+            lblUnAuthorisedMessage.Visible = True
 
 
         Else
@@ -160,6 +160,7 @@ Partial Public Class frmUsers
         cmd.CommandType = CommandType.Text
         cmd.CommandText = strSQL
         cmd.ExecuteNonQuery()
+        cmd.Connection.Dispose()
         cmd.Dispose()
         'Now resync.
         Dim objCCBApproval = New CCBApprovalInterface.FaCSIACCBApprovalInterface
@@ -233,7 +234,7 @@ Partial Public Class frmUsers
                     objApproval = objOutput.Approval
                     If IsNothing(objApproval) Then
                         MsgBox("No Records Found")
-                        Exit Sub
+                        Continue For
                     End If
 
                     ProgressBar1.Maximum = objApproval.ListOfAllPersonnel.Length
@@ -259,14 +260,14 @@ Partial Public Class frmUsers
                         dr = ds2.Tables("DownloadedUsers").NewRow
 
                         dr("StartDate") = objAllPersonnel.StartDate.ToShortDateString
-                        dr("EndDate") = objAllPersonnel.EndDate.ToShortDateString
+                        dr("EndDate") = DBNull.Value
 
                         dr("CCBApprovalID") = objApproval.CCBApprovalId
 
                         If Not objAllPersonnel.SPPersonnelId Is Nothing Then
                             dr("AuthorisedPersonId") = objAllPersonnel.SPPersonnelId
                         Else
-                            Dim strID As String = (tmpTOC & "_" & objAllPersonnel.FirstName & UCase(Mid(objAllPersonnel.FirstName, 1, 1)))
+                            Dim strID As String = (tmpTOC & "_" & objAllPersonnel.FirstName & UCase(Mid(objAllPersonnel.LastName, 1, 1)))
 
                             'CCMS Limits the Authorized PersonID to 20 Characters and runs a check on the NSWIS ID so we need to ensure that the Authorised PersonnelID is Unique
                             If strID.Length > 16 Then
@@ -383,7 +384,7 @@ Partial Public Class frmUsers
                                         Dim strLogin = objAllPersonnel.FirstName.Substring(0, 1)
                                         Dim strPassword = objAllPersonnel.LastName.Substring(0, 1)
                                         Dim dr2 As OleDb.OleDbDataReader
-                                        dr2 = gblDBConnector.GetDataReader("Select  *  From UserDetails Where Login  =  '" & objAllPersonnel.FirstName.Substring(0, 1).Replace("'", "''") & "' and Password1 = '" & objAllPersonnel.LastName.Substring(0, 1).Replace("'", "''") & "'", conn2)
+                                        dr2 = gblDBConnector.GetDataReader("Select  *  From UserDetails Where Login  Like  '" & objAllPersonnel.FirstName.Substring(0, 1).Replace("'", "''") & "%' and Password1 Like '" & objAllPersonnel.LastName.Substring(0, 1).Replace("'", "''") & "%'", conn2)
 
                                         Dim blnFound = False
                                         Dim intCnt = 1
@@ -393,6 +394,7 @@ Partial Public Class frmUsers
                                             intCnt += 1
 
                                         End While
+                                        dr2.Close()
                                         If blnFound Then
                                             strLogin += intCnt.ToString
                                             strPassword += intCnt.ToString
@@ -446,7 +448,10 @@ Partial Public Class frmUsers
 
 
                 'Update Approvals to the correct UserID
-                gblDBConnector.ExecuteNonQuery("Update Approvals_Users Set KMUserID = " & tmpKMUserID & " Where Lastname = '" & tmpLastname.ToString().Replace("'", "''") & "'")
+                Dim cmdKMUserID = gblDBConnector.GetCommand()
+                cmdKMUserID.CommandText = "Update Approvals_Users Set KMUserID = " & tmpKMUserID & " Where Lastname = '" & tmpLastname.ToString().Replace("'", "''") & "' and Firstname = ?"
+                cmdKMUserID.Parameters.Add(gblDBConnector.GetParameter("Firstname", tmpFirstname2))
+                gblDBConnector.ExecuteNonQuery(cmdKMUserID, Nothing)
 
 
             End If

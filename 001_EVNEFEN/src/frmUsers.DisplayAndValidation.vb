@@ -675,7 +675,7 @@ Partial Public Class frmUsers
             txtAuthorisedPersonFirstname.Clear()
             txtAuthorisedPersonLastname.Clear()
             txtAuthorisedPersonID.Clear()
-            lblUnAuthorisedMessage.Visible = False
+            lblUnAuthorisedMessage.Visible = True
 
         Else
             txtAuthorisedPersonFirstname.Text = clsCentreDetails.AuthorisedPersonnelFirstName
