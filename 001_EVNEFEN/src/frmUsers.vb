@@ -179,12 +179,12 @@ Partial Public Class frmUsers
         Dim msg As String = Nothing
         ' Only this exact returned text clears the fields. Any other result, including other
         ' messages, fills them from clsCentreDetails. The msg output is not read, and the
-        ' unauthorised label is hidden either way.
+        ' unauthorised label is shown only when that text is returned.
         If modCCMS.SetAuthorisedPersonDetails(SelectedCCBApprovalID, msg) = "Current User not Authorised Yet" Then
             Me.txtAuthorisedPersonFirstname.Clear()
             Me.txtAuthorisedPersonLastname.Clear()
             Me.txtAuthorisedPersonID.Clear()
-            Me.lblUnAuthorisedMessage.Visible = False
+            Me.lblUnAuthorisedMessage.Visible = True
         Else
             Me.txtAuthorisedPersonFirstname.Text = clsCentreDetails.AuthorisedPersonnelFirstName
             Me.txtAuthorisedPersonLastname.Text = clsCentreDetails.AuthorisedPersonnelLastName
