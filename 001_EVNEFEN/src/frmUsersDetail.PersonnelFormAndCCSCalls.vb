@@ -268,7 +268,7 @@ Partial Public Class frmUsersDetail
                     .EndDate = endDate
                     }
                     If (action = "03") Then
-                        personnelRole.EndDate = DateTimeUtils.Max(personnelRole.EndDate, personnelRole.StartDate, Date.Today.AddDays(1))
+                        personnelRole.EndDate = DateTimeUtils.Max(If(endDate = Date.MaxValue, Date.MinValue, endDate), personnelRole.StartDate, Date.Today.AddDays(1))
                     End If
 
                     otherPersonnelRoles.Add(personnelRole)
@@ -356,6 +356,7 @@ Partial Public Class frmUsersDetail
         'Roles Section
         Dim providerServiceRoles = New List(Of PersonnelRole)
         Dim otherPersonnelRoles = New List(Of PersonnelRole)
+        gdUserRoles.UpdateData()
         Dim modifiedRolesTable As DataTable = GetDataTableChanges(gdUserRoles.DataSource)
         If modifiedRolesTable IsNot Nothing Then
 
