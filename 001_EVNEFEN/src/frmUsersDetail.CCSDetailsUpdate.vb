@@ -59,7 +59,7 @@ Partial Public Class frmUsersDetail
                 selectedRow("CCSFirstname") = txtFirstName.Text
                 selectedRow("CCSMiddlename") = txtMiddleName.Text
                 selectedRow("CCSLastname") = txtLastName.Text
-                selectedRow("CCSDateOfBirth") = dtpUserDateOfBirth.Value
+                selectedRow("CCSDateOfBirth") = If(dtpUserDateOfBirth.Value = dtpUserDateOfBirth.MinDate, DBNull.Value, dtpUserDateOfBirth.Value)
                 selectedRow("CCSRoles") = strUserRole
                 selectedRow("ContactPhone") = txtPhoneNumber.Text
                 selectedRow("ContactMobile") = DBNull.Value
