@@ -66,8 +66,8 @@ Public Class frmUtilisation
 
             Dim strSQLFamilies As String
 
-            Dim strStartDate As Date = txtFromDate.Text
-            Dim strEndDate As Date = txtToDate.Text
+            Dim strStartDate As Date = DateTimeUtils.ParseFormattedDateOrDefault(txtFromDate.Text, DateTime.MinValue, New String() {"dd/MM/yyyy"})
+            Dim strEndDate As Date = DateTimeUtils.ParseFormattedDateOrDefault(txtToDate.Text, DateTime.MinValue, New String() {"dd/MM/yyyy"})
 
             Dim TransactionsTable As String = GetTransactionTable()
 
