@@ -604,8 +604,12 @@ Public Class frmVaccancies
             cmd.CommandText = "Delete from VacancyHeader where ApprovalID = ? and YearWeek = ?"
             cmd.ExecuteNonQuery()
 
-            ' Rows still in Added state from LoadDefault or btnLastWeek are inserted, including
-            ' days with no vacancies.
+            ' The stored rows were removed above, so every grid row is marked Added and the whole
+            ' week is inserted, including days with no vacancies.
+            VacancyDS.Tables("Vacancy").AcceptChanges()
+            For Each vr As DataRow In VacancyDS.Tables("Vacancy").Rows
+                vr.SetAdded()
+            Next
             da.Update(VacancyDS.Tables("Vacancy"))
             da2.Update(VacancyDS.Tables("VacancyHeader"))
 
