@@ -129,8 +129,8 @@ Public Class frmVerifcationForm
         ' example, O'Brien becomes 'O''Brien'.
         crtVerifcationForm.DataDefinition.FormulaFields("txtReportHeader").Text = "'" & txtReportHeading.Text.Replace("'", "''") & "'"
         crtVerifcationForm.DataDefinition.FormulaFields("txtReportFooter").Text = "'" & txtReportFootNote.Text.Replace("'", "''") & "'"
-        crtVerifcationForm.DataDefinition.FormulaFields("CentreAddress").Text = "'" & clsCentreDetails.Street & "  " & clsCentreDetails.Suburb & "  " & clsCentreDetails.State & "  " & clsCentreDetails.PostCode & "'"
-        crtVerifcationForm.DataDefinition.FormulaFields("PhoneFaxEmail").Text = "' Ph: " & clsCentreDetails.Phone & "    Fax: " & clsCentreDetails.Fax & "   Email: " & clsCentreDetails.EmailAddress & "'"
+        crtVerifcationForm.DataDefinition.FormulaFields("CentreAddress").Text = "'" & (clsCentreDetails.Street & "  " & clsCentreDetails.Suburb & "  " & clsCentreDetails.State & "  " & clsCentreDetails.PostCode).Replace("'", "''") & "'"
+        crtVerifcationForm.DataDefinition.FormulaFields("PhoneFaxEmail").Text = "'" & (" Ph: " & clsCentreDetails.Phone & "    Fax: " & clsCentreDetails.Fax & "   Email: " & clsCentreDetails.EmailAddress).Replace("'", "''") & "'"
         crtVerifcationForm.DataDefinition.FormulaFields("txtNoteForChanges").Text = "'" & txtNoteForChanges.Text.Replace("'", "''") & "'"
 
 
