@@ -134,6 +134,9 @@ Public Class frmWaitingListChildren
                 Try
 
                     Dim waitingListChildGuid As String
+                    If Len(Trim(txtDOB.Text)) > 0 AndAlso Not IsDate(Trim(txtDOB.Text)) Then
+                        Throw New Exception("Date of birth looks a bit odd, dont forget to correct it.")
+                    End If
                     ' The placeholder has no guid and is still Unchanged. SetAdded makes the
                     ' adapter insert it instead of skipping it.
                     If String.IsNullOrEmpty($"{dr("WaitingListPendingChildrenGuid")}") AndAlso dr.RowState = DataRowState.Unchanged Then
