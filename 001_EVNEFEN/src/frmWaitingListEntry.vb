@@ -19,6 +19,7 @@ Public Class frmWaitingListEntry
     Dim dtNewPriority As DataRow
     Private UserOption As String
     Private WasCalledFrom As String
+    Private ChildDetailsSaved As Boolean
 
     ''' <summary>
     ''' Opens the dialog for one child. CalledFrom is "CalledFromWaitingList",
@@ -138,7 +139,9 @@ Public Class frmWaitingListEntry
 
         ' Save sets DialogResult to OK, which closes the modal dialog and is what the caller gets
         ' back.
-        Return child.ShowDialog()
+        Dim result As DialogResult = child.ShowDialog()
+        child.Dispose()
+        Return result
     End Function
     Private Sub frmWaitingListEntry_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
@@ -339,6 +342,9 @@ Public Class frmWaitingListEntry
     Private Sub butSave_Click(sender As Object, e As EventArgs) Handles butSave.Click
         Dim Connection As IDbConnection
         SaveChildDetails()
+        If Not ChildDetailsSaved Then
+            Exit Sub
+        End If
 
         If IsNothing(dtWaitingListDays) Then
             Exit Sub
@@ -465,6 +471,9 @@ Public Class frmWaitingListEntry
             If dt.Rows.Count > 0 Then
                 Dim dtDate As Date = Nothing
                 Dim dr As DataRow = dt.Select.FirstOrDefault()
+                txtDateApplied.Text = ""
+                txtDateRequired.Text = ""
+                cmbPriority.SelectedIndex = -1
                 ' Fields fill in order: the required date only when the applied date is present,
                 ' and the priority only when both are. Only then are the buttons and grid enabled
                 ' here.
@@ -524,6 +533,7 @@ Public Class frmWaitingListEntry
     End Sub
 
     Private Sub SaveChildDetails()
+        ChildDetailsSaved = False
 
         If UserOption = "Add" Then
             If Not String.IsNullOrEmpty(cmbChild.SelectedValue) Then
@@ -573,6 +583,7 @@ Public Class frmWaitingListEntry
 
         ' SelectedChildGuid is taken from the combo again, also when modifying.
         SelectedChildGuid = cmbChild.SelectedValue
+        ChildDetailsSaved = True
         Panel4.Enabled = True
         grdDaysRequired.Enabled = True
     End Sub
