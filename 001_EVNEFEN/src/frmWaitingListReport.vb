@@ -44,7 +44,8 @@ Public Class frmWaitingListReport
             mClassGuids &= "'" & Convert.ToString(drwViews.Item("ClassificationsGUID")).Replace("'", "''") & "',"
         Next
         mClassGuids = mClassGuids.TrimEnd(",")
-        ' Expects at least one selected class, or the IN list is empty.
+        ' Nothing is printed when no class is selected, as the IN list would be empty.
+        If mClassGuids = "" Then Exit Sub
         mWhereClause &= " ClassGuid in (" & mClassGuids & ")"
 
 
@@ -145,10 +146,13 @@ Public Class frmWaitingListReport
         If chkPending.Checked Then
             'Create SQL Statement To retrieve Pending Children on Waiting List
             If rdoDateApplied.Checked Then
-                ' Any choice other than Date Applied orders pending children by priority name. The
-                ' caption then describes this last ordering.
+                ' Priority ordering sorts pending children by priority name. The caption then
+                ' describes this last ordering.
                 mOrderBy = " ORDER BY WaitingListPendingChildren.DateApplied "
                 mOrderByText = "Order By Date Applied"
+            ElseIf rdoDateRequired.Checked Then
+                mOrderBy = " ORDER BY WaitingListPendingChildren.DateRequired "
+                mOrderByText = "Order By Date Required"
             Else
 
                 mOrderBy = " ORDER BY Classifications.Name "
