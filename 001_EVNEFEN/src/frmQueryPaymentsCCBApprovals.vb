@@ -800,7 +800,7 @@ Public Class frmQueryPaymentsCCBApprovals
                                             CreditAmount = PaymentCCBAmount
                                             TransDescription = "Weekly CCB"
 
-                                        Case "SCCB"
+                                        Case "SCCB", "SCCB Service Level"
                                             TOC = 5
                                             rcd1 = 1
                                             CreditAmount = DecCheck(IDReader("SumOfGSTExclusiveAmount"))

@@ -128,7 +128,7 @@ Module modAccounts
             drCCBSummary1("CCBPercentage") = 0
             drCCBSummary1("PartTimeLoading") = 0
 
-            drCCBSummary1("AmountDue") = DecCheck(drCCBSummary1("WeeklyFee")) + DecCheck(drCCBSummary1("SurchargesCCBYes")) + DecCheck(drCCBSummary1("SurchargesCCBNo")) + DecCheck(drCCBSummary1("ExcursionsCCBYes")) + DecCheck(drCCBSummary1("CreditsCCBYes"))  ' CCBandJet
+            drCCBSummary1("AmountDue") = DecCheck(drCCBSummary1("WeeklyFee")) + DecCheck(drCCBSummary1("SurchargesCCBYes")) + DecCheck(drCCBSummary1("SurchargesCCBNo")) + DecCheck(drCCBSummary1("ExcursionsCCBYes")) + DecCheck(drCCBSummary1("CreditsCCBYes")) + DecCheck(drCCBSummary1("CreditsCCBNo"))  ' CCBandJet
             drCCBSummary1("AmountDueBSC") = DecCheck(drCCBSummary1("WeeklyFeeBSC")) + DecCheck(drCCBSummary1("SurchargesCCBYesBSC")) + DecCheck(drCCBSummary1("SurchargesCCBNoBSC")) + DecCheck(drCCBSummary1("ExcursionsCCBYesBSC")) + DecCheck(drCCBSummary1("CreditsCCBYesBSC")) + DecCheck(drCCBSummary1("CreditsCCBNoBSC"))
             drCCBSummary1("AmountDueASC") = DecCheck(drCCBSummary1("WeeklyFeeASC")) + DecCheck(drCCBSummary1("SurchargesCCBYesASC")) + DecCheck(drCCBSummary1("SurchargesCCBNoASC")) + DecCheck(drCCBSummary1("ExcursionsCCBYesASC")) + DecCheck(drCCBSummary1("CreditsCCBYesASC")) + DecCheck(drCCBSummary1("CreditsCCBNoASC"))
             drCCBSummary1("AmountDueVac") = DecCheck(drCCBSummary1("WeeklyFeeVac")) + DecCheck(drCCBSummary1("SurchargesCCBYesVAC")) + DecCheck(drCCBSummary1("SurchargesCCBNoVAC")) + DecCheck(drCCBSummary1("ExcursionsCCBYesVac")) + DecCheck(drCCBSummary1("CreditsCCBYesVAC")) + DecCheck(drCCBSummary1("CreditsCCBNoVAC"))
@@ -1092,7 +1092,7 @@ Module modAccounts
                     Case "CCB Fee Reduction"
                         CCBWeek += DecCheck(dbReader("Amt"))
 
-                    Case "SCCB"
+                    Case "SCCB", "SCCB Service Level"
                         CCBSpecialWeek += DecCheck(dbReader("Amt"))
 
                     Case "JETCCFA"
@@ -1136,7 +1136,7 @@ Module modAccounts
             ' AmountDue 100. The amounts are written into the SQL text; only YearWeek is a
             ' parameter. A Null in any of the fee, surcharge, excursion or credit columns makes
             ' AmountDue Null.
-            strSql = "Update CCBSummary Set  CCBAmount" & suffix & "=" & CCBWeek & " ,CCBSpecial" & suffix & "=" & CCBSpecialWeek & " ,JetAmount" & suffix & "=" & CCBJetWeek & " ,AmountDue" & suffix & "= WeeklyFee" & suffix & " + Surcharges" & suffix & " + Excursions" & suffix & " - Credits" & suffix & " - " & CCBWeek & " - " & CCBJetWeek & " - " & CCBSpecialWeek & " ,CCMSPaymentReceived" & suffix & "= -1 ,CCRAmount" & suffix & "=" & CCRWeek & " where ChildID = " & childID & " and YearWeek = ?"
+            strSql = "Update CCBSummary Set  CCBAmount" & suffix & "=" & CCBWeek & " ,CCBSpecial" & suffix & "=" & CCBSpecialWeek & " ,JetAmount" & suffix & "=" & CCBJetWeek & " ,AmountDue" & suffix & "= WeeklyFee" & suffix & " + Surcharges" & suffix & " + Excursions" & suffix & " - Credits" & suffix & " - " & CCBWeek & " - " & CCBJetWeek & " - " & CCBSpecialWeek & " - " & CCRWeek & " ,CCMSPaymentReceived" & suffix & "= -1 ,CCRAmount" & suffix & "=" & CCRWeek & " where ChildID = " & childID & " and YearWeek = ?"
 
 
             Dim dbCmd As New OleDbCommand(strSql, dbCon)
@@ -1188,11 +1188,14 @@ Module modAccounts
         dbComm.Parameters.AddWithValue("@AttendanceID", AttendanceID)
 
 
-        dbCon.Open()
+        Try
+            dbCon.Open()
 
-        dbComm.ExecuteNonQuery()
+            dbComm.ExecuteNonQuery()
 
-        dbCon.Close()
+        Finally
+            dbCon.Close()
+        End Try
         dbCon = Nothing
 
         UpdateTransactionsFeeRelief(ChildID, FamilyID, YearWeekNo, CCBApprovalID, EOWDate, AttendanceID, EnrolmentID)
