@@ -168,17 +168,17 @@ Partial Module modCCBCalc
 
             If intTransCount = 1 Then
 
-                ' Only the hh:mm text is compared, so seconds and the date part of Arrival and
+                ' Only the HH:mm text is compared, so seconds and the date part of Arrival and
                 ' Departure are ignored.
-                If Format(drDailyTransactions.Item("Arrival"), "hh:mm") <> Format(datFirstSessionStartTime, "hh:mm") Then blnMatchFoundonTransRecord = False
+                If Format(drDailyTransactions.Item("Arrival"), "HH:mm") <> Format(datFirstSessionStartTime, "HH:mm") Then blnMatchFoundonTransRecord = False
 
-                If Format(drDailyTransactions.Item("Departure"), "hh:mm") <> Format(datFinalSessionEndTime, "hh:mm") Then blnMatchFoundonTransRecord = False
+                If Format(drDailyTransactions.Item("Departure"), "HH:mm") <> Format(datFinalSessionEndTime, "HH:mm") Then blnMatchFoundonTransRecord = False
 
             Else
 
-                If Format(drDailyTransactions.Item("Arrival"), "hh:mm") <> Format(datSessionStartTime, "hh:mm") Then blnMatchFoundonTransRecord = False
+                If Format(drDailyTransactions.Item("Arrival"), "HH:mm") <> Format(datSessionStartTime, "HH:mm") Then blnMatchFoundonTransRecord = False
 
-                If Format(drDailyTransactions.Item("Departure"), "hh:mm") <> Format(datSessionEndTime, "hh:mm") Then blnMatchFoundonTransRecord = False
+                If Format(drDailyTransactions.Item("Departure"), "HH:mm") <> Format(datSessionEndTime, "HH:mm") Then blnMatchFoundonTransRecord = False
 
             End If
 
@@ -204,19 +204,20 @@ Partial Module modCCBCalc
             Exit Sub
         End If
 
-        ' Only the last row read is deleted, and any error is swallowed. With a count above 1,
+        ' Only the last row read is deleted, and any error is reported. With a count above 1,
         ' neither the update nor the insert below runs in this call.
         If intTransCount > 1 Then
 
             Try
-                Dim sqlTransCnn As New OleDb.OleDbConnection(gblConnectionString)
-                Dim sqlTransCmd As New OleDb.OleDbCommand("Delete From Transactions where ID = " & lngTransactionID, sqlTransCnn)
-                sqlTransCnn.Open()
-                sqlTransCmd.ExecuteNonQuery()
-                sqlTransCnn.Close()
+                Using sqlTransCnn As New OleDb.OleDbConnection(gblConnectionString)
+                    Dim sqlTransCmd As New OleDb.OleDbCommand("Delete From Transactions where ID = " & lngTransactionID, sqlTransCnn)
+                    sqlTransCnn.Open()
+                    sqlTransCmd.ExecuteNonQuery()
+                    sqlTransCnn.Close()
+                End Using
 
             Catch ex As Exception
-
+                MsgBox("Deleting Transaction Record While Checking Data Against Session Details", MsgBoxStyle.OkOnly, "Delete Failed")
             End Try
 
         End If
@@ -244,6 +245,7 @@ Partial Module modCCBCalc
                             "Hours = " & intSessionHours & ", " & _
                             "EnrolmentID = '" & Replace(strFaCSIAEnrolmentID, "'", "''") & "', " & _
                             "AttendanceID = '" & Replace(strFaCSIAAttendanceID, "'", "''") & "', " & _
+                            "SessionType = '" & Replace(strSessionType, "'", "''") & "', " & _
                             "TransDate = " & SqlDate(datSessionDate) & ", " & _
                             "Arrival = '" & datFirstSessionStartTime & "', " & _
                             "Departure = '" & datFinalSessionEndTime & "', " & _
@@ -257,8 +259,8 @@ Partial Module modCCBCalc
                     cnBookingsCheckCmd.ExecuteNonQuery()
 
                 Catch ex As Exception
-                    ' This is the only failure in this method that is reported to the user. The
-                    ' delete and insert failures are swallowed.
+                    ' This failure is reported to the user, as are the delete and insert
+                    ' failures.
                     MsgBox("Updating Transaction Record While Checking Data Against Session Details", MsgBoxStyle.OkOnly, "Update Failed")
                 End Try
 
@@ -337,13 +339,16 @@ Partial Module modCCBCalc
 
 
                 cnNewTrans.Open()
-                Dim cnNewTransCmd As New OleDb.OleDbCommand(strNewTransInsertSQL, cnNewTrans)
-                cnNewTransCmd.ExecuteNonQuery()
-                cnNewTrans.Close()
+                Try
+                    Dim cnNewTransCmd As New OleDb.OleDbCommand(strNewTransInsertSQL, cnNewTrans)
+                    cnNewTransCmd.ExecuteNonQuery()
+                Finally
+                    cnNewTrans.Close()
+                End Try
 
 
             Catch ex As Exception
-
+                MsgBox("Inserting Transaction Record While Checking Data Against Session Details", MsgBoxStyle.OkOnly, "Insert Failed")
 
             End Try
 
