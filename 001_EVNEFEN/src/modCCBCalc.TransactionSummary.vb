@@ -22,6 +22,7 @@ Partial Module modCCBCalc
         '
         Dim DeleteEntryID As Long = 0
         Dim DeleteEntryType As Long = 0
+        Dim DeleteEntries As New List(Of KeyValuePair(Of Long, Long))
 
         Dim DT As DataTable
         Dim TOC As String = ""
@@ -125,6 +126,8 @@ Partial Module modCCBCalc
         For Each TranRow As DataRow In DT.Rows
             If IsDBNull(TranRow("TOC")) = False Then
                 TOC = TranRow("TOC").ToString
+            Else
+                TOC = ""
             End If
 
             Select Case TOC
@@ -276,7 +279,6 @@ Partial Module modCCBCalc
                                             Else
                                                 SummaryRecord("WeeklyHours") += DecCheck(TranRow("Hours"))
                                                 SummaryRecord("WeeklyFee") += DecCheck(TranRow("Amount"))
-                                                SummaryRecord("KFundingSchemeHours") = 0
                                             End If
                                             If IsDBNull(TranRow("Jet")) = False AndAlso TranRow("Jet") = True Then
                                                 SummaryRecord("JetFees") += DecCheck(TranRow("Amount"))
@@ -425,8 +427,14 @@ Partial Module modCCBCalc
                 ' row adds nothing to the totals.
                 MsgBox("No Entry Type Recorded", MsgBoxStyle.OkOnly, "Child ID = " & inChildID & "  Week No = '" & inYearWeek & "'")
             End If
+            If DeleteEntryID > 0 AndAlso Not DeleteEntries.Contains(New KeyValuePair(Of Long, Long)(DeleteEntryID, DeleteEntryType)) Then
+                DeleteEntries.Add(New KeyValuePair(Of Long, Long)(DeleteEntryID, DeleteEntryType))
+            End If
         Next
         ' The deletion waits until all rows have been read, and runs only for a positive EntryID.
+        For Each DeleteEntry As KeyValuePair(Of Long, Long) In DeleteEntries
+            DeleteEntryID = DeleteEntry.Key
+            DeleteEntryType = DeleteEntry.Value
         If DeleteEntryID > 0 Then
             ' This deletes by EntryID and type only, so every row of that entry goes, in any week
             ' and for any child. The type is the literal code set in the branch that marked the
@@ -435,5 +443,6 @@ Partial Module modCCBCalc
             DeleteEntryID = 0
             DeleteEntryType = 0
         End If
+        Next
     End Sub
 End Module
