@@ -72,8 +72,8 @@ Partial Module modCCBCalc
                         ' This multiplier scales only the main session and the JET amounts, not
                         ' the BSC, ASC or VAC subsidy. For example, 10 hours count as 13.333.
                         CH = 1.3333
-                        If MinHours > 37.5 Then
-                            MinHours = 37.5
+                        If MaxHours > 37.5 Then
+                            MaxHours = 37.5
                         End If
                     Else
                         CH = 1
@@ -197,8 +197,8 @@ Partial Module modCCBCalc
                         End If
                         If JetFee < 0 Then
                             JetFee = 0
-                        ElseIf JetFee > WF - WFB Then
-                            JetFee = WF - WFB
+                        ElseIf JetFee > Math.Max(WF - WFB, 0D) Then
+                            JetFee = Math.Max(WF - WFB, 0D)
                         End If
                     End If
 
@@ -222,8 +222,8 @@ Partial Module modCCBCalc
                         End If
                         If JetFee < 0 Then
                             JetFee = 0
-                        ElseIf JetFee > WFBSC - WFBBSC Then
-                            JetFee = WFBSC - WFBBSC
+                        ElseIf JetFee > Math.Max(WFBSC - WFBBSC, 0D) Then
+                            JetFee = Math.Max(WFBSC - WFBBSC, 0D)
                         End If
                     End If
 
@@ -243,8 +243,8 @@ Partial Module modCCBCalc
                         End If
                         If JetFee < 0 Then
                             JetFee = 0
-                        ElseIf JetFee > WFASC - WFBASC Then
-                            JetFee = WFASC - WFBASC
+                        ElseIf JetFee > Math.Max(WFASC - WFBASC, 0D) Then
+                            JetFee = Math.Max(WFASC - WFBASC, 0D)
                         End If
                     End If
 
@@ -264,8 +264,8 @@ Partial Module modCCBCalc
                         End If
                         If JetFee < 0 Then
                             JetFee = 0
-                        ElseIf JetFee > WFVAC - WFBVAC Then
-                            JetFee = WFVAC - WFBVAC
+                        ElseIf JetFee > Math.Max(WFVAC - WFBVAC, 0D) Then
+                            JetFee = Math.Max(WFVAC - WFBVAC, 0D)
                         End If
                     End If
 
@@ -312,7 +312,7 @@ Partial Module modCCBCalc
                         If Math.Round(CCRAmount, 5) - Math.Round(CCRAmount, 2) Then
                             ' Any remainder below a cent, measured to 5 places, is pushed up. For
                             ' example, 42.123 becomes 42.13.
-                            CCRAmount = Math.Round(CCRAmount + 0.01, 2)
+                            CCRAmount = Math.Ceiling(CCRAmount * 100) / 100
                         End If
 
                         CCRDG = (SummaryRecord!WeeklyFeeBSC + SummaryRecord!SurchargesCCBYesBSC - SummaryRecord!CreditsCCBYesBSC - SummaryRecord!CCBAmountBSC - SummaryRecord!JetAmountBSC)
@@ -320,7 +320,7 @@ Partial Module modCCBCalc
 
                         '/* Over drive */
                         If Math.Round(CCRAmountBSC, 5) - Math.Round(CCRAmountBSC, 2) Then
-                            CCRAmountBSC = Math.Round(CCRAmountBSC + 0.01, 2)
+                            CCRAmountBSC = Math.Ceiling(CCRAmountBSC * 100) / 100
                         End If
 
                         CCRDG = (SummaryRecord!WeeklyFeeASC + SummaryRecord!SurchargesCCBYesASC - SummaryRecord!CreditsCCBYesASC - SummaryRecord!CCBAmountASC - SummaryRecord!JetAmountASC)
@@ -328,7 +328,7 @@ Partial Module modCCBCalc
 
                         '/* Over drive */
                         If Math.Round(CCRAmountASC, 5) - Math.Round(CCRAmountASC, 2) Then
-                            CCRAmountASC = Math.Round(CCRAmountASC + 0.01, 2)
+                            CCRAmountASC = Math.Ceiling(CCRAmountASC * 100) / 100
                         End If
 
                         CCRDG = (SummaryRecord!WeeklyFeeVAC + SummaryRecord!SurchargesCCBYesVAC - SummaryRecord!CreditsCCBYesVAC - SummaryRecord!CCBAmountVAC - SummaryRecord!JetAmountVAC)
@@ -336,7 +336,7 @@ Partial Module modCCBCalc
 
                         '/*Over drive */
                         If Math.Round(CCRAmountVAC, 5) - Math.Round(CCRAmountVAC, 2) Then
-                            CCRAmountVAC = Math.Round(CCRAmountVAC + 0.01, 2)
+                            CCRAmountVAC = Math.Ceiling(CCRAmountVAC * 100) / 100
                         End If
 
                         ' OK so now we know the original whole value and we know the value to "round down to" (assuming rounding the extra bit is needed)
