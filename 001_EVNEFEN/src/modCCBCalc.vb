@@ -48,6 +48,7 @@ Partial Module modCCBCalc
                 GetEstimatedValues.AttendanceIDASC = ""
                 GetEstimatedValues.AttendanceIDVAC = ""
             End If
+            dr2.Close()
         Else
             GetEstimatedValues.CCBPerentage = DecCheck(cdr("CCBPercentage"))
             GetEstimatedValues.MaxEligleHours = DecCheck(cdr("NominatedCCBHours"))
@@ -66,6 +67,8 @@ Partial Module modCCBCalc
             GetEstimatedValues.AttendanceIDVAC = dbNullCheck(cdr("AttendanceIDVAC"))
 
         End If
+        cdr.Close()
+        cn.Close()
     End Function
 
     Public Sub CheckForMissingCCBSummaryRows(ChildID As Long)
@@ -106,7 +109,7 @@ Partial Module modCCBCalc
                             ' The lookup runs against the table that grows in this loop. A week
                             ' listed twice with different FamilyIDs therefore gets only one new
                             ' row, carrying the first FamilyID met.
-                            If oDataSet.Tables("Summary").Select("YearWeek = " & oRow("YearWeek")).Length = 0 Then
+                            If oDataSet.Tables("Summary").Select("YearWeek = '" & Replace(oRow("YearWeek").ToString, "'", "''") & "'").Length = 0 Then
                                 Dim dr As DataRow = oDataSet.Tables("Summary").NewRow
                                 dr("YearWeek") = oRow("YearWeek").ToString
                                 dr("ChildID") = oRow("ChildID").ToString
@@ -239,6 +242,8 @@ Partial Module modCCBCalc
                     CCBApprovalId = clsCentreDetails.ServiceCCBApprovalIDVAC
                     TOC = "VAC"
                     gblSiblingsInOtherCare = 3
+                Case Else
+                    CCBApprovalId = ""
             End Select
 
             ' A care type with a blank approval ID is skipped entirely: its transactions are not
