@@ -168,7 +168,7 @@ Partial Module modCCMS
             If Trim(IndigineousStatus) = "" Then
                 NewEnr.ClearIndigenousStatus = "Y"
             Else
-                NewEnr.ClearIndigenousStatus = IndigineousStatus
+                NewEnr.ChildIndigenousStatus = IndigineousStatus
             End If
         End If
 
@@ -350,6 +350,8 @@ Partial Module modCCMS
 
         Dim dsenae As New DataSet("RegData")
 
+        Try
+
         ' FillSchema loads column types and constraints, so values from the response are checked
         ' as they are assigned to the new row.
         daenae.FillSchema(dsenae, SchemaType.Source, "Registrations")
@@ -421,6 +423,11 @@ Partial Module modCCMS
             EnrolmentsCreate_AMEPOther = False
             gblEnrolmentReturnMessage = (ccmsResponse.ReturnMessage)
         End If
+        Finally
+            daenae.Dispose()
+            Conae.Close()
+            Conae.Dispose()
+        End Try
 
     End Function
 

@@ -162,6 +162,7 @@ Namespace CCMSEnrolmentInterface
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property ChildDateOfBirthSpecified() As Boolean
         Public Property ChildServiceClientId() As String
+        Public Property ChildIndigenousStatus() As String
         Public Property ClearIndigenousStatus() As String
         Public Property ChildDisability() As String
         <System.Xml.Serialization.XmlElementAttribute(DataType:="date")>  _
