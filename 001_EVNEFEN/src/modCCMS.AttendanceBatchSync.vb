@@ -251,13 +251,13 @@ Partial Module modCCMS
                                     ' True for any non-empty approval ID, meaning one of the cases
                                     ' above matched.
                                     If CCBApprovalID > "" Then
+                                        ' OleDb parameters are positional, so AttendanceID
+                                        ' must be added before YearWeek to match the order of
+                                        ' the two ? marks. ChildID and the percentages are
+                                        ' already concatenated into the text. This runs on its
+                                        ' own connection while cn is still open.
+                                        Dim cmdU As New OleDbCommand(sql, New OleDbConnection(gblConnectionString))
                                         Try
-                                            ' OleDb parameters are positional, so AttendanceID
-                                            ' must be added before YearWeek to match the order of
-                                            ' the two ? marks. ChildID and the percentages are
-                                            ' already concatenated into the text. This runs on its
-                                            ' own connection while cn is still open.
-                                            Dim cmdU As New OleDbCommand(sql, New OleDbConnection(gblConnectionString))
                                             cmdU.Connection.Open()
                                             cmdU.CommandType = CommandType.Text
                                             cmdU.CommandText = sql
@@ -271,6 +271,8 @@ Partial Module modCCMS
                                             cmdU.Dispose()
 
                                         Catch ex As Exception
+                                            cmdU.Connection.Dispose()
+                                            cmdU.Dispose()
                                             Throw
 
                                         End Try
