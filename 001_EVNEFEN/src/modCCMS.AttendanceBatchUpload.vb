@@ -102,6 +102,7 @@ Partial Module modCCMS
                     .TotalJFAFee = dispEnrolRow.TotalJFAFee
 
                     oleDB = New OleDbCommand
+                    Try
                     With oleDB
                         .Connection = New OleDbConnection(gblConnectionString)
                         .Connection.Open()
@@ -127,12 +128,16 @@ Partial Module modCCMS
                     Do While oleDR.Read
                         arrList.AddRange(GetSessions(oleDR, CStr(dispEnrolRow.TypeOfCareCode)))
                     Loop
+                    iCount = arrList.Count
 
                     listOfNewAttendances(iTel).ListOfSessions = arrList.ToArray(GetType(Session))
 
                     MessageText = "Number Of Sessions: (" & CStr(iCount) & ")"
-                    oleDB.Connection.Close()
+                    Finally
+                    If oleDR IsNot Nothing Then oleDR.Close()
+                    If oleDB.Connection IsNot Nothing Then oleDB.Connection.Close()
                     oleDB = Nothing
+                    End Try
 
                     ' Accepting changes here commits the new TransactionID and cleared Errors for
                     ' every row in the dataset, not just this one.
@@ -312,6 +317,8 @@ Partial Module modCCMS
                 nonStandardHours = 9
                 standardAbsence = 9
                 nonStandardAbsence = 9
+            Case Else
+                Throw New ArgumentException("Unknown type of care code: " & typeOfCareCode)
         End Select
 
         nonStandardSessionNumber = Nothing
