@@ -38,7 +38,7 @@ Partial Module modCCMS
         Dim CreateAttendances_Output As EVNEFEN.CCMSAttendanceInterface.CreateAttendances_Output
         Dim SoapUsernameToken As Microsoft.Web.Services3.Security.Tokens.UsernameToken
         Dim objcommand As OleDbCommand = Nothing
-        Dim reader As OleDbDataReader
+        Dim reader As OleDbDataReader = Nothing
         Dim Session As Integer
         Dim Results As String
 
@@ -81,9 +81,9 @@ Partial Module modCCMS
             'Populate with Body Details
             .CCBApprovalId = CCBApprovalID
             .FaCSIAEnrolmentId = FaCSIAEnrolmentID
-            ' A new GUID is generated on every call, so sending the same week again produces a
-            ' different attendance reference.
-            .ServiceProviderAttendanceReference = Guid.NewGuid.ToString
+            ' The caller's stored reference is sent, so sending the same week again reuses it. A
+            ' new GUID is used only when no reference is supplied.
+            .ServiceProviderAttendanceReference = If(String.IsNullOrEmpty(ServiceProviderAttendanceReference), Guid.NewGuid.ToString, ServiceProviderAttendanceReference)
             .WeekEnding = WeekEnding
             ' XmlSerializer leaves out a value-type member unless its companion Specified flag is
             ' True, so each fee and the week ending need one.
@@ -115,6 +115,7 @@ Partial Module modCCMS
             .IncreaseEntitlementReason = IncreaseEntitlementReason
             'Populate with Session Details
             objcommand = New System.Data.OleDb.OleDbCommand
+            Try
             With objcommand
                 .Connection = New OleDb.OleDbConnection(gblConnectionString)
                 .Connection.Open()
@@ -189,7 +190,10 @@ Partial Module modCCMS
             Loop
             ' MessageText reports how many session rows were read for this request.
             MessageText = "Number Of Sessions: (" & CStr(Session) & ")"
-            objcommand.Connection.Close()
+            Finally
+                If reader IsNot Nothing Then reader.Close()
+                If objcommand.Connection IsNot Nothing Then objcommand.Connection.Close()
+            End Try
             objcommand = Nothing
         End With
         CreateAttendances_Input.ListOfNewAttendances = NewAttendance
@@ -207,9 +211,9 @@ Partial Module modCCMS
             End If
 
             Dim j As Integer = 0
-            ' If the reply has no ListOfReceivedAttendances, .Length throws here and the Catch
-            ' returns "Transmission Error" even though the call itself succeeded.
-            Do While j <= CreateAttendances_Output.ListOfReceivedAttendances.Length - 1
+            ' If the reply has no ListOfReceivedAttendances, the loop is skipped and the header
+            ' result stands.
+            Do While CreateAttendances_Output.ListOfReceivedAttendances IsNot Nothing AndAlso j <= CreateAttendances_Output.ListOfReceivedAttendances.Length - 1
                 If CreateAttendances_Output.ListOfReceivedAttendances(j).ReturnCode > 0 Then
                     ' Each failing entry overwrites Results, so only the last failing session's
                     ' message is returned, and it replaces any header message.
@@ -247,7 +251,7 @@ Partial Module modCCMS
         Dim CreateAttendances_Output As EVNEFEN.CCMSAttendanceInterface.CreateAttendances_Output
         Dim SoapUsernameToken As Microsoft.Web.Services3.Security.Tokens.UsernameToken
         Dim objcommand As OleDbCommand = Nothing
-        Dim reader As OleDbDataReader
+        Dim reader As OleDbDataReader = Nothing
         Dim Session As Integer
 
         'Create policy 
@@ -288,7 +292,7 @@ Partial Module modCCMS
             'Populate with Body Details
             .CCBApprovalId = CCBApprovalID
             .FaCSIAEnrolmentId = FaCSIAEnrolmentID
-            .ServiceProviderAttendanceReference = Guid.NewGuid.ToString
+            .ServiceProviderAttendanceReference = If(String.IsNullOrEmpty(ServiceProviderAttendanceReference), Guid.NewGuid.ToString, ServiceProviderAttendanceReference)
             .WeekEnding = WeekEnding
             .WeekEndingSpecified = True
             .FeeForChargedStandardHours = FeeForChargedStandardHours
@@ -316,6 +320,7 @@ Partial Module modCCMS
             .IncreaseEntitlementReason = IncreaseEntitlementReason
             'Populate with Session Details
             objcommand = New System.Data.OleDb.OleDbCommand
+            Try
             With objcommand
                 .Connection = New OleDb.OleDbConnection(gblConnectionString)
                 .Connection.Open()
@@ -368,7 +373,10 @@ Partial Module modCCMS
                 Session = Session + 1
             Loop
             MessageText = "Number Of Sessions: (" & CStr(Session) & ")"
-            objcommand.Connection.Close()
+            Finally
+                If reader IsNot Nothing Then reader.Close()
+                If objcommand.Connection IsNot Nothing Then objcommand.Connection.Close()
+            End Try
             objcommand = Nothing
         End With
         CreateAttendances_Input.ListOfNewAttendances = NewAttendance
