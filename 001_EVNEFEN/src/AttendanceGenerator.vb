@@ -1339,7 +1339,7 @@ Public Class AttendanceGenerator
                                     Dim comm As OleDb.OleDbCommand = New OleDb.OleDbCommand(ccmssql, MyConnection)
                                     comm.CommandType = CommandType.Text
                                     comm.CommandText = ccmssql
-                                    comm.Parameters.AddWithValue("FaCSIAAttendanceID", If(up, ""))
+                                    comm.Parameters.AddWithValue("FaCSIAAttendanceID", dbNullCheck(aTd.FaCSIAAttendanceId))
                                     ChildID = comm.ExecuteScalar
                                     comm.Dispose()
 

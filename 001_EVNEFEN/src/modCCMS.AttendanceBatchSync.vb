@@ -188,8 +188,7 @@ Partial Module modCCMS
                                     Dim AttendanceYearWeek As String = clsYearWeekDates.GetYWFromDate(DateCheck(Attendance.WeekEnding))
                                     Dim attID As String
                                     ' Only these statuses keep the service attendance ID. For any
-                                    ' other status, a blank ID is used both for the child lookup
-                                    ' and as the summary's attendance ID.
+                                    ' other status, a blank ID is used as the summary's attendance ID.
                                     If AStatus = "Processed" Or AStatus = "Processing" Or AStatus = "Submitted" Then
                                         attID = dbNullCheck(Attendance.FaCSIAAttendanceId)
                                     Else
@@ -204,7 +203,7 @@ Partial Module modCCMS
                                     Dim cmdC As New OleDbCommand(sql, cn)
                                     cmdC.CommandType = CommandType.Text
                                     cmdC.CommandText = sql
-                                    cmdC.Parameters.AddWithValue("@FaCSIAAttendanceID", If(attID, ""))
+                                    cmdC.Parameters.AddWithValue("@FaCSIAAttendanceID", dbNullCheck(Attendance.FaCSIAAttendanceId))
 
                                     ' CLng of Nothing gives 0 when no enrolment row matches the
                                     ' attendance ID.

@@ -231,8 +231,7 @@ Partial Module modCCMS
                                 YearWeek = clsYearWeekDates.GetYWFromDate(DateCheck(Output.ListOfAttendances(0).WeekEnding))
                                 ' Only these three statuses link the attendance to the weekly
                                 ' summary. Any other status writes an empty id, so the summary's
-                                ' attendance column is blanked and the child lookup below also
-                                ' uses the empty id.
+                                ' attendance column is blanked.
                                 If AttendanceStatus = "Processed" Or AttendanceStatus = "Processing" Or AttendanceStatus = "Submitted" Then
                                     CCMSAttendanceID = dbNullCheck(Output.ListOfAttendances(0).FaCSIAAttendanceId)
                                 Else
@@ -248,7 +247,7 @@ Partial Module modCCMS
                                 ' da.Update, because it finds the child through the local
                                 ' CCMSAttendance row, which is joined to CCMSEnrolments and
                                 ' Children.
-                                cmd.Parameters.AddWithValue("@FaCSIAAttendanceID", If(CCMSAttendanceID, ""))
+                                cmd.Parameters.AddWithValue("@FaCSIAAttendanceID", If(AttendanceID, ""))
                                 ' If no row matches, ExecuteScalar returns Nothing and CLng turns
                                 ' that into 0, so the summary update below then targets ChildID 0.
                                 ' A DBNull ChildID would raise and be caught by the outer Try.
@@ -286,8 +285,8 @@ Partial Module modCCMS
                                 ' blanks the id, so an approval id matching none of the centre's
                                 ' four skips the summary update.
                                 If CCBApprovalID > "" Then
-                                    ' Errors in the summary update are swallowed. The caller still
-                                    ' gets the service's return message and sees no error.
+                                    ' Errors in the summary update are shown in a message box. The
+                                    ' caller still gets the service's return message.
                                     Try
                                         objCommand = New OleDbCommand(SQLAttendance, New OleDbConnection(gblConnectionString))
                                         objCommand.Connection.Open()
@@ -307,11 +306,13 @@ Partial Module modCCMS
 
                                         Application.DoEvents()
 
-                                        objCommand.Connection.Dispose()
-                                        objCommand.Dispose()
-
                                     Catch ex As Exception
-
+                                        MsgBox(ex.Message, , "Error Updating Attendances")
+                                    Finally
+                                        If objCommand IsNot Nothing Then
+                                            objCommand.Connection.Dispose()
+                                            objCommand.Dispose()
+                                        End If
                                     End Try
                                 End If
 
@@ -552,6 +553,8 @@ Partial Module modCCMS
             MsgBox(NumNewTans & " New Messages have been Received  ", MsgBoxStyle.Information, TOC)
 
         End If
+
+        cn.Dispose()
 
 
     End Function

@@ -276,10 +276,9 @@ Partial Module modCCMS
                                                     cmdChild.CommandText = ChildIDStr
                                                     ' OLE DB parameters are positional, so each "?" is
                                                     ' filled in the order the parameters are added.
-                                                    cmdChild.Parameters.AddWithValue("?", If(AttendanceFacsiaID, ""))
-                                                    ' When no row matches, for example when the ID is
-                                                    ' empty, ExecuteScalar returns Nothing and this
-                                                    ' converts to 0.
+                                                    cmdChild.Parameters.AddWithValue("?", If(AttendanceID, ""))
+                                                    ' When no row matches, ExecuteScalar returns Nothing
+                                                    ' and this converts to 0.
                                                     Dim ChildID As Long = cmdChild.ExecuteScalar
                                                     cmdChild.Dispose()
 
