@@ -196,7 +196,7 @@ Partial Module modCCMS
                                                         objDataRow("JFATotalHours") = dbNullCheck(AttendanceOutput.ListOfAttendances(c).JFATotalHours)
                                                         objDataRow("CCBType") = dbNullCheck(AttendanceOutput.ListOfAttendances(c).CCBType)
                                                         objDataRow("CCBMethod") = dbNullCheck(AttendanceOutput.ListOfAttendances(c).CCBMethod)
-                                                        objDataRow(" CCBPercentage") = DecCheck(AttendanceOutput.ListOfAttendances(c).CCBPercentage)
+                                                        objDataRow("CCBPercentage") = DecCheck(AttendanceOutput.ListOfAttendances(c).CCBPercentage)
                                                         ' Kept so the summary update below can copy the
                                                         ' percentage without reading the row again.
                                                         tempCCBPercent = DecCheck(AttendanceOutput.ListOfAttendances(c).CCBPercentage)
@@ -314,11 +314,12 @@ Partial Module modCCMS
                                                     End Select
 
                                                     If approvalID > "" Then
+                                                        Dim cnUpdate As New OleDbConnection(gblConnectionString)
                                                         Try
                                                             ' This uses its own connection, opened and disposed
                                                             ' for each record. cn2 stays busy with the adapter
                                                             ' and lookup query.
-                                                            Dim cmdUpdateChild As New OleDbCommand(ChildIDStr, New OleDbConnection(gblConnectionString))
+                                                            Dim cmdUpdateChild As New OleDbCommand(ChildIDStr, cnUpdate)
                                                             cmdUpdateChild.Connection.Open()
                                                             cmdUpdateChild.CommandType = CommandType.Text
                                                             cmdUpdateChild.CommandText = ChildIDStr
@@ -333,7 +334,9 @@ Partial Module modCCMS
                                                             cmdUpdateChild.Dispose()
 
                                                         Catch e1 As System.Exception
-
+                                                            MsgBox(e1.Message, MsgBoxStyle.OkOnly, "Error Updating Attendances")
+                                                        Finally
+                                                            cnUpdate.Dispose()
                                                         End Try
                                                     End If
 
@@ -363,18 +366,20 @@ Partial Module modCCMS
 
                                     'Update edited records after each 100 records
                                     Try
-                                        ' GetChanges returns Nothing when no rows were edited. The
-                                        ' Update call then throws, and the empty Catch absorbs it.
+                                        ' GetChanges returns Nothing when no rows were edited, and
+                                        ' then there is nothing to save.
                                         Dim newDataTable1 As DataSet
                                         newDataTable1 = ds3.GetChanges
-                                        da.Update(newDataTable1, "tblAttendances")
-                                        ' Updating the copy from GetChanges leaves the original
-                                        ' rows marked as modified. Accepting them here stops the
-                                        ' same edits from being sent again after the next page.
-                                        ds3.Tables("tblAttendances").AcceptChanges()
-                                        newDataTable1.Dispose()
+                                        If newDataTable1 IsNot Nothing Then
+                                            da.Update(newDataTable1, "tblAttendances")
+                                            ' Updating the copy from GetChanges leaves the original
+                                            ' rows marked as modified. Accepting them here stops the
+                                            ' same edits from being sent again after the next page.
+                                            ds3.Tables("tblAttendances").AcceptChanges()
+                                            newDataTable1.Dispose()
+                                        End If
                                     Catch e As System.Exception
-
+                                        MsgBox(e.Message, MsgBoxStyle.OkOnly, "Error Updating Attendances")
                                     End Try
 
                                 End While
