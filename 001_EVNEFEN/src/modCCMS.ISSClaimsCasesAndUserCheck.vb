@@ -246,7 +246,7 @@ Partial Module modCCMS
             MsgBox("No Payee Username Found", MsgBoxStyle.OkOnly, "Payee required Required")
             Return Nothing
         End If
-        If clsCentreDetails.CCMSPayeePassword.Length = 0 Then
+        If clsCentreDetails.CCMSPayeePassword Is Nothing OrElse clsCentreDetails.CCMSPayeePassword.Length = 0 Then
             MsgBox("No User Password", MsgBoxStyle.OkOnly, "Password Required")
             Return Nothing
         End If
