@@ -196,6 +196,9 @@ Partial Module modCCMS
             modPublicVars.gblEnrolmentReturnMessage = objCCMSCreationOutput.ReturnMessage
         End If
 
+        conRegData.Close()
+        conRegData.Dispose()
+
         Return myReturnValue
 
     End Function
@@ -334,6 +337,8 @@ Partial Module modCCMS
             dadRegData.Update(dsRegData, "Registrations")
 
             dtRegData.Clear()
+            conRegData.Close()
+            conRegData.Dispose()
         Else
             myReturnValue = False
         End If
@@ -529,6 +534,9 @@ Partial Module modCCMS
                     myModifyCentreDetails = "Update CentreDetails Set CCMSTransactionsHaveAccurred = " & -1
                     Dim myCommand As OleDb.OleDbCommand = New OleDb.OleDbCommand(myModifyCentreDetails, myConnection)
                     myCommand.ExecuteNonQuery()
+                    myCommand.Dispose()
+                    myConnection.Close()
+                    myConnection.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -537,6 +545,8 @@ Partial Module modCCMS
         Else
             myReturnValue = False
             modPublicVars.gblEnrolmentReturnMessage = objCCMSCreationOutput.ReturnMessage
+            conRegData.Close()
+            conRegData.Dispose()
         End If
 
         Return myReturnValue
