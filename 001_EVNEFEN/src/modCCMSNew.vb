@@ -75,6 +75,7 @@ Partial Module modCCMS
 		End Try
 
 		cconCMP = New OleDbConnection(gblConnectionString)
+		Try
 		cconCMP.Open()
 		lngNewMsgs = 0
 		' Any reply other than "OK" is shown as no new messages, and the function returns False.
@@ -128,6 +129,9 @@ Partial Module modCCMS
 		Else
 			MsgBox("No New Messages ", MsgBoxStyle.Information, "Messages")
 		End If
+		Finally
+			cconCMP.Close()
+		End Try
 		' The result is False on every early exit, on a non-OK reply, or when an insert failed.
 		RetrieveMessagesByDate = blnSuccess
     End Function
@@ -167,7 +171,7 @@ Partial Module modCCMS
             output = objCCMSRemmit.QueryPayments(input)
             If output.ReturnMessage = "OK" Then
 
-                Dim cconCMP As New OleDbConnection(gblConnectionString)
+                Using cconCMP As New OleDbConnection(gblConnectionString)
                 cconCMP.Open()
                 Using dtaAdapter As New OleDbDataAdapter("Select * From CCMSPayments", cconCMP)
                     Dim cbCCMS As New OleDbCommandBuilder(dtaAdapter)
@@ -216,9 +220,10 @@ Partial Module modCCMS
                         dttRecord.Dispose()
                     End Using
                 End Using
-                ' The result is True whenever the service replied OK. An insert error is only
+                End Using
+                ' The result is False when an insert failed. An insert error is also
                 ' shown in a message box.
-                PaymentsForCCBApproval = True
+                PaymentsForCCBApproval = blnSuccess
             Else
                 MsgBox(output.ReturnMessage, , "Error ")
                 PaymentsForCCBApproval = False
