@@ -9,30 +9,41 @@ Module modDefaultData
     ''' in CheckClassificationDefaults make no change, and a type that already has rows is skipped.
     ''' </summary>
     Public Sub CreateDefaultClassications()
-        ' All calls share this one Try, so an exception from any type ends the sequence. Types
-        ' later in the list are not seeded on that run, and the empty Catch means the caller gets
-        ' no sign of it. A failed type is retried on the next call, because seeding is decided
+        ' Each type is tried on its own, so an exception from one type does not stop the others.
+        ' The first exception is raised to the caller once every type has been tried. A failed
+        ' type is retried on the next call, because seeding is decided
         ' again from the row count.
+        Dim firstError As Exception = Nothing
         Try
-            CheckClassificationDefaults(TypeOfClassification.AbsencesType)
-            CheckClassificationDefaults(TypeOfClassification.AgeGroupType)
-            CheckClassificationDefaults(TypeOfClassification.BankNameType)
-            CheckClassificationDefaults(TypeOfClassification.BondRefundType)
-            CheckClassificationDefaults(TypeOfClassification.BondType)
-            CheckClassificationDefaults(TypeOfClassification.BookingCategoryType)
-            CheckClassificationDefaults(TypeOfClassification.ClassType)
-            CheckClassificationDefaults(TypeOfClassification.ExcursionType)
-            CheckClassificationDefaults(TypeOfClassification.ImmunisationType)
-            CheckClassificationDefaults(TypeOfClassification.PaymentRefundType)
-            CheckClassificationDefaults(TypeOfClassification.PaymentType)
-            CheckClassificationDefaults(TypeOfClassification.ReligionType)
-            CheckClassificationDefaults(TypeOfClassification.BusRunType)
-            CheckClassificationDefaults(TypeOfClassification.SubsidyType)
-            CheckClassificationDefaults(TypeOfClassification.SuburbNamesType)
-            CheckClassificationDefaults(TypeOfClassification.SurchargeCreditType)
-            CheckClassificationDefaults(TypeOfClassification.SurchargeType)
-            CheckClassificationDefaults(TypeOfClassification.WaitingListPriorityType)
+            SeedClassificationType(TypeOfClassification.AbsencesType, firstError)
+            SeedClassificationType(TypeOfClassification.AgeGroupType, firstError)
+            SeedClassificationType(TypeOfClassification.BankNameType, firstError)
+            SeedClassificationType(TypeOfClassification.BondRefundType, firstError)
+            SeedClassificationType(TypeOfClassification.BondType, firstError)
+            SeedClassificationType(TypeOfClassification.BookingCategoryType, firstError)
+            SeedClassificationType(TypeOfClassification.ClassType, firstError)
+            SeedClassificationType(TypeOfClassification.ExcursionType, firstError)
+            SeedClassificationType(TypeOfClassification.ImmunisationType, firstError)
+            SeedClassificationType(TypeOfClassification.PaymentRefundType, firstError)
+            SeedClassificationType(TypeOfClassification.PaymentType, firstError)
+            SeedClassificationType(TypeOfClassification.ReligionType, firstError)
+            SeedClassificationType(TypeOfClassification.BusRunType, firstError)
+            SeedClassificationType(TypeOfClassification.SubsidyType, firstError)
+            SeedClassificationType(TypeOfClassification.SuburbNamesType, firstError)
+            SeedClassificationType(TypeOfClassification.SurchargeCreditType, firstError)
+            SeedClassificationType(TypeOfClassification.SurchargeType, firstError)
+            SeedClassificationType(TypeOfClassification.WaitingListPriorityType, firstError)
         Catch ex As Exception
+            If firstError Is Nothing Then firstError = ex
+        End Try
+        If firstError IsNot Nothing Then Throw firstError
+    End Sub
+
+    Private Sub SeedClassificationType(ct As TypeOfClassification, ByRef firstError As Exception)
+        Try
+            CheckClassificationDefaults(ct)
+        Catch ex As Exception
+            If firstError Is Nothing Then firstError = ex
         End Try
     End Sub
 

@@ -44,7 +44,13 @@ Namespace My
                         NewCentre.ShowDialog()
                         Dim Result As String = NewCentre.UserSelection
                         NewCentre.Dispose()
-                        If Result = "OK" Then CreateDefaultClassications()
+                        If Result = "OK" Then
+                            Try
+                                CreateDefaultClassications()
+                            Catch ex As Exception
+                                MsgBox(ex.Message)
+                            End Try
+                        End If
 
                         gblDatabaseConnectionSuccessful = True
                         DBConnectionString = "Yes"
