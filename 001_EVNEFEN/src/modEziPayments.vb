@@ -330,7 +330,7 @@ Module modEziPayments
                                 If checkrow.Item("ChildID") = ezirowPayment.Item("ChildID") Then
                                     If (checkrow.Item("EziKMStatus").ToString() = "LATE RETURN") Then
                                         isLateReturnProcessed = True
-                                        lateReturnRow = ezirowPayment
+                                        lateReturnRow = checkrow
                                     End If
                                 End If
                             End If
@@ -382,6 +382,7 @@ Module modEziPayments
                             If rd.Read() Then
                                 lateReturnId = rd("ID")
                             End If
+                            rd.Close()
 
                         Catch ex As Exception
                             Throw
@@ -397,7 +398,9 @@ Module modEziPayments
                         amount = remainingAmount
                     End If
                     remainingAmount = remainingAmount - amount
-                    ReversePayment(lateReturnId, childId, familyId, unallocRefundID, unallocRefundNo, ywString, amount, row.Item("PaymentReference"), row.Item("SettlementDate"), conn, tran)
+                    If (isLateReturnProcessed = False) Then
+                        ReversePayment(lateReturnId, childId, familyId, unallocRefundID, unallocRefundNo, ywString, amount, row.Item("PaymentReference"), row.Item("SettlementDate"), conn, tran)
+                    End If
                 End If
             Next
             ' Any amount not used by UNALLOC rows is stored as a new negative UNALLOC row with no
@@ -519,6 +522,7 @@ Module modEziPayments
                 Else
                     Throw New Exception("Expected ReceiptID")
                 End If
+                rdr.Close()
             End If
 
             TransGUID = ""
@@ -554,6 +558,7 @@ Module modEziPayments
                 Else
                     Throw New Exception("Expected TransactionID")
                 End If
+                rdr.Close()
             End If
 
             'FamilyID is added on since it could have changed
@@ -712,6 +717,7 @@ Module modEziPayments
                 Else
                     Throw New Exception("Expected ReceiptID")
                 End If
+                rdr.Close()
             End If
 
             TransGUID = ""
@@ -748,6 +754,7 @@ Module modEziPayments
                 Else
                     Throw New Exception("Expected TransactionID")
                 End If
+                rdr.Close()
             End If
 
             'FamilyID is added on since it could have changed
