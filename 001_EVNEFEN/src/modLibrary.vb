@@ -236,13 +236,12 @@ Module modLibrary
         cmd.Connection.Open()
         cmd.CommandType = CommandType.Text
         cmd.CommandText = SQL
-        Create_Reader_RecordSet = cmd.ExecuteReader
-        cmd.Connection.Dispose()
+        Create_Reader_RecordSet = cmd.ExecuteReader(CommandBehavior.CloseConnection)
         cmd.Dispose()
     End Function
 
     Public Function ReturnHourAsString(inHours As TimeSpan) As String
-        ReturnHourAsString = String.Format("{0:000}", inHours.Hours) & ":" & String.Format("{0:00}", inHours.Minutes)
+        ReturnHourAsString = String.Format("{0:000}", CInt(Math.Truncate(inHours.TotalHours))) & ":" & String.Format("{0:00}", inHours.Minutes)
     End Function
 
     Public Function ReturnHourAsString(inHours As Decimal) As String
@@ -262,6 +261,12 @@ Module modLibrary
 
             Dim dMins As String
             dMins = CInt((inHours - intHrs) * 60)
+            If dMins = "60" Then
+                intHrs += 1
+                dMins = "0"
+                dummy = CStr(intHrs)
+                dummy = Mid("000", 1, 3 - Len(dummy)) & intHrs
+            End If
             dMins = Mid("00", 1, 2 - Len(dMins)) & dMins
 
             rtnVal = dummy & ":" & dMins
@@ -764,6 +769,8 @@ Module modLibrary
         ct = New OleDbCommand("Delete from ReceiptAllocations Where ChildID = " & inChildID, cb)
         cb.Open()
         ct.ExecuteNonQuery()
+        cb.Close()
+        cb.Dispose()
 
         dg = New OleDbDataAdapter("Select * From CCBSummary " & _
                                   " Where ChildId = " & inChildID & _
@@ -822,6 +829,13 @@ Module modLibrary
                             End If
                         End With
                         dtAllocations.Rows.Add(r)
+                        If SummaryIndex < .Rows.Count Then
+                            If CentreType = 1 Then
+                                currentSummaryDueAmt = DecCheck(.Rows(SummaryIndex)("AmountDueBSC")) + DecCheck(.Rows(SummaryIndex)("AmountDueASC")) + DecCheck(.Rows(SummaryIndex)("AmountDueVac"))
+                            Else
+                                currentSummaryDueAmt = DecCheck(.Rows(SummaryIndex)("AmountDue"))
+                            End If
+                        End If
                     Loop
                 End If
             End With
