@@ -226,7 +226,6 @@ Public Module modPublicVars
                 strTempString = "YOUR_SOURCE_SYSTEM_CODE"
             Else
                 strTempString = "YOUR_PRD_SOURCE_SYSTEM_CODE"
-                strTempString = "YOUR_SOURCE_SYSTEM_CODE"
             End If
 
             Return strTempString
