@@ -145,7 +145,7 @@ Module modReceipts
         ' Formula text is a Crystal expression, so each value is wrapped in single quotes to make
         ' it a string literal.
         cryRpt.DataDefinition.FormulaFields("txtReceiptNo").Text = "'" & rptTitle & "'"
-        cryRpt.DataDefinition.FormulaFields("Suburb").Text = "'" & SuburbText & "'"
+        cryRpt.DataDefinition.FormulaFields("Suburb").Text = "'" & Replace(SuburbText, "'", "''") & "'"
         cryRpt.DataDefinition.FormulaFields("RegCareNo").Text = "'ServiceID: " & clsCentreDetails.CCSServiceID & "'"
         cryRpt.DataDefinition.FormulaFields("CentreABN2").Text = "'ABN:      " & clsCentreDetails.CentreABN & "'"
 
@@ -284,7 +284,7 @@ Module modReceipts
 
         cryRpt.DataDefinition.FormulaFields("CentreABN").Text = "'ABN: " & clsCentreDetails.CentreABN & "'"
         cryRpt.DataDefinition.FormulaFields("txtReceiptNo").Text = "'" & rptTitle & "'"
-        cryRpt.DataDefinition.FormulaFields("Suburb").Text = "'" & SuburbText & "'"
+        cryRpt.DataDefinition.FormulaFields("Suburb").Text = "'" & Replace(SuburbText, "'", "''") & "'"
 
         ' Most types fill one AppID/Approval pair, and BSC fills three. A type not listed here
         ' leaves these fields as the report defines them.
