@@ -36,6 +36,7 @@ Module modReport
 
             While objDR.Read
                 Dim ageGroup As String
+                yearsOld = 0
                 If BoolCheck(objDR("SchoolAge")) = True Then
                     ageGroup = "School Age"
                 Else
