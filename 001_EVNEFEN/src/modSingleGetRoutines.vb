@@ -79,12 +79,14 @@ Module modSingleGetRoutines
         sqlConnection.Connection = oleDbConnection
         sqlConnection.CommandText = strSQL
         oleDbConnection.Open()
+        Try
         oleDBDataReader = sqlConnection.ExecuteReader()
         While oleDBDataReader.Read()
             CCBApprovalID = oleDBDataReader.Item("CCBApprovalID")
             ' The prefix marks which service approval the enrolment belongs to, and LDC and FDC
-            ' get none. CentreName is not reset per row, so an ID that matches no case keeps the
-            ' prefix from the previous row.
+            ' get none. CentreName is reset per row, so an ID that matches no case gets no
+            ' prefix.
+            CentreName = ""
             Select Case (CCBApprovalID)
                 Case clsCentreDetails.ServiceCCBApprovalIDLDC
                     CentreName = ""
@@ -106,7 +108,9 @@ Module modSingleGetRoutines
             If GetEnrolmentDetailsAsSingleStr.Length > 5 Then GetEnrolmentDetailsAsSingleStr &= vbCrLf
             GetEnrolmentDetailsAsSingleStr = GetEnrolmentDetailsAsSingleStr & CentreName & oleDBDataReader.Item("FaCSIAEnrolmentID") & "  From " & oleDBDataReader.Item("StartDate") & endDate
         End While
-        oleDbConnection.Close()
+        Finally
+            oleDbConnection.Close()
+        End Try
         If GetEnrolmentDetailsAsSingleStr.Length < 1 Then GetEnrolmentDetailsAsSingleStr = "No CCMS Enrolment"
         result = GetEnrolmentDetailsAsSingleStr
         Return result
