@@ -38,7 +38,7 @@ Module modXMLRoutines
             Try
                 If Vars.gblXMLDB.DatabaseType = "ACCDB" Then
                     If Not System.IO.File.Exists(Vars.gblXMLDB.DatabaseLocation) Then
-                        If LCase(Trim(Vars.gblXMLDB.DatabaseLocation)).EndsWith(".ACCDB") Then
+                        If LCase(Trim(Vars.gblXMLDB.DatabaseLocation)).EndsWith(".accdb") Then
                             If System.IO.File.Exists(LCase(Trim(Vars.gblXMLDB.DatabaseLocation)).Substring(0, Len(Trim(Vars.gblXMLDB.DatabaseLocation)) - 6) & ".ACCDB") Then
                                 Vars.gblXMLDB.DatabaseLocation = LCase(Trim(Vars.gblXMLDB.DatabaseLocation)).Substring(0, Len(Trim(Vars.gblXMLDB.DatabaseLocation)) - 6) & ".ACCDB"
                                 WriteCompanyXMLFile()
