@@ -112,6 +112,7 @@ Public Class frmOasis
         End If
 
         butExportAttendances.Enabled = False
+        Try
 
         ' CreateDirectory also creates any missing parent folders.
         If (Not System.IO.Directory.Exists(strFileLocation)) Then
@@ -150,7 +151,7 @@ Public Class frmOasis
 
         ' This ORDER BY decides the grouping below. Rows are sorted by class first, so a child
         ' booked in two classes comes out as one staging row per class.
-        strSQL = " Select Classifications.Name As ClassName, Classifications.ID As ClassID, Classifications.Comments As ClassMessage, Classifications.Name, " &
+        strSQL = " Select AccountTransactions.YearWeek, AccountTransactions.SessionType, Weekday(AccountTransactions.TransDate) As DayOfWeekNo, Classifications.Name As ClassName, Classifications.ID As ClassID, Classifications.Comments As ClassMessage, Classifications.Name, " &
                  "Children.Surname, Children.FirstName, Surname & '  ' & Firstname AS ChildsFullName, Children.ID AS ChildID, Families.GuardiansFirstName, Families.GuardiansSurname, " &
                  "Families.EMail, Families.GuardiansHomePhone, Families.GuardiansMobilePhone, Families.PartnersFirstName, " &
                  "Families.PartnersSurname, Families.PartnersHomePhone, Families.PartnersMobilePhone, Families.EmergenceyContact1, " &
@@ -158,11 +159,15 @@ Public Class frmOasis
                  "Families.EmergenceyMobile2, Families.EmergenceyContact3, Families.EmergenceyPhone3, Families.EmergenceyMobile3, Sessions.ID AS SessionID " &
                  " FROM((Children INNER JOIN Families ON Children.FamilyID = Families.ID) INNER JOIN AccountTransactions On Children.ChildrenGUID = AccountTransactions.ChildGUID) INNER JOIN " &
                  "(Sessions INNER JOIN Classifications On Sessions.ClassID = Classifications.ID) On AccountTransactions.EntryGuid = Sessions.SessionsGUID " &
-                 " WHERE(((Children.Visible) = True)) " &
+                 " WHERE AccountTransactions.EntryType = 2 And AccountTransactions.YearWeek = ? and " & strWhere & " and Children.Visible = True " &
                  " ORDER BY Classifications.Name, Children.Surname, Children.FirstName "
 
         '==========================================================================================================
-        dtTemp = gblDBConnector.GetDataTable(strSQL)
+        dtTemp = New DataTable
+        Using oleCon As New OleDbConnection(gblConnectionString), oleAdpt As New OleDbDataAdapter(strSQL, oleCon)
+            oleAdpt.SelectCommand.Parameters.AddWithValue("@YearWeek", strYearWeek)
+            oleAdpt.Fill(dtTemp)
+        End Using
         lblProcessing.Visible = True
         pgbExportProgressBar.Visible = True
         pgbExportProgressBar.Value = 0
@@ -297,6 +302,11 @@ Public Class frmOasis
             ' database.
             ExportKMFileToOasisExcel(ds.Tables("KMOasisAttendances"))
         End Using
+        Finally
+            butExportAttendances.Enabled = True
+            lblProcessing.Visible = False
+            pgbExportProgressBar.Visible = False
+        End Try
 
     End Sub
     Private Sub butExportChildrensDetails_Click(sender As Object, e As EventArgs) Handles butExportChildrensDetails.Click
@@ -313,6 +323,7 @@ Public Class frmOasis
         End If
 
         butExportChildrensDetails.Enabled = False
+        Try
         strWhere = ""
 
         '=============================================================================
@@ -421,6 +432,11 @@ Public Class frmOasis
             strFileName = txtFileNameForChildDetails.Text.ToString
             ExportKMFileToOasisExcel(ds.Tables("KMOasisChildrensDetails"))
         End Using
+        Finally
+            butExportChildrensDetails.Enabled = True
+            lblProcessing.Visible = False
+            pgbExportProgressBar.Visible = False
+        End Try
 
     End Sub
 
@@ -431,6 +447,7 @@ Public Class frmOasis
     Private Sub ExportKMFileToOasisExcel(ByVal dtTemp As DataTable)
 
         Dim strLocation As String = strFileLocation & "\" & strFileName
+        If System.IO.Path.GetExtension(strLocation) = "" Then strLocation = strLocation & ".xlsx"
         Dim exApp As Microsoft.Office.Interop.Excel.Application
         Dim exBook As Microsoft.Office.Interop.Excel.Workbook
         Dim exSheet As Microsoft.Office.Interop.Excel.Worksheet
@@ -454,7 +471,7 @@ Public Class frmOasis
                 Try
                     System.IO.File.Delete(strLocation)
                 Catch ex As Exception
-                    MsgBox(ex.Message.ToString, MsgBoxStyle.AbortRetryIgnore, "Oops. That Doesnt Look Good")
+                    MsgBox(ex.Message.ToString, MsgBoxStyle.OkOnly, "Oops. That Doesnt Look Good")
                     Exit Sub
                 End Try
             Else
@@ -463,6 +480,7 @@ Public Class frmOasis
         End If
         'Setup Interface
         exApp = New Microsoft.Office.Interop.Excel.Application
+        Try
         exBook = exApp.Workbooks.Add
         exSheet = exBook.ActiveSheet
         dTable = dtTemp
@@ -515,14 +533,16 @@ Public Class frmOasis
         '=====================================================
         exSheet.Columns.AutoFit()
         exBook.SaveAs(strLocation)
-        ' The sheet is released first, then the book is closed without saving again, then Excel
-        ' quits. Each COM reference is released and GC.Collect runs so the Excel process can exit.
-        ReleaseObject(exSheet)
-        exBook.Close(False)
-        ReleaseObject(exBook)
-        exApp.Quit()
-        ReleaseObject(exApp)
-        GC.Collect()
+        Finally
+            ' The sheet is released first, then the book is closed without saving again, then Excel
+            ' quits. Each COM reference is released and GC.Collect runs so the Excel process can exit.
+            ReleaseObject(exSheet)
+            If exBook IsNot Nothing Then exBook.Close(False)
+            ReleaseObject(exBook)
+            exApp.Quit()
+            ReleaseObject(exApp)
+            GC.Collect()
+        End Try
 
 
         MsgBox("File Export Successfully!", MsgBoxStyle.OkOnly, "Oasis File Transfer")
