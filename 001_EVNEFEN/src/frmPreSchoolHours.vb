@@ -57,7 +57,7 @@ Public Class frmPreSchoolHours
             Dim intCount As Integer = 0
             ProgressBar1.Visible = True
             ' The count includes both ends, so an end three above the start gives 4.
-            ProgressBar1.Maximum = intMaxLoops - intStart + 1
+            ProgressBar1.Maximum = Math.Max(intMaxLoops - intStart + 1, 0)
             ProgressBar1.Value = 0
             ProgressBar1.Visible = True
             lblProgress.Visible = True
@@ -98,13 +98,15 @@ Public Class frmPreSchoolHours
             Windows.Forms.Application.DoEvents()
             Dim dtrTemp As OleDb.OleDbDataReader = Vars.gblDBConnector.GetDataReader(strSQL, objDBConn)
             Dim dtbTemp As DataTable = Vars.gblDBConnector.GetDataTable(strSQL)
+            dtrTemp.Close()
+            objDBConn.Close()
 
-            Dim intMon As Integer = 0
-            Dim intTue As Integer = 0
-            Dim intWed As Integer = 0
-            Dim intThu As Integer = 0
-            Dim intFri As Integer = 0
-            Dim intTotal As Integer = 0
+            Dim intMon As Decimal = 0
+            Dim intTue As Decimal = 0
+            Dim intWed As Decimal = 0
+            Dim intThu As Decimal = 0
+            Dim intFri As Decimal = 0
+            Dim intTotal As Decimal = 0
             Dim strYearWeek As String = ""
             Dim strChildName As String = ""
 
@@ -116,8 +118,9 @@ Public Class frmPreSchoolHours
                     strYearWeek = dtrow("YearWeek")
                     strChildName = dtrow("ChildFullName") & IIf(dtrow("Visible") = True, "", " (Deleted)")
                 End If
+                intCount = NumCheck(dtrow("YearWeek"))
                 lblProgress.Text = Str(intCount)
-                ProgressBar1.Value = 1
+                ProgressBar1.Value = intCount - intStart + 1
                 Windows.Forms.Application.DoEvents()
                 ' Children are told apart only by name and deleted mark, so two children with the
                 ' same name and state in one week share a row.
