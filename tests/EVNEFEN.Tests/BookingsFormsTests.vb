@@ -384,4 +384,28 @@ Public Class BookingsFormsTests
         Assert.Equal(1, Bookings($"And ChildGuid = '{children(0)}'").Rows.Count)
     End Sub
 
+    ''' <summary>The waiting list's Add Existing: a child picked after one with waiting-list dates does not get that child's dates on Save.</summary>
+    <Fact>
+    Public Sub WaitingListChildPickedAfterAnotherIsNotSavedWithItsDates()
+        Dim priority = Classification(CInt(TypeOfClassification.WaitingListPriorityType), "Sibling", 0D)
+        Sql($"Update Children Set WaitListDateApplied = #2024-03-01#, WaitListDateRequired = #2024-07-01#, WaitListPriorityGuid = '{priority}' Where ChildrenGuid = '{children(0)}'")
+        Using list As New frmWaitingList, timer As New Timer With {.Interval = 50}
+            list.Show()
+            AddHandler timer.Tick, Sub()
+                                       TestDatabase.AnswerMessageBoxes("OK")
+                                       Dim dialog = Application.OpenForms.OfType(Of frmWaitingListEntry)().FirstOrDefault(Function(f) f.Visible)
+                                       If dialog Is Nothing Then Return
+                                       timer.Stop()
+                                       dialog.cmbChild.SelectedValue = children(0)
+                                       dialog.cmbChild.SelectedValue = children(1)
+                                       dialog.butSave.PerformClick()
+                                       TestDatabase.AnswerMessageBoxes("OK")
+                                       If dialog.Visible Then dialog.Close()
+                                   End Sub
+            timer.Start()
+            list.btnAddExisting.PerformClick()
+        End Using
+        Assert.True(IsDBNull(gblDBConnector.GetSQLValue($"Select WaitListDateApplied From Children Where ChildrenGuid = '{children(1)}'")))
+    End Sub
+
 End Class

@@ -731,4 +731,117 @@ Public Class CcmsFormsTests
         Assert.Equal(25D, CDec(service.QueryEntlAdjust(New CCMSCPOFRInterface.QueryEntlAdjust_Input With {.CCBApprovalId = approvalId}).ListOfCPOFRs_Query.Single().AmountNotPassedOn))
     End Sub
 
+    <Fact>
+    Public Sub GlobalBookingsUpdateBooksTheWeeksWithoutGeneratedFeesAndLeavesTheOthers()
+        Dim sessionId = AddSession()
+        gblDBConnector.ExecuteNonQuery($"Insert Into Bookings (ChildID, DayOfWeekNo, SessionID, TypeOfCare, SessionType, Jet) Values ({childId}, 3, {sessionId}, 0, 'Hrs', False)")
+        ' Weeks 1811 and 1813 hold a generated fee on their Monday; week 1812 an old booking on its Monday.
+        For Each week In {("1811", True), ("1812", False), ("1813", True)}
+            gblDBConnector.ExecuteNonQuery($"Insert Into Transactions (ChildID, FamilyID, YearWeek, EntryType, EntryID, TransDate, DayOfWeekNo, Amount, FeeGenerated) " &
+                                           $"Values ({childId}, {familyId}, '{week.Item1}', {CInt(EntryTypes.Fees)}, {sessionId}, #{clsYearWeekDates.GetMondayDateFromYW(week.Item1):yyyy-MM-dd}#, 2, 60, {week.Item2})")
+        Next
+        Using update As New frmGlobalBookingsUpdate2
+            update.Show()
+            update.butSelectAll.PerformClick()
+            update.txtFromWeek.Text = "1811"
+            update.txtToWeek.Text = "1813"
+            update.butUpdate.PerformClick()
+        End Using
+        ' The generated weeks keep their one fee; week 1812 is booked again from the template, on its Tuesday.
+        For Each week In {("1811", "2"), ("1812", "3"), ("1813", "2")}
+            Assert.Equal(week.Item2, $"{gblDBConnector.GetSQLValue($"Select DayOfWeekNo From Transactions Where ChildID = {childId} And YearWeek = '{week.Item1}'")}")
+            Assert.Equal(1, CInt(gblDBConnector.GetSQLValue($"Select Count(*) From Transactions Where ChildID = {childId} And YearWeek = '{week.Item1}'")))
+        Next
+    End Sub
+
+    ''' <summary>An enrolment message and an attendance message whose source ID is the same as the enrolment's ID.</summary>
+    <Fact>
+    Public Sub RetrievedMessagesShowTheChildOfEnrolmentMessagesOnly()
+        TestDatabase.Insert("CCMSEnrolments", "FaCSIAEnrolmentID", "E1", "ChildID", childId, "ChildFirstName", "Bea", "ChildLastName", "Ash")
+        TestDatabase.Insert("CCMSMessages", "MessageID", "M1", "Source", "Enrolment", "SourceID", "E1", "Type", "Info", "Generated", Today)
+        TestDatabase.Insert("CCMSMessages", "MessageID", "M2", "Source", "Attendance", "SourceID", "E1", "Type", "Info", "Generated", Today)
+        Using mdi As New Form With {.IsMdiContainer = True}
+            mdi.Show()
+            Dim retrieve As New frmRetrieveMessages With {.MdiParent = mdi}
+            retrieve.Show()
+            Dim childOf = retrieve.lvMessages.Items.Cast(Of ListViewItem)().ToDictionary(Function(i) i.SubItems(2).Text, Function(i) i.SubItems(6).Text.Trim())
+            Assert.Equal({"Bea Ash", ""}, {childOf("M1"), childOf("M2")})
+        End Using
+    End Sub
+
+    ''' <summary>Vacancies: a week uploaded a second time keeps its seven days in the database.</summary>
+    <Fact>
+    Public Sub VacanciesOfAWeekUploadedTwiceKeepTheWeeksDays()
+        Dim yearWeek = clsYearWeekDates.GetYWFromDate(Today.AddDays(-7))
+        Dim stored As New List(Of Integer)
+        Dim shut As New Windows.Forms.Timer With {.Interval = 100}
+        AddHandler shut.Tick, Sub()
+                                  For Each shown In Application.OpenForms.OfType(Of frmDisplayVacanciesReturnMessage)().Where(Function(f) f.Visible).ToList()
+                                      shown.Close()
+                                  Next
+                              End Sub
+        shut.Start()
+        Using vacancies As New frmVaccancies
+            vacancies.Show()
+            vacancies.txtWeekNo.Text = yearWeek
+            For upload = 1 To 2
+                vacancies.btnUpload.PerformClick()
+                stored.Add(CInt(gblDBConnector.GetSQLValue($"Select Count(*) From Vacancy Where ApprovalID = '{approvalId}' And YearWeek = '{yearWeek}'")))
+            Next
+        End Using
+        shut.Dispose()
+        Assert.Equal({7, 7}, stored)
+    End Sub
+
+    ''' <summary>A CCR payment of the week is taken off the child's amount due, as the CCB payment is.</summary>
+    <Fact>
+    Public Sub ACcrPaymentIsTakenOffTheWeeksAmountDue()
+        Dim yearWeek = clsYearWeekDates.GetYWFromDate(Today.AddDays(-7))
+        SendAttendance(CreateEnrolment(), yearWeek)
+        gblDBConnector.ExecuteNonQuery($"Insert Into CCBSummary (ChildID, FamilyID, YearWeek, WeeklyFee, Surcharges, Excursions, Credits, AmountDue) Values ({childId}, {familyId}, '{yearWeek}', 95, 0, 0, 0, 95)")
+        Call New SyncronizeCCMS().Syncronize(yearWeek, yearWeek)
+        Dim paid = gblDBConnector.GetDataTable($"Select * From CCMSPayments Where CCBApprovalId = '{approvalId}'").Rows(0)
+        TestDatabase.Insert("CCMSPayments", "PaymentLineItemID", "CCR-" & childId, "CCBApprovalId", approvalId, "EnrolmentID", paid("EnrolmentID"), "AttendanceID", paid("AttendanceID"),
+                            "PaymentType", "CCR Payment", "GSTExclusiveAmount", 20D)
+        Call New SyncronizeCCMS().Syncronize(yearWeek, yearWeek)
+        Dim week = gblDBConnector.GetDataTable($"Select * From CCBSummary Where ChildID = {childId} And YearWeek = '{yearWeek}'").Rows(0)
+        Assert.Equal({95D, 20D, -20D}, {DecCheck(week("CCBAmount")), DecCheck(week("CCRAmount")), DecCheck(week("AmountDue"))})
+    End Sub
+
+    <Fact>
+    Public Sub CcbEstimateOfAFamilyDayCareCentreCountsAtMost37AndAHalfHoursAndRaisesTheRebateToTheNextCent()
+        gblDBConnector.ExecuteNonQuery("Update CentreDetails Set TypeOfCentre = 4")
+        Assert.True(clsCentreDetails.RefreshCentreDetails())
+        Using estimator As New frmCCBEstimator
+            estimator.Show()
+            estimator.txtYearWeek.Text = "1810"
+            estimator.txtCCBPercentage.Text = "50"
+            estimator.txtNominatedHours.Text = "50"
+            estimator.txtWeeklyHours.Text = "50"
+            estimator.txtWeeklyFee.Text = "400.01"
+            estimator.chkEstimateCCR.Checked = True
+            estimator.butEstimate.PerformClick()
+            ' 4.30 an hour with family day care's 1.3333 for 37.5 of the 50 hours, at 50 per cent.
+            Assert.Equal("107.50", estimator.txtCCBAmount.Text)
+            ' The rebate on the gap of 292.51 is 124.31675, raised to the next cent.
+            Assert.Equal("124.32", estimator.txtCCRAmount.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BatchSynchronisedAfterItsAttendanceWasCancelledClearsTheWeek()
+        Dim yearWeek = clsYearWeekDates.GetYWFromDate(Today.AddDays(-7))
+        Dim enrolmentId = CreateEnrolment()
+        SendAttendance(enrolmentId, yearWeek)
+        gblDBConnector.ExecuteNonQuery($"Insert Into CCBSummary (ChildID, FamilyID, YearWeek, WeeklyFee) Values ({childId}, {familyId}, '{yearWeek}', 95)")
+        Dim generator As New AttendanceGenerator()
+        Assert.Equal("", generator.Attendances_Synchronize(generator.AttendanceDataSet, "", approvalId))
+        Dim attendanceId = $"{gblDBConnector.GetSQLValue($"Select FaCSIAAttendanceID From CCMSAttendance Where FaCSIAEnrolmentID = '{enrolmentId}'")}"
+        Assert.Equal(attendanceId, $"{gblDBConnector.GetSQLValue($"Select AttendanceID From CCBSummary Where ChildID = {childId} And YearWeek = '{yearWeek}'")}")
+
+        Assert.True(Attendances_Cancel(approvalId, enrolmentId, attendanceId))
+        Assert.Equal("", generator.Attendances_Synchronize(generator.AttendanceDataSet, "", approvalId))
+        Assert.Equal("", $"{gblDBConnector.GetSQLValue($"Select AttendanceID From CCBSummary Where ChildID = {childId} And YearWeek = '{yearWeek}'")}")
+    End Sub
+
 End Class

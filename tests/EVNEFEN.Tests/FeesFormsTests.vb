@@ -546,4 +546,36 @@ Public Class FeesFormsTests
         Assert.Equal(150D, DecCheck(Value($"Select Payments From Bonds Where ChildGuid = '{booked.Child}'")))
     End Sub
 
+    ''' <summary>Third Party Statements' PDF button saves each ticked payer's statement as a PDF.</summary>
+    <Fact>
+    Public Sub ThirdPartyStatementsAreSavedAsAPdfForEachPayer()
+        week = "2210"
+        Dim brisbane = Guid.NewGuid().ToString(), metro = Guid.NewGuid().ToString()
+        TestDatabase.Insert("CentreDetails", "Name", "Test Centre")
+        TestDatabase.Insert("ThirdParties", "ThirdPartiesGuid", brisbane, "Organisation", "Brisbane", "FirstName", "Ben", "Surname", "Lee", "Visible", True)
+        TestDatabase.Insert("ThirdParties", "ThirdPartiesGuid", metro, "Organisation", "Metro", "FirstName", "Jo", "Surname", "Kay", "Visible", True)
+        Dim booked = BookChild()
+        For Each payer In {brisbane, metro}
+            TestDatabase.Insert("AccountTransactions", "ChildGuid", booked.Child, "FamilyGuid", booked.Family, "YearWeek", week, "TransDate", clsYearWeekDates.GetMondayDateFromYW(week),
+                                "EntryType", CInt(EntryTypes.Fees), "SessionName", "Full Day", "ThirdPartyGuid", payer, "ThirdPartyAmount", 50.5D)
+        Next
+        ' The program's folder c:\KMReportOutput\, written with / so that Mono finds it too.
+        Dim pdfs = {"c:/KMReportOutput/Brisbane.pdf", "c:/KMReportOutput/Metro.pdf"}
+        For Each pdf In pdfs
+            File.Delete(pdf)
+        Next
+        Using form As New frmThirdPartyStatements, answerer As New System.Windows.Forms.Timer With {.Interval = 100}
+            ' A failed PDF export's message is answered OK.
+            AddHandler answerer.Tick, Sub() TestDatabase.AnswerMessageBoxes()
+            answerer.Start()
+            form.Show()
+            form.txtFromWeekNo.Text = week
+            form.txtToWeekNo.Text = week
+            form.DgvThirdParties.Rows(0).Cells("PrintStatement").Value = True
+            form.DgvThirdParties.Rows(1).Cells("PrintStatement").Value = True
+            form.butPDFs.PerformClick()
+        End Using
+        Assert.All(pdfs, Sub(pdf) Assert.True(File.Exists(pdf), pdf))
+    End Sub
+
 End Class

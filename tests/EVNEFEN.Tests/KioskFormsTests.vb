@@ -197,4 +197,63 @@ Public Class KioskFormsTests
         Assert.Equal(Monday.AddHours(14).AddMinutes(55), CDate(gblDBConnector.GetSQLValue($"Select SignedTimeOut From AccountTransactions Where AccountTransactionsGuid = '{bookingGuid}'")))
     End Sub
 
+    ''' <summary>The Oasis export of the week's attendances stages the chosen class's bookings of that week and writes the workbook.</summary>
+    <Fact>
+    Public Sub OasisExportStagesTheWeeksBookingsOfTheClass()
+        ' The ID links that the export joins on, and the booking's session type.
+        Sql($"Update Sessions Set ClassID = {gblDBConnector.GetSQLValue("Select ID From Classifications")}")
+        Sql($"Update Children Set FamilyID = {gblDBConnector.GetSQLValue("Select ID From Families")}")
+        Sql("Update AccountTransactions Set SessionType = 'Hrs'")
+        Dim folder = Path.Combine(Path.GetTempPath(), "evnefen-oasis-" & Guid.NewGuid().ToString("N"))
+        Dim savedPath = clsCentreDetails.OasisExcelFilePath
+        clsCentreDetails.OasisExcelFilePath = folder
+        Try
+            Using export As New frmOasis
+                export.Show()
+                export.txtStartYW.Text = Week
+                export.lbClasses.SetSelected(0, True)
+                export.butExportAttendances.PerformClick()
+                Assert.True(export.butExportAttendances.Enabled)
+            End Using
+            Dim staged = gblDBConnector.GetDataTable("Select ChildsName, YearWeek, MondayBooked From KMOasisAttendances").Rows.Cast(Of DataRow)().Single()
+            Assert.Equal({"Ash  Bea", Week, "M"}, {staged("ChildsName"), staged("YearWeek"), staged("MondayBooked")})
+            Assert.Contains(messages, Function(m) m.Contains("File Export Successfully!"))
+        Finally
+            clsCentreDetails.OasisExcelFilePath = savedPath
+            If Directory.Exists(folder) Then Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    ''' <summary>The CCMS sign-in is taken from one backup, then from another.</summary>
+    <Fact>
+    Public Sub CcmsDetailsAreRestoredFromEachBackupPicked()
+        Sql("Insert Into CentreDetails (CCMSLogonID) Values ('first')")
+        Dim zips As New List(Of String)
+        For Each logon In {"first", "second"}
+            Sql($"Update CentreDetails Set CCMSLogonID = '{logon}'")
+            Dim folder = Path.Combine(Path.GetTempPath(), "evnefen-backup-" & Guid.NewGuid().ToString("N"))
+            Using backup As New frmBackup
+                backup.Show()
+                backup.txtBackupFolder.Text = folder
+                backup.btnBackup.PerformClick()
+            End Using
+            zips.Add(Directory.GetFiles(folder, "*.zip").Single())
+        Next
+
+        Using restore As New frmRestoreDatabase
+            restore.Show()
+            TestDatabase.Pump(Function() restore.Enabled)
+            For Each zip In zips
+                GetType(frmRestoreDatabase).GetField("selectedFilePath", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(restore, zip)
+                GetType(frmRestoreDatabase).GetField("databaseFileName", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(restore, gblXMLDB.DatabaseName)
+                restore.butRestoreCCMSDetails.Enabled = True
+                restore.butRestoreCCMSDetails.PerformClick()
+            Next
+        End Using
+        Assert.Equal("second", gblDBConnector.GetSQLValue("Select CCMSLogonID From CentreDetails"))
+        For Each zip In zips
+            Directory.Delete(Path.GetDirectoryName(zip), True)
+        Next
+    End Sub
+
 End Class

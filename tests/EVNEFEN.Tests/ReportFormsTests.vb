@@ -639,4 +639,76 @@ Public Class ReportFormsTests
         Assert.Equal({"Smith  Tom", "M", "W"}, {roll("ChildsFullName"), roll("AttendedMon"), roll("AttendedWed")})
     End Sub
 
+    ''' <summary>The workforce census counts a child in the age row of the whole years reached by the week's last day.</summary>
+    <Fact>
+    Public Sub WorkforceCensusCountsAChildBeforeTheBirthdayInTheYoungerRow()
+        gblDBConnector.ExecuteNonQuery($"Update Children Set DOB = #03/20/2020# Where ChildrenGuid = '{tom}'")
+        Dim census = Shown(New frmNationalWorkforceCensus)
+        census.txtReferenceWeek.Text = Week
+        census.butRecalc.PerformClick()
+        Assert.Equal({1, 0}, {CInt(census.DataGridView1.Rows(3).Cells(1).Value), CInt(census.DataGridView1.Rows(4).Cells(1).Value)})
+    End Sub
+
+    ''' <summary>The NSW count of Aboriginal children takes those aged five and over only, like the count above it.</summary>
+    <Fact>
+    Public Sub NSWQueriesLeaveAboriginalChildrenUnderFiveOutOfTheCount()
+        ' Amy is three on the day the counts are made.
+        gblDBConnector.ExecuteNonQuery($"Update Children Set IndigenousStatus = 'Aboriginal and TS Islander', DOB = #{Date.Today.AddYears(-3):MM/dd/yyyy}# Where ChildrenGuid = '{amy}'")
+        TestDatabase.Insert("AccountTransactions", "AccountTransactionsGuid", Guid.NewGuid().ToString(), "ChildGuid", amy, "FamilyGuid", jones, "YearWeek", Week,
+                            "TransDate", Monday, "EntryType", CInt(EntryTypes.Fees), "EntryGuid", fullDay, "SessionName", "Full Day", "SessionHours", 10D,
+                            "Amount", 100D, "FeeGenerated", True)
+        Dim nsw = Shown(New frmNSWQueries)
+        nsw.txtStartYW.Text = Week
+        nsw.txtEndYW.Text = Week
+        nsw.butProcess.PerformClick()
+        Assert.Equal({"1", "1"}, {nsw.TextBox1.Text, nsw.TextBox2.Text})
+    End Sub
+
+    ''' <summary>Tom comes to two different sessions of the Nursery in the week, signed in for 6 and 3 hours; his family holds a health care card.</summary>
+    <Fact>
+    Public Sub QKFSCountsEachHealthCareCardChildOnce()
+        Dim halfDay = Guid.NewGuid().ToString()
+        TestDatabase.Insert("Sessions", "SessionsGuid", halfDay, "ClassGuid", nursery, "Name", "Half Day", "Hours", 5D, "Cost", 50D, "Visible", True)
+        gblDBConnector.ExecuteNonQuery($"Update AccountTransactions Set EntryGuid = '{halfDay}' Where TransDate = #03/06/2024#")
+        gblDBConnector.ExecuteNonQuery("Update AccountTransactions Set PreSchoolHours = 6")
+        gblDBConnector.ExecuteNonQuery("Update AccountTransactions Set SignedTimeIn = #03/04/2024 08:00:00#, SignedTimeOut = #03/04/2024 14:00:00# Where TransDate = #03/04/2024#")
+        gblDBConnector.ExecuteNonQuery("Update AccountTransactions Set SignedTimeIn = #03/06/2024 09:00:00#, SignedTimeOut = #03/06/2024 12:00:00# Where TransDate = #03/06/2024#")
+        Dim qkfs = Shown(New frmQKFS)
+        qkfs.txtFromWeek.Text = Week
+        qkfs.txtToWeek.Text = Week
+        qkfs.cmbHealthCareCard.SelectedItem = "Health Care Card Holders"
+        qkfs.butCalculate.PerformClick()
+        Dim row = qkfs.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("WeekNumber").Value) = Week)
+        Assert.Equal(1, CInt(row.Cells("EnrolledChildren").Value))
+    End Sub
+
+    ''' <summary>The surcharges report of a week before 1827 shows the GST part of a GST-inclusive surcharge.</summary>
+    <Fact>
+    Public Sub SurchargesReportOfAnOlderWeekShowsTheGstOfTheSurcharge()
+        TestDatabase.Insert("Classifications", "ClassificationsGuid", Guid.NewGuid().ToString(), "TypeID", CInt(TypeOfClassification.SurchargeType), "Name", "Late Fee", "IncludesGST", True)
+        TestDatabase.Insert("Transactions", "ChildID", gblDBConnector.GetSQLValue($"Select ID From Children Where ChildrenGuid = '{tom}'"), "YearWeek", "1810", "TransDate", #3/5/2018#,
+                            "EntryType", CInt(EntryTypes.Surcharge), "EntryID", gblDBConnector.GetSQLValue("Select ID From Classifications Where Name = 'Late Fee'"), "Amount", 110D, "Description", "Late Fee")
+        Dim form = Shown(New frmSurchargesReportSelection)
+        form.txtStart.Text = "1810"
+        form.txtEnd.Text = "1810"
+        Dim surcharge = Rows(PrintedOne(Sub() form.btnPrint.PerformClick()), "Surcharges").Single()
+        Assert.Equal(10D, CDec(surcharge("GST")))
+    End Sub
+
+    <Fact>
+    Public Sub BookingsReportPutsAChildWithoutABirthDateInTheYoungestGroup()
+        Dim morning = Guid.NewGuid().ToString()
+        TestDatabase.Insert("Sessions", "SessionsGuid", morning, "ClassGuid", nursery, "Name", "Morning", "Hours", 5D, "Cost", 50D, "Visible", True)
+        gblDBConnector.ExecuteNonQuery($"Update Sessions Set ClassID = (Select ID From Classifications Where ClassificationsGuid = '{nursery}')")
+        gblDBConnector.ExecuteNonQuery($"Update Children Set DOB = Null Where ChildrenGuid = '{amy}'")
+        Dim book = Sub(child As String, session As String) gblDBConnector.ExecuteNonQuery($"Insert Into Transactions (ChildID, EntryID, YearWeek, TOC, DayOfWeekNo) Select Children.ID, Sessions.ID, '{Week}', 0, 2 From Children, Sessions Where ChildrenGuid = '{child}' And SessionsGuid = '{session}'")
+        ' Tom, over three, in the Full Day, then Amy, with no date of birth, in the Morning.
+        book(tom, fullDay)
+        book(amy, morning)
+        Dim vacancies = Shown(New frmVaccancies)
+        vacancies.txtWeekNo.Text = Week
+        Dim bookings = Rows(PrintedOne(Sub() vacancies.btnReport.PerformClick()), "Bookings")
+        Assert.Equal({"36+ Nursery - Full Day 1", "0-24 Nursery - Morning 1"}, bookings.Select(Function(r) r("AgeGroup") & " " & r("SessionName") & " " & r("Monday")))
+    End Sub
+
 End Class

@@ -541,4 +541,23 @@ Public Class SetupFormsTests
         Assert.Equal("Joe", Value("Select FirstName From Children Inner Join Child_Immunisations On Children.ChildrenGuid = Child_Immunisations.ChildGuid"))
     End Sub
 
+    ''' <summary>User Profiles: a user saved with Family Details unticked loses that permission.</summary>
+    <Fact>
+    Public Sub UserProfilesSavedWithFamilyDetailsUntickedRevokesThem()
+        TestDatabase.CreateCentre()
+        gblDBConnector.ExecuteNonQuery("Update UserDetails Set Families = True Where Login = 'sam'")
+        Dim f As New frmUsers
+        Try
+            f.Show()
+            Application.DoEvents()
+            Answering(Sub() f.dgvUsers.Rows(1).Selected = True)
+            Assert.Equal("sam", f.txtLoginName.Text)
+            f.chkFamilyDetails.Checked = False
+            Answering(Sub() f.btnSaveKM.PerformClick())
+        Finally
+            Answering(Sub() f.Close())
+        End Try
+        Assert.Equal("False", Value("Select Families From UserDetails Where Login = 'sam'"))
+    End Sub
+
 End Class
