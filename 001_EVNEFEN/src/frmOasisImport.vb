@@ -249,6 +249,38 @@ Public Class frmOasisImport
         Dim AttendanceID As String = ""
         Dim ClassName As String = ""
 
+        ' Writes the row of the child whose transactions were read last.
+        Dim AddChildRow As Action =
+            Sub()
+                'Load the data into the table for display
+                Dim NewRow As DataRow = DataTableForGrid.NewRow
+                NewRow.Item("ChildID") = ChildID
+                NewRow.Item("Childsname") = ChildName
+                NewRow.Item("Monday") = Monday
+                NewRow.Item("Tuesday") = Tuesday
+                NewRow.Item("Wednesday") = Wednesday
+                NewRow.Item("Thursday") = Thursday
+                NewRow.Item("Friday") = Friday
+                NewRow.Item("ClassRoom") = ClassName
+                NewRow.Item("AttendanceID") = AttendanceID
+                NewRow.Item("MondayID") = MondayID
+                NewRow.Item("TuesdayID") = TuesdayID
+                NewRow.Item("WednesdayID") = WednesdayID
+                NewRow.Item("ThursdayID") = ThursdayID
+                NewRow.Item("FridayID") = FridayID
+                NewRow.Item("MondaySessionType") = MondaySessionType
+                NewRow.Item("TuesdaySessionType") = TuesdaySessionType
+                NewRow.Item("WednesdaySessionType") = WednesdaySessionType
+                NewRow.Item("ThursdaySessionType") = ThursdaySessionType
+                NewRow.Item("FridaySessionType") = FridaySessionType
+                NewRow.Item("MondayCellColour") = MondayCellColour
+                NewRow.Item("TuesdayCellColour") = TuesdayCellColour
+                NewRow.Item("WednesdayCellColour") = WednesdayCellColour
+                NewRow.Item("ThursdayCellColour") = ThursdayCellColour
+                NewRow.Item("FridayCellColour") = FridayCellColour
+                DataTableForGrid.Rows.Add(NewRow)
+            End Sub
+
         ' Builds one grid row per child from consecutive transactions. The previous child's row is
         ' written when ChildID changes and after the loop, so this depends on the ORDER BY keeping a child's
         ' rows together.
@@ -256,35 +288,7 @@ Public Class frmOasisImport
             ' ChildID starts at 0, so the first transaction only starts accumulating. The ChildID
             ' > 0 test keeps an empty row out of the grid.
             If ChildID <> row.Item("ChildID") Then
-                If ChildID > 0 Then
-                    'Load the data into the table for display
-                    Dim NewRow As DataRow = DataTableForGrid.NewRow
-                    NewRow.Item("ChildID") = ChildID
-                    NewRow.Item("Childsname") = ChildName
-                    NewRow.Item("Monday") = Monday
-                    NewRow.Item("Tuesday") = Tuesday
-                    NewRow.Item("Wednesday") = Wednesday
-                    NewRow.Item("Thursday") = Thursday
-                    NewRow.Item("Friday") = Friday
-                    NewRow.Item("ClassRoom") = ClassName
-                    NewRow.Item("AttendanceID") = AttendanceID
-                    NewRow.Item("MondayID") = MondayID
-                    NewRow.Item("TuesdayID") = TuesdayID
-                    NewRow.Item("WednesdayID") = WednesdayID
-                    NewRow.Item("ThursdayID") = ThursdayID
-                    NewRow.Item("FridayID") = FridayID
-                    NewRow.Item("MondaySessionType") = MondaySessionType
-                    NewRow.Item("TuesdaySessionType") = TuesdaySessionType
-                    NewRow.Item("WednesdaySessionType") = WednesdaySessionType
-                    NewRow.Item("ThursdaySessionType") = ThursdaySessionType
-                    NewRow.Item("FridaySessionType") = FridaySessionType
-                    NewRow.Item("MondayCellColour") = MondayCellColour
-                    NewRow.Item("TuesdayCellColour") = TuesdayCellColour
-                    NewRow.Item("WednesdayCellColour") = WednesdayCellColour
-                    NewRow.Item("ThursdayCellColour") = ThursdayCellColour
-                    NewRow.Item("FridayCellColour") = FridayCellColour
-                    DataTableForGrid.Rows.Add(NewRow)
-                End If
+                If ChildID > 0 Then AddChildRow()
 
                 ' Reset for each child, so a weekday with no transaction shows blank text and ID
                 ' 0.
@@ -353,35 +357,7 @@ Public Class frmOasisImport
 
         Next
 
-        If ChildID > 0 Then
-            'Load the data into the table for display
-            Dim LastRow As DataRow = DataTableForGrid.NewRow
-            LastRow.Item("ChildID") = ChildID
-            LastRow.Item("Childsname") = ChildName
-            LastRow.Item("Monday") = Monday
-            LastRow.Item("Tuesday") = Tuesday
-            LastRow.Item("Wednesday") = Wednesday
-            LastRow.Item("Thursday") = Thursday
-            LastRow.Item("Friday") = Friday
-            LastRow.Item("ClassRoom") = ClassName
-            LastRow.Item("AttendanceID") = AttendanceID
-            LastRow.Item("MondayID") = MondayID
-            LastRow.Item("TuesdayID") = TuesdayID
-            LastRow.Item("WednesdayID") = WednesdayID
-            LastRow.Item("ThursdayID") = ThursdayID
-            LastRow.Item("FridayID") = FridayID
-            LastRow.Item("MondaySessionType") = MondaySessionType
-            LastRow.Item("TuesdaySessionType") = TuesdaySessionType
-            LastRow.Item("WednesdaySessionType") = WednesdaySessionType
-            LastRow.Item("ThursdaySessionType") = ThursdaySessionType
-            LastRow.Item("FridaySessionType") = FridaySessionType
-            LastRow.Item("MondayCellColour") = MondayCellColour
-            LastRow.Item("TuesdayCellColour") = TuesdayCellColour
-            LastRow.Item("WednesdayCellColour") = WednesdayCellColour
-            LastRow.Item("ThursdayCellColour") = ThursdayCellColour
-            LastRow.Item("FridayCellColour") = FridayCellColour
-            DataTableForGrid.Rows.Add(LastRow)
-        End If
+        If ChildID > 0 Then AddChildRow()
 
         'Get Oasis data here and add to the Datagrid so user can see both side by side as a comparison
         ' ORiginally planned to directly amend the KM data but Oasis has "Full Data"" and "Differential Data - Deltas"
@@ -808,37 +784,41 @@ Public Class frmOasisImport
         Dim FridayCellColour As String = ""
         Dim TransactionDate As DateTime = Nothing
         Dim AttendanceID As String = ""
+
+        ' Writes the row of the child whose transactions were read last.
+        Dim AddChildRow As Action =
+            Sub()
+                'Load the data into the table for display
+                Dim NewRow As DataRow = DataTableForGrid.NewRow
+                NewRow.Item("ChildID") = ChildID
+                NewRow.Item("Childsname") = ChildName
+                NewRow.Item("Monday") = Monday
+                NewRow.Item("Tuesday") = Tuesday
+                NewRow.Item("Wednesday") = Wednesday
+                NewRow.Item("Thursday") = Thursday
+                NewRow.Item("Friday") = Friday
+                NewRow.Item("AttendanceID") = AttendanceID
+                NewRow.Item("MondayID") = MondayID
+                NewRow.Item("TuesdayID") = TuesdayID
+                NewRow.Item("WednesdayID") = WednesdayID
+                NewRow.Item("ThursdayID") = ThursdayID
+                NewRow.Item("FridayID") = FridayID
+                NewRow.Item("MondaySessionType") = MondaySessionType
+                NewRow.Item("TuesdaySessionType") = TuesdaySessionType
+                NewRow.Item("WednesdaySessionType") = WednesdaySessionType
+                NewRow.Item("ThursdaySessionType") = ThursdaySessionType
+                NewRow.Item("FridaySessionType") = FridaySessionType
+                NewRow.Item("MondayCellColour") = MondayCellColour
+                NewRow.Item("TuesdayCellColour") = TuesdayCellColour
+                NewRow.Item("WednesdayCellColour") = WednesdayCellColour
+                NewRow.Item("ThursdayCellColour") = ThursdayCellColour
+                NewRow.Item("FridayCellColour") = FridayCellColour
+                DataTableForGrid.Rows.Add(NewRow)
+            End Sub
+
         For Each row In KMTransactionsTable.Rows
             If ChildID <> row.Item("ChildID") Then
-                If ChildID > 0 Then
-
-                    'Load the data into the table for display
-                    Dim NewRow As DataRow = DataTableForGrid.NewRow
-                    NewRow.Item("ChildID") = ChildID
-                    NewRow.Item("Childsname") = ChildName
-                    NewRow.Item("Monday") = Monday
-                    NewRow.Item("Tuesday") = Tuesday
-                    NewRow.Item("Wednesday") = Wednesday
-                    NewRow.Item("Thursday") = Thursday
-                    NewRow.Item("Friday") = Friday
-                    NewRow.Item("AttendanceID") = AttendanceID
-                    NewRow.Item("MondayID") = MondayID
-                    NewRow.Item("TuesdayID") = TuesdayID
-                    NewRow.Item("WednesdayID") = WednesdayID
-                    NewRow.Item("ThursdayID") = ThursdayID
-                    NewRow.Item("FridayID") = FridayID
-                    NewRow.Item("MondaySessionType") = MondaySessionType
-                    NewRow.Item("TuesdaySessionType") = TuesdaySessionType
-                    NewRow.Item("WednesdaySessionType") = WednesdaySessionType
-                    NewRow.Item("ThursdaySessionType") = ThursdaySessionType
-                    NewRow.Item("FridaySessionType") = FridaySessionType
-                    NewRow.Item("MondayCellColour") = MondayCellColour
-                    NewRow.Item("TuesdayCellColour") = TuesdayCellColour
-                    NewRow.Item("WednesdayCellColour") = WednesdayCellColour
-                    NewRow.Item("ThursdayCellColour") = ThursdayCellColour
-                    NewRow.Item("FridayCellColour") = FridayCellColour
-                    DataTableForGrid.Rows.Add(NewRow)
-                End If
+                If ChildID > 0 Then AddChildRow()
 
                 ChildName = ""
                 Monday = ""
@@ -899,34 +879,7 @@ Public Class frmOasisImport
             End Select
 
         Next
-        If ChildID > 0 Then
-            'Load the data into the table for display
-            Dim LastRow As DataRow = DataTableForGrid.NewRow
-            LastRow.Item("ChildID") = ChildID
-            LastRow.Item("Childsname") = ChildName
-            LastRow.Item("Monday") = Monday
-            LastRow.Item("Tuesday") = Tuesday
-            LastRow.Item("Wednesday") = Wednesday
-            LastRow.Item("Thursday") = Thursday
-            LastRow.Item("Friday") = Friday
-            LastRow.Item("AttendanceID") = AttendanceID
-            LastRow.Item("MondayID") = MondayID
-            LastRow.Item("TuesdayID") = TuesdayID
-            LastRow.Item("WednesdayID") = WednesdayID
-            LastRow.Item("ThursdayID") = ThursdayID
-            LastRow.Item("FridayID") = FridayID
-            LastRow.Item("MondaySessionType") = MondaySessionType
-            LastRow.Item("TuesdaySessionType") = TuesdaySessionType
-            LastRow.Item("WednesdaySessionType") = WednesdaySessionType
-            LastRow.Item("ThursdaySessionType") = ThursdaySessionType
-            LastRow.Item("FridaySessionType") = FridaySessionType
-            LastRow.Item("MondayCellColour") = MondayCellColour
-            LastRow.Item("TuesdayCellColour") = TuesdayCellColour
-            LastRow.Item("WednesdayCellColour") = WednesdayCellColour
-            LastRow.Item("ThursdayCellColour") = ThursdayCellColour
-            LastRow.Item("FridayCellColour") = FridayCellColour
-            DataTableForGrid.Rows.Add(LastRow)
-        End If
+        If ChildID > 0 Then AddChildRow()
         KMTransactionsTable.Dispose()
         GridEX1.DataSource = DataTableForGrid
     End Sub

@@ -301,21 +301,8 @@ Public Class frmPaymentReportSelection
                 sqlFamil = sqlFamil + " and Families.GuardiansSurname <= '" + Replace(CType(cmbEndFamily.SelectedItem, DataRowView)("GuardiansSurname").ToString, "'", "''") + "'"
             End If
         End If
-        If rdoOptionPaymentsOnly.Checked Then
-            ' "ALL" adds no condition; any other choice filters on its ID.
-            If cmbPaymentType.Text <> "ALL" Then
-                sqlPtype = " and PaymentType = " & cmbPaymentType.SelectedValue
-            Else
-                sqlPtype = ""
-            End If
-        End If
-        If rdoOptionRefundsOnly.Checked Then
-            If cmbRefundType.Text <> "ALL" Then
-                sqlRtype = " and RefundType = " & cmbRefundType.SelectedValue
-            Else
-                sqlRtype = ""
-            End If
-        End If
+        sqlPtype = PaymentTypeFilter()
+        sqlRtype = RefundTypeFilter()
 
         ' With both options chosen, each select is wrapped in brackets and joined with UNION.
         ' UNION drops rows that are identical in every column.
@@ -627,16 +614,8 @@ Public Class frmPaymentReportSelection
                 sqlFamil = sqlFamil + " and Families.GuardiansSurname <= '" + Replace(CType(cmbEndFamily.SelectedItem, DataRowView)("GuardiansSurname").ToString, "'", "''") + "'"
             End If
         End If
-        If rdoOptionPaymentsOnly.Checked AndAlso cmbPaymentType.Text <> "ALL" Then
-            sqlPtype = " and PaymentType = " & cmbPaymentType.SelectedValue
-        Else
-            sqlPtype = ""
-        End If
-        If rdoOptionRefundsOnly.Checked AndAlso cmbRefundType.Text <> "ALL" Then
-            sqlRtype = " and RefundType = " & cmbRefundType.SelectedValue
-        Else
-            sqlRtype = ""
-        End If
+        sqlPtype = PaymentTypeFilter()
+        sqlRtype = RefundTypeFilter()
 
         If rdoOptionPaymentsAndRefunds.Checked Then sqlSelect = "("
         If rdoOptionPaymentsAndRefunds.Checked OrElse rdoOptionPaymentsOnly.Checked Then
@@ -810,6 +789,9 @@ Public Class frmPaymentReportSelection
         frmView.ShowDialog()
     End Sub
 
+    ''' <summary>
+    ''' "ALL" adds no condition; any other choice filters on its ID.
+    ''' </summary>
     Private Function PaymentTypeFilter() As String
         If rdoOptionPaymentsOnly.Checked AndAlso cmbPaymentType.Text <> "ALL" Then
             Return " and PaymentType = " & cmbPaymentType.SelectedValue

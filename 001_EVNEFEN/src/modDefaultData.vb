@@ -14,37 +14,31 @@ Module modDefaultData
         ' type is retried on the next call, because seeding is decided
         ' again from the row count.
         Dim firstError As Exception = Nothing
-        Try
-            SeedClassificationType(TypeOfClassification.AbsencesType, firstError)
-            SeedClassificationType(TypeOfClassification.AgeGroupType, firstError)
-            SeedClassificationType(TypeOfClassification.BankNameType, firstError)
-            SeedClassificationType(TypeOfClassification.BondRefundType, firstError)
-            SeedClassificationType(TypeOfClassification.BondType, firstError)
-            SeedClassificationType(TypeOfClassification.BookingCategoryType, firstError)
-            SeedClassificationType(TypeOfClassification.ClassType, firstError)
-            SeedClassificationType(TypeOfClassification.ExcursionType, firstError)
-            SeedClassificationType(TypeOfClassification.ImmunisationType, firstError)
-            SeedClassificationType(TypeOfClassification.PaymentRefundType, firstError)
-            SeedClassificationType(TypeOfClassification.PaymentType, firstError)
-            SeedClassificationType(TypeOfClassification.ReligionType, firstError)
-            SeedClassificationType(TypeOfClassification.BusRunType, firstError)
-            SeedClassificationType(TypeOfClassification.SubsidyType, firstError)
-            SeedClassificationType(TypeOfClassification.SuburbNamesType, firstError)
-            SeedClassificationType(TypeOfClassification.SurchargeCreditType, firstError)
-            SeedClassificationType(TypeOfClassification.SurchargeType, firstError)
-            SeedClassificationType(TypeOfClassification.WaitingListPriorityType, firstError)
-        Catch ex As Exception
-            If firstError Is Nothing Then firstError = ex
-        End Try
+        For Each ct As TypeOfClassification In {TypeOfClassification.AbsencesType,
+                                                TypeOfClassification.AgeGroupType,
+                                                TypeOfClassification.BankNameType,
+                                                TypeOfClassification.BondRefundType,
+                                                TypeOfClassification.BondType,
+                                                TypeOfClassification.BookingCategoryType,
+                                                TypeOfClassification.ClassType,
+                                                TypeOfClassification.ExcursionType,
+                                                TypeOfClassification.ImmunisationType,
+                                                TypeOfClassification.PaymentRefundType,
+                                                TypeOfClassification.PaymentType,
+                                                TypeOfClassification.ReligionType,
+                                                TypeOfClassification.BusRunType,
+                                                TypeOfClassification.SubsidyType,
+                                                TypeOfClassification.SuburbNamesType,
+                                                TypeOfClassification.SurchargeCreditType,
+                                                TypeOfClassification.SurchargeType,
+                                                TypeOfClassification.WaitingListPriorityType}
+            Try
+                CheckClassificationDefaults(ct)
+            Catch ex As Exception
+                If firstError Is Nothing Then firstError = ex
+            End Try
+        Next
         If firstError IsNot Nothing Then Throw firstError
-    End Sub
-
-    Private Sub SeedClassificationType(ct As TypeOfClassification, ByRef firstError As Exception)
-        Try
-            CheckClassificationDefaults(ct)
-        Catch ex As Exception
-            If firstError Is Nothing Then firstError = ex
-        End Try
     End Sub
 
     ''' <summary>
