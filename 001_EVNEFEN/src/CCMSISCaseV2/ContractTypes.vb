@@ -1,4 +1,4 @@
-' Types named by the CCMS v2 IS case service contract (Reference.vb, Reference3.vb); the program
+' Types named by the CCMS v2 IS case service contract (Reference.vb, Reference.ISCaseCarerAndDay.vb); the program
 ' reaches the v2 services through CCSServiceProxy.CCMS instead, so these carry no members.
 Option Strict Off
 Option Explicit On
