@@ -225,7 +225,7 @@ Public Class frmAbsencesReport
         CType(crtAbsenceSummary, CrystalDecisions.CrystalReports.Engine.ReportDocument).DataDefinition.FormulaFields("FromDate").Text = "'From: " & dtpStart.Value.ToString("dd\/MM\/yyyy") & "'"
         CType(crtAbsenceSummary, CrystalDecisions.CrystalReports.Engine.ReportDocument).DataDefinition.FormulaFields("ToDate").Text = "'To:   " & dtpEnd.Value.ToString("dd\/MM\/yyyy") & "'"
         If (NumCheck(txtAbsCount.Text) > 0) Then
-            CType(crtAbsenceSummary, CrystalDecisions.CrystalReports.Engine.ReportDocument).DataDefinition.FormulaFields("MinNumber").Text = "'Absences >   " & txtAbsCount.Text.ToString + "'"
+            CType(crtAbsenceSummary, CrystalDecisions.CrystalReports.Engine.ReportDocument).DataDefinition.FormulaFields("MinNumber").Text = "'Absences >   " & txtAbsCount.Text + "'"
         End If
         If clsCentreDetails.CentreType = 3 Then CType(crtAbsenceSummary, CrystalDecisions.CrystalReports.Engine.ReportDocument).ReportDefinition.ReportObjects.Item("Text1").ObjectFormat.EnableSuppress = True
 
@@ -319,7 +319,7 @@ Public Class frmAbsencesReport
         CType(crtAbsenceAlert, CrystalDecisions.CrystalReports.Engine.ReportDocument).DataDefinition.FormulaFields("ToDate").Text = "'To:   " & dtpEnd.Value.ToString("dd\/MM\/yyyy") & "'"
 
         If (NumCheck(txtAbsCount.Text) > 0) Then
-            CType(crtAbsenceAlert, CrystalDecisions.CrystalReports.Engine.ReportDocument).DataDefinition.FormulaFields("MinNumber").Text = "'Absences >   " & txtAbsCount.Text.ToString + "'"
+            CType(crtAbsenceAlert, CrystalDecisions.CrystalReports.Engine.ReportDocument).DataDefinition.FormulaFields("MinNumber").Text = "'Absences >   " & txtAbsCount.Text + "'"
         End If
 
         Dim RptViewer = New frmReportsViewer(crtAbsenceAlert, "Absence Summary Report")

@@ -102,7 +102,7 @@ Public Class frmSession
 
         ' Names containing "ISS" or "Makeup" (case-sensitive) are saved at zero cost. Centre type
         ' 3 may also save zero cost.
-        If txtName.Text.ToString.Contains("ISS") OrElse txtName.Text.ToString.Contains("Makeup") Then
+        If txtName.Text.Contains("ISS") OrElse txtName.Text.Contains("Makeup") Then
             txtCost.Text = 0
         ElseIf clsCentreDetails.CentreType <> 3 AndAlso StringToDec(txtCost.Text) <= 0 Then
             MsgBox("Please enter a valid cost")

@@ -640,7 +640,7 @@ Public Class frmVaccancies
 
         Dim TotalVacancies As Integer
 
-        TotalVacancies = NumCheck(txtTotalVacancies.Text.ToString)
+        TotalVacancies = NumCheck(txtTotalVacancies.Text)
 
         'Validate NULLS
         If Trim(SelectedCCBApprovalID) = "" Then
