@@ -898,8 +898,7 @@ Public Class StatementMaker
     End Sub
 
     Private Sub AddReceiptNo(ByVal table As DataTable)
-        Dim ds As DataTable = table
-        For Each dr As DataRow In ds.Rows
+        For Each dr As DataRow In table.Rows
             If NumCheck(dr("EntryType")) = 1 And NumCheck(dr("EntryID")) > 0 Then
                 Dim iReceiptNo As Long = 0
                 iReceiptNo = Vars.gblDBConnector.GetSQLValue("Select ReceiptNo from Receipt Where ID = " & dr("EntryID"))

@@ -297,8 +297,7 @@ Public Class frmDataEntryReceiptsViewer
                     Dim FamilyName As String = SelectedFamily.Replace("'", "''")
                     ChildName = ChildName.Replace("'", "''")
                     UsersName = UsersName.Replace("'", "''")
-                    Dim mGuid As Guid = Guid.NewGuid()
-                    Dim DeletedReceiptsGUID As String = mGuid.ToString()
+                    Dim DeletedReceiptsGUID As String = Guid.NewGuid().ToString()
 
 
                     Dim SQL As String = "Insert into DeletedReceipts ({0}) values ({1})"
@@ -381,8 +380,7 @@ Public Class frmDataEntryReceiptsViewer
                 Dim FamilyName As String = SelectedFamily.Replace("'", "''")
                 ChildName = ChildName.Replace("'", "''")
                 UsersName = UsersName.Replace("'", "''")
-                Dim mGuid As Guid = Guid.NewGuid()
-                Dim DeletedRefundsGUID As String = mGuid.ToString()
+                Dim DeletedRefundsGUID As String = Guid.NewGuid().ToString()
 
 
                 Dim SQL As String = "Insert into DeletedRefunds ({0}) values ({1})"

@@ -193,16 +193,14 @@ namespace VALLANOR.CCS.Client
 
    var response = await SendRequestAsync(PatchMethod, endpoint, jsonText);
 
-   var serviceResponse = await response.ToServiceResponseAsync<TResponse>();
-   return serviceResponse;
+   return await response.ToServiceResponseAsync<TResponse>();
   }
 
   protected async Task<TResponse> PatchAsync<TResponse>(string endpoint, string jsonContent) where TResponse : ServiceResponse, new()
   {
    var response = await SendRequestAsync(PatchMethod, endpoint, jsonContent);
 
-   var serviceResponse = await response.ToServiceResponseAsync<TResponse>();
-   return serviceResponse;
+   return await response.ToServiceResponseAsync<TResponse>();
   }
 
   public Task<ServiceResponse> PostAsync<TEntity>(TEntity entity) where TEntity : CCSEntityBase
@@ -221,8 +219,7 @@ namespace VALLANOR.CCS.Client
   {
    var response = await SendRequestAsync(HttpMethod.Post, endpoint, jsonContent);
 
-   var serviceResponse = await response.ToServiceResponseAsync<TResponse>();
-   return serviceResponse;
+   return await response.ToServiceResponseAsync<TResponse>();
   }
 
   protected async Task<IEnumerable<TResponse>> PostBatchAsync<TEntity, TResponse>(IEnumerable<TEntity> entities) where TEntity : CCSEntityBase where TResponse : ServiceResponse, new()
