@@ -372,7 +372,7 @@ Public Class StatementMaker
         Dim childGuid As Guid
         Dim lastChildGuid As Guid
         ''Pick up Opening balances per Child.
-        If clsCentreDetails.CentreType <> 3 Then
+        If clsCentreDetails.CentreType <> TypeOfCentre.PreSchool Then
             dateStartWeek = GetMondayDateFromYW(clsCentreDetails.CCMSStartWeek)
         Else
             dateStartWeek = Nothing
@@ -630,7 +630,7 @@ Public Class StatementMaker
         Dim dBond As Decimal
         Dim dateStartWeek As Date
 
-        If clsCentreDetails.CentreType <> 3 Then
+        If clsCentreDetails.CentreType <> TypeOfCentre.PreSchool Then
             dateStartWeek = GetMondayDateFromYW(clsCentreDetails.CCMSStartWeek)
         Else
             dateStartWeek = Nothing
@@ -805,13 +805,13 @@ Public Class StatementMaker
         Dim ds As dsReports.dtFamilyStatementLargeDataTable
         ds = table
         For Each dr As dsReports.dtFamilyStatementLargeRow In ds.Rows
-            If Not dr.IsEntryTypeNull AndAlso dr.EntryType = 4 Then
+            If Not dr.IsEntryTypeNull AndAlso dr.EntryType = EntryTypes.CCB Then
                 If Trim(dr.Description.ToString) = "Weekly CCB" Then
                     dr.Description = "Weekly Childcare Benefit"
                 End If
                 dr.Description = "     " & dr.Description
 
-            ElseIf Not dr.IsEntryTypeNull AndAlso dr.EntryType = 9 Then  'LDC Child Care Fee Discount (Payroll)
+            ElseIf Not dr.IsEntryTypeNull AndAlso dr.EntryType = EntryTypes.CCR Then  'LDC Child Care Fee Discount (Payroll)
 
                 dr.Description = "     " & dr.Description
 
@@ -858,7 +858,7 @@ Public Class StatementMaker
          " WHERE        ((Transactions.ISCaseID is NULL or Transactions.ISCaseID = '') and Transactions.TransDate BETWEEN #" & FromDate.ToString("MM\/dd\/yyyy") & "# AND #" & ToDate.ToString("MM\/dd\/yyyy") & "#) AND (EntryType & FeeGenerated <> '20')   AND ((EntryType & ' ' & Amount <> '15 0' )) " & _
          " ORDER BY Families.GuardiansTitle & ' ' & Families.GuardiansFirstName & ' ' & Families.GuardiansSurname, Children.Surname & ' ' & Children.FirstName,  Transactions.TransDate,Transactions.Description "
 
-        If clsCentreDetails.CentreType = 3 Then
+        If clsCentreDetails.CentreType = TypeOfCentre.PreSchool Then
 
             SFAMILY_STR = "SELECT        Families.ID, Families.GuardiansTitle, Families.GuardiansFirstName, Families.GuardiansSurname, Families.GuardiansStreet, " & _
                                          " Families.GuardiansTitle & ' ' & Families.GuardiansFirstName & ' ' & Families.GuardiansSurname AS InvoiceTo, Families.BPayReferenceNumber, Families.Email, Families.Email2, IncludeEmail1 ,IncludeEmail2, " & _
@@ -899,7 +899,7 @@ Public Class StatementMaker
 
     Private Sub AddReceiptNo(ByVal table As DataTable)
         For Each dr As DataRow In table.Rows
-            If NumCheck(dr("EntryType")) = 1 And NumCheck(dr("EntryID")) > 0 Then
+            If NumCheck(dr("EntryType")) = EntryTypes.PaymentReceipt And NumCheck(dr("EntryID")) > 0 Then
                 Dim iReceiptNo As Long = 0
                 iReceiptNo = Vars.gblDBConnector.GetSQLValue("Select ReceiptNo from Receipt Where ID = " & dr("EntryID"))
                 If iReceiptNo > 0 Then
@@ -938,7 +938,7 @@ Public Class StatementMaker
      " ORDER BY Families.GuardiansTitle & ' ' & Families.GuardiansFirstName & ' ' & Families.GuardiansSurname, Children.Surname & ' ' & Children.FirstName,  Transactions.TransDate,Transactions.Description "
 
 
-        If clsCentreDetails.CentreType = 3 Then
+        If clsCentreDetails.CentreType = TypeOfCentre.PreSchool Then
             SFAMILY_STR = "SELECT        Families.ID, Families.GuardiansTitle, Families.GuardiansFirstName, Families.GuardiansSurname, Families.GuardiansStreet, " & _
          " Families.PartnersFirstname, Families.PartnersSurname, " & _
             " Families.GuardiansTitle & ' ' & Families.GuardiansFirstName & ' ' & Families.GuardiansSurname AS InvoiceTo, Families.BPayReferenceNumber, Families.Email, Families.Email2, Families.IncludeEmail1, Families.IncludeEmail2, " & _
@@ -1085,7 +1085,7 @@ Public Class StatementMaker
 
         Dim bEnvelopeLayout As Boolean
         Dim isKCC As Boolean
-        isKCC = clsCentreDetails.CentreType = 3
+        isKCC = clsCentreDetails.CentreType = TypeOfCentre.PreSchool
 
         Call InitReport()
 

@@ -525,10 +525,10 @@ Public Class clsCentreDetails
 
     Public Shared Function GetAnyApprovalID() As String
         Select Case CentreType
-            Case 0 : Return ServiceCCBApprovalIDLDC
-            Case 2 : Return ServiceCCBApprovalIDOCC
-            Case 3 : Return ServiceCCBApprovalIDPS
-            Case 1
+            Case TypeOfCentre.LongDayCare : Return ServiceCCBApprovalIDLDC
+            Case TypeOfCentre.Occasional : Return ServiceCCBApprovalIDOCC
+            Case TypeOfCentre.PreSchool : Return ServiceCCBApprovalIDPS
+            Case TypeOfCentre.OSHC
                 If Trim(ServiceCCBApprovalIDBSC) <> "" Then Return ServiceCCBApprovalIDBSC
                 If Trim(ServiceCCBApprovalIDASC) <> "" Then Return ServiceCCBApprovalIDASC
                 If Trim(ServiceCCBApprovalIDVAC) <> "" Then Return ServiceCCBApprovalIDVAC

@@ -22,7 +22,7 @@ Public Class frmAbsencesReport
         ' Type 3 joins families by numeric ID and reads YTDAbsences from Children. Other types
         ' join by FamilyGuid and take the count from CCSEnrolments. Through the inner join, only
         ' children with an enrolment are listed there.
-        If clsCentreDetails.CentreType = 3 Then
+        If clsCentreDetails.CentreType = TypeOfCentre.PreSchool Then
             sSQL = "Select Children.ID as ChildID, Children.ChildrenGUID, Children.Surname, Children.FirstName, Families.GuardiansSurname, Families.GuardiansFirstName, Children.Visible, Children.FamilyID, Children.YTDAbsences " &
                                 "FROM Children INNER JOIN Families ON Children.FamilyID = Families.ID " &
                                 "WHERE Children.Visible = -1 Order By  GuardiansSurname,GuardiansFirstName, Surname, Firstname "
@@ -95,7 +95,7 @@ Public Class frmAbsencesReport
         ' Ranges starting on or after 2 July 2018, at centres whose type is not 3, read
         ' AccountTransactions and CCSEnrolments into ds_CCS. Everything else reads Transactions
         ' into ds. Both feed the same report.
-        If dtpStart.Value >= #7/2/2018# And clsCentreDetails.CentreType <> 3 Then
+        If dtpStart.Value >= #7/2/2018# And clsCentreDetails.CentreType <> TypeOfCentre.PreSchool Then
             ' Fill adds to rows already in the table, so clearing stops a second print repeating
             ' the previous run's rows.
             ds_CCS.Absences.Clear()
@@ -137,8 +137,8 @@ Public Class frmAbsencesReport
 
         ' For centre type 3 the enrolment absence fields are hidden, since that grid query takes
         ' YTDAbsences from Children rather than CCSEnrolments.
-        CType(crtAbsenceReport, CrystalDecisions.CrystalReports.Engine.ReportDocument).ReportDefinition.ReportObjects.Item("txtAbsencesOnEnrolment").ObjectFormat.EnableSuppress = clsCentreDetails.CentreType = 3
-        CType(crtAbsenceReport, CrystalDecisions.CrystalReports.Engine.ReportDocument).ReportDefinition.ReportObjects.Item("YTDAbsences1").ObjectFormat.EnableSuppress = clsCentreDetails.CentreType = 3
+        CType(crtAbsenceReport, CrystalDecisions.CrystalReports.Engine.ReportDocument).ReportDefinition.ReportObjects.Item("txtAbsencesOnEnrolment").ObjectFormat.EnableSuppress = clsCentreDetails.CentreType = TypeOfCentre.PreSchool
+        CType(crtAbsenceReport, CrystalDecisions.CrystalReports.Engine.ReportDocument).ReportDefinition.ReportObjects.Item("YTDAbsences1").ObjectFormat.EnableSuppress = clsCentreDetails.CentreType = TypeOfCentre.PreSchool
 
 
         Dim RptViewer = New frmReportsViewer(crtAbsenceReport, "Absence Reports")
@@ -227,7 +227,7 @@ Public Class frmAbsencesReport
         If (NumCheck(txtAbsCount.Text) > 0) Then
             CType(crtAbsenceSummary, CrystalDecisions.CrystalReports.Engine.ReportDocument).DataDefinition.FormulaFields("MinNumber").Text = "'Absences >   " & txtAbsCount.Text + "'"
         End If
-        If clsCentreDetails.CentreType = 3 Then CType(crtAbsenceSummary, CrystalDecisions.CrystalReports.Engine.ReportDocument).ReportDefinition.ReportObjects.Item("Text1").ObjectFormat.EnableSuppress = True
+        If clsCentreDetails.CentreType = TypeOfCentre.PreSchool Then CType(crtAbsenceSummary, CrystalDecisions.CrystalReports.Engine.ReportDocument).ReportDefinition.ReportObjects.Item("Text1").ObjectFormat.EnableSuppress = True
 
         Dim RptViewer = New frmReportsViewer(crtAbsenceSummary, "Absence Summary Report")
         RptViewer.WindowState = FormWindowState.Normal

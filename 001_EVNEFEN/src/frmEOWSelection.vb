@@ -8,7 +8,7 @@ Public Class frmEOWSelection
         ' This runs when the field is left, so a partly typed week is not checked before typing is
         ' finished.
         If Not clsYearWeekDates.ValidateYearWeek(txtStartYW.Text) Then
-            MsgBox("Not a Valid Week Number", 0, "Year Week Number")
+            MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
             lblStartDate.Text = ""
         Else
             ' The label shows the Monday of this week.
@@ -18,7 +18,7 @@ Public Class frmEOWSelection
 
     Private Sub txtEndYW_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEndYW.Validated
         If Not clsYearWeekDates.ValidateYearWeek(txtEndYW.Text) Then
-            MsgBox("Not a Valid Week Number", 0, "Year Week Number")
+            MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
             lblEndDate.Text = ""
         Else
             lblEndDate.Text = DateAdd(DateInterval.Day, 6, DateCheck(GetMondayDateFromYW(txtEndYW.Text)))
@@ -139,7 +139,7 @@ Public Class frmEOWSelection
                                 ' For CentreType 1 each total is the sum of its Before, After and
                                 ' Vac parts, not the single combined column.
                                 Select Case clsCentreDetails.CentreType
-                                    Case 1
+                                    Case TypeOfCentre.OSHC
                                         dDataRow.CCB = DecCheck(i("SumCCBAmountBefore")) + DecCheck(i("SumCCBAmountAfter")) + DecCheck(i("SumCCBAmountVac"))
                                         dDataRow.Fees = DecCheck(i("SumWeeklyFeeBefore")) + DecCheck(i("SumWeeklyFeeAfter")) + DecCheck(i("SumWeeklyFeeVac"))
                                         dDataRow.Jet = DecCheck(i("SumJetAmountBefore")) + DecCheck(i("SumJetAmountAfter")) + DecCheck(i("SumJetAmountVac"))
@@ -170,7 +170,7 @@ Public Class frmEOWSelection
                                 End Select
                             Else
                                 Select Case clsCentreDetails.CentreType
-                                    Case 1
+                                    Case TypeOfCentre.OSHC
                                         dDataRow.CCB = DecCheck(i("SumCCBAmountBefore")) + DecCheck(i("SumCCBAmountAfter")) + DecCheck(i("SumCCBAmountVac"))
                                         dDataRow.Fees = DecCheck(i("SumWeeklyFeeBefore")) + DecCheck(i("SumWeeklyFeeAfter")) + DecCheck(i("SumWeeklyFeeVac"))
                                         dDataRow.Jet = DecCheck(i("SumJetAmountBefore")) + DecCheck(i("SumJetAmountAfter")) + DecCheck(i("SumJetAmountVac"))
@@ -245,10 +245,10 @@ Public Class frmEOWSelection
                 Dim frm = New frmReportsViewer(crpt, "End of Week")
                 frm.ShowDialog()
             Else
-                MsgBox("Not a Valid Week Number", 0, "Year Week Number")
+                MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
             End If
         Else
-            MsgBox("Not a Valid Week Number", 0, "Year Week Number")
+            MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
         End If
     End Sub
 End Class

@@ -188,14 +188,14 @@ Public Class frmEmailing
         For Each ItemsRow As dsReports.dtFamilyStatementLargeRow In dt.Rows()
             If ItemsRow.IsEntryTypeNull = False Then
 
-                If ItemsRow.EntryType = 4 Then
+                If ItemsRow.EntryType = EntryTypes.CCB Then
                     If Trim(ItemsRow.Description.ToString) = "Weekly CCB" Then
                         ItemsRow.Description = "Weekly Childcare Benefit"
                     End If
                     ' EntryType 4 and 9 descriptions are renamed first and then indented by five
                     ' spaces.
                     ItemsRow.Description = "     " & ItemsRow.Description
-                ElseIf ItemsRow.EntryType = 9 Then
+                ElseIf ItemsRow.EntryType = EntryTypes.CCR Then
                     If Trim(ItemsRow.Description.ToString) = "Weekly CCR" OrElse Trim(ItemsRow.Description.ToString) = "CCR Payment" Then
                         ItemsRow.Description = "Weekly Childcare Rebate"
                     End If

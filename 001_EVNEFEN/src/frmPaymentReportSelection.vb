@@ -490,7 +490,7 @@ Public Class frmPaymentReportSelection
                 MsgBox("End Week Needs to be >= to Start Week")
             ElseIf txtStart.Text <= "1826" And txtEnd.Text > "1826" Then
                 MsgBox("Week Range needs to be in same financial year")
-            ElseIf txtStart.Text > "1826" And clsCentreDetails.CentreType <> 3 Then
+            ElseIf txtStart.Text > "1826" And clsCentreDetails.CentreType <> TypeOfCentre.PreSchool Then
                 PrintReportByWeek()
             Else
                 PrintReportByWeekOld()
@@ -506,7 +506,7 @@ Public Class frmPaymentReportSelection
                 MsgBox("End Date Needs to be >= to Start Date")
             ElseIf sStartDate <= "2018/07/01" And sEndDate > "2018/07/01" Then
                 MsgBox("Date Range needs to be in same financial year")
-            ElseIf sStartDate > "2018/07/01" And clsCentreDetails.CentreType <> 3 Then
+            ElseIf sStartDate > "2018/07/01" And clsCentreDetails.CentreType <> TypeOfCentre.PreSchool Then
                 PrintReportByDate()
             Else
                 PrintReportByDateOld()
@@ -517,7 +517,7 @@ Public Class frmPaymentReportSelection
             If rdoOptionRefundsOnly.Checked Then
                 If Not NumCheck(txtEnd.Text) >= NumCheck(txtStart.Text) Then
                     MsgBox("End Refund Needs to be >= to Start Refund")
-                ElseIf Vars.gblDBConnector.GetSQLValue("Select YearWeek From Refunds Where RefundNo = " & NumCheck(txtStart.Text)) > "1826" And clsCentreDetails.CentreType <> 3 Then
+                ElseIf Vars.gblDBConnector.GetSQLValue("Select YearWeek From Refunds Where RefundNo = " & NumCheck(txtStart.Text)) > "1826" And clsCentreDetails.CentreType <> TypeOfCentre.PreSchool Then
                     PrintReportByReceipt()
                 Else
                     ' Before the old query runs, the end number is cut down to the highest refund
@@ -532,7 +532,7 @@ Public Class frmPaymentReportSelection
             Else
                 If Not NumCheck(txtEnd.Text) >= NumCheck(txtStart.Text) Then
                     MsgBox("End Receipt Needs to be >= to Start Receipt")
-                ElseIf Vars.gblDBConnector.GetSQLValue("Select YearWeek From Receipt Where ReceiptNo = " & NumCheck(txtStart.Text)) > "1826" And clsCentreDetails.CentreType <> 3 Then
+                ElseIf Vars.gblDBConnector.GetSQLValue("Select YearWeek From Receipt Where ReceiptNo = " & NumCheck(txtStart.Text)) > "1826" And clsCentreDetails.CentreType <> TypeOfCentre.PreSchool Then
                     PrintReportByReceipt()
                 Else
                     ' The same clamp applies to receipts: the end is cut to the highest receipt

@@ -86,7 +86,7 @@ Public Class frmPreSchoolHours
             ' Centre type 3 joins Transactions by integer IDs, and other types join
             ' AccountTransactions by GUIDs; both return the same column names, so the loop below
             ' serves either.
-            If clsCentreDetails.CentreType = 3 Then
+            If clsCentreDetails.CentreType = TypeOfCentre.PreSchool Then
                 strSQL = " SELECT Transactions.YearWeek, Ucase(Trim(SurName)) & ' ' & Trim(FirstName) as ChildFullName, Children.Visible, Transactions.Amount, Transactions.PreSchoolIndicator, Transactions.PreSchoolHours, Transactions.EntryType, Transactions.TransDate, Classifications.Name " &
                      " FROM ((Sessions INNER JOIN Transactions ON Sessions.ID = Transactions.EntryID) INNER JOIN Classifications ON Sessions.ClassID = Classifications.ID) INNER JOIN Children ON Transactions.ChildID = Children.ID " &
                      " WHERE YearWeek Between  '" & strStartYW & "'  and '" & strEndYW & "' ORDER BY Transactions.YearWeek, Children.Surname, Children.FirstName "

@@ -21,22 +21,22 @@ Public Class frmRetrieveMessages
 
             Select Case clsCentreDetails.CentreType
 
-                Case 0
+                Case TypeOfCentre.LongDayCare
                     If Trim(clsCentreDetails.ServiceCCBApprovalIDLDC) > "" Then
                         RetrieveMessagesByDate(clsCentreDetails.ServiceCCBApprovalIDLDC, dateFrom, Today)
                     End If
 
-                Case 4
+                Case TypeOfCentre.FamilyDayCare
                     If Trim(clsCentreDetails.ServiceCCBApprovalIDFDC) > "" Then
                         RetrieveMessagesByDate(clsCentreDetails.ServiceCCBApprovalIDFDC, dateFrom, Today)
                     End If
 
-                Case 2
+                Case TypeOfCentre.Occasional
                     If Trim(clsCentreDetails.ServiceCCBApprovalIDOCC) > "" Then
                         RetrieveMessagesByDate(clsCentreDetails.ServiceCCBApprovalIDOCC, dateFrom, Today)
                     End If
 
-                Case 1
+                Case TypeOfCentre.OSHC
                     If Trim(clsCentreDetails.ServiceCCBApprovalIDBSC) > "" Then
                         RetrieveMessagesByDate(clsCentreDetails.ServiceCCBApprovalIDBSC, dateFrom, Today)
                     End If
@@ -71,22 +71,22 @@ Public Class frmRetrieveMessages
             End If
 
             Select Case clsCentreDetails.CentreType
-                Case 0
+                Case TypeOfCentre.LongDayCare
                     If Trim(clsCentreDetails.ServiceCCBApprovalIDLDC) > "" Then
                         RetrieveMessages(clsCentreDetails.ServiceCCBApprovalIDLDC, "Your Centre")
                     End If
 
-                Case 2
+                Case TypeOfCentre.Occasional
                     If Trim(clsCentreDetails.ServiceCCBApprovalIDOCC) > "" Then
                         RetrieveMessages(clsCentreDetails.ServiceCCBApprovalIDOCC, "Your Centre")
                     End If
 
-                Case 4
+                Case TypeOfCentre.FamilyDayCare
                     If Trim(clsCentreDetails.ServiceCCBApprovalIDFDC) > "" Then
                         RetrieveMessages(clsCentreDetails.ServiceCCBApprovalIDFDC, "Your Centre")
                     End If
 
-                Case 1
+                Case TypeOfCentre.OSHC
                     If Trim(clsCentreDetails.ServiceCCBApprovalIDBSC) > "" Then
                         RetrieveMessages(clsCentreDetails.ServiceCCBApprovalIDBSC, "Before School Care")
                     End If

@@ -104,7 +104,7 @@ Public Class frmSession
         ' 3 may also save zero cost.
         If txtName.Text.Contains("ISS") OrElse txtName.Text.Contains("Makeup") Then
             txtCost.Text = 0
-        ElseIf clsCentreDetails.CentreType <> 3 AndAlso StringToDec(txtCost.Text) <= 0 Then
+        ElseIf clsCentreDetails.CentreType <> TypeOfCentre.PreSchool AndAlso StringToDec(txtCost.Text) <= 0 Then
             MsgBox("Please enter a valid cost")
             Exit Sub
         End If
