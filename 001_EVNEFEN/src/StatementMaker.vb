@@ -878,10 +878,10 @@ Public Class StatementMaker
         End If
 
 
-        Dim testDate As DataTable
-        testDate = New DataTable
+        Dim dtFamilyStatement As DataTable
+        dtFamilyStatement = New DataTable
 
-        testDate = Vars.gblDBConnector.GetDataTable(SFAMILY_STR)
+        dtFamilyStatement = Vars.gblDBConnector.GetDataTable(SFAMILY_STR)
 
         Dim myTA2 As New dsReportsTableAdapters.dtFamilyStatementLargeTableAdapter
 

@@ -264,7 +264,7 @@ Public Class frmCWBCertificates
 
             Dim getSelectedCertificate = certificatesList.FirstOrDefault(Function(c) c.CertificateId = certificateId)
 
-            Dim cu As DialogResult = DialogResult.None
+            Dim answer As DialogResult = DialogResult.None
             Select Case e.Column.Key
                 ' These Case values must match the column keys in the grid's design-time layout.
                 Case "ChildNoLongerInRisk"
@@ -277,13 +277,13 @@ Public Class frmCWBCertificates
                         .SubmittedOn = getSelectedCertificate.SubmissionDateTime.GetValueOrDefault().Date,
                         .WeeksAtRisk = getSelectedCertificate.WeeksAtRisk.ToString()
                     }
-                    cu = frmCWBChildNoLongerAtRisk.ShowNoLongerAtRiskDialog(payload)
+                    answer = frmCWBChildNoLongerAtRisk.ShowNoLongerAtRiskDialog(payload)
                 Case "CancelCertificate"
-                    cu = frmCWBCancelCertificateDialog.ShowCancellationDialog(getSelectedCertificate)
+                    answer = frmCWBCancelCertificateDialog.ShowCancellationDialog(getSelectedCertificate)
             End Select
 
             ' The list is reloaded only when the dialog reports a change with OK.
-            If cu = DialogResult.OK Then
+            If answer = DialogResult.OK Then
                 Await RefreshCertificates()
             End If
         End If

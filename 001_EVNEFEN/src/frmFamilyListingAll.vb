@@ -87,14 +87,14 @@ Public Class frmFamilyListingAll
             ' Only rows whose tick box holds True are printed. The Select column is unbound, so
             ' rows never ticked hold no value and are skipped.
             If r.Cells("colSelect").Value = True Then
-                Dim strTest As String = String.Format("{0}", r.Cells("colFamilyGuid").Value.ToString)
+                Dim strFamilyGuid As String = String.Format("{0}", r.Cells("colFamilyGuid").Value.ToString)
                 ' The result holds one row per visible child because Children is inner-joined. A
                 ' ticked family with no visible children gives no rows and is left off the report.
                 ' Quotes are doubled so the value cannot end the filter's string literal early.
-                Dim rows = datasetFamilies.FamiliesPrint.Select("FamilyGuid = '" & strTest.Replace("'", "''") & "'")
+                Dim rows = datasetFamilies.FamiliesPrint.Select("FamilyGuid = '" & strFamilyGuid.Replace("'", "''") & "'")
                 For J As Integer = 0 To rows.Length - 1
                     If chkFamilyNotes.Checked Then
-                        Dim notes As String = gblDBConnector.GetSQLValue("Select Comments From Families Where FamilyGuid = '" & strTest.Replace("'", "''") & "'")
+                        Dim notes As String = gblDBConnector.GetSQLValue("Select Comments From Families Where FamilyGuid = '" & strFamilyGuid.Replace("'", "''") & "'")
                         rows(J).Item("Comments") = notes
                         rows(J).Item("DOB") = DateCheck(rows(J).Item("DOB"))
                     End If
