@@ -133,9 +133,7 @@ namespace VALLANOR.CCS.Client
     // Unlike the other calls, a failed query throws instead of returning a response object.
     throw new ServerErrorException(await ServiceResponseHelpers.ParseErrorAsync(response));
    }
-   var results = EntityJsonConvert.ParseCollection<T>(await response.Content.ReadAsStreamAsync());
-
-   return results;
+   return EntityJsonConvert.ParseCollection<T>(await response.Content.ReadAsStreamAsync());
   }
 
   /// <summary>
