@@ -210,7 +210,7 @@ Public Class frmPaymentReportSelection
                         prow.PaymentType = "DELETED DESCRIPTION"
                     End If
                     ' Set Summary Table
-                    dr = ds.PaymentSummary.Select("PaymentType = '" + prow.PaymentType.ToString.Replace("'", "''") + "'")
+                    dr = ds.PaymentSummary.Select("PaymentType = '" + prow.PaymentType.Replace("'", "''") + "'")
                     If dr.Length > 0 Then
                         If IsDBNull(dr(0)("Amount")) Then dr(0)("Amount") = 0
                         dr(0)("Amount") = dr(0)("Amount") + prow.Amount
@@ -218,7 +218,7 @@ Public Class frmPaymentReportSelection
                         Dim drSummary As dsPaymentsReport.PaymentSummaryRow
                         drSummary = ds.PaymentSummary.NewPaymentSummaryRow
                         drSummary.Amount = prow.Amount
-                        drSummary.PaymentType = prow.PaymentType.ToString
+                        drSummary.PaymentType = prow.PaymentType
                         ds.PaymentSummary.AddPaymentSummaryRow(drSummary)
                     End If
                     If rdoOrderByWeek.Checked Then
@@ -259,7 +259,7 @@ Public Class frmPaymentReportSelection
                 End If
             End If
             ' Set Summary Table
-            dr = ds.PaymentSummary.Select("PaymentType = '" + prow.PaymentType.ToString.Replace("'", "''") + "'")
+            dr = ds.PaymentSummary.Select("PaymentType = '" + prow.PaymentType.Replace("'", "''") + "'")
             If dr.Length > 0 Then
                 If IsDBNull(dr(0)("Amount")) Then dr(0)("Amount") = 0
                 dr(0)("Amount") = dr(0)("Amount") + prow.Amount
@@ -267,7 +267,7 @@ Public Class frmPaymentReportSelection
                 Dim newRowPS As dsPaymentsReport.PaymentSummaryRow
                 newRowPS = ds.PaymentSummary.NewPaymentSummaryRow
                 newRowPS.Amount = prow.Amount
-                newRowPS.PaymentType = prow.PaymentType.ToString
+                newRowPS.PaymentType = prow.PaymentType
                 ds.PaymentSummary.AddPaymentSummaryRow(newRowPS)
             End If
             If rdoOrderByWeek.Checked Then

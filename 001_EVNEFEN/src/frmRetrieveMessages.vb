@@ -250,7 +250,7 @@ Public Class frmRetrieveMessages
         strSQL += " Values"
 
         strSQL = strSQL + " ('" & centreGuid & "'"
-        strSQL = strSQL + " ,'" & clsCentreDetails.CentreName.ToString.Replace("'", "''") & "'"
+        strSQL = strSQL + " ,'" & clsCentreDetails.CentreName.Replace("'", "''") & "'"
         strSQL = strSQL + " ,'" & clsCentreDetails.CentreType & "'"
         strSQL = strSQL + " ,'" & clsCentreDetails.ServiceCCBApprovalIDLDC & "'"
         strSQL = strSQL + " ,'" & clsCentreDetails.ServiceCCBApprovalIDBSC & "'"
