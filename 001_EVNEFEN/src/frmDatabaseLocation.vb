@@ -97,7 +97,7 @@ Public Class frmDatabaseLocation
 
                     ' The provider setting is joined straight to the path, so it must end with the
                     ' data source key, e.g. "...Data Source=" + "C:\KMData\Centre.accdb".
-                    txtConnectionString.Text = My.Settings.ProviderString.ToString + openFileDialog1.FileName.ToString
+                    txtConnectionString.Text = My.Settings.ProviderString + openFileDialog1.FileName
                     gblConnectionString = txtConnectionString.Text
                     dbLocation = openFileDialog1.FileName
                     gblXMLDB.mainconnectionString = gblConnectionString
@@ -176,7 +176,7 @@ Public Class frmDatabaseLocation
             outPing = oHostAgency.Ping(inPing)
             MsgBox("Time of Host Computer Response was  " + outPing.PingRequest, , "Found Host Computer")
         Catch ex As Exception
-            MsgBox(ex.Message.ToString + vbLf + "Please check that you are connected to the Internet " + vbLf + "Please check that you have the correct URL address", , "No Reponse from CCMS Computer")
+            MsgBox(ex.Message + vbLf + "Please check that you are connected to the Internet " + vbLf + "Please check that you have the correct URL address", , "No Reponse from CCMS Computer")
         End Try
 
     End Sub
@@ -188,8 +188,8 @@ Public Class frmDatabaseLocation
         Dim dbName As New frmDBName
         dbName.ShowDialog()
 
-        NewDatabase = dbName.NewDBCreated.ToString
-        dbLocation = dbName.dblocation.ToString
+        NewDatabase = dbName.NewDBCreated
+        dbLocation = dbName.dblocation
         dbName.Dispose()
 
         gblXMLDB.mainconnectionString = gblXMLDB.mainconnectionString
@@ -208,7 +208,7 @@ Public Class frmDatabaseLocation
         End Try
 
         If frm.ShowDialog = DialogResult.OK Then
-            txtConnectionString.Text = My.Settings.ProviderString.ToString + frm.txtDBPath.Text
+            txtConnectionString.Text = My.Settings.ProviderString + frm.txtDBPath.Text
             gblConnectionString = txtConnectionString.Text
             dbLocation = frm.txtDBPath.Text
             gblXMLDB.DatabaseName = System.IO.Path.GetFileName(dbLocation)

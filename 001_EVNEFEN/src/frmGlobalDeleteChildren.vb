@@ -25,7 +25,7 @@ Public Class frmGlobalDeleteChildren
                 .BeginEdit()
                 .Cells("Firstname").Value = ChildRow("Firstname").ToString
                 .Cells("Surname").Value = ChildRow("Surname").ToString
-                If DateCheck(ChildRow("DOB")) > #12:00:00 AM# Then .Cells("ChildsAge").Value = GetAge(ChildRow("DOB"), "YearMonthDay").ToString
+                If DateCheck(ChildRow("DOB")) > #12:00:00 AM# Then .Cells("ChildsAge").Value = GetAge(ChildRow("DOB"), "YearMonthDay")
                 .Cells("ChildsID").Value = ChildRow("ID")
                 .Cells("ChildsGuid").Value = ChildRow("ChildrenGUID")
                 .Cells("FamilyGuid").Value = ChildRow("FamilyGuid")

@@ -728,7 +728,7 @@ Public Class CcmsFormsTests
             create.butUpLoad.PerformClick()
         End Using
         Dim service As New CCMSCPOFRInterface.FaCSIAEntlAdjustCPOFR With {.Url = gblFaCSIA_URL}
-        Assert.Equal(25D, CDec(service.QueryEntlAdjust(New CCMSCPOFRInterface.QueryEntlAdjust_Input With {.CCBApprovalId = approvalId}).ListOfCPOFRs_Query.Single().AmountNotPassedOn))
+        Assert.Equal(25D, service.QueryEntlAdjust(New CCMSCPOFRInterface.QueryEntlAdjust_Input With {.CCBApprovalId = approvalId}).ListOfCPOFRs_Query.Single().AmountNotPassedOn)
     End Sub
 
     <Fact>
