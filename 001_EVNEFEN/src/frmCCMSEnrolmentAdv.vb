@@ -39,7 +39,7 @@ Public Class frmCCMSEnrolmentAdv
         lblDates.Text = ""
 
         ' Only centres of type 1 choose a type of care. Other centres never see the combo.
-        cmbTypeOfCare.Visible = (clsCentreDetails.CentreType = 1)
+        cmbTypeOfCare.Visible = (clsCentreDetails.CentreType = TypeOfCentre.OSHC)
         lblTypeOfCare.Visible = cmbTypeOfCare.Visible
         ' The combo starts with "All" from the designer. Each care type is added only when its
         ' approval ID is not blank.
@@ -69,7 +69,7 @@ Public Class frmCCMSEnrolmentAdv
         Dim vForApproval As String = "All"
 
         ' Centres that are not type 1 always take the unfiltered path, whatever the combo text.
-        If (clsCentreDetails.CentreType = 1 AndAlso cmbTypeOfCare.Text <> "All") Then
+        If (clsCentreDetails.CentreType = TypeOfCentre.OSHC AndAlso cmbTypeOfCare.Text <> "All") Then
             Select Case cmbTypeOfCare.Text
                 Case "Before"
                     vApprovalId = clsCentreDetails.ServiceCCBApprovalIDBSC
@@ -201,7 +201,7 @@ Public Class frmCCMSEnrolmentAdv
                 rRow("ClearingNumber") = oChildRow("ClearingNumber")
                 ' Same BSC/ASC/VAC prefixing as processPaymentsTable, which this path does not
                 ' call.
-                If (clsCentreDetails.CentreType = 1) Then
+                If (clsCentreDetails.CentreType = TypeOfCentre.OSHC) Then
                     If (oRow("CCBApprovalId") = clsCentreDetails.ServiceCCBApprovalIDBSC) Then
                         rRow("PaymentType") = "BSC - " & oChildRow("PaymentType")
                     ElseIf (oRow("CCBApprovalId") = clsCentreDetails.ServiceCCBApprovalIDASC) Then
@@ -297,7 +297,7 @@ Public Class frmCCMSEnrolmentAdv
     ''' </summary>
     Private Sub processPaymentsTable(payDataTable As dsCCMSPayments.CCMSPaymentsDataTable)
         For Each row As dsCCMSPayments.CCMSPaymentsRow In payDataTable
-            If (clsCentreDetails.CentreType = 1) Then
+            If (clsCentreDetails.CentreType = TypeOfCentre.OSHC) Then
                 ' The first matching approval ID wins. Rows matching none keep their payment type
                 ' unchanged.
                 If row.CCBApprovalId = clsCentreDetails.ServiceCCBApprovalIDBSC Then
@@ -332,7 +332,7 @@ Public Class frmCCMSEnrolmentAdv
         toggleBoxes()
 
         ' Hidden in clearing-number mode because that report takes no approval filter.
-        cmbTypeOfCare.Visible = ((clsCentreDetails.CentreType = 1) AndAlso Not rdoClearingNumber.Checked)
+        cmbTypeOfCare.Visible = ((clsCentreDetails.CentreType = TypeOfCentre.OSHC) AndAlso Not rdoClearingNumber.Checked)
         lblTypeOfCare.Visible = cmbTypeOfCare.Visible
 
         ' The list is loaded only the first time. Clearing numbers added later show only after the
@@ -398,7 +398,7 @@ Public Class frmCCMSEnrolmentAdv
         toggleBoxes()
 
         ' Tests rdoClearingNumber so both handlers agree. Switching radios raises both events.
-        cmbTypeOfCare.Visible = ((clsCentreDetails.CentreType = 1) AndAlso Not rdoClearingNumber.Checked)
+        cmbTypeOfCare.Visible = ((clsCentreDetails.CentreType = TypeOfCentre.OSHC) AndAlso Not rdoClearingNumber.Checked)
         lblTypeOfCare.Visible = cmbTypeOfCare.Visible
 
         If rdoChild.Checked Then

@@ -70,25 +70,25 @@ Public Class frmEntitlementAdjustmentsCreate
     ''' </summary>
     Private Sub LoadCombos()
         Select Case clsCentreDetails.CentreType
-            Case 0
+            Case TypeOfCentre.LongDayCare
                 Me.cbTypeOfCare.Visible = False
                 Me.lblTypeOfCare.Visible = False
                 SelectedTypeOfCare = "LDC"
                 CCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDLDC
                 Exit Sub
-            Case 2
+            Case TypeOfCentre.Occasional
                 Me.cbTypeOfCare.Visible = False
                 Me.lblTypeOfCare.Visible = False
                 SelectedTypeOfCare = "OCC"
                 CCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDOCC
                 Exit Sub
-            Case 4
+            Case TypeOfCentre.FamilyDayCare
                 Me.cbTypeOfCare.Visible = False
                 Me.lblTypeOfCare.Visible = False
                 SelectedTypeOfCare = "FDC"
                 CCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDFDC
                 Exit Sub
-            Case 1
+            Case TypeOfCentre.OSHC
                 With cbTypeOfCare
                     ' The selection is dropped before clearing so no stale item stays selected.
                     .SelectedIndex = -1
@@ -101,13 +101,13 @@ Public Class frmEntitlementAdjustmentsCreate
                     .Items.Add(New MTGCComboBoxItem("VAC", clsCentreDetails.ServiceCCBApprovalIDVAC, "", ""))
                 End With
                 Exit Sub
-            Case 5
+            Case TypeOfCentre.Nanny
                 Me.cbTypeOfCare.Visible = False
                 Me.lblTypeOfCare.Visible = False
                 SelectedTypeOfCare = "NANNY"
                 CCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDNAN
                 Exit Sub
-            Case 3
+            Case TypeOfCentre.PreSchool
         End Select
     End Sub
 
@@ -127,13 +127,13 @@ Public Class frmEntitlementAdjustmentsCreate
 
         ' The approval ID is worked out again here from CentreType, not read from CCBApprovalID.
         Select Case clsCentreDetails.CentreType
-            Case 4
+            Case TypeOfCentre.FamilyDayCare
                 strMsg = clsCentreDetails.ServiceCCBApprovalIDFDC
-            Case 0
+            Case TypeOfCentre.LongDayCare
                 strMsg = clsCentreDetails.ServiceCCBApprovalIDLDC
-            Case 2
+            Case TypeOfCentre.Occasional
                 strMsg = clsCentreDetails.ServiceCCBApprovalIDOCC
-            Case 1
+            Case TypeOfCentre.OSHC
                 ' If no care type is picked, the upload stops and asks for one.
                 Select Case cbTypeOfCare.Text
                     Case "BSC"
@@ -146,9 +146,9 @@ Public Class frmEntitlementAdjustmentsCreate
                         MsgBox("Please Select a Type of Care", MsgBoxStyle.OkOnly, "Type of Care")
                         Exit Sub
                 End Select
-            Case 3
+            Case TypeOfCentre.PreSchool
                 strMsg = clsCentreDetails.ServiceCCBApprovalIDPS
-            Case 5
+            Case TypeOfCentre.Nanny
                 strMsg = clsCentreDetails.ServiceCCBApprovalIDNAN
 
         End Select

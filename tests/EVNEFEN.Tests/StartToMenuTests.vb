@@ -144,7 +144,7 @@ Public Class StartToMenuTests
     <Fact>
     Public Sub CcsEstimatorOpensWithTheYearsHourlyRateCap()
         clsCCSCalculator.CCSHourlyRateCaps("2025-2026") = New AdminCCSHourlyRateCap With {.FinancialYear = "2025-2026", .NonSchoolAgeCap = 14.29D, .SchoolAgeCap = 12.51D}
-        clsCentreDetails.CentreType = 0
+        clsCentreDetails.CentreType = TypeOfCentre.LongDayCare
         Using form As New frmCCSEstimator
             form.Show()
             Assert.Equal(14.29D, CDec(form.txtGovHourlyRateCap.Text))
