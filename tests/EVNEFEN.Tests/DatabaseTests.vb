@@ -88,7 +88,7 @@ Public Class DatabaseTests
             Dim ds As New DataSet()
             da.Fill(ds)
             Dim row = ds.Tables("Classifications").NewRow()
-            row("Name") = "Room 1" : row("TypeID") = 1 : row("SubsidyValue") = 10.25D : row("ModifiedOn") = Now
+            row("Name") = "Room 1" : row("TypeID") = CInt(TypeOfClassification.ClassType) : row("SubsidyValue") = 10.25D : row("ModifiedOn") = Now
             ds.Tables("Classifications").Rows.Add(row)
             da.Update(ds)
             Assert.Equal(row("ID"), gblDBConnector.GetSQLValue("Select ID From Classifications Where Name = 'Room 1'"))

@@ -484,7 +484,7 @@ Public Class FeesFormsTests
     <Fact>
     Public Sub GatewayPaymentThatFailsPartWaySavesNoReceipt()
         Dim booked = GenerateFees()
-        TestDatabase.Insert("Classifications", "ClassificationsGuid", Guid.NewGuid().ToString(), "TypeID", 3, "Code", "Ezi", "Name", "Ezi Debit Payment", "Visible", True)
+        TestDatabase.Insert("Classifications", "ClassificationsGuid", Guid.NewGuid().ToString(), "TypeID", CInt(TypeOfClassification.PaymentType), "Code", "Ezi", "Name", "Ezi Debit Payment", "Visible", True)
         Dim details As New EziDebitPaymentDetails With {.FamilyGuid = booked.Family, .EziDebitPaymentReference = "PAY-1", .PaymentDate = Date.Today, .TotalAmount = 50D}
         details.PaymentItens.Add(New EziDebitPaymentItem With {.ChildGuid = booked.Child, .ChildName = "Tom", .Amount = 50D})
         Assert.Throws(Of InvalidOperationException)(Sub()
