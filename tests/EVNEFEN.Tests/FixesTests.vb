@@ -1,5 +1,5 @@
 ''' <summary>
-''' Faults found across the parts: a booking added to a week the booking data held no rows for (its
+''' Two faults: a booking added to a week the booking data held no rows for (its
 ''' columns computed in SQL), and a booking template row left on "(Select)" for its day.
 ''' </summary>
 Public Class FixesTests

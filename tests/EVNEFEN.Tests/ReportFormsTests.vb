@@ -339,8 +339,8 @@ Public Class ReportFormsTests
     End Sub
 
     ''' <summary>
-    ''' A form of the program that is not in the build yet (it waits on another part): made by its
-    ''' name, so these tests compile whatever the build holds.
+    ''' A form of the program made by its name, so these tests compile whatever forms the build
+    ''' holds.
     ''' </summary>
     Private Shared Function NewForm(name As String, ParamArray args As Object()) As Form
         Dim type = GetType(frmReportsViewer).Assembly.GetType("EVNEFEN." & name)
