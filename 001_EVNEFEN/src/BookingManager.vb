@@ -82,8 +82,8 @@ Public Class BookingManager
         ' Target day exists? no: add to bookingsTable
         ' The target day was not updated or does not exist: add new row
         Dim row As DataRow = existingBookings.NewRow
-        Dim a = data("DayOfWeekNo")
-        Dim currentDate As Date = mondayDate.AddDays(a - 1)
+        Dim dayOfWeekNo = data("DayOfWeekNo")
+        Dim currentDate As Date = mondayDate.AddDays(dayOfWeekNo - 1)
         Dim uniqueId = $"{data("ChildGuid")}@{data("SessionGuid")}@{currentDate:dd-MM-yyyy}"
         Dim existingRow = existingBookings.Select($"UniqueId = '{uniqueId}'").FirstOrDefault
         If existingRow IsNot Nothing Then

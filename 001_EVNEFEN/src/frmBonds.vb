@@ -242,7 +242,7 @@ Public Class frmBonds
     Private Sub butImport_Click(sender As Object, e As EventArgs) Handles butImport.Click
 
         Dim Reply As MsgBoxResult
-        Dim nn As Integer
+        Dim netTotal As Integer
         Dim BondsDate As Date
 
 
@@ -263,7 +263,7 @@ Public Class frmBonds
                             ChildID = drBonds("ID")
                             FamilyID = drBonds("FamilyID")
                             Console.WriteLine(drBonds("ID").ToString)
-                            nn = 0
+                            netTotal = 0
                             BondsDate = Date.MinValue
                             ' Each child's old rows are read on a second connection while the
                             ' outer reader stays open on the first.
@@ -274,7 +274,7 @@ Public Class frmBonds
                                 Using oledbCommand2 As New OleDb.OleDbCommand(strFeeSQL2, newBondsConn2)
                                     newBondsConn2.Open()
                                     Using drBonds2 = oledbCommand2.ExecuteReader
-                                        nn = 0
+                                        netTotal = 0
                                         BondsDate = Date.MinValue
                                         While drBonds2.Read
                                             ' The date of the first old row read becomes the date
@@ -286,10 +286,10 @@ Public Class frmBonds
                                             ' EntryType 2 subtract, e.g. 500 + 200 - 100 gives
                                             ' 600. Any other type is ignored.
                                             If (drBonds2("EntryType") = 1) Then
-                                                nn = nn + DecCheck(drBonds2("Amount"))
+                                                netTotal = netTotal + DecCheck(drBonds2("Amount"))
                                             End If
                                             If (drBonds2("EntryType") = 2) Then
-                                                nn = nn - DecCheck(drBonds2("Amount"))
+                                                netTotal = netTotal - DecCheck(drBonds2("Amount"))
                                             End If
                                         End While
                                     End Using
@@ -297,7 +297,7 @@ Public Class frmBonds
                             End Using
                             ' A positive net such as 600 becomes one EntryType 13 row with
                             ' Payments 600. A net of zero writes nothing.
-                            If nn > 0 Then
+                            If netTotal > 0 Then
                                 Dim BondPaymentNo As Long = 0
                                 Try
                                     BondPaymentNo = gblDBConnector.GetSQLValue("Select max(BondPaymentNo) from Bonds")
@@ -309,13 +309,13 @@ Public Class frmBonds
                                 BondPaymentNo = BondPaymentNo + 1
 
                                 gblDBConnector.ExecuteNonQuery("Insert into Bonds (ModifiedBy,ModifiedOn,ChildID, EntryType, BondsDate, Comments, FamilyID, Payments, BondPaymentNo) " _
-                                                 & " Values  ( '" & Replace(clsCentreDetails.KMLoginFullName, "'", "''") & "', '" & Date.Now.ToString() & "', " & ChildID & "," & 13 & ", #" & Format(BondsDate, "dd/MM/yyyy") & "#, 'Bond Invoice - Inv #  " & Str(BondPaymentNo) & "', " & FamilyID & ", " & nn & ", " & BondPaymentNo & ")")
+                                                 & " Values  ( '" & Replace(clsCentreDetails.KMLoginFullName, "'", "''") & "', '" & Date.Now.ToString() & "', " & ChildID & "," & 13 & ", #" & Format(BondsDate, "dd/MM/yyyy") & "#, 'Bond Invoice - Inv #  " & Str(BondPaymentNo) & "', " & FamilyID & ", " & netTotal & ", " & BondPaymentNo & ")")
 
 
                             End If
                             ' A negative net such as -150 becomes one EntryType 12 row with the
                             ' sign flipped, so Payments holds 150.
-                            If nn < 0 Then
+                            If netTotal < 0 Then
                                 Dim BondPaymentNo As Long = 0
                                 Try
                                     BondPaymentNo = gblDBConnector.GetSQLValue("Select max(BondRefundNo) from Bonds")
@@ -325,7 +325,7 @@ Public Class frmBonds
                                 BondPaymentNo = BondPaymentNo + 1
 
                                 gblDBConnector.ExecuteNonQuery("Insert into Bonds (ModifiedBy,ModifiedOn, ChildID, EntryType, BondsDate, Comments, FamilyID, Payments, BondRefundNo) " _
-                                                 & " Values  ( '" & Replace(clsCentreDetails.KMLoginFullName, "'", "''") & "', '" & Date.Now.ToString() & "', " & ChildID & ", " & 12 & " , #" & Format(BondsDate, "dd/MM/yyyy") & "#, 'Bond Payment - Rec# # " & Str(BondPaymentNo) & "', " & FamilyID & ", " & nn * -1 & ", " & BondPaymentNo & ")")
+                                                 & " Values  ( '" & Replace(clsCentreDetails.KMLoginFullName, "'", "''") & "', '" & Date.Now.ToString() & "', " & ChildID & ", " & 12 & " , #" & Format(BondsDate, "dd/MM/yyyy") & "#, 'Bond Payment - Rec# # " & Str(BondPaymentNo) & "', " & FamilyID & ", " & netTotal * -1 & ", " & BondPaymentNo & ")")
 
                             End If
 
