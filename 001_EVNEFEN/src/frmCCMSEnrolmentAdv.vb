@@ -8,8 +8,8 @@ Public Class frmCCMSEnrolmentAdv
     Dim dsPay As DataSet
     Dim dsChildren As DataSet
     ''' <summary>
-    ''' Reused by every PrintAll2 run. Its tables are replaced each time rather than a new dataset
-    ''' being made.
+    ''' Reused by every PrintEnrolmentsWithAdvanceBalance run. Its tables are replaced each time
+    ''' rather than a new dataset being made.
     ''' </summary>
     Dim dsPaymentsForReport As dsCCMSPayments = New dsCCMSPayments()
 
@@ -164,7 +164,7 @@ Public Class frmCCMSEnrolmentAdv
     ''' Lists each enrolment whose advance rows sum above zero, one line per enrolment. For example,
     ''' rows of 500 and -500 sum to 0, and that child is left out.
     ''' </summary>
-    Private Sub PrintAll2()
+    Private Sub PrintEnrolmentsWithAdvanceBalance()
         Dim dsPayForReport As dsCCMSPayments = New dsCCMSPayments()
         Dim sSelect As String = ""
         Dim sSelectChildData As String = ""
@@ -438,6 +438,6 @@ Public Class frmCCMSEnrolmentAdv
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        PrintAll2()
+        PrintEnrolmentsWithAdvanceBalance()
     End Sub
 End Class
