@@ -414,7 +414,7 @@ Public Class AccessDB
                 End If
 
             Catch ex As Exception
-                MsgBox(ex.Message.ToString + vbCrLf + If(ex.InnerException Is Nothing, "", ex.InnerException.ToString))
+                MsgBox(ex.Message + vbCrLf + If(ex.InnerException Is Nothing, "", ex.InnerException.ToString))
                 Throw
             Finally
                 db.Close()
@@ -478,7 +478,7 @@ Public Class AccessDB
                 End If
 
             Catch ex As Exception
-                MsgBox(ex.Message.ToString + vbCrLf + If(ex.InnerException Is Nothing, "", ex.InnerException.ToString))
+                MsgBox(ex.Message + vbCrLf + If(ex.InnerException Is Nothing, "", ex.InnerException.ToString))
                 Throw
             Finally
                 db.Close()
@@ -722,7 +722,7 @@ Public Class AccessDB
                     db.TableDefs.Delete(tblName)
 
                 Catch ex As Exception
-                    MsgBox(ex.Message.ToString + vbCrLf + If(ex.InnerException Is Nothing, "", ex.InnerException.ToString))
+                    MsgBox(ex.Message + vbCrLf + If(ex.InnerException Is Nothing, "", ex.InnerException.ToString))
                     Throw
                 Finally
                     db.Close()

@@ -1474,7 +1474,7 @@ SkipSaving:
 
                 Else
                     ' One message is shown for each skipped week.
-                    MsgBox("Could not update some weeks" & vbCrLf & "Where Fees have already been Generated.", MsgBoxStyle.Information, "For Week " & yw.ToString())
+                    MsgBox("Could not update some weeks" & vbCrLf & "Where Fees have already been Generated.", MsgBoxStyle.Information, "For Week " & yw)
                 End If
                 Application.DoEvents()
                 UpdateSummaryYW(yw)
@@ -1636,7 +1636,7 @@ SkipSaving:
     ''' edited.
     ''' </summary>
     Private Sub grdBooking_EditingCell(sender As Object, e As Janus.Windows.GridEX.EditingCellEventArgs) Handles grdBooking.EditingCell
-        Dim row As Janus.Windows.GridEX.GridEXRow = CType(grdBooking.GetRow, Janus.Windows.GridEX.GridEXRow)
+        Dim row As Janus.Windows.GridEX.GridEXRow = grdBooking.GetRow
 
         If Not IsDBNull(row.Cells("FeeGenerated")) Then
             If BoolCheck(row.Cells("FeeGenerated").Value) = True OrElse row.Cells("AttendanceID").Text.Length > 1 Then

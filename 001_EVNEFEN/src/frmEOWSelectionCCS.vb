@@ -138,7 +138,7 @@ Public Class frmEOWSelectionCCS
                     ' Sums every week strictly before the start week, with the same sign rule as
                     ' the closing balance, so the two figures chain from one report range to the
                     ' next.
-                    Dim OpeningBalance As Decimal = DecCheck(gblDBConnector.GetSQLValue($"Select SUM(AmountDue - AmountPaid + RefundGiven) As Balance From AccountSummary Where ChildGuid = '{ChildGuid.ToString}' and YearWeek < '" & Replace(StartWeek, "'", "''") & "'"))
+                    Dim OpeningBalance As Decimal = DecCheck(gblDBConnector.GetSQLValue($"Select SUM(AmountDue - AmountPaid + RefundGiven) As Balance From AccountSummary Where ChildGuid = '{ChildGuid}' and YearWeek < '" & Replace(StartWeek, "'", "''") & "'"))
 
                     Dim strChildName As String = $"{UCase(Item("Surname").ToString)} {Item("Firstname").ToString}"
 
@@ -216,7 +216,7 @@ Public Class frmEOWSelectionCCS
                     ' Closing balance is the opening balance plus this range's charges less net
                     ' payments. For example, opening 50, due 120, paid 100 and refunded 10 gives
                     ' 50 + 120 - 90 = 80.
-                    Balance = CDec(OpeningBalance + r.AmountDue - r.Payments)
+                    Balance = OpeningBalance + r.AmountDue - r.Payments
 
                     Dim IncludeChildInList As Boolean = True
 

@@ -81,7 +81,7 @@ Public Class frmLastPaymentActiviy
 
                         'First check id the account has an overall balance
                         recondBalance = DecCheck(gblDBConnector.GetSQLValue(
-                                     String.Format("Select SUM(AmountDue - AmountPaid + RefundGiven) As Balance From AccountSummary Where ChildGuid = '{0}'", strChildGuid.ToString.Replace("'", "''"))))
+                                     String.Format("Select SUM(AmountDue - AmountPaid + RefundGiven) As Balance From AccountSummary Where ChildGuid = '{0}'", strChildGuid.Replace("'", "''"))))
                         ' Only a balance above zero qualifies, so zero or credit balances are left
                         ' out.
                         If recondBalance > 0 Then

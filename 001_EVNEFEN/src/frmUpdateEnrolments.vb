@@ -122,7 +122,7 @@ Public Class frmUpdateEnrolments
         oleDbDataAdpt = New OleDb.OleDbDataAdapter(DetailQuery, myConn)
         ' OLE DB ignores parameter names, so these must be added as Type then ServiceType to match
         ' the order of the ?s.
-        oleDbDataAdpt.SelectCommand.Parameters.AddWithValue("@Type", cbTypeOfRegistration.Text.ToString)
+        oleDbDataAdpt.SelectCommand.Parameters.AddWithValue("@Type", cbTypeOfRegistration.Text)
         oleDbDataAdpt.SelectCommand.Parameters.AddWithValue("@ServiceType", If(SelctedTypeOfCare, String.Empty))
         oleEnrolmentsDataset = New DataSet("EnrolmentDetails")
         ' Opened once so FillSchema and Fill share the same connection. FillSchema gives the table
@@ -426,7 +426,7 @@ Public Class frmUpdateEnrolments
 
         FillListView()
         ' Make Formal and Request Advance are offered only while Informal enrolments are listed.
-        If UCase(cbTypeOfRegistration.Text.ToString) = "INFORMAL" Then
+        If UCase(cbTypeOfRegistration.Text) = "INFORMAL" Then
             btnFormal.Visible = True
             chkRequestAdvance.Visible = True
         Else

@@ -223,7 +223,7 @@ Partial Module modCCMS
             Loop
 
         Catch ex As Exception
-            Results = "Transmission Error - " & ex.Message.ToString
+            Results = "Transmission Error - " & ex.Message
         End Try
         Return Results
     End Function

@@ -122,7 +122,7 @@ Module modEziPayments
         Catch ex As Exception
             ' The message is shown to the user and then rethrown, so the caller still sees the
             ' failure.
-            MsgBox(ex.Message.ToString(), vbOKOnly, "")
+            MsgBox(ex.Message, vbOKOnly, "")
             Throw
         End Try
     End Function
