@@ -288,9 +288,7 @@ Public Class frmCreateAttendance
 
         End Select
         ''  Set Week ending in textbox
-        Dim dtWeekEnding As Date = DateAdd(DateInterval.Day, 6, GetMondayDateFromYW(txtYearWeek.Text))
-
-        txtWeekEndingDate.Text = dtWeekEnding
+        txtWeekEndingDate.Text = DateAdd(DateInterval.Day, 6, GetMondayDateFromYW(txtYearWeek.Text))
 
         'show user that records are being constructed to send to CCS
         lblCurrentlyProcessing.Visible = True

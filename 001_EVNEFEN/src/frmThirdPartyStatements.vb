@@ -85,11 +85,7 @@ Public Class frmThirdPartyStatements
         dToDate = modLibrary.DateCheck(lblToDate.Text)
         Dim SelectedThirdParties As String = ""
 
-        Dim DGVP As DataGridView
-
-        DGVP = Me.DgvThirdParties
-
-        For Each row As DataGridViewRow In DGVP.Rows
+        For Each row As DataGridViewRow In Me.DgvThirdParties.Rows
             If row.Cells("PrintStatement").Value = True Then
                 SelectedThirdParties &= "'" & row.Cells("ThirdPartiesGuid").Value & "',"
             End If
@@ -309,12 +305,10 @@ Public Class frmThirdPartyStatements
         Application.DoEvents()
     End Sub
     Sub OnSendEmailErrorHandler(errorDetails As CCSFamilyStatementBase.EmailSendError)
-        Dim dgv As DataGridView
         Dim dt As DataTable
         Dim row As DataRow
 
-        dgv = Me.DgvThirdParties
-        dt = dgv.DataSource
+        dt = Me.DgvThirdParties.DataSource
 
 
         row = dt.Select($"FamilyGuid = '{errorDetails.FamilyId}'").FirstOrDefault()

@@ -181,7 +181,6 @@ Module modDateRoutines
 
     Public Function GetMondayDateFromYW(ByVal inYearWeek As String) As DateTime
 
-        Dim retVal As DateTime
         Dim LResult As DateTime
         Dim LWk As Integer
 
@@ -239,9 +238,7 @@ Module modDateRoutines
 
         End Try
 
-        retVal = LResult
-
-        Return retVal
+        Return LResult
     End Function
 
     Public Function GetMondayDate(ByVal dt As DateTime) As DateTime
@@ -306,8 +303,6 @@ Module modDateRoutines
 
     Public Function FormatDateForDBEntry(ByVal Value As String) As String
 
-        Dim retVal As String
-
         ' An unquoted NULL is returned so the result can be concatenated into SQL as is.
         If Len(Value) = 0 Then
             Return "NULL"
@@ -333,9 +328,7 @@ Module modDateRoutines
             S = "'" & S & "'"
         End If
 
-        retVal = S
-
-        Return retVal
+        Return S
 
     End Function
 
