@@ -100,11 +100,11 @@ Public Class AttendanceGenerator
                 daTrans.Fill(myDS, "Trans")
                 For Each roTrans In myDS.Tables("Trans").Rows
                     Select Case NumCheck(roTrans.Item("TOC"))
-                        Case 1 ' BSC
+                        Case modPublicVars.TypeOfCare.BSC
                             roTrans.Item("CCBApprovalID") = String.Format("{0}", clsCentreDetails.ServiceCCBApprovalIDBSC)
-                        Case 2 ' ASC
+                        Case modPublicVars.TypeOfCare.ASC
                             roTrans.Item("CCBApprovalID") = String.Format("{0}", clsCentreDetails.ServiceCCBApprovalIDASC)
-                        Case 3 ' VAC
+                        Case modPublicVars.TypeOfCare.VAC
                             roTrans.Item("CCBApprovalID") = String.Format("{0}", clsCentreDetails.ServiceCCBApprovalIDVAC)
                         Case Else
                             roTrans.Item("CCBApprovalID") = String.Format("{0}", clsCentreDetails.ServiceCCBApprovalIDLDC)

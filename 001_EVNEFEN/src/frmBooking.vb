@@ -974,7 +974,7 @@ Public Class frmBooking
                 If row.DataRow IsNot Nothing AndAlso TypeOf row.DataRow Is DataRowView Then
                     Dim rowView As DataRowView = CType(row.DataRow, DataRowView)
                     rowView("EntryGuid") = dr("SessionsGuid")
-                    If CentreType = 4 Then
+                    If CentreType = TypeOfCentre.FamilyDayCare Then
                         ' A default SessionType is applied only while the row's EntryID is null.
                         ' Re-choosing a session on a row that already had one keeps its type.
                         If IsDBNull(rowView("EntryID")) Then

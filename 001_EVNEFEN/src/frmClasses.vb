@@ -25,9 +25,9 @@ Public Class frmClasses
             Dim lType As Integer
             Select Case clsCentreDetails.CentreType
                 'perm day care
-                Case 0
+                Case TypeOfCentre.LongDayCare
                     lType = TypeOfCare.LongDayCare
-                Case 1
+                Case TypeOfCentre.OSHC
                     If Not IsDBNull(dr.Item("TypeOfCare")) Then
                         lType = dr.Item("TypeOfCare")
                         If lType = TypeOfCare.AfterSchoolCare Then
@@ -40,16 +40,16 @@ Public Class frmClasses
                             cmbTOC.SelectedIndex = 2
                         End If
                     End If
-                Case 2
+                Case TypeOfCentre.Occasional
                     lType = TypeOfCare.OccasionalCare
-                Case 3
+                Case TypeOfCentre.PreSchool
                     lType = TypeOfCare.PreSchoolCare
             End Select
         End If
 
         ' Only centre type 1 offers a choice of care type; the other types get a fixed one when
         ' saving.
-        If clsCentreDetails.CentreType = 1 Then
+        If clsCentreDetails.CentreType = TypeOfCentre.OSHC Then
             lblTOC.Visible = True
             cmbTOC.Visible = True
         Else
@@ -88,9 +88,9 @@ Public Class frmClasses
         dr("TypeID") = TypeOfClassification.ClassType
         Select Case clsCentreDetails.CentreType
             'perm day care
-            Case 0
+            Case TypeOfCentre.LongDayCare
                 dr("TypeOfCare") = TypeOfCare.LongDayCare
-            Case 1
+            Case TypeOfCentre.OSHC
                 ' With nothing chosen (index -1), TypeOfCare keeps its current value.
                 If cmbTOC.SelectedIndex = 0 Then
                     dr("TypeOfCare") = TypeOfCare.AfterSchoolCare
@@ -99,9 +99,9 @@ Public Class frmClasses
                 ElseIf cmbTOC.SelectedIndex = 2 Then
                     dr("TypeOfCare") = TypeOfCare.VacationalCare
                 End If
-            Case 2
+            Case TypeOfCentre.Occasional
                 dr("TypeOfCare") = TypeOfCare.OccasionalCare
-            Case 3
+            Case TypeOfCentre.PreSchool
                 dr("TypeOfCare") = TypeOfCare.PreSchoolCare
 
         End Select

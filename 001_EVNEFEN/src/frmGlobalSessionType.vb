@@ -44,7 +44,7 @@ Public Class frmGlobalSessionType
 
         DataEntryGenerator.LoadTypeOfCareCombo(clsCentreDetails.CentreType, cmbTypeOfCare.Items)
 
-        If clsCentreDetails.CentreType = 1 Then 'beforeAfter School Care than
+        If clsCentreDetails.CentreType = TypeOfCentre.OSHC Then 'beforeAfter School Care than
             lblTypeOfCare.Visible = True
             cmbTypeOfCare.Visible = True
             cmbTypeOfCare.SelectedIndex = -1

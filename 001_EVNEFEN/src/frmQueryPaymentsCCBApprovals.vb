@@ -794,21 +794,21 @@ Public Class frmQueryPaymentsCCBApprovals
                                         ' fee reduction but uses EntryID 4, and its amount lands
                                         ' in the CCBSpecial columns.
                                         Case "CCB Fee Reduction"
-                                            TOC = 4
+                                            TOC = EntryTypes.CCB
                                             rcd1 = 1
                                             PaymentCCBAmount = DecCheck(IDReader("SumOfGSTExclusiveAmount"))
                                             CreditAmount = PaymentCCBAmount
                                             TransDescription = "Weekly CCB"
 
                                         Case "SCCB", "SCCB Service Level"
-                                            TOC = 5
+                                            TOC = EntryTypes.CCBSpecial
                                             rcd1 = 1
                                             CreditAmount = DecCheck(IDReader("SumOfGSTExclusiveAmount"))
                                             PaymentCCBSpecial = PaymentCCBSpecial + CreditAmount
                                             TransDescription = "Special CCB"
 
                                         Case "JETCCFA"
-                                            TOC = 8
+                                            TOC = EntryTypes.CCBJet
                                             rcd1 = 1
                                             PaymentJetAmount = DecCheck(IDReader("SumOfGSTExclusiveAmount"))
                                             CreditAmount = PaymentJetAmount
@@ -816,7 +816,7 @@ Public Class frmQueryPaymentsCCBApprovals
 
 
                                         Case "GCCB"
-                                            TOC = 4
+                                            TOC = EntryTypes.CCB
                                             rcd1 = 4
                                             CreditAmount = DecCheck(IDReader("SumOfGSTExclusiveAmount"))
                                             PaymentCCBSpecial = PaymentCCBSpecial + CreditAmount
@@ -830,17 +830,17 @@ Public Class frmQueryPaymentsCCBApprovals
 
                                     Select Case rowCCBApprovalID
                                         Case clsCentreDetails.ServiceCCBApprovalIDLDC
-                                            CareTOC = 0
+                                            CareTOC = TypeOfCare.LongDayCare
                                         Case clsCentreDetails.ServiceCCBApprovalIDFDC
-                                            CareTOC = 8
+                                            CareTOC = TypeOfCare.FamilyDayCare
                                         Case clsCentreDetails.ServiceCCBApprovalIDBSC
-                                            CareTOC = 1
+                                            CareTOC = TypeOfCare.BeforeSchoolCare
                                         Case clsCentreDetails.ServiceCCBApprovalIDASC
-                                            CareTOC = 2
+                                            CareTOC = TypeOfCare.AfterSchoolCare
                                         Case clsCentreDetails.ServiceCCBApprovalIDVAC
-                                            CareTOC = 3
+                                            CareTOC = TypeOfCare.VacationalCare
                                         Case clsCentreDetails.ServiceCCBApprovalIDOCC
-                                            CareTOC = 5
+                                            CareTOC = TypeOfCare.OccasionalCare
                                     End Select
 
                                     'Update for every payment Type
@@ -1028,19 +1028,19 @@ Public Class frmQueryPaymentsCCBApprovals
             FirstWeekFound = txtYearWeek.Text
             Dim FirstWeekFoundEndWeek As String
             Select Case clsCentreDetails.CentreType
-                Case 0
+                Case TypeOfCentre.LongDayCare
                     DownloadPayments(clsCentreDetails.ServiceCCBApprovalIDLDC, NewRecordsCounter, FirstWeekFound)
-                Case 4
+                Case TypeOfCentre.FamilyDayCare
                     DownloadPayments(clsCentreDetails.ServiceCCBApprovalIDFDC, NewRecordsCounter, FirstWeekFound)
-                Case 2
+                Case TypeOfCentre.Occasional
                     DownloadPayments(clsCentreDetails.ServiceCCBApprovalIDOCC, NewRecordsCounter, FirstWeekFound)
-                Case 1
+                Case TypeOfCentre.OSHC
                     ' A school-age centre queries each of its before-school, after-school and
                     ' vacation approvals that is non-empty.
                     If clsCentreDetails.ServiceCCBApprovalIDBSC > "" Then DownloadPayments(clsCentreDetails.ServiceCCBApprovalIDBSC, NewRecordsCounter, FirstWeekFound)
                     If clsCentreDetails.ServiceCCBApprovalIDASC > "" Then DownloadPayments(clsCentreDetails.ServiceCCBApprovalIDASC, NewRecordsCounter, FirstWeekFound)
                     If clsCentreDetails.ServiceCCBApprovalIDVAC > "" Then DownloadPayments(clsCentreDetails.ServiceCCBApprovalIDVAC, NewRecordsCounter, FirstWeekFound)
-                Case 5
+                Case TypeOfCentre.Nanny
                     DownloadPayments(clsCentreDetails.ServiceCCBApprovalIDNAN, NewRecordsCounter, FirstWeekFound)
                 Case Else
                     MsgBox("Centre Type", vbOKOnly, "Centre Type Not Selected ")
@@ -1067,18 +1067,18 @@ Public Class frmQueryPaymentsCCBApprovals
             End If
         ElseIf ButtonName = "butRemitanceQuery" Then
             Select Case clsCentreDetails.CentreType
-                Case 0
+                Case TypeOfCentre.LongDayCare
                     DownloadPaymentsRemitance(clsCentreDetails.ServiceCCBApprovalIDLDC, NewRecordsCounter)
-                Case 4
+                Case TypeOfCentre.FamilyDayCare
                     DownloadPaymentsRemitance(clsCentreDetails.ServiceCCBApprovalIDFDC, NewRecordsCounter)
-                Case 2
+                Case TypeOfCentre.Occasional
                     DownloadPaymentsRemitance(clsCentreDetails.ServiceCCBApprovalIDOCC, NewRecordsCounter)
 
-                Case 1
+                Case TypeOfCentre.OSHC
                     If clsCentreDetails.ServiceCCBApprovalIDBSC > "" Then DownloadPaymentsRemitance(clsCentreDetails.ServiceCCBApprovalIDBSC, NewRecordsCounter)
                     If clsCentreDetails.ServiceCCBApprovalIDASC > "" Then DownloadPaymentsRemitance(clsCentreDetails.ServiceCCBApprovalIDASC, NewRecordsCounter)
                     If clsCentreDetails.ServiceCCBApprovalIDVAC > "" Then DownloadPaymentsRemitance(clsCentreDetails.ServiceCCBApprovalIDVAC, NewRecordsCounter)
-                Case 5
+                Case TypeOfCentre.Nanny
                     DownloadPaymentsRemitance(clsCentreDetails.ServiceCCBApprovalIDNAN, NewRecordsCounter)
                 Case Else
                     MsgBox("Centre Type", vbOKOnly, "Centre Type Not Selected ")

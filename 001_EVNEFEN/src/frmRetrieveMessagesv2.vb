@@ -39,9 +39,9 @@ Public Class frmRetrieveMessagesv2
     End Sub
     Private Sub LoadCombos()
         Select Case clsCentreDetails.CentreType
-            Case 0
+            Case TypeOfCentre.LongDayCare
                 cbTypeOfCare.Visible = False
-            Case 1
+            Case TypeOfCentre.OSHC
                 cbTypeOfCare.SelectedIndex = -1
                 cbTypeOfCare.Items.Clear()
                 cbTypeOfCare.BorderStyle = MTGCComboBox.TipiBordi.Flat

@@ -180,7 +180,7 @@ Public Class frmSurchargesReportSelection
                 ' Only EntryType 6 is a surcharge; every other type is treated as a credit and
                 ' negated. For example, a credit of 25 becomes -25, so a type with a surcharge of
                 ' 30 and that credit totals 5.
-                If CType(row.EntryType, Double) = 6 Then
+                If CType(row.EntryType, Double) = EntryTypes.Surcharge Then
                     row.SurchargeCredit = "S"
                 Else
                     row.SurchargeCredit = "C"
@@ -233,7 +233,7 @@ Public Class frmSurchargesReportSelection
         For Each row As dsPaymentsReport.SurchargesRow In ds.Surcharges.Rows
             Dim drSurchargeCreditType() As DataRow
             drSurchargeCreditType = ds.Classification.Select("ID = " & row.SurchargeCreditTypeID.ToString)
-            If CType(row.EntryType, Double) = 6 Then
+            If CType(row.EntryType, Double) = EntryTypes.Surcharge Then
                 row.SurchargeCredit = "S"
             Else
                 row.SurchargeCredit = "C"
