@@ -1604,9 +1604,9 @@ Public Class AttendanceGenerator
                 hr = 12
             End If
 
-            Dim tmp2 As String
-            tmp2 = tmp.Substring(tmp.Length - 12, 3)
-            tmp = tmp.Replace(tmp2, "T" & hr)
+            Dim hourText As String
+            hourText = tmp.Substring(tmp.Length - 12, 3)
+            tmp = tmp.Replace(hourText, "T" & hr)
 
             tmp = tmp.Substring(0, tmp.Length - 6)
 

@@ -154,7 +154,7 @@ Public Class frmQueryPaymentsCCBApprovals
         Dim p As Microsoft.Web.Services3.Design.Policy
         Dim ReceivePaymentsInput As CCMSRemittanceInterface.QueryPayments_Input
         Dim ReceivePaymentsOutput As CCMSRemittanceInterface.QueryPayments_Output
-        Dim rcrd3 As Integer
+        Dim paymentIndex As Integer
         Dim FinishedReading As Boolean = True
         Dim PageNumber As Integer
         Dim token As Microsoft.Web.Services3.Security.Tokens.UsernameToken
@@ -217,30 +217,30 @@ Public Class frmQueryPaymentsCCBApprovals
                                 'Add or Update Record In Database
                                 Try
                                     Dim DtPaymentPaymentDate As Date = Nothing
-                                    For rcrd3 = 0 To ReceivePaymentsOutput.ListOfPayments.Length - 1
+                                    For paymentIndex = 0 To ReceivePaymentsOutput.ListOfPayments.Length - 1
                                         'Does this record exist already
-                                        If ReceivePaymentsOutput.ListOfPayments(rcrd3).PaymentLineItemId <> Nothing Then
+                                        If ReceivePaymentsOutput.ListOfPayments(paymentIndex).PaymentLineItemId <> Nothing Then
                                             Dim RowArray() As DataRow
-                                            RowArray = dtCCMSPayments.Select("PaymentLineItemId = '" & ReceivePaymentsOutput.ListOfPayments(rcrd3).PaymentLineItemId & "'")
+                                            RowArray = dtCCMSPayments.Select("PaymentLineItemId = '" & ReceivePaymentsOutput.ListOfPayments(paymentIndex).PaymentLineItemId & "'")
 
                                             'Monitor For the earliest week where payments are missing. 
                                             Try
 
                                                 'Find Yearweek With Missing Payment  
-                                                If Not IsNothing(ReceivePaymentsOutput.ListOfPayments(rcrd3).AttendanceId) Then
+                                                If Not IsNothing(ReceivePaymentsOutput.ListOfPayments(paymentIndex).AttendanceId) Then
                                                     ' Week codes are compared as text, so both values
                                                     ' must be four digits for "earlier" to hold. A
                                                     ' result of "0100" is not counted.
-                                                    YW = clsYearWeekDates.GetYWFromDate(DateCheck(GetData("WeekEnding", "CCMSAttendance", "FacSIAAttendanceID = '" & ReceivePaymentsOutput.ListOfPayments(rcrd3).AttendanceId.ToString.Replace("'", "''") & "'")))
+                                                    YW = clsYearWeekDates.GetYWFromDate(DateCheck(GetData("WeekEnding", "CCMSAttendance", "FacSIAAttendanceID = '" & ReceivePaymentsOutput.ListOfPayments(paymentIndex).AttendanceId.ToString.Replace("'", "''") & "'")))
                                                     If YW <> "0100" AndAlso (FirstWeekFound = "" OrElse YW < FirstWeekFound) Then FirstWeekFound = YW
                                                 Else
 
                                                     ' A line without an attendance ID cannot be placed
                                                     ' in a week, so it is only reported on the label.
-                                                    If Not IsNothing(ReceivePaymentsOutput.ListOfPayments(rcrd3).ClearingNumber) Then
-                                                        lblISSPaymentMessage.Text = "Clearing No: " & ReceivePaymentsOutput.ListOfPayments(rcrd3).ClearingNumber.ToString & "   Includes Other Payments  " & Format(ReceivePaymentsOutput.ListOfPayments(rcrd3).GSTInclusiveAmount, "C2")
-                                                        If Not IsNothing(ReceivePaymentsOutput.ListOfPayments(rcrd3).RemittanceDescription) Then
-                                                            lblISSPaymentMessage.Text &= "   " & ReceivePaymentsOutput.ListOfPayments(rcrd3).RemittanceDescription.ToString
+                                                    If Not IsNothing(ReceivePaymentsOutput.ListOfPayments(paymentIndex).ClearingNumber) Then
+                                                        lblISSPaymentMessage.Text = "Clearing No: " & ReceivePaymentsOutput.ListOfPayments(paymentIndex).ClearingNumber.ToString & "   Includes Other Payments  " & Format(ReceivePaymentsOutput.ListOfPayments(paymentIndex).GSTInclusiveAmount, "C2")
+                                                        If Not IsNothing(ReceivePaymentsOutput.ListOfPayments(paymentIndex).RemittanceDescription) Then
+                                                            lblISSPaymentMessage.Text &= "   " & ReceivePaymentsOutput.ListOfPayments(paymentIndex).RemittanceDescription.ToString
                                                         End If
                                                     End If
                                                     Application.DoEvents()
@@ -255,22 +255,22 @@ Public Class frmQueryPaymentsCCBApprovals
                                                 'Create New Row
                                                 Dim RowAddition As DataRow = dtCCMSPayments.NewRow
                                                 RowAddition.Item("ChgDate") = Today
-                                                RowAddition.Item("PaymentLineItemID") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).PaymentLineItemId)
-                                                RowAddition.Item("PayeeId") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).PayeeId).ToString
-                                                RowAddition.Item("ClearingNumber") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).ClearingNumber)
-                                                RowAddition.Item("CCBApprovalId") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).CCBApprovalId)
-                                                RowAddition.Item("DatePaid") = DateCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).DatePaid)
-                                                RowAddition.Item("FinancialYear") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).FinancialYear)
-                                                RowAddition.Item("InvoiceNumber") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).InvoiceNumber)
-                                                RowAddition.Item("OrganisationInvoiceNumber") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).OrganisationInvoiceNumber)
-                                                RowAddition.Item("PaymentType") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).PaymentType)
-                                                RowAddition.Item("RemittanceDescription") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).RemittanceDescription)
-                                                RowAddition.Item("ProcessingDate") = DateCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).ProcessingDate)
-                                                RowAddition.Item("GSTExclusiveAmount") = dbNullCheck(Math.Round(ReceivePaymentsOutput.ListOfPayments(rcrd3).GSTExclusiveAmount, 2))
-                                                RowAddition.Item("PaymentOrRefund") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).PaymentOrRefund)
-                                                RowAddition.Item("OffsetIndicator") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).OffsetIndicator)
-                                                RowAddition.Item("EnrolmentId") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).EnrolmentId)
-                                                RowAddition.Item("AttendanceId") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).AttendanceId)
+                                                RowAddition.Item("PaymentLineItemID") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).PaymentLineItemId)
+                                                RowAddition.Item("PayeeId") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).PayeeId).ToString
+                                                RowAddition.Item("ClearingNumber") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).ClearingNumber)
+                                                RowAddition.Item("CCBApprovalId") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).CCBApprovalId)
+                                                RowAddition.Item("DatePaid") = DateCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).DatePaid)
+                                                RowAddition.Item("FinancialYear") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).FinancialYear)
+                                                RowAddition.Item("InvoiceNumber") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).InvoiceNumber)
+                                                RowAddition.Item("OrganisationInvoiceNumber") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).OrganisationInvoiceNumber)
+                                                RowAddition.Item("PaymentType") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).PaymentType)
+                                                RowAddition.Item("RemittanceDescription") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).RemittanceDescription)
+                                                RowAddition.Item("ProcessingDate") = DateCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).ProcessingDate)
+                                                RowAddition.Item("GSTExclusiveAmount") = dbNullCheck(Math.Round(ReceivePaymentsOutput.ListOfPayments(paymentIndex).GSTExclusiveAmount, 2))
+                                                RowAddition.Item("PaymentOrRefund") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).PaymentOrRefund)
+                                                RowAddition.Item("OffsetIndicator") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).OffsetIndicator)
+                                                RowAddition.Item("EnrolmentId") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).EnrolmentId)
+                                                RowAddition.Item("AttendanceId") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).AttendanceId)
                                                 dtCCMSPayments.Rows.Add(RowAddition)
                                                 dataAdapter.Update(dsCCMSPayments, "Payments")
                                                 dsCCMSPayments.Tables("Payments").AcceptChanges()
@@ -281,11 +281,11 @@ Public Class frmQueryPaymentsCCBApprovals
                                                 dsCCMSPayments.Tables("Payments").AcceptChanges()
                                             Else
                                                 With RowArray(0)
-                                                    .Item("ClearingNumber") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).ClearingNumber)
-                                                    .Item("DatePaid") = DateCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).DatePaid)
-                                                    .Item("ProcessingDate") = DateCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).ProcessingDate)
-                                                    .Item("GSTExclusiveAmount") = ReceivePaymentsOutput.ListOfPayments(rcrd3).GSTExclusiveAmount
-                                                    DtPaymentPaymentDate = DateCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).DatePaid)
+                                                    .Item("ClearingNumber") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).ClearingNumber)
+                                                    .Item("DatePaid") = DateCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).DatePaid)
+                                                    .Item("ProcessingDate") = DateCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).ProcessingDate)
+                                                    .Item("GSTExclusiveAmount") = ReceivePaymentsOutput.ListOfPayments(paymentIndex).GSTExclusiveAmount
+                                                    DtPaymentPaymentDate = DateCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).DatePaid)
 
                                                     'Save Changes
                                                     Dim chg As DataSet
@@ -359,7 +359,7 @@ Public Class frmQueryPaymentsCCBApprovals
         Dim p As Microsoft.Web.Services3.Design.Policy
         Dim ReceivePaymentsInput As CCMSRemittanceInterface.QueryRemittance_Input
         Dim ReceivePaymentsOutput As CCMSRemittanceInterface.QueryRemittance_Output
-        Dim rcrd3 As Integer
+        Dim paymentIndex As Integer
 
         Dim FinishedReading As Boolean = True
 
@@ -406,31 +406,31 @@ Public Class frmQueryPaymentsCCBApprovals
                             Try
 
                                 'Add or Update Record In Database
-                                For rcrd3 = 0 To ReceivePaymentsOutput.ListOfPayments.Length - 1
+                                For paymentIndex = 0 To ReceivePaymentsOutput.ListOfPayments.Length - 1
 
                                     'Does this record exist already
                                     Dim RowArray() As DataRow
-                                    RowArray = dtCCMSPayments.Select("PaymentLineItemId = '" & ReceivePaymentsOutput.ListOfPayments(rcrd3).PaymentLineItemId & "'")
+                                    RowArray = dtCCMSPayments.Select("PaymentLineItemId = '" & ReceivePaymentsOutput.ListOfPayments(paymentIndex).PaymentLineItemId & "'")
 
                                     If RowArray.Length = 0 Then
                                         'Create New Row
                                         Dim RowAddition As DataRow = dtCCMSPayments.NewRow
-                                        RowAddition.Item("PaymentLineItemID") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).PaymentLineItemId)
-                                        RowAddition.Item("PayeeId") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).PayeeId)
-                                        RowAddition.Item("ClearingNumber") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).ClearingNumber)
-                                        RowAddition.Item("CCBApprovalId") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).CCBApprovalId)
-                                        RowAddition.Item("DatePaid") = DateCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).DatePaid)
-                                        RowAddition.Item("FinancialYear") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).FinancialYear)
-                                        RowAddition.Item("InvoiceNumber") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).InvoiceNumber)
-                                        RowAddition.Item("OrganisationInvoiceNumber") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).OrganisationInvoiceNumber)
-                                        RowAddition.Item("PaymentType") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).PaymentType)
-                                        RowAddition.Item("RemittanceDescription") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).RemittanceDescription)
-                                        RowAddition.Item("ProcessingDate") = DateCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).ProcessingDate)
-                                        RowAddition.Item("GSTExclusiveAmount") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).GSTExclusiveAmount)
-                                        RowAddition.Item("PaymentOrRefund") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).PaymentOrRefund)
-                                        RowAddition.Item("OffsetIndicator") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).OffsetIndicator)
-                                        RowAddition.Item("EnrolmentId") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).EnrolmentId)
-                                        RowAddition.Item("AttendanceId") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).AttendanceId)
+                                        RowAddition.Item("PaymentLineItemID") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).PaymentLineItemId)
+                                        RowAddition.Item("PayeeId") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).PayeeId)
+                                        RowAddition.Item("ClearingNumber") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).ClearingNumber)
+                                        RowAddition.Item("CCBApprovalId") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).CCBApprovalId)
+                                        RowAddition.Item("DatePaid") = DateCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).DatePaid)
+                                        RowAddition.Item("FinancialYear") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).FinancialYear)
+                                        RowAddition.Item("InvoiceNumber") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).InvoiceNumber)
+                                        RowAddition.Item("OrganisationInvoiceNumber") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).OrganisationInvoiceNumber)
+                                        RowAddition.Item("PaymentType") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).PaymentType)
+                                        RowAddition.Item("RemittanceDescription") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).RemittanceDescription)
+                                        RowAddition.Item("ProcessingDate") = DateCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).ProcessingDate)
+                                        RowAddition.Item("GSTExclusiveAmount") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).GSTExclusiveAmount)
+                                        RowAddition.Item("PaymentOrRefund") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).PaymentOrRefund)
+                                        RowAddition.Item("OffsetIndicator") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).OffsetIndicator)
+                                        RowAddition.Item("EnrolmentId") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).EnrolmentId)
+                                        RowAddition.Item("AttendanceId") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).AttendanceId)
                                         dtCCMSPayments.Rows.Add(RowAddition)
                                         daPayments.Update(dsCCMSPayments, "Payments")
                                         dsCCMSPayments.Tables("Payments").AcceptChanges()
@@ -441,8 +441,8 @@ Public Class frmQueryPaymentsCCBApprovals
                                         dsCCMSPayments.Tables("Payments").AcceptChanges()
                                     Else
                                         With RowArray(0)
-                                            .Item("ClearingNumber") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).ClearingNumber)
-                                            .Item("DatePaid") = DateCheck(ReceivePaymentsOutput.ListOfPayments(rcrd3).DatePaid)
+                                            .Item("ClearingNumber") = dbNullCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).ClearingNumber)
+                                            .Item("DatePaid") = DateCheck(ReceivePaymentsOutput.ListOfPayments(paymentIndex).DatePaid)
 
                                             'Save Changes
                                             Dim chg As DataSet
@@ -609,7 +609,7 @@ Public Class frmQueryPaymentsCCBApprovals
     ''' </summary>
     Private Sub UpdatePayments(YearWeek As String)
         'If payment is GCCB, then it is posted to Allowances. GST is not added. 
-        Dim RecordsUpdated, rcd1, TOC As Integer
+        Dim RecordsUpdated, EntryID, EntryType As Integer
         Dim dsCCBSummary As New DataSet
         Dim daUpdate As OleDb.OleDbDataAdapter
         Dim dsTrans As New DataSet
@@ -794,30 +794,30 @@ Public Class frmQueryPaymentsCCBApprovals
                                         ' fee reduction but uses EntryID 4, and its amount lands
                                         ' in the CCBSpecial columns.
                                         Case "CCB Fee Reduction"
-                                            TOC = EntryTypes.CCB
-                                            rcd1 = 1
+                                            EntryType = EntryTypes.CCB
+                                            EntryID = 1
                                             PaymentCCBAmount = DecCheck(IDReader("SumOfGSTExclusiveAmount"))
                                             CreditAmount = PaymentCCBAmount
                                             TransDescription = "Weekly CCB"
 
                                         Case "SCCB", "SCCB Service Level"
-                                            TOC = EntryTypes.CCBSpecial
-                                            rcd1 = 1
+                                            EntryType = EntryTypes.CCBSpecial
+                                            EntryID = 1
                                             CreditAmount = DecCheck(IDReader("SumOfGSTExclusiveAmount"))
                                             PaymentCCBSpecial = PaymentCCBSpecial + CreditAmount
                                             TransDescription = "Special CCB"
 
                                         Case "JETCCFA"
-                                            TOC = EntryTypes.CCBJet
-                                            rcd1 = 1
+                                            EntryType = EntryTypes.CCBJet
+                                            EntryID = 1
                                             PaymentJetAmount = DecCheck(IDReader("SumOfGSTExclusiveAmount"))
                                             CreditAmount = PaymentJetAmount
                                             TransDescription = "JET "
 
 
                                         Case "GCCB"
-                                            TOC = EntryTypes.CCB
-                                            rcd1 = 4
+                                            EntryType = EntryTypes.CCB
+                                            EntryID = 4
                                             CreditAmount = DecCheck(IDReader("SumOfGSTExclusiveAmount"))
                                             PaymentCCBSpecial = PaymentCCBSpecial + CreditAmount
                                             TransDescription = "Grandparent Allowance"
@@ -853,7 +853,7 @@ Public Class frmQueryPaymentsCCBApprovals
                                             CommandSQL2 = "INSERT INTO Transactions (ChildID, FamilyID, YearWeek, EntryID, EntryType, " _
                                         & "Amount, TransDate, Description, ChgDate, " & _
                                                               "CCBApprovalID, EnrolmentID, AttendanceID, TOC )  " _
-                                    & "VALUES (" & ChildID & "," & FamilyID & ",?," & rcd1 & "," & TOC & "," & CreditAmount & "," & SqlDate(rowWeekEnding) & ",'" & TransDescription & "',Now, " _
+                                    & "VALUES (" & ChildID & "," & FamilyID & ",?," & EntryID & "," & EntryType & "," & CreditAmount & "," & SqlDate(rowWeekEnding) & ",'" & TransDescription & "',Now, " _
                         & "?, ?, ?," & CareTOC & ")"
 
 

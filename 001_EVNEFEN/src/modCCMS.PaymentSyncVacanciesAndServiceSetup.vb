@@ -368,15 +368,15 @@ Partial Module modCCMS
                                     Try
                                         ' GetChanges returns Nothing when no rows were edited, and
                                         ' then there is nothing to save.
-                                        Dim newDataTable1 As DataSet
-                                        newDataTable1 = ds3.GetChanges
-                                        If newDataTable1 IsNot Nothing Then
-                                            da.Update(newDataTable1, "tblAttendances")
+                                        Dim dsChanges As DataSet
+                                        dsChanges = ds3.GetChanges
+                                        If dsChanges IsNot Nothing Then
+                                            da.Update(dsChanges, "tblAttendances")
                                             ' Updating the copy from GetChanges leaves the original
                                             ' rows marked as modified. Accepting them here stops the
                                             ' same edits from being sent again after the next page.
                                             ds3.Tables("tblAttendances").AcceptChanges()
-                                            newDataTable1.Dispose()
+                                            dsChanges.Dispose()
                                         End If
                                     Catch e As System.Exception
                                         MsgBox(e.Message, MsgBoxStyle.OkOnly, "Error Updating Attendances")

@@ -34,10 +34,10 @@ Partial Module modCCMS
         ' SendPlainText puts the password into the token as it stands. The
         ' UsernameOverTransportAssertion policy added above leaves protection of the message to
         ' the transport behind gblFaCSIA_URL.
-        Dim XYZ As New UsernameToken(clsCentreDetails.CCMSLoginID, clsCentreDetails.CCMSPassword, PasswordOption.SendPlainText)
+        Dim token As New UsernameToken(clsCentreDetails.CCMSLoginID, clsCentreDetails.CCMSPassword, PasswordOption.SendPlainText)
 
 
-        objCCMSSense.SetClientCredential(XYZ)
+        objCCMSSense.SetClientCredential(token)
 
         objCCMSSense.Url = modPublicVars.gblFaCSIA_URL
 
@@ -98,7 +98,7 @@ Partial Module modCCMS
         objCCMSCreationInput.NewEnrolment = objCCMSCreation
 
         ' Need to set these every time...
-        objCCMSSense.SetClientCredential(XYZ)
+        objCCMSSense.SetClientCredential(token)
         objCCMSSense.SetPolicy(objCCMSEnrolmentPolicy)
 
         ' Applied after the credential and policy, right before the call.
@@ -223,9 +223,9 @@ Partial Module modCCMS
             Dim objCCMSCreationInput As New FormaliseEnrolment_Input
             Dim objCCMSCreationOutput As New FormaliseEnrolment_Output
             Dim objCCMSCreation As New FormaliseEnrolment
-            Dim XYZ As New UsernameToken(clsCentreDetails.CCMSLoginID, clsCentreDetails.CCMSPassword, PasswordOption.SendPlainText)
+            Dim token As New UsernameToken(clsCentreDetails.CCMSLoginID, clsCentreDetails.CCMSPassword, PasswordOption.SendPlainText)
 
-            objCCMSSense.SetClientCredential(XYZ)
+            objCCMSSense.SetClientCredential(token)
 
             objCCMSSense.Url = modPublicVars.gblFaCSIA_URL
 
@@ -249,7 +249,7 @@ Partial Module modCCMS
             objCCMSCreationInput.FormaliseEnrolment = objCCMSCreation
 
             ' Need to set these every time...
-            objCCMSSense.SetClientCredential(XYZ)
+            objCCMSSense.SetClientCredential(token)
             objCCMSSense.SetPolicy(objCCMSEnrolmentPolicy)
             SetProxy(objCCMSSense)
 
@@ -362,9 +362,9 @@ Partial Module modCCMS
         Dim objCCMSCreationInput As New CreateEnrolment_Input
         Dim objCCMSCreationOutput As New CreateEnrolment_Output
         Dim objCCMSCreation As New NewEnrolment
-        Dim XYZ As New UsernameToken(clsCentreDetails.CCMSLoginID, clsCentreDetails.CCMSPassword, PasswordOption.SendPlainText)
+        Dim token As New UsernameToken(clsCentreDetails.CCMSLoginID, clsCentreDetails.CCMSPassword, PasswordOption.SendPlainText)
 
-        objCCMSSense.SetClientCredential(XYZ)
+        objCCMSSense.SetClientCredential(token)
 
         objCCMSSense.Url = modPublicVars.gblFaCSIA_URL
 
@@ -425,7 +425,7 @@ Partial Module modCCMS
         objCCMSCreationInput.NewEnrolment = objCCMSCreation
 
         ' Need to set these every time...
-        objCCMSSense.SetClientCredential(XYZ)
+        objCCMSSense.SetClientCredential(token)
         objCCMSSense.SetPolicy(objCCMSEnrolmentPolicy)
         SetProxy(objCCMSSense)
 
