@@ -100,7 +100,7 @@ Public Class frmCreateAttendance
         Dim sqlWhere As String
 
         For Each attRow As dsAttendances.DispAttendencesRow In table.Rows
-            sqlWhere = String.Format(sqlCount, attRow.CCBApprovalID.ToString, attRow.ChildID.ToString, attRow.YearWeek.ToString, attRow.FaCSIAEnrolmentID)
+            sqlWhere = String.Format(sqlCount, attRow.CCBApprovalID, attRow.ChildID.ToString, attRow.YearWeek, attRow.FaCSIAEnrolmentID)
             stmCount = NumCheck(GetData(" Count([ChildID]) ", " Transactions ", sqlWhere))
 
             attRow.Abs = stmCount.ToString
@@ -173,7 +173,7 @@ Public Class frmCreateAttendance
         For Each attRow As dsAttendances.DispAttendencesRow In table.Rows
             If attRow.Selected = True Then
 
-                sqlWhere = String.Format(sqlString, attRow.CCBApprovalID.ToString, attRow.ChildID.ToString, attRow.YearWeek, attRow.FaCSIAEnrolmentID)
+                sqlWhere = String.Format(sqlString, attRow.CCBApprovalID, attRow.ChildID.ToString, attRow.YearWeek, attRow.FaCSIAEnrolmentID)
                 'Absent days
                 Dim dayCountSql As String = String.Concat("[select distinct DAY from Transactions where ", sqlWhere, " AND Transactions.Absent = ", CInt(True), "]. as a")
 
@@ -201,14 +201,14 @@ Public Class frmCreateAttendance
                 'Amount of owed for no charging
                 dsTotalJFAFee = DecCheck(GetData("Sum(Amount)", "Transactions", "EntryType = 6 and Jet = " & CInt(True) & " and " & sqlWhere)) + dsOSHCCapFees
                 '  Calculate how many children care was used for on a particular day
-                dsMultipleChildCount = NumCheck(GetData(" DISTINCT Count([ChildID]) ", " CCBSummary ", " CCBSummary.BookedHours > 0 AND CCBSummary.FamilyID = " & attRow.FamilyID & " AND CCBSummary.YearWeek = '" & attRow.YearWeek.ToString & "'"))
+                dsMultipleChildCount = NumCheck(GetData(" DISTINCT Count([ChildID]) ", " CCBSummary ", " CCBSummary.BookedHours > 0 AND CCBSummary.FamilyID = " & attRow.FamilyID & " AND CCBSummary.YearWeek = '" & attRow.YearWeek & "'"))
                 '  Calculate Number of Siblings using Childcare Services - set in CCBCenter Summary - used to record conditions at time of request
-                dsMultipleChildCount = dsMultipleChildCount + NumCheck(GetData(" SiblingsInOtherCare ", " CCBSummary ", " CCBSummary.BookedHours > 0 AND CCBSummary.FamilyID = " & attRow.FamilyID & " AND CCBSummary.YearWeek = '" & attRow.YearWeek.ToString & "'"))
-                dsNominatedHours = NumCheck(GetData("EligibleHours", "CCBSummary", "ChildID = " & attRow.ChildID & " and YearWeek = '" & attRow.YearWeek.ToString & "'"))
+                dsMultipleChildCount = dsMultipleChildCount + NumCheck(GetData(" SiblingsInOtherCare ", " CCBSummary ", " CCBSummary.BookedHours > 0 AND CCBSummary.FamilyID = " & attRow.FamilyID & " AND CCBSummary.YearWeek = '" & attRow.YearWeek & "'"))
+                dsNominatedHours = NumCheck(GetData("EligibleHours", "CCBSummary", "ChildID = " & attRow.ChildID & " and YearWeek = '" & attRow.YearWeek & "'"))
                 'code = 1, return 'CRK'
                 'code = 2, return 'TFH'
                 'else return ''
-                Select Case NumCheck(GetData(sqlJustification, "CCBSummary", "ChildID = " & attRow.ChildID & " and YearWeek = '" & attRow.YearWeek.ToString & "'"))
+                Select Case NumCheck(GetData(sqlJustification, "CCBSummary", "ChildID = " & attRow.ChildID & " and YearWeek = '" & attRow.YearWeek & "'"))
                     Case 1
                         attRow.SpecialReason = "CRK"
                     Case 2
@@ -220,7 +220,7 @@ Public Class frmCreateAttendance
                 'code = 1, return 'CRK'
                 'code = 2, return 'EXC'
                 'else return ''
-                Select Case NumCheck(GetData(sqlExtended, "CCBSummary", "ChildID = " & attRow.ChildID & " and YearWeek = '" & attRow.YearWeek.ToString & "'"))
+                Select Case NumCheck(GetData(sqlExtended, "CCBSummary", "ChildID = " & attRow.ChildID & " and YearWeek = '" & attRow.YearWeek & "'"))
                     Case 1
                         attRow.ExtendedHoursReason = "CRK"
                     Case 2

@@ -200,7 +200,7 @@ Public Class frmSurchargesReportSelection
                     row.SurchargeCreditType = "DELETED DESCRIPTION"
                 End If
 
-                Dim PaymentType As String = String.Format("{0}", row.SurchargeCreditType.ToString)
+                Dim PaymentType As String = row.SurchargeCreditType
 
                 ' The match is exact and case-sensitive, so descriptions differing only in case
                 ' get separate summary rows.
@@ -212,7 +212,7 @@ Public Class frmSurchargesReportSelection
                     Dim PaymentSummaryRow As dsPaymentsReport.PaymentSummaryRow
                     PaymentSummaryRow = ds.PaymentSummary.NewPaymentSummaryRow
                     If Not row.IsAmountNull() Then PaymentSummaryRow.Amount = row.Amount
-                    PaymentSummaryRow.PaymentType = row.SurchargeCreditType.ToString
+                    PaymentSummaryRow.PaymentType = row.SurchargeCreditType
                     ds.PaymentSummary.AddPaymentSummaryRow(PaymentSummaryRow)
                 End If
 
@@ -267,7 +267,7 @@ Public Class frmSurchargesReportSelection
                 Dim PaymentSummaryRow As dsPaymentsReport.PaymentSummaryRow
                 PaymentSummaryRow = ds.PaymentSummary.NewPaymentSummaryRow
                 If Not row.IsAmountNull() Then PaymentSummaryRow.Amount = row.Amount
-                PaymentSummaryRow.PaymentType = row.SurchargeCreditType.ToString
+                PaymentSummaryRow.PaymentType = row.SurchargeCreditType
                 ds.PaymentSummary.AddPaymentSummaryRow(PaymentSummaryRow)
 
             End If

@@ -48,7 +48,7 @@ Partial Module modCCMS
         Dim batchNumber1 As String = ""
 
         For Each dispEnrolRow As dsAttendances.DispAttendencesRow In ds.DispAttendences
-            If dispEnrolRow.Selected = True And dispEnrolRow.CCBApprovalID.ToString = CCBApprovalID Then
+            If dispEnrolRow.Selected = True And dispEnrolRow.CCBApprovalID = CCBApprovalID Then
                 ' A negative iTel means no batch is open, so this row starts a new one with a
                 ' fresh transaction id and row list.
                 If iTel < 0 Then
@@ -71,7 +71,7 @@ Partial Module modCCMS
                     ' This new id is the attendance reference the service sends back, and it is
                     ' how returned errors are matched to rows.
                     dispEnrolRow.TransactionID = Guid.NewGuid.ToString
-                    .ServiceProviderAttendanceReference = dispEnrolRow.TransactionID.ToString
+                    .ServiceProviderAttendanceReference = dispEnrolRow.TransactionID
                     .ServiceProviderAttendanceBatchNumber = batchNumber1
                     .WeekEnding = dispEnrolRow.WeekEnding
                     .WeekEndingSpecified = True
