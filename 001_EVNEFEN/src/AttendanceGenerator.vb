@@ -1007,9 +1007,9 @@ Public Class AttendanceGenerator
 
         Dim ca As New EVNEFEN.CCMSAttendanceInterface.CreateAttendances_Input
         Dim cao As EVNEFEN.CCMSAttendanceInterface.CreateAttendances_Output
-        Dim sows As String = ""
+        Dim authorisedWarning As String = ""
 
-        modCCMS.SetAuthorisedPersonDetails(CCBApprovalID, sows)
+        modCCMS.SetAuthorisedPersonDetails(CCBApprovalID, authorisedWarning)
         ca.AuthorisedPersonFirstName = clsCentreDetails.AuthorisedPersonnelFirstName
         ca.AuthorisedPersonLastName = clsCentreDetails.AuthorisedPersonnelLastName
         ca.AuthorisedPersonId = clsCentreDetails.AuthorisedPersonnelID
@@ -1150,8 +1150,8 @@ Public Class AttendanceGenerator
             End Try
             CheckAttendanceList.Clear()
         End If
-        If sows > "" Then
-            ErrorMsg = sows
+        If authorisedWarning > "" Then
+            ErrorMsg = authorisedWarning
         End If
         Return ErrorMsg
 
@@ -1325,9 +1325,9 @@ Public Class AttendanceGenerator
                                     Dim ChildID As Long
                                     Dim ccmsSummSQL As String = ""
 
-                                    Dim tat As String = dbNullCheck(aTd.AttendanceStatus)
+                                    Dim attendanceStatus As String = dbNullCheck(aTd.AttendanceStatus)
                                     NewYearWeek = clsYearWeekDates.GetYWFromDate(DateCheck(aTd.WeekEnding))
-                                    If tat = "Processed" Or tat = "Processing" Or tat = "Submitted" Then
+                                    If attendanceStatus = "Processed" Or attendanceStatus = "Processing" Or attendanceStatus = "Submitted" Then
                                         up = dbNullCheck(aTd.FaCSIAAttendanceId)
                                     Else
                                         up = ""

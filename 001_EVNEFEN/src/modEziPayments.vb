@@ -253,24 +253,24 @@ Module modEziPayments
                 SetEziUrl(eziPayment)
                 Dim dtFrom = ""
                 Dim dtTo = ""
-                Dim marketVerl = ""
+                Dim dateField = ""
                 ' A Date parameter left as Nothing holds its minimum value, so either bound can be
                 ' left unset.
                 If (dateFrom <> Nothing) Then
                     dtFrom = dateFrom.ToString("yyyy-MM-dd")
                     ' Supplying either date sets the filter type to "PAYMENT". With neither date,
                     ' all three filters are sent blank.
-                    marketVerl = "PAYMENT"
+                    dateField = "PAYMENT"
                 End If
                 If (dateTo <> Nothing) Then
                     dtTo = dateTo.ToString("yyyy-MM-dd")
-                    marketVerl = "PAYMENT"
-                ElseIf (marketVerl <> "") Then
+                    dateField = "PAYMENT"
+                ElseIf (dateField <> "") Then
                     dtTo = Today().ToString("yyyy-MM-dd")
                 End If
                 ' Only the first table of the reply is returned, so the reply must contain at
                 ' least one table.
-                Return eziPayment.GetPaymentsEx(clsCentreDetails.EziDigitalKey, "ALL", "ALL", "ALL", "", dtFrom, dtTo, marketVerl, "", "").Tables(0)
+                Return eziPayment.GetPaymentsEx(clsCentreDetails.EziDigitalKey, "ALL", "ALL", "ALL", "", dtFrom, dtTo, dateField, "", "").Tables(0)
             Else
                 Throw (New Exception("Ezi Payment System is Locked. Please try after sometime"))
             End If
