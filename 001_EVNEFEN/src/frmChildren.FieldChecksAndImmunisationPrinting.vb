@@ -108,7 +108,7 @@ Partial Public Class frmChildren
             Exit Sub
         End If
 
-        frmChildrenImmPrintOptions.SingleFamilyGuid = txtFamilyGuid.Text.ToString
+        frmChildrenImmPrintOptions.SingleFamilyGuid = txtFamilyGuid.Text
         frmChildrenImmPrintOptions.SingleChildGuid = gblChildGuid.ToString
         ' DataGridView1 must have a selected row, or SelectedRows(0) throws.
         frmChildrenImmPrintOptions.ChildsFullName = DataGridView1.SelectedRows(0).DataBoundItem("ChildName").ToString

@@ -25,7 +25,7 @@ Partial Public Class frmChildren
                 CancelRow = -1
                 If MsgBox("Do you want to save the changes?", MsgBoxStyle.YesNo, "Confirm") = MsgBoxResult.Yes Then
                     FormStatus = "Validating"
-                    If CBool(ValidateRecord()) Then
+                    If ValidateRecord() Then
                         FormStatus = "Saving"
                         SaveToDB()
                         FormStatus = "Saved"

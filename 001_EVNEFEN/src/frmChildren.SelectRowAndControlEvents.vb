@@ -563,7 +563,7 @@ Partial Public Class frmChildren
         Dim drRow As GridEXRow = grdBookings.GetRow
         If Not drRow Is Nothing Then
             If Not drRow.DataRow Is Nothing Then
-                Dim vRow = CType(CType(drRow.DataRow, Global.System.Data.DataRowView).Row, Global.System.Data.DataRow)
+                Dim vRow = CType(drRow.DataRow, Global.System.Data.DataRowView).Row
                 vRow.Delete()
             End If
         End If

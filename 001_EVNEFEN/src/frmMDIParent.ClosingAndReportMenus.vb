@@ -413,7 +413,7 @@ Partial Public Class frmMDIParent
                 End Using
             End If
         Catch ex As Exception
-            MsgBox(ex.Message.ToString, MsgBoxStyle.OkOnly, "Didnt Work 1")
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Didnt Work 1")
         End Try
     End Sub
 

@@ -287,7 +287,7 @@ Partial Module modCCBCalc
 
                 ' Comments "Checked" is also the marker the ISS duplicate delete filters on.
                 strCheckedDescripter = "Session*"
-                strDayOfWeek = Format(datSessionDate, "ddd").ToString
+                strDayOfWeek = Format(datSessionDate, "ddd")
                 ' DayOfWeek runs from Sunday = 0 to Saturday = 6. For example, a Monday gives 1
                 ' here and the culture's abbreviation, such as "Mon", above.
                 intDayOfWeekNo = CInt(datSessionDate.DayOfWeek)
@@ -429,7 +429,7 @@ Partial Module modCCBCalc
             Dim strTransDescription As String
 
             strCheckedDescripter = strSessionType & "*"
-            strDayOfWeek = Format(datSessionDate, "ddd").ToString
+            strDayOfWeek = Format(datSessionDate, "ddd")
             intDayOfWeekNo = CInt(datSessionDate.DayOfWeek)
             strChecked = "Checked"
 
