@@ -497,8 +497,7 @@ Public Class frmAccountEntryReceiptsViewer
                         If paymentTypeGuid = "" Then
 
                             paymentTypeGuid = System.Guid.NewGuid.ToString
-                            Dim classCurrentCentreGUID As String = clsCentreDetails.CentreGUID
-                            gblDBConnector.ExecuteNonQuery(String.Format("Insert Into Classifications  (ClassificationsGuid, Name, Code, TypeID, CentreGuid, Visible) Values ('{0}', '{" & "1" & "}', '{2}', 3, '{3}', {4} ) ", paymentTypeGuid, ReceiptDesc, paymentTypeCode, classCurrentCentreGUID, True))
+                            gblDBConnector.ExecuteNonQuery(String.Format("Insert Into Classifications  (ClassificationsGuid, Name, Code, TypeID, CentreGuid, Visible) Values ('{0}', '{" & "1" & "}', '{2}', 3, '{3}', {4} ) ", paymentTypeGuid, ReceiptDesc, paymentTypeCode, clsCentreDetails.CentreGUID, True))
 
                         End If
                         Dim sqlR As String
@@ -547,8 +546,7 @@ Public Class frmAccountEntryReceiptsViewer
                         If refundGuid = "" Then
 
                             refundGuid = System.Guid.NewGuid.ToString
-                            Dim classCurrentCentreGUID As String = clsCentreDetails.CentreGUID
-                            gblDBConnector.ExecuteNonQuery(String.Format("Insert Into Classifications  (ClassificationsGuid, Name, Code, TypeID, CentreGuid, Visible) Values ('{0}', '{" & "1" & "}', '{2}', 13, '{3}', {4} ) ", refundGuid, ReceiptDesc, paymentTypeCode, classCurrentCentreGUID, True))
+                            gblDBConnector.ExecuteNonQuery(String.Format("Insert Into Classifications  (ClassificationsGuid, Name, Code, TypeID, CentreGuid, Visible) Values ('{0}', '{" & "1" & "}', '{2}', 13, '{3}', {4} ) ", refundGuid, ReceiptDesc, paymentTypeCode, clsCentreDetails.CentreGUID, True))
 
                         End If
 

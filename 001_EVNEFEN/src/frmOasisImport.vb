@@ -566,8 +566,7 @@ Public Class frmOasisImport
         'So, all the children and their transactions are displayed with Oasis Data
         'And empty rows Show for the failed and extra data which Oasis has transmitted
 
-        Dim yearweek As String = txtYearWeek.Text
-        ImportedAttendances = OasisGetModifiedAttendances(yearweek)
+        ImportedAttendances = OasisGetModifiedAttendances(txtYearWeek.Text)
         'Now we have the Current Children attendances from Oasis in the program variable OasisData
 
         For Each row As DataRow In dtTransactionsDataTable.Rows
