@@ -69,7 +69,7 @@ Public Class CtrlDailyRollSelection : Implements IPrint
         ' stays empty and the label keeps its old text.
         If txtWeekNo.Text.Length > 3 Then
             If Not clsYearWeekDates.ValidateYearWeek(txtWeekNo.Text) Then
-                MsgBox("Not a Valid Week Number", 0, "Year Week Number")
+                MsgBox("Not a Valid Week Number", MsgBoxStyle.OkOnly, "Year Week Number")
                 lblWeekEndingDate.Text = ""
             Else
                 dtMon = DateCheck(GetMondayDateFromYW(txtWeekNo.Text))
@@ -568,7 +568,7 @@ Public Class CtrlDailyRollSelection : Implements IPrint
 
         'Check week number
         If Len(txtWeekNo.Text) <> 4 Or SelectedWeek = "" Then
-            MsgBox("Hey - Dont forget to enter a valid week number.", 0, "Week Number 1st")
+            MsgBox("Hey - Dont forget to enter a valid week number.", MsgBoxStyle.OkOnly, "Week Number 1st")
             Exit Sub
         End If
 

@@ -595,7 +595,7 @@ Partial Public Class frmMDIParent
             Dim Comment As String = DS.Tables(0).Rows(0)(1)
             ' Bare line feeds become CR LF so multi-line release text breaks into lines in Windows
             ' controls.
-            Comment = Comment.Replace(Chr(10), vbCrLf)
+            Comment = Comment.Replace(vbLf, vbCrLf)
             ''compared to current version to see if need upgrading
             Dim ProgVersion As Decimal = GetProgramVersion()
             ' Versions are compared as decimals, so 3.10 counts as 3.1 and is lower than 3.9. A
