@@ -581,12 +581,12 @@ Public Class frmFamilyStatements
 
         For Each dr In dt.Rows
 
-            If Not dr.IsEntryTypeNull AndAlso dr.EntryType = 4 Then
+            If Not dr.IsEntryTypeNull AndAlso dr.EntryType = EntryTypes.CCB Then
                 If Trim(dr.Description.ToString) = "Weekly CCB" Then
                     dr.Description = "Weekly Childcare Benefit"
                 End If
                 dr.Description = "     " & dr.Description
-            ElseIf Not dr.IsEntryTypeNull AndAlso dr.EntryType = 9 Then
+            ElseIf Not dr.IsEntryTypeNull AndAlso dr.EntryType = EntryTypes.CCR Then
                 If Trim(dr.Description.ToString) = "Weekly CCR" Then
                     dr.Description = "Weekly Childcare Rebate"
                 End If

@@ -173,7 +173,7 @@ Partial Module modCCBCalc
                         ' appended, so a later Gray on another payment replaces this Red.
                         If tempID = 0 Or TranRow("EntryID") = -9 Then 'Not found in Receipt table
                             DeleteEntryID = TranRow("EntryID")
-                            DeleteEntryType = 1
+                            DeleteEntryType = EntryTypes.Payment
                             SummaryRecord("WarningCodes") = "AmountDue=Red"
                         Else
                             ' The check sums every Payment row for this receipt, across all
@@ -203,7 +203,7 @@ Partial Module modCCBCalc
                         ' a payment the Refunds total isn't rewritten.
                         If NumCheck(gblDBConnector.GetSQLValue("Select ID From Refunds Where ID = " & TranRow("EntryID"))) = 0 Or TranRow("EntryID") = -8 Then 'Not found in Refunds Table
                             DeleteEntryID = TranRow("EntryID")
-                            DeleteEntryType = 3
+                            DeleteEntryType = EntryTypes.PaymentRefund
                         Else
                             Dim sTotalAmount As Decimal = DecCheck(gblDBConnector.GetSQLValue("Select TotalAmount From Refunds Where ID = " & TranRow("EntryID")))
                             Dim sChkAmount As Decimal = DecCheck(gblDBConnector.GetSQLValue("Select sum(Amount) As SumAmount From Transactions Where EntryID = " & TranRow("EntryID") & " And EntryType = " & EntryTypes.PaymentRefund))
@@ -417,10 +417,10 @@ Partial Module modCCBCalc
                     ' counted.
                     Case EntryTypes.BondInvoice
                         DeleteEntryID = TranRow("EntryID")
-                        DeleteEntryType = 11
+                        DeleteEntryType = EntryTypes.BondInvoice
                     Case EntryTypes.BondRefund
                         DeleteEntryID = TranRow("EntryID")
-                        DeleteEntryType = 12
+                        DeleteEntryType = EntryTypes.BondRefund
                 End Select
             Else
                 ' The message box is modal, so the loop waits for the user on each such row. The
@@ -437,7 +437,7 @@ Partial Module modCCBCalc
             DeleteEntryType = DeleteEntry.Value
         If DeleteEntryID > 0 Then
             ' This deletes by EntryID and type only, so every row of that entry goes, in any week
-            ' and for any child. The type is the literal code set in the branch that marked the
+            ' and for any child. The type is the code set in the branch that marked the
             ' entry.
             gblDBConnector.ExecuteNonQuery("Delete From Transactions Where EntryID = " & DeleteEntryID & " and EntryType = " & DeleteEntryType)
             DeleteEntryID = 0
