@@ -60,11 +60,11 @@ Public Class SyncronizeCCMS
             ' without a blank check. An unlisted type leaves the list empty, so nothing is
             ' downloaded, but the later steps still run over the emptied temp tables.
             Select Case clsCentreDetails.CentreType
-                Case 0
+                Case TypeOfCentre.LongDayCare
                     lstApprovals.Add(clsCentreDetails.ServiceCCBApprovalIDLDC)
-                Case 2
+                Case TypeOfCentre.Occasional
                     lstApprovals.Add(clsCentreDetails.ServiceCCBApprovalIDOCC)
-                Case 1
+                Case TypeOfCentre.OSHC
                     If Trim(clsCentreDetails.ServiceCCBApprovalIDBSC) <> "" Then
                         lstApprovals.Add(clsCentreDetails.ServiceCCBApprovalIDBSC)
                     End If
@@ -74,9 +74,9 @@ Public Class SyncronizeCCMS
                     If Trim(clsCentreDetails.ServiceCCBApprovalIDVAC) <> "" Then
                         lstApprovals.Add(clsCentreDetails.ServiceCCBApprovalIDVAC)
                     End If
-                Case 4
+                Case TypeOfCentre.FamilyDayCare
                     lstApprovals.Add(clsCentreDetails.ServiceCCBApprovalIDFDC)
-                Case 5
+                Case TypeOfCentre.Nanny
                     lstApprovals.Add(clsCentreDetails.ServiceCCBApprovalIDNAN)
             End Select
 
@@ -318,17 +318,17 @@ Public Class SyncronizeCCMS
                                     ' leaves TOC unchanged.
                                     Select Case dbNullCheck(EnrolmentQueryOutput.ListOfEnrolments(procIndex).ServiceType)
                                         Case "LDC"
-                                            TOC = 0
+                                            TOC = TypeOfCare.LongDayCare
                                         Case "BSC"
-                                            TOC = 1
+                                            TOC = TypeOfCare.BSC
                                         Case "ASC"
-                                            TOC = 2
+                                            TOC = TypeOfCare.ASC
                                         Case "VAC"
-                                            TOC = 3
+                                            TOC = TypeOfCare.VAC
                                         Case "FDC"
-                                            TOC = 8
+                                            TOC = TypeOfCare.FamilyDayCare
                                         Case "OCC"
-                                            TOC = 5
+                                            TOC = TypeOfCare.OccasionalCare
                                     End Select
 
                                     If EnrolmentQueryOutput.ListOfEnrolments(procIndex).ListOfJFAEligibility.Length > 0 Then
@@ -436,17 +436,17 @@ Public Class SyncronizeCCMS
                                 End If
                                 Select Case dbNullCheck(EnrolmentQueryOutput.ListOfEnrolments(procIndex).ServiceType)
                                     Case "LDC"
-                                        TOC = 0
+                                        TOC = TypeOfCare.LongDayCare
                                     Case "BSC"
-                                        TOC = 1
+                                        TOC = TypeOfCare.BSC
                                     Case "ASC"
-                                        TOC = 2
+                                        TOC = TypeOfCare.ASC
                                     Case "VAC"
-                                        TOC = 3
+                                        TOC = TypeOfCare.VAC
                                     Case "OCC"
-                                        TOC = 5
+                                        TOC = TypeOfCare.OccasionalCare
                                     Case "FDC"
-                                        TOC = 8
+                                        TOC = TypeOfCare.FamilyDayCare
                                 End Select
 
                                 If EnrolmentQueryOutput.ListOfEnrolments(procIndex).ListOfJFAEligibility.Length > 0 Then
@@ -498,20 +498,20 @@ Public Class SyncronizeCCMS
                             ' Picks the Children column by TOC. With any other TOC the SQL stays
                             ' empty and the command fails into the message box below.
                             Select Case TOC
-                                Case 0
+                                Case TypeOfCare.LongDayCare
                                     sql = "Update Children Set EnrolmentIDLDC = ?, YTDAbsences = " & yDays & sql2 & "  Where ID = " & childID
-                                Case 5
+                                Case TypeOfCare.OccasionalCare
                                     sql = "Update Children Set EnrolmentIDOCC = ?, YTDAbsences = " & yDays & sql2 & "  Where ID = " & childID
-                                Case 1
+                                Case TypeOfCare.BSC
 
                                     sql = "Update Children Set EnrolmentIDBSC = ?, YTDAbsences = " & yDays & sql2 & "  Where ID = " & childID
 
 
-                                Case 2
+                                Case TypeOfCare.ASC
                                     sql = "Update Children Set EnrolmentIDASC = ?, YTDAbsences = " & yDays & sql2 & "  Where ID = " & childID
-                                Case 3
+                                Case TypeOfCare.VAC
                                     sql = "Update Children Set EnrolmentIDVac = ?, YTDAbsences = " & yDays & sql2 & "  Where ID = " & childID
-                                Case 8
+                                Case TypeOfCare.FamilyDayCare
                                     sql = "Update Children Set EnrolmentIDFDC = ?, YTDAbsences = " & yDays & sql2 & "  Where ID = " & childID
                             End Select
                             Dim cmd As New OleDbCommand
@@ -762,17 +762,17 @@ Public Class SyncronizeCCMS
 
         approvalid = ""
         Select Case TOC
-            Case 0
+            Case TypeOfCare.LongDayCare
                 approvalid = clsCentreDetails.ServiceCCBApprovalIDLDC
-            Case 1
+            Case TypeOfCare.BSC
                 approvalid = clsCentreDetails.ServiceCCBApprovalIDBSC
-            Case 2
+            Case TypeOfCare.ASC
                 approvalid = clsCentreDetails.ServiceCCBApprovalIDASC
-            Case 3
+            Case TypeOfCare.VAC
                 approvalid = clsCentreDetails.ServiceCCBApprovalIDVAC
-            Case 5
+            Case TypeOfCare.OccasionalCare
                 approvalid = clsCentreDetails.ServiceCCBApprovalIDOCC
-            Case 8
+            Case TypeOfCare.FamilyDayCare
                 approvalid = clsCentreDetails.ServiceCCBApprovalIDFDC
         End Select
 

@@ -59,7 +59,7 @@ Public Class frmCCBEstimator
         row("EstimateCCR") = chkEstimateCCR.Checked
         ' The hours and fee go to the care type of the centre: OSHC centres (type 1) estimate
         ' after school care.
-        If clsCentreDetails.CentreType = 1 Then
+        If clsCentreDetails.CentreType = TypeOfCentre.OSHC Then
             row("WeeklyHoursASC") = DecCheck(txtWeeklyHours.Text)
             row("WeeklyFeeASC") = DecCheck(txtWeeklyFee.Text)
         Else

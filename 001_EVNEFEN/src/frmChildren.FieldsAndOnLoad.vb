@@ -64,8 +64,8 @@ Partial Public Class frmChildren
         grdEnrolments.Visible = Not RunOldReports()
         GroupBox1.Visible = Not RunOldReports()
         ' Both checkboxes show only for CentreType 0.
-        chkIsEligibleForPreSchoolHours.Visible = clsCentreDetails.CentreType = 0
-        chkIsSchoolAge.Visible = clsCentreDetails.CentreType = 0
+        chkIsEligibleForPreSchoolHours.Visible = clsCentreDetails.CentreType = TypeOfCentre.LongDayCare
+        chkIsSchoolAge.Visible = clsCentreDetails.CentreType = TypeOfCentre.LongDayCare
         ' Start on the blank placeholder row the way New does. The child guid is kept for
         ' SyncWithChildID, which opens the window on the child other screens last chose.
         Dim syncChildGuid As Guid = gblChildGuid

@@ -349,10 +349,10 @@ Partial Public Class frmChildren
                     dr.Item("TOC") = "LDC"
                 Else
                     Select Case NumCheck(dr.Item("TypeOfCare"))
-                        Case 0 : dr.Item("TOC") = "LDC"
-                        Case 1 : dr.Item("TOC") = "BSC"
-                        Case 2 : dr.Item("TOC") = "ASC"
-                        Case 3 : dr.Item("TOC") = "VC"
+                        Case TypeOfCare.LongDayCare : dr.Item("TOC") = "LDC"
+                        Case TypeOfCare.BSC : dr.Item("TOC") = "BSC"
+                        Case TypeOfCare.ASC : dr.Item("TOC") = "ASC"
+                        Case TypeOfCare.VAC : dr.Item("TOC") = "VC"
                         Case Else : dr.Item("TOC") = ""
                     End Select
                 End If

@@ -276,7 +276,7 @@ Public Class frmFamilyStatements
 
         strDate = objWeekNo
         If strDate.Trim.Length = 4 Then
-            If clsCentreDetails.CentreType <> 3 Then
+            If clsCentreDetails.CentreType <> TypeOfCentre.PreSchool Then
                 If sender.name = "txtFromWeekNo" Then
                     If strDate > "1826" Then
                         MsgBox("CCMS Statements can not exceed 1826")
@@ -670,7 +670,7 @@ Public Class frmFamilyStatements
 
         Dim dec_OB As Decimal
         Dim dteCCMSStartWeek As Date
-        If clsCentreDetails.CentreType <> 3 Then
+        If clsCentreDetails.CentreType <> TypeOfCentre.PreSchool Then
             dteCCMSStartWeek = GetMondayDateFromYW(clsCentreDetails.CCMSStartWeek)
         Else
             dteCCMSStartWeek = Date.MinValue
@@ -857,7 +857,7 @@ Public Class frmFamilyStatements
 
         Dim dec_OB As Decimal
         Dim dteCCMSStartWeek As Date
-        If clsCentreDetails.CentreType <> 3 Then
+        If clsCentreDetails.CentreType <> TypeOfCentre.PreSchool Then
             dteCCMSStartWeek = GetMondayDateFromYW(clsCentreDetails.CCMSStartWeek)
         Else
             dteCCMSStartWeek = Date.MinValue

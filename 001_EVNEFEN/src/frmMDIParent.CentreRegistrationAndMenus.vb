@@ -410,7 +410,7 @@ Partial Public Class frmMDIParent
         End If
         tsbBookings.DropDownItems.Clear()
 
-        If clsCentreDetails.CentreType = 3 Then
+        If clsCentreDetails.CentreType = TypeOfCentre.PreSchool Then
             frmBooking.MdiParent = Me
             frmBooking.Show()
             Exit Sub
@@ -421,7 +421,7 @@ Partial Public Class frmMDIParent
     End Sub
 
     Private Sub tsbGenerate_Click(sender As System.Object, e As System.EventArgs) Handles tsbGenerate.Click
-        If clsCentreDetails.CentreYearWeek >= "1827" And clsCentreDetails.CentreType <> 3 Then
+        If clsCentreDetails.CentreYearWeek >= "1827" And clsCentreDetails.CentreType <> TypeOfCentre.PreSchool Then
             frmGenerateFeeCCS.MdiParent = Me
             frmGenerateFeeCCS.Show()
             Exit Sub

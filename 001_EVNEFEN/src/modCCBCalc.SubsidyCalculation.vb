@@ -19,7 +19,7 @@ Partial Module modCCBCalc
         If dbNullCheck(SummaryRecord!AttendanceID) <= "" Then
             ' Centre type 1 with any BSC, ASC or VAC attendance ID matches this empty branch, so
             ' the row is left exactly as it was.
-            If clsCentreDetails.CentreType = 1 AndAlso (dbNullCheck(SummaryRecord!AttendanceIDBSC) > "" Or dbNullCheck(SummaryRecord!AttendanceIDASC) > "" Or dbNullCheck(SummaryRecord!AttendanceIDVAC) > "") Then
+            If clsCentreDetails.CentreType = TypeOfCentre.OSHC AndAlso (dbNullCheck(SummaryRecord!AttendanceIDBSC) > "" Or dbNullCheck(SummaryRecord!AttendanceIDASC) > "" Or dbNullCheck(SummaryRecord!AttendanceIDVAC) > "") Then
             Else
                 ' With a special reason or an estimated GCCB, the subsidy equals the full net fee
                 ' for every session. Gap-fee, loading and percentage fields are zeroed, and no
@@ -68,7 +68,7 @@ Partial Module modCCBCalc
 
                     ' 2020-02-24 Param 38 changes
                     'Hourly Rate * 13.33 per cent (for 42 hours care)
-                    If clsCentreDetails.CentreType = 4 Then
+                    If clsCentreDetails.CentreType = TypeOfCentre.FamilyDayCare Then
                         ' This multiplier scales only the main session and the JET amounts, not
                         ' the BSC, ASC or VAC subsidy. For example, 10 hours count as 13.333.
                         CH = 1.3333
@@ -79,7 +79,7 @@ Partial Module modCCBCalc
                         CH = 1
                     End If
 
-                    If clsCentreDetails.CentreType = 1 Then
+                    If clsCentreDetails.CentreType = TypeOfCentre.OSHC Then
                         ' A school-age child gets 85 per cent of the rate, and every other child
                         ' gets 100 per cent.
                         SummaryRecord!SchoolAgePercent = IIf(BoolCheck(SummaryRecord!SchoolAge), 85, 100)
@@ -151,7 +151,7 @@ Partial Module modCCBCalc
                             MinHours = MaxHours
                         End If
                         'MedCare3HrsYes, DaycareChildren, CentreTypeDaycare, BSCChildren
-                        If BoolCheck(SummaryRecord!SchoolAge) Or clsCentreDetails.CentreType <> 0 Then
+                        If BoolCheck(SummaryRecord!SchoolAge) Or clsCentreDetails.CentreType <> TypeOfCentre.LongDayCare Then
                             ' No part-time loading is applied to school-age children or to any
                             ' centre type other than 0.
                             SummaryRecord!PartTimeLoading = 100
