@@ -677,7 +677,7 @@ Public Class BirthdayListReport
             ' Centre type 3 reads Transactions and every other type reads AccountTransactions.
             ' Both branches select the same column names, because ProcessBookings reads them by
             ' name.
-            If clsCentreDetails.CentreType = 3 Then
+            If clsCentreDetails.CentreType = TypeOfCentre.PreSchool Then
                 SQL = " Select Children.ChildrenGuid, Children.Surname, Children.FirstName, Children.DOB, Children.Visible, Children.Gender, Children.FamilyGuid, " & _
                        "  Transactions.YearWeek, Transactions.EntryGuid, Transactions.EntryType, WeekDay(Transactions.TransDate) as  DayOfWeekNo, " & _
                        " Sessions.Name, Classifications.Name As ClassName, Classifications.ClassificationsGuid As ClassRoomGuid  " & _
@@ -703,7 +703,7 @@ Public Class BirthdayListReport
                 Throw New Exception("Invalid weekno")
             End If
 
-            If clsCentreDetails.CentreType = 3 Then
+            If clsCentreDetails.CentreType = TypeOfCentre.PreSchool Then
                 SQL &= " Where Transactions.YearWeek = '{0}' and Children.Visible = -1 and EntryType = 2 "
                 SQL = String.Format(SQL, Replace(SelectedWeekNo, "'", "''"))
             Else
@@ -732,7 +732,7 @@ Public Class BirthdayListReport
         ' ==========================================================
 
         If PrintByAgeGroup Then
-            If clsCentreDetails.CentreType = 3 Then
+            If clsCentreDetails.CentreType = TypeOfCentre.PreSchool Then
                 SQL = " Select Children.ChildrenGuid, Children.Surname, Children.FirstName, Children.DOB, Children.Visible, Children.Gender, Children.FamilyGuid, " & _
                      "  Transactions.YearWeek, Transactions.EntryGuid, Transactions.EntryType, WeekDay(Transactions.TransDate) as  DayOfWeekNo, "
 

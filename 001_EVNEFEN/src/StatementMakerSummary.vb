@@ -154,7 +154,7 @@ Public Class StatementMakerSummary
 
         ' For centre type 3, Nothing (DateTime.MinValue) is passed as the opening date instead of
         ' the Monday of CCMSStartWeek.
-        If clsCentreDetails.CentreType <> 3 Then
+        If clsCentreDetails.CentreType <> TypeOfCentre.PreSchool Then
             dateOpening = GetMondayDateFromYW(clsCentreDetails.CCMSStartWeek)
         Else
             dateOpening = Nothing
@@ -450,7 +450,7 @@ Public Class StatementMakerSummary
 
         Dim dateOpening As DateTime
 
-        If clsCentreDetails.CentreType <> 3 Then
+        If clsCentreDetails.CentreType <> TypeOfCentre.PreSchool Then
             dateOpening = GetMondayDateFromYW(clsCentreDetails.CCMSStartWeek)
         Else
             dateOpening = Nothing
@@ -796,7 +796,7 @@ Public Class StatementMakerSummary
                   " AND ((EntryType & ' ' & Amount <> '15 0' )) " &
                   " ORDER BY Families.GuardiansTitle & ' ' & Families.GuardiansFirstName & ' ' & Families.GuardiansSurname, Children.Surname & ' ' & Children.FirstName,  Transactions.TransDate "
 
-        If clsCentreDetails.CentreType = 3 Then
+        If clsCentreDetails.CentreType = TypeOfCentre.PreSchool Then
             lStrSQL = "SELECT        Families.ID, Families.GuardiansTitle, Families.GuardiansFirstName, Families.GuardiansSurname, Families.GuardiansStreet, " &
                       " Families.PartnersFirstname, Families.PartnersSurname, " &
                       " Families.GuardiansTitle & ' ' & Families.GuardiansFirstName & ' ' & Families.GuardiansSurname AS InvoiceTo, Families.BPayReferenceNumber, Families.Email, Families.Email2, IncludeEmail1, IncludeEmail2, " &

@@ -82,7 +82,7 @@ Public Class frmConvertFromKM4
 
         ' CentreType 0 copies the LDC columns. CentreType 1 picks from ASC, BSC and VAC, depending
         ' on which approval dates hold more than one character of text.
-        If clsCentreDetails.CentreType = 0 Then
+        If clsCentreDetails.CentreType = TypeOfCentre.LongDayCare Then
 
             Try
                 cmd.CommandText = " Update Children Set NominatedCCBHours = NominatedCCBHoursLDC "
@@ -100,7 +100,7 @@ Public Class frmConvertFromKM4
 
         End If
 
-        If clsCentreDetails.CentreType = 1 Then
+        If clsCentreDetails.CentreType = TypeOfCentre.OSHC Then
             If clsCentreDetails.ServiceCCBApprovalDateASC.ToString.Length > 1 Then
                 Try
                     cmd.CommandText = " Update Children Set EstimatedCCBPercentage = EstimatedCCBPercentageASC "

@@ -15,16 +15,16 @@ Public Class frmEnrolmentsCancel
         ' CentreType codes: 0 LDC, 1 OSHC, 2 OCC, 4 FDC. OSHC shows no approval ID until a type of
         ' care is picked.
         Select Case clsCentreDetails.CentreType
-            Case 0 'Send LDC
+            Case TypeOfCentre.LongDayCare 'Send LDC
                 txtCCBApprovalID.Text = clsCentreDetails.ServiceCCBApprovalIDLDC
                 txtServiceApprovalDate.Text = clsCentreDetails.ServiceCCBApprovalDateLDC
-            Case 2 'Send OCC
+            Case TypeOfCentre.Occasional 'Send OCC
                 txtCCBApprovalID.Text = clsCentreDetails.ServiceCCBApprovalIDOCC
                 txtServiceApprovalDate.Text = clsCentreDetails.ServiceCCBApprovalDateOCC
-            Case 4 'Send FDC
+            Case TypeOfCentre.FamilyDayCare 'Send FDC
                 txtCCBApprovalID.Text = clsCentreDetails.ServiceCCBApprovalIDFDC
                 txtServiceApprovalDate.Text = clsCentreDetails.ServiceCCBApprovalDateFDC
-            Case 1 'Send OSHC
+            Case TypeOfCentre.OSHC 'Send OSHC
                 txtCCBApprovalID.Text = ""
                 txtServiceApprovalDate.Text = ""
         End Select
@@ -47,22 +47,22 @@ Public Class frmEnrolmentsCancel
             ' Single-care services have one approval ID, so the care filter is hidden and the ID
             ' fixed. OSHC (1) carries separate IDs for BSC, ASC and VAC, which must come from the
             ' combo.
-            Case 0 'LDC
+            Case TypeOfCentre.LongDayCare 'LDC
                 lblByTypeOfCare.Visible = False
                 cbTypeOfCare.Visible = False
                 SelectedTypeOfCare = "LDC"
                 SelectedApprovalID = clsCentreDetails.ServiceCCBApprovalIDLDC
-            Case 2 'OCC
+            Case TypeOfCentre.Occasional 'OCC
                 lblByTypeOfCare.Visible = False
                 cbTypeOfCare.Visible = False
                 SelectedTypeOfCare = "OCC"
                 SelectedApprovalID = clsCentreDetails.ServiceCCBApprovalIDOCC
-            Case 4 'FDC
+            Case TypeOfCentre.FamilyDayCare 'FDC
                 lblByTypeOfCare.Visible = False
                 cbTypeOfCare.Visible = False
                 SelectedTypeOfCare = "FDC"
                 SelectedApprovalID = clsCentreDetails.ServiceCCBApprovalIDFDC
-            Case 1 'OSHC -- have to decide if it's BSC, ASC or VAC
+            Case TypeOfCentre.OSHC 'OSHC -- have to decide if it's BSC, ASC or VAC
                 cbTypeOfCare.BorderStyle = MTGCComboBox.TipiBordi.Flat
                 cbTypeOfCare.LoadingType = MTGCComboBox.CaricamentoCombo.Standard
                 cbTypeOfCare.ColumnNum = 2
@@ -72,7 +72,7 @@ Public Class frmEnrolmentsCancel
                 cbTypeOfCare.Items.Add(New MTGCComboBoxItem("VAC", clsCentreDetails.ServiceCCBApprovalIDVAC, "", ""))
             ' Nothing is set for type 3, so SelectedApprovalID stays Nothing and the list query
             ' binds an empty approval ID.
-            Case 3
+            Case TypeOfCentre.PreSchool
 
         End Select
     End Sub

@@ -635,31 +635,31 @@ Partial Public Class frmUsers
 
 
         Select Case clsCentreDetails.CentreType
-            Case 4
+            Case TypeOfCentre.FamilyDayCare
                 SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDFDC
                 txtCCBApprovalID.Text = SelectedCCBApprovalID
 
                 lblDisplayTOC.Text = "FDC"
 
-            Case 0
+            Case TypeOfCentre.LongDayCare
                 SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDLDC
                 txtCCBApprovalID.Text = SelectedCCBApprovalID
 
                 lblDisplayTOC.Text = "LDC"
 
-            Case 2
+            Case TypeOfCentre.Occasional
                 SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDOCC
                 txtCCBApprovalID.Text = SelectedCCBApprovalID
 
                 lblDisplayTOC.Text = "OCC"
 
-            Case 1
+            Case TypeOfCentre.OSHC
                 SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDBSC
                 txtCCBApprovalID.Text = SelectedCCBApprovalID
 
                 lblDisplayTOC.Text = "BSC"
 
-            Case 3
+            Case TypeOfCentre.PreSchool
                 SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDPS
                 txtCCBApprovalID.Text = SelectedCCBApprovalID
 

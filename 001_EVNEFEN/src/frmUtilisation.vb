@@ -106,11 +106,11 @@ Public Class frmUtilisation
         ' Setting SelectedIndex to 0 raises SelectedIndexChanged, which sets strTOC to "0" for the
         ' blank entry.
         Select Case clsCentreDetails.CentreType
-            Case 0
+            Case TypeOfCentre.LongDayCare
                 strTOC = "0"
                 Me.cmbTypeOfCare.Visible = False
                 Me.lblTypeOfCare.Visible = False
-            Case 1
+            Case TypeOfCentre.OSHC
                 Me.cmbTypeOfCare.Items.Clear()
                 Me.cmbTypeOfCare.Items.Add(" ")
                 Me.cmbTypeOfCare.Items.Add("BSC")

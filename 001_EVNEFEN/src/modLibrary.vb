@@ -793,7 +793,7 @@ Module modLibrary
             With dtSummary
                 If .Rows.Count > 0 Then
                     If SummaryIndex < .Rows.Count Then
-                        If CentreType = 1 Then
+                        If CentreType = TypeOfCentre.OSHC Then
                             currentSummaryDueAmt = DecCheck(.Rows(SummaryIndex)("AmountDueBSC")) + DecCheck(.Rows(SummaryIndex)("AmountDueASC")) + DecCheck(.Rows(SummaryIndex)("AmountDueVac"))
                         Else
                             currentSummaryDueAmt = DecCheck(.Rows(SummaryIndex)("AmountDue"))
@@ -806,7 +806,7 @@ Module modLibrary
                         With r
                             .Item("TransID") = rowTransID
                             .Item("YearWeek") = dbNullCheck(summaryRow("YearWeek"))
-                            If CentreType = 1 Then
+                            If CentreType = TypeOfCentre.OSHC Then
                                 .Item("Hours") = DecCheck(summaryRow("WeeklyHoursBSC")) + DecCheck(summaryRow("WeeklyHoursASC")) + DecCheck(summaryRow("WeeklyHoursVac"))
                                 .Item("CCBAmount") = Math.Round(DecCheck(summaryRow("CCBAmountBSC")) + DecCheck(summaryRow("CCBAmountASC")) + DecCheck(summaryRow("CCBAmountVac")), 2)
                                 .Item("AllocatedAmount") = Math.Round(DecCheck(summaryRow("AmountDueBSC")) + DecCheck(summaryRow("AmountDueASC")) + DecCheck(summaryRow("AmountDueVac")), 2)
@@ -822,7 +822,7 @@ Module modLibrary
                             .Item("FamilyID") = NumCheck(GetData("FamilyID", "Children", "ID = " & inChildID))
                             .Item("SummaryID") = summaryRow("ID")
 
-                            If CentreType = 1 Then
+                            If CentreType = TypeOfCentre.OSHC Then
                                 ParentAllocationToDate = ParentAllocationToDate - DecCheck(summaryRow("AmountDueBSC")) - DecCheck(summaryRow("AmountDueASC")) - DecCheck(summaryRow("AmountDueVac"))
                             Else
                                 ParentAllocationToDate = ParentAllocationToDate - DecCheck(summaryRow("AmountDue"))
@@ -830,7 +830,7 @@ Module modLibrary
                         End With
                         dtAllocations.Rows.Add(r)
                         If SummaryIndex < .Rows.Count Then
-                            If CentreType = 1 Then
+                            If CentreType = TypeOfCentre.OSHC Then
                                 currentSummaryDueAmt = DecCheck(.Rows(SummaryIndex)("AmountDueBSC")) + DecCheck(.Rows(SummaryIndex)("AmountDueASC")) + DecCheck(.Rows(SummaryIndex)("AmountDueVac"))
                             Else
                                 currentSummaryDueAmt = DecCheck(.Rows(SummaryIndex)("AmountDue"))
