@@ -343,11 +343,11 @@ Public Class StatementMakerSummary
                         ' Entry types 4, 5, 8 and 9 are credits: they go into CCB and reduce both
                         ' the balance and the week's Total. For example, opening 50, fees 100, CCB
                         ' 30 and payment 40 give Total 70 and Balance 80.
-                        Case 4, 5, 8, 9
+                        Case EntryTypes.CCB, EntryTypes.CCBSpecial, EntryTypes.CCBJet, EntryTypes.CCR
                             Summarydr.CCB = Summarydr.CCB + total
                             RunningBalance = RunningBalance - total
                             Summarydr.Total = Summarydr.Total - total
-                        Case 2, 15
+                        Case EntryTypes.Fees, EntryTypes.Transport
                             Try
                                 Summarydr.Hours = Summarydr.Hours + DecCheck(dr.Hours)
                             Catch ex As Exception
@@ -361,7 +361,7 @@ Public Class StatementMakerSummary
                             End If
                         ' Type 1 payments reduce the balance and add to Paid but leave Total
                         ' alone. Total is the week's charges net of CCB-type credits and type 7.
-                        Case 1
+                        Case EntryTypes.Payment
                             Summarydr.Paid = Summarydr.Paid + total
                             RunningBalance = RunningBalance - total
 
@@ -384,16 +384,16 @@ Public Class StatementMakerSummary
 
                         ' Type 3 reverses a payment: Paid goes down and the balance goes up, while
                         ' Total is unchanged.
-                        Case 3
+                        Case EntryTypes.PaymentRefund
                             Summarydr.Paid = Summarydr.Paid - total
                             RunningBalance = RunningBalance + total
-                        Case 6
+                        Case EntryTypes.Surcharge
                             Summarydr.Surcharges = Summarydr.Surcharges + total
                             RunningBalance = RunningBalance + total
 
                             Summarydr.Total = Summarydr.Total + total
                         ' Type 7 differs from type 1 in that it also reduces Total.
-                        Case 7
+                        Case EntryTypes.SurchargeRefund
                             Summarydr.Paid = Summarydr.Paid + total
                             RunningBalance = RunningBalance - total
 
@@ -624,11 +624,11 @@ Public Class StatementMakerSummary
 
                 With dr
                     Select Case .EntryType
-                        Case 4, 5, 8, 9
+                        Case EntryTypes.CCB, EntryTypes.CCBSpecial, EntryTypes.CCBJet, EntryTypes.CCR
                             Summarydr.CCB = Summarydr.CCB + total
                             RunningBalance = RunningBalance - total
                             Summarydr.Total = Summarydr.Total - total
-                        Case 2
+                        Case EntryTypes.Fees
                             Summarydr.Fees = Summarydr.Fees + total
                             Summarydr.Hours = Summarydr.Hours + totalHrs
                             RunningBalance = RunningBalance + total
@@ -639,8 +639,8 @@ Public Class StatementMakerSummary
 
                         ' Type 15 rows are ignored in the single-family pass: they add nothing to
                         ' fees, hours, balance or absences.
-                        Case 15
-                        Case 1
+                        Case EntryTypes.Transport
+                        Case EntryTypes.Payment
                             Summarydr.Paid = Summarydr.Paid + total
                             RunningBalance = RunningBalance - total
 
@@ -658,15 +658,15 @@ Public Class StatementMakerSummary
 
                             End Try
 
-                        Case 3
+                        Case EntryTypes.PaymentRefund
                             Summarydr.Paid = Summarydr.Paid - total
                             RunningBalance = RunningBalance + total
-                        Case 6
+                        Case EntryTypes.Surcharge
                             Summarydr.Surcharges = Summarydr.Surcharges + total
                             RunningBalance = RunningBalance + total
 
                             Summarydr.Total = Summarydr.Total + total
-                        Case 7
+                        Case EntryTypes.SurchargeRefund
                             Summarydr.Paid = Summarydr.Paid + total
                             RunningBalance = RunningBalance - total
 
