@@ -177,7 +177,7 @@ Public Class frmEnrolmentsCancel
         txtReturnMessage.Clear()
 
         If lvEnrolments.SelectedItems.Count = 0 Then
-            MsgBox("    No records Selected...    ", 64 + 0, "Please select a record(s) to send")
+            MsgBox("    No records Selected...    ", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Please select a record(s) to send")
             Exit Sub
         End If
         For Each lvItem As ListViewItem In lvEnrolments.SelectedItems
