@@ -21,7 +21,7 @@ Public Class StatementMakerSummary
                 rpt.ReportDefinition.ReportObjects("BPayBillerCode1").ObjectFormat.EnableSuppress = True
                 rpt.ReportDefinition.ReportObjects("BPayReferenceNumber1").ObjectFormat.EnableSuppress = True
             Catch ex As Exception
-                MsgBox(ex.Message.ToString, , "Adding BPay Logo")
+                MsgBox(ex.Message, , "Adding BPay Logo")
             End Try
         End If
     End Sub

@@ -76,9 +76,9 @@ Public Class frmCCBApprovalsFees
         'Obtain Authorised Persons Details
         If SelectedApprovalID > "" Then
             Try
-                SetAuthorisedPersonDetails(txtCCBApprovalID.Text.ToString, Nothing)
+                SetAuthorisedPersonDetails(txtCCBApprovalID.Text, Nothing)
                 Try
-                    SetAuthorisedPersonDetails(txtCCBApprovalID.Text.ToString, Nothing)
+                    SetAuthorisedPersonDetails(txtCCBApprovalID.Text, Nothing)
                     txtAuthorisedPersonFirstname.Text = clsCentreDetails.KMLoginFirstName
                     txtAuthorisedPersonLastname.Text = clsCentreDetails.KMLoginLastName
                     txtAuthorisedPersonID.Text = clsCentreDetails.AuthorisedPersonnelID
@@ -219,9 +219,9 @@ Public Class frmCCBApprovalsFees
 
         'Obtain Authorised Persons Details
         Try
-            SetAuthorisedPersonDetails(txtCCBApprovalID.Text.ToString, Nothing)
+            SetAuthorisedPersonDetails(txtCCBApprovalID.Text, Nothing)
             Try
-                SetAuthorisedPersonDetails(txtCCBApprovalID.Text.ToString, Nothing)
+                SetAuthorisedPersonDetails(txtCCBApprovalID.Text, Nothing)
                 txtAuthorisedPersonFirstname.Text = clsCentreDetails.KMLoginFirstName
                 txtAuthorisedPersonLastname.Text = clsCentreDetails.KMLoginLastName
                 txtAuthorisedPersonID.Text = clsCentreDetails.AuthorisedPersonnelID
@@ -329,9 +329,9 @@ Public Class frmCCBApprovalsFees
         ' value is set.
         FeeDetails.DoESpecified = dtpDOE.Checked
 
-        FeeDetails.TransportService = cmbTransportService.Text.ToString
-        FeeDetails.EducationalPrograms = cmbEducationalPrograms.Text.ToString
-        FeeDetails.ExcursionIncursion = cmbExcursionIncursion.Text.ToString
+        FeeDetails.TransportService = cmbTransportService.Text
+        FeeDetails.EducationalPrograms = cmbEducationalPrograms.Text
+        FeeDetails.ExcursionIncursion = cmbExcursionIncursion.Text
         ' Whatever NumCheck decides, LevyAmountSpecified is True, so an amount is always sent. A
         ' result of 0 is sent as AdditionalLevy "N" with amount 0; anything else is sent as "Y"
         ' with the typed amount.
@@ -346,12 +346,12 @@ Public Class frmCCBApprovalsFees
             ' request is made.
             FeeDetails.LevyAmount = CDec(txtLevyAmount.Text)
         End If
-        FeeDetails.Email = txtEmail.Text.ToString
-        FeeDetails.Phone = txtPhone.Text.ToString
-        FeeDetails.Website = txtWebsite.Text.ToString
+        FeeDetails.Email = txtEmail.Text
+        FeeDetails.Phone = txtPhone.Text
+        FeeDetails.Website = txtWebsite.Text
         ' The check at the top guarantees SelectedValue is neither Nothing nor DBNull here.
         FeeDetails.MyChildContactPersonnelId = cmbMyChildContactPersonnelId.SelectedValue.ToString
-        FeeDetails.AdditionalComments = txtAdditionalComments.Text.ToString
+        FeeDetails.AdditionalComments = txtAdditionalComments.Text
         'Collect grid Details
         Dim FeeRow As EVNEFEN.CCBApprovalInterface.Fees
         For Each DataGridRow As Janus.Windows.GridEX.GridEXRow In GridFees.GetRows
@@ -365,22 +365,22 @@ Public Class frmCCBApprovalsFees
             End If
             If DataComplete = True Then
                 Dim FeesDetail As New EVNEFEN.CCBApprovalInterface.UpdateFees
-                FeesDetail.AgeGroup = DataGridRow.Cells("AgeGroup").Text.ToString
-                FeesDetail.Period = DataGridRow.Cells("Period").Text.ToString
+                FeesDetail.AgeGroup = DataGridRow.Cells("AgeGroup").Text
+                FeesDetail.Period = DataGridRow.Cells("Period").Text
                 ' CDec reads the text in the current culture and throws on anything that is not a
                 ' number. This runs before the Try, so one bad rate stops the whole upload and
                 ' nothing is sent.
-                FeesDetail.RateMin = CDec(DataGridRow.Cells("RateMin").Text.ToString)
+                FeesDetail.RateMin = CDec(DataGridRow.Cells("RateMin").Text)
                 ' Only FDC keeps a visible RateMax column, so only FDC uploads a separate maximum.
                 ' An FDC row with an empty RateMax cell still counts as complete, because only
                 ' RateMin is tested above.
                 If clsCentreDetails.CentreType = TypeOfCentre.FamilyDayCare Then
-                    FeesDetail.RateMax = CDec(DataGridRow.Cells("RateMax").Text.ToString)
+                    FeesDetail.RateMax = CDec(DataGridRow.Cells("RateMax").Text)
                 Else
                     ' Every type except FDC sends the single rate as both minimum and maximum,
                     ' which matches the Load step that hides RateMax for those types. For example,
                     ' a rate of 95.50 is sent as RateMin 95.50 and RateMax 95.50.
-                    FeesDetail.RateMax = CDec(DataGridRow.Cells("RateMin").Text.ToString)
+                    FeesDetail.RateMax = CDec(DataGridRow.Cells("RateMin").Text)
                 End If
 
                 ' A ticked cell is sent as "Y" and anything else as "N". The download turns "Y"
@@ -620,7 +620,7 @@ Public Class frmCCBApprovalsFees
                             drNew("AdditionalComments") = Now_FeesHeader.AdditionalComments
                             drNew("AdditionalCommentsForPublication") = Now_FeesHeader.AdditionalCommentsForPublication
                             ' "Y" becomes True; every other value becomes False.
-                            drNew("AdditionalLevy") = IIf(Now_FeesHeader.AdditionalLevy.ToString.ToString = "Y", True, False)
+                            drNew("AdditionalLevy") = IIf(Now_FeesHeader.AdditionalLevy.ToString = "Y", True, False)
                             drNew("ExpiryDate") = Now_FeesHeader.ExpiryDate
                             drNew("MyChildContactEmail") = Now_FeesHeader.MyChildContactEmail
                             drNew("Phone") = Now_FeesHeader.Phone

@@ -235,7 +235,7 @@ Public Class frmConvertFromKM4
                             Try
                                 OleDbDataAdapter.Update(DS, "SummaryTable")
                             Catch ex As Exception
-                                MsgBox("Summary Table Not Updated - Receipts" & vbCrLf & ex.Message.ToString, , DRow.Item("ChildsName"))
+                                MsgBox("Summary Table Not Updated - Receipts" & vbCrLf & ex.Message, , DRow.Item("ChildsName"))
                             End Try
                         End Using
                     End Using
@@ -430,7 +430,7 @@ Public Class frmConvertFromKM4
 
                             Next
                         Catch ex As Exception
-                            MsgBox("Account Transactions Update Not Complete" & vbCrLf & ex.Message.ToString)
+                            MsgBox("Account Transactions Update Not Complete" & vbCrLf & ex.Message)
                         End Try
 
                         Application.DoEvents()
@@ -440,7 +440,7 @@ Public Class frmConvertFromKM4
                         Try
                             OleDbDataAdapter.Update(DS, "AccountTransactions")
                         Catch ex As Exception
-                            MsgBox("Error While Transferring Data" & vbCrLf & ex.Message.ToString, , "Transactions - Not Completed")
+                            MsgBox("Error While Transferring Data" & vbCrLf & ex.Message, , "Transactions - Not Completed")
                         End Try
                         lblYearWeekDisplay.Text = "Process Complete"
                     End Using
@@ -526,7 +526,7 @@ Public Class frmConvertFromKM4
 
                             Next
                         Catch ex As Exception
-                            MsgBox("Summary Update Not Complete" & vbCrLf & ex.Message.ToString)
+                            MsgBox("Summary Update Not Complete" & vbCrLf & ex.Message)
                         End Try
 
                         Application.DoEvents()
@@ -536,7 +536,7 @@ Public Class frmConvertFromKM4
                         Try
                             OleDbDataAdapter.Update(DS, "AccountSummary")
                         Catch ex As Exception
-                            MsgBox("Error While trying to save to new Summary Table" & vbCrLf & ex.Message.ToString, , "Transactions - Not Completed")
+                            MsgBox("Error While trying to save to new Summary Table" & vbCrLf & ex.Message, , "Transactions - Not Completed")
                         End Try
                         lblYearWeek2.Text = "Process Complete"
                     End Using

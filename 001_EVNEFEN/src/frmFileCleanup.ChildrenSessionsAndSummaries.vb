@@ -266,14 +266,14 @@ Partial Public Class frmFileCleanup
                                 ' discarded.
                                 da.Update(ds, "SummaryTable")
                             Catch ex As Exception
-                                MsgBox(String.Concat("Summary Table Not Updated ", vbCrLf, ex.Message.ToString), , "Account Summary")
+                                MsgBox(String.Concat("Summary Table Not Updated ", vbCrLf, ex.Message), , "Account Summary")
                             End Try
                         End Using
                     End Using
                 End Using
             End Using
         Catch ex As Exception
-            MsgBox(String.Concat("Summary Table Not Updated ", vbCrLf, ex.Message.ToString), , "Account Summary")
+            MsgBox(String.Concat("Summary Table Not Updated ", vbCrLf, ex.Message), , "Account Summary")
             Exit Sub
         End Try
         ' This line is skipped when the outer Catch runs, so the label reads "Complete" only when

@@ -167,7 +167,7 @@ Partial Public Class frmFileCleanup
                                 mAdapter.Update(mDataset, "SummaryTable")
                             Catch Ex As Exception
                                 ' The week is shown as the message box title.
-                                MsgBox("Summary Table Not Updated - Receipts" & vbNewLine & Ex.Message.ToString, , yearWeek)
+                                MsgBox("Summary Table Not Updated - Receipts" & vbNewLine & Ex.Message, , yearWeek)
                             End Try
                         End Using
                     End Using

@@ -183,7 +183,7 @@ $"Select Distinct t.*
 
                             Catch ex As Exception
 
-                                ListBox2.Items.Add(ex.Message.ToString)
+                                ListBox2.Items.Add(ex.Message)
 
                             End Try
 

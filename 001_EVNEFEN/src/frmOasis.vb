@@ -41,7 +41,7 @@ Public Class frmOasis
         End If
 
         ' Both exports write to strFileLocation. Only this load and SelectFileLocation set it.
-        strFileLocation = txtExcelFilePath.Text.ToString
+        strFileLocation = txtExcelFilePath.Text
 
         ' This replaces the designer's default name with one ending in the year-week, without the
         ' .xlsx extension.
@@ -77,21 +77,21 @@ Public Class frmOasis
         Dim FilePath As String
 
         FilePath = " "
-        FilePath = txtExcelFilePath.Text.ToString()
+        FilePath = txtExcelFilePath.Text
         FolderBrowserDialog.RootFolder = Environment.SpecialFolder.Desktop
 
-        FolderBrowserDialog.SelectedPath = txtExcelFilePath.Text.ToString
+        FolderBrowserDialog.SelectedPath = txtExcelFilePath.Text
 
         FolderBrowserDialog.Description = "Select Application Configeration Files Path"
         If FolderBrowserDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
 
             txtExcelFilePath.Text = FolderBrowserDialog.SelectedPath
-            strFileLocation = txtExcelFilePath.Text.ToString
+            strFileLocation = txtExcelFilePath.Text
         End If
         ' This runs whether or not the dialog returned OK, so a cancel writes the unchanged path
         ' back. There is no WHERE clause, so every CentreDetails row receives the path.
         Using OleCon As New OleDbConnection(gblConnectionString), OleCmd As New OleDbCommand("Update CentreDetails Set OasisExcelFilePath = ?", OleCon)
-            OleCmd.Parameters.AddWithValue("@OasisExcelFilePath", txtExcelFilePath.Text.ToString())
+            OleCmd.Parameters.AddWithValue("@OasisExcelFilePath", txtExcelFilePath.Text)
             OleCon.Open()
             OleCmd.ExecuteNonQuery()
         End Using
@@ -297,7 +297,7 @@ Public Class frmOasis
             Application.DoEvents()
             'Export dataset to the Excel
             '=============================================================================================================
-            strFileName = txtFileNameForAttendances.Text.ToString
+            strFileName = txtFileNameForAttendances.Text
             ' The exported table is the in-memory staging table just saved, not a re-read of the
             ' database.
             ExportKMFileToOasisExcel(ds.Tables("KMOasisAttendances"))
@@ -429,7 +429,7 @@ Public Class frmOasis
             oleAdpt.Update(ds, "KMOasisChildrensDetails")
             ds.AcceptChanges()
             Application.DoEvents()
-            strFileName = txtFileNameForChildDetails.Text.ToString
+            strFileName = txtFileNameForChildDetails.Text
             ExportKMFileToOasisExcel(ds.Tables("KMOasisChildrensDetails"))
         End Using
         Finally
@@ -471,7 +471,7 @@ Public Class frmOasis
                 Try
                     System.IO.File.Delete(strLocation)
                 Catch ex As Exception
-                    MsgBox(ex.Message.ToString, MsgBoxStyle.OkOnly, "Oops. That Doesnt Look Good")
+                    MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Oops. That Doesnt Look Good")
                     Exit Sub
                 End Try
             Else

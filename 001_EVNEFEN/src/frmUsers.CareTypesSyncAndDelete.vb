@@ -97,7 +97,7 @@ Partial Public Class frmUsers
         End If
 
 
-        dr2("Title") = cmbTitle.Text.ToString()
+        dr2("Title") = cmbTitle.Text
 
         dr2("Firstname") = txtFirstname.Text
         dr2("Lastname") = txtLastname.Text

@@ -264,13 +264,13 @@ Partial Public Class frmUsers
 
             End If
 
-            dr("Firstname") = txtFirstname_KM.Text.ToString
-            dr("Surname") = txtLastName_KM.Text.ToString
-            dr("Login") = txtLoginName.Text.ToString
-            dr("Password1") = txtLoginPassword.Text.ToString
+            dr("Firstname") = txtFirstname_KM.Text
+            dr("Surname") = txtLastName_KM.Text
+            dr("Login") = txtLoginName.Text
+            dr("Password1") = txtLoginPassword.Text
 
             ' add the user name for ease of displaying
-            dr("colUserName") = Trim(txtLastName_KM.Text.ToString) + "  " + Trim(txtFirstname_KM.Text.ToString)
+            dr("colUserName") = Trim(txtLastName_KM.Text) + "  " + Trim(txtFirstname_KM.Text)
 
             If chkSupervisor.Checked Then
                 dr("Supervisor") = True
@@ -348,8 +348,8 @@ Partial Public Class frmUsers
                 End If
 
                 If blnIsAdd Then
-                    Dim LoginName As String = txtLoginName.Text.ToString
-                    Dim LoginPassword As String = txtLoginPassword.Text.ToString
+                    Dim LoginName As String = txtLoginName.Text
+                    Dim LoginPassword As String = txtLoginPassword.Text
                     'MUST Be confident that no other record has the same UserName and password combination
 
                     Dim connection As OleDbConnection = New OleDbConnection(gblConnectionString)
@@ -554,7 +554,7 @@ Partial Public Class frmUsers
 
         Try
             'First test that all Dates are valid before continuing
-            If Not DateTime.TryParseExact(txtDOE.Text.ToString(), "dd/MM/yyyy",
+            If Not DateTime.TryParseExact(txtDOE.Text, "dd/MM/yyyy",
                     System.Globalization.CultureInfo.CurrentCulture,
                     Globalization.DateTimeStyles.None, dat) Then
 
@@ -565,7 +565,7 @@ Partial Public Class frmUsers
             Else
 
                 Try
-                    If Not DateTime.TryParseExact(txtStartDate.Text.ToString(), "dd/MM/yyyy",
+                    If Not DateTime.TryParseExact(txtStartDate.Text, "dd/MM/yyyy",
                         System.Globalization.CultureInfo.CurrentCulture,
                         Globalization.DateTimeStyles.None, dat) Then
 
@@ -576,8 +576,8 @@ Partial Public Class frmUsers
 
                     Else
 
-                        If txtEndDate.Text.ToString.Length > 0 Then
-                            If Not DateTime.TryParseExact(txtEndDate.Text.ToString(), "dd/MM/yyyy",
+                        If txtEndDate.Text.Length > 0 Then
+                            If Not DateTime.TryParseExact(txtEndDate.Text, "dd/MM/yyyy",
                                 System.Globalization.CultureInfo.CurrentCulture,
                                 Globalization.DateTimeStyles.None, dat) Then
                                 txtEndDate.BackColor = ErrorColour()

@@ -126,7 +126,7 @@ Partial Public Class frmUsers
         ' Nothing happens while the first name is blank, because the prompt title is built from
         ' it.
         If txtFirstname.Text.Length > 0 Then
-            If (MsgBox("Only Include End Date if Person is Leaving Your Service ", vbYesNo, "Is " + txtFirstname.Text.ToString + " Leaving") = vbYes) Then
+            If (MsgBox("Only Include End Date if Person is Leaving Your Service ", vbYesNo, "Is " + txtFirstname.Text + " Leaving") = vbYes) Then
                 ' The end date is always today and txtDOE is always the day after, e.g. an end
                 ' date of the 30th gives a txtDOE of the 31st. DateAdd handles month and year
                 ' rollover. Both use the current culture's short date format.
