@@ -254,14 +254,14 @@ Public Class BirthdayListReport
         If PrintByClass Then
             ReportSelection = "By Selected Classes "
             If Trim(SelectedWeekNo) <> "" Then
-                ReportSelection &= " For Week " & Me.SelectedWeekNo.ToString
+                ReportSelection &= " For Week " & Me.SelectedWeekNo
             End If
         End If
 
         If PrintByAgeGroup Then
             ReportSelection = "By Age Groups "
             If Trim(SelectedWeekNo) <> "" Then
-                ReportSelection &= " For Week " & Me.SelectedWeekNo.ToString
+                ReportSelection &= " For Week " & Me.SelectedWeekNo
             End If
         End If
         If OrderBy = ReportOrderByEnum.Age Then

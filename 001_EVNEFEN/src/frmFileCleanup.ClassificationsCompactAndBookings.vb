@@ -369,7 +369,7 @@ Partial Public Class frmFileCleanup
                 If NumCheck(oldTemplateRow("BusRunId")) > 0 Then
                     Dim lvBusRun As String = gblDBConnector.GetSQLValue("Select ClassificationsGUID from Classifications where id= " & oldTemplateRow("BusRunId"))
                     If lvBusRun IsNot Nothing Then
-                        bookingInfo("BusRunGuid") = lvBusRun.ToString
+                        bookingInfo("BusRunGuid") = lvBusRun
                     End If
                 End If
 
