@@ -136,7 +136,7 @@ Public Class CtrlAbsencesRollSelection
         Dim intDayOfWeekNo As Integer
         Dim strAbsentIndicator As String
         Dim guidCurrClassGuid As Guid = Guid.Empty
-        Dim lngCurrClassGuidID As Long
+        Dim lngCurrClassID As Long
         Dim dteCurrClassBookingDate As Date
         Dim strCurrChildsFullName As String
         Dim strClassID As String
@@ -277,7 +277,7 @@ Public Class CtrlAbsencesRollSelection
         Dim intDayOfWeekNo As Integer
         Dim strAbsentIndicator As String
         Dim guidCurrClassGuid As Guid = Guid.Empty
-        Dim lngCurrClassGuidID As Long
+        Dim lngCurrClassID As Long
         Dim dteCurrClassBookingDate As Date
         Dim strCurrChildsFullName As String
         Dim strClassID As String
@@ -339,7 +339,7 @@ Public Class CtrlAbsencesRollSelection
                 lclRow.Item("ChildsFullName") = dtRow.Item("ChildsFullName")
             End If
 
-            lngCurrClassGuidID = CLng(dtRow.Item("ClassID"))
+            lngCurrClassID = CLng(dtRow.Item("ClassID"))
             dteCurrClassBookingDate = CDate(dtRow.Item("BookingDate"))
             intDayOfWeekNo = CInt(dtRow.Item("DayOfWeekNo"))
             strCurrChildsFullName = CStr(dtRow.Item("ChildsFullName"))

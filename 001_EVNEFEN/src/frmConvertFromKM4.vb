@@ -463,7 +463,7 @@ Public Class frmConvertFromKM4
 
         'Open the CCBSummary table into a datatable
 
-        Dim DataTransTable As DataTable = gblDBConnector.GetDataTable("Select * From CCBSummary  Order By YearWeek ")
+        Dim DataSummaryTable As DataTable = gblDBConnector.GetDataTable("Select * From CCBSummary  Order By YearWeek ")
 
         Using OleDbConnection = New OleDbConnection(gblConnectionString)
             OleDbConnection.Open()
@@ -475,7 +475,7 @@ Public Class frmConvertFromKM4
                         'cycle through the reocrds and copy it to the new table
 
                         Try
-                            For Each DRow In DataTransTable.Rows
+                            For Each DRow In DataSummaryTable.Rows
 
                                 'First work out the special values 
                                 Dim ChildID = DRow.item("ChildID")

@@ -220,11 +220,11 @@ $"Select Distinct t.*
 
         Dim ExistingDB As String = Vars.gblXMLDB.DatabaseLocation
 
-        Dim ZZZName As String
+        Dim DBName As String
 
         Dim DestinationDB As String
 
-        ZZZName = Vars.gblXMLDB.DatabaseName
+        DBName = Vars.gblXMLDB.DatabaseName
 
         ' The last 6 characters (".accdb") are replaced, e.g. "Centre.accdb" becomes
         ' "Centre_.ACCDB".

@@ -437,10 +437,10 @@ Partial Public Class frmUsers
         dtModerator = gblDBConnector.GetDataTable("Select * From Approvals_Users")
 
         For Each rowUser In dtModerator.Rows
-            Dim tmpUserID As String = UCase(rowUser("LastName"))
+            Dim tmpSurname As String = UCase(rowUser("LastName"))
             Dim tmpFirstname As String = UCase(rowUser("Firstname"))
             Dim dtUsers As DataTable
-            dtUsers = gblDBConnector.GetDataTable("Select Ucase(Surname) as USurname, Ucase(Firstname) as UFirstname, *  From UserDetails Where Ucase(Surname)  =  '" & tmpUserID.Replace("'", "''") & "' and UCase(Firstname) = '" & tmpFirstname.Replace("'", "''") & "'")
+            dtUsers = gblDBConnector.GetDataTable("Select Ucase(Surname) as USurname, Ucase(Firstname) as UFirstname, *  From UserDetails Where Ucase(Surname)  =  '" & tmpSurname.Replace("'", "''") & "' and UCase(Firstname) = '" & tmpFirstname.Replace("'", "''") & "'")
             If dtUsers.Rows.Count > 0 Then
                 Dim tmpKMUserID As Object = dtUsers.Rows(0).Item("ID")
                 Dim tmpLastname As Object = dtUsers.Rows(0).Item("Surname")
@@ -469,7 +469,7 @@ Partial Public Class frmUsers
         Dim ParentNode As XmlElement = mainDoc.CreateElement("Level1")
         mainDoc.AppendChild(ParentNode)
         Dim NewElem As XmlElement = mainDoc.CreateElement("Level2")
-        Dim tst As XmlElement = mainDoc.CreateElement("Firstname")
+        Dim FirstnameElem As XmlElement = mainDoc.CreateElement("Firstname")
 
         Using conn = New OleDb.OleDbConnection(gblConnectionString),
                 dad = New OleDb.OleDbDataAdapter("Select Ucase(Surname) as USurname, Ucase(Firstname) as UFirstname, *  From UserDetails Where IsCurrent = -1 ", conn)
@@ -482,7 +482,7 @@ Partial Public Class frmUsers
 
                 For Each dr2 As DataRow In ds2.Tables("dtUsers").Rows
 
-                    tst.InnerText = dr2("Firstname")
+                    FirstnameElem.InnerText = dr2("Firstname")
                 Next
             End Using
         End Using
@@ -490,7 +490,7 @@ Partial Public Class frmUsers
 
     Private Sub butDelete_Click(sender As Object, e As EventArgs) Handles butDelete.Click
 
-        Dim tmpUserID As String = ""
+        Dim tmpFirstname As String = ""
         Dim tmpSurname As String = ""
         If Not dr Is Nothing Then
             If Not dr.IsNull("ID") Then
@@ -499,12 +499,12 @@ Partial Public Class frmUsers
                     If Not IsDBNull(dr("ID")) Then
                         Dim intID = CInt(dr("ID"))
 
-                        tmpUserID = dr("FirstName").ToString
+                        tmpFirstname = dr("FirstName").ToString
                         tmpSurname = dr("Surname").ToString
                     End If
 
                     'Check Whether CCMS Has Dates for the user
-                    Dim checkCCMS = gblDBConnector.GetSQLValue("Select ID From Approvals_Users Where Lastname = '" & tmpSurname.Replace("'", "''") & "' and FirstName = '" & tmpUserID.Replace("'", "''") & "'")
+                    Dim checkCCMS = gblDBConnector.GetSQLValue("Select ID From Approvals_Users Where Lastname = '" & tmpSurname.Replace("'", "''") & "' and FirstName = '" & tmpFirstname.Replace("'", "''") & "'")
                     If CLng(checkCCMS) = 0 Then
                         'Not on CCMS Remove Record
 
@@ -523,7 +523,7 @@ Partial Public Class frmUsers
                         End Try
 
                         'Delete the existing record
-                        Dim strSQL = "Delete From Approvals_Users Where Surname = '" & tmpSurname.Replace("'", "''") & "' and FirstName = '" & tmpUserID.Replace("'", "''") & "'"
+                        Dim strSQL = "Delete From Approvals_Users Where Surname = '" & tmpSurname.Replace("'", "''") & "' and FirstName = '" & tmpFirstname.Replace("'", "''") & "'"
                         Try
                             gblDBConnector.ExecuteNonQuery(strSQL)
 
