@@ -74,11 +74,9 @@ Partial Public Class frmCentreDetails
     Dim MyUserEmailSettingsMailJet As clsUserDefaults
     Dim MyUserEmailSettingsSendGrid As clsUserDefaults
 
-    '#3845 to check and register devices with CCS
-
     Dim bookManager As OnlineBookingsManager
 
-    '#4253
+    ' Checks and registers devices with CCS.
     Dim DeviceManager As CCSDeviceManager
 
 

@@ -166,7 +166,8 @@ Partial Public Class frmFileCleanup
 
     End Sub
 
-    ' VT-1209
+    ' Counts, for each main table, the rows with a missing or mismatched GUID, and shows each
+    ' count in red, or in green when it is 0.
     Private Sub btnStartIdCheck_Click(sender As Object, e As EventArgs) Handles btnStartIdCheck.Click
         Dim errColor = Color.Red
         Dim successColor = Color.Green
