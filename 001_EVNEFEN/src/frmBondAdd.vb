@@ -235,8 +235,8 @@ Public Class frmBondAdd
         ReceiptNo = NumCheck(Vars.gblDBConnector.GetSQLValue("Select Max(receiptno) as NewID From Receipt ")) + 1
         DecAmount = DecCheck(txtAmount.Text)
         YearWeek = clsYearWeekDates.getYearWeekNumber(DateCheck(txtDate.Text), 0)
-        ChildID = GetData("ID", "Children", "ChildrenGuid = '" & ChildGuid.ToString & "'")
-        FamilyID = GetData("FamilyID", "Children", "ChildrenGuid = '" & ChildGuid.ToString & "'")
+        ChildID = GetData("ID", "Children", "ChildrenGuid = '" & ChildGuid & "'")
+        FamilyID = GetData("FamilyID", "Children", "ChildrenGuid = '" & ChildGuid & "'")
         PaymentType = 12
         Description = Replace(txtComment.Text, "'", "''")
         Try

@@ -31,7 +31,7 @@ Public Class frmCCSEstimator
         ' CCSHourlyRateCaps.
         For Each yr As KeyValuePair(Of String, AdminCCSHourlyRateCap) In clsCCSCalculator.CCSHourlyRateCaps.Reverse()
 
-            cmbFinancialYear.Items.Add(yr.Key.ToString())
+            cmbFinancialYear.Items.Add(yr.Key)
 
         Next
 

@@ -104,7 +104,7 @@ Public Class frmGenerateFee
             a = 0
             fg.GenerateFeesFor(dr("ID"), dr("FamilyID"), txtYearWeek.Text, "Auto Generate", b1, RemoveFees, a)
             If b1 > "" Then
-                lbxProcressComments.Items.Add(b1.ToString)
+                lbxProcressComments.Items.Add(b1)
             End If
             ' Value is set before count increments, so it stays below Maximum inside the loop. It
             ' is filled after the loop.
