@@ -179,7 +179,7 @@ Public MustInherit Class SessionCreator
         ' Only the time of day of Arrival and Departure is used. The date comes from TransDate,
         ' and seconds are dropped. For centre type 5, a departure on a later date than arrival
         ' moves to the day after TransDate, so overnight care gives a positive span.
-        If clsCentreDetails.CentreType = 5 Then
+        If clsCentreDetails.CentreType = TypeOfCentre.Nanny Then
             SessDir = New Date(CDate(reader("TransDate")).Year, CDate(reader("TransDate")).Month, CDate(reader("TransDate")).Day, CDate(reader("Arrival")).Hour, CDate(reader("Arrival")).Minute, 0)
             SessDep = New Date(CDate(reader("TransDate")).Year, CDate(reader("TransDate")).Month, CDate(reader("TransDate")).Day, CDate(reader("Departure")).Hour, CDate(reader("Departure")).Minute, 0)
             If CDate(reader("Arrival")).Date < CDate(reader("Departure")).Date Then

@@ -32,7 +32,7 @@ Public Class frmCCMSPayments
 
         ' The care type list is shown only for centre type 1, which is the only type that has
         ' separate before-school, after-school and vacation approvals.
-        cmbTypeOfCare.Visible = (clsCentreDetails.CentreType = 1) 'BSC,ASC, VAC
+        cmbTypeOfCare.Visible = (clsCentreDetails.CentreType = TypeOfCentre.OSHC) 'BSC,ASC, VAC
         lblTypeOfCare.Visible = cmbTypeOfCare.Visible
         ' Only care types with an approval ID are offered. "All" is always the first item, since
         ' it is added in the designer.
@@ -49,7 +49,7 @@ Public Class frmCCMSPayments
 
         ' An empty vApprovalId means no filter. "All" or any text that matches no case leaves it
         ' empty and vForText stays "All".
-        If clsCentreDetails.CentreType = 1 AndAlso cmbTypeOfCare.Text <> "All" Then
+        If clsCentreDetails.CentreType = TypeOfCentre.OSHC AndAlso cmbTypeOfCare.Text <> "All" Then
             Select Case cmbTypeOfCare.Text
                 Case "Before"
                     vApprovalId = clsCentreDetails.ServiceCCBApprovalIDBSC
@@ -217,7 +217,7 @@ Public Class frmCCMSPayments
         For Each row In payDataTable
             ' Rows whose approval ID matches none of the three service IDs keep their PaymentType
             ' without a prefix.
-            If clsCentreDetails.CentreType = 1 Then
+            If clsCentreDetails.CentreType = TypeOfCentre.OSHC Then
                 If row.CCBApprovalId = clsCentreDetails.ServiceCCBApprovalIDBSC Then
                     row.PaymentType = "BSC - " & row.PaymentType
                 ElseIf row.CCBApprovalId = clsCentreDetails.ServiceCCBApprovalIDASC Then
@@ -246,7 +246,7 @@ Public Class frmCCMSPayments
 
     Private Sub rdoClearingNumber_CheckedChanged(sender As Object, e As EventArgs) Handles rdoClearingNumber.CheckedChanged
         toggleBoxes()
-        cmbTypeOfCare.Visible = (clsCentreDetails.CentreType = 1) AndAlso Not rdoClearingNumber.Checked
+        cmbTypeOfCare.Visible = (clsCentreDetails.CentreType = TypeOfCentre.OSHC) AndAlso Not rdoClearingNumber.Checked
         lblTypeOfCare.Visible = cmbTypeOfCare.Visible
 
         ' The list is loaded once per form. Later checks reuse dsPay.
@@ -293,7 +293,7 @@ Public Class frmCCMSPayments
 
     Private Sub rdoChild_CheckedChanged(sender As Object, e As EventArgs) Handles rdoChild.CheckedChanged
         toggleBoxes()
-        cmbTypeOfCare.Visible = (clsCentreDetails.CentreType = 1) AndAlso Not rdoClearingNumber.Checked
+        cmbTypeOfCare.Visible = (clsCentreDetails.CentreType = TypeOfCentre.OSHC) AndAlso Not rdoClearingNumber.Checked
         lblTypeOfCare.Visible = cmbTypeOfCare.Visible
 
         If rdoChild.Checked AndAlso IsNothing(dsChildren) Then

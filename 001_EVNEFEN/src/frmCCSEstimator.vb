@@ -22,7 +22,7 @@ Public Class frmCCSEstimator
 
         IsSchoolAge = True
         ' School age is the default for every centre type except 0.
-        If clsCentreDetails.CentreType = 0 Then
+        If clsCentreDetails.CentreType = TypeOfCentre.LongDayCare Then
             IsSchoolAge = False
         End If
         chkSchoolAge.Checked = IsSchoolAge

@@ -99,7 +99,7 @@ Public Class frmDataEntrySurcharges
         ' CentreType decides which care types can be chosen. Type 1 offers ASC, BSC and VAC. Types
         ' 0, 4, 2 and 3 each offer one type. Any other value keeps the design-time list. The blank
         ' DBNull entry lets TOC be cleared, and ValidateData then rejects the row.
-        If clsCentreDetails.CentreType = 1 Then
+        If clsCentreDetails.CentreType = TypeOfCentre.OSHC Then
 
             Dim tocSRS As GridEXColumn = grdSurcharges.RootTable.Columns("TOC")
             tocSRS.ValueList.Clear()
@@ -128,7 +128,7 @@ Public Class frmDataEntrySurcharges
             tocBR.ValueList.Add(2, "ASC")
             tocBR.ValueList.Add(1, "BSC")
             tocBR.ValueList.Add(3, "VAC")
-        ElseIf clsCentreDetails.CentreType = 0 Then
+        ElseIf clsCentreDetails.CentreType = TypeOfCentre.LongDayCare Then
             Dim tocSRS As GridEXColumn = grdSurcharges.RootTable.Columns("TOC")
             tocSRS.ValueList.Clear()
             tocSRS.ValueList.Add(System.DBNull.Value, "")
@@ -148,7 +148,7 @@ Public Class frmDataEntrySurcharges
             tocBR.ValueList.Clear()
             tocBR.ValueList.Add(System.DBNull.Value, "")
             tocBR.ValueList.Add(0, "LDC")
-        ElseIf clsCentreDetails.CentreType = 4 Then
+        ElseIf clsCentreDetails.CentreType = TypeOfCentre.FamilyDayCare Then
             Dim tocSRS As GridEXColumn = grdSurcharges.RootTable.Columns("TOC")
             tocSRS.ValueList.Clear()
             tocSRS.ValueList.Add(System.DBNull.Value, "")
@@ -168,7 +168,7 @@ Public Class frmDataEntrySurcharges
             tocBR.ValueList.Clear()
             tocBR.ValueList.Add(System.DBNull.Value, "")
             tocBR.ValueList.Add(8, "FDC")
-        ElseIf clsCentreDetails.CentreType = 2 Then
+        ElseIf clsCentreDetails.CentreType = TypeOfCentre.Occasional Then
             Dim tocSRS As GridEXColumn = grdSurcharges.RootTable.Columns("TOC")
             tocSRS.ValueList.Clear()
             tocSRS.ValueList.Add(System.DBNull.Value, "")
@@ -188,7 +188,7 @@ Public Class frmDataEntrySurcharges
             tocBR.ValueList.Clear()
             tocBR.ValueList.Add(System.DBNull.Value, "")
             tocBR.ValueList.Add(5, "OCC")
-        ElseIf clsCentreDetails.CentreType = 3 Then
+        ElseIf clsCentreDetails.CentreType = TypeOfCentre.PreSchool Then
             Dim tocSRS As GridEXColumn = grdSurcharges.RootTable.Columns("TOC")
             tocSRS.ValueList.Clear()
             tocSRS.ValueList.Add(System.DBNull.Value, "")
@@ -362,17 +362,17 @@ Public Class frmDataEntrySurcharges
         currRow("FamilyID") = mCurrFamilyID
         ' Type 1 centres offer three care types, so TOC is left empty for the user to pick.
         ' Validation refuses a save without it.
-        If clsCentreDetails.CentreType <> 1 Then
-            If clsCentreDetails.CentreType = 0 Then
+        If clsCentreDetails.CentreType <> TypeOfCentre.OSHC Then
+            If clsCentreDetails.CentreType = TypeOfCentre.LongDayCare Then
                 currRow("TOC") = 0
                 ' ValidateData later reassigns CCBApprovalID from the row's TOC whenever that TOC
                 ' matches a listed care type.
                 currRow("CCBApprovalID") = clsCentreDetails.ServiceCCBApprovalIDASC
-            ElseIf clsCentreDetails.CentreType = 4 Then
+            ElseIf clsCentreDetails.CentreType = TypeOfCentre.FamilyDayCare Then
                 currRow("TOC") = 8
-            ElseIf clsCentreDetails.CentreType = 2 Then
+            ElseIf clsCentreDetails.CentreType = TypeOfCentre.Occasional Then
                 currRow("TOC") = 5
-            ElseIf clsCentreDetails.CentreType = 3 Then
+            ElseIf clsCentreDetails.CentreType = TypeOfCentre.PreSchool Then
                 currRow("TOC") = 7
             End If
         End If
@@ -391,14 +391,14 @@ Public Class frmDataEntrySurcharges
         Dim currRow As DataRow = data.Tables("Credit").NewRow
         currRow("ChildID") = mCurrChildID
         currRow("FamilyID") = mCurrFamilyID
-        If clsCentreDetails.CentreType <> 1 Then
-            If clsCentreDetails.CentreType = 0 Then
+        If clsCentreDetails.CentreType <> TypeOfCentre.OSHC Then
+            If clsCentreDetails.CentreType = TypeOfCentre.LongDayCare Then
                 currRow("TOC") = 0
-            ElseIf clsCentreDetails.CentreType = 4 Then
+            ElseIf clsCentreDetails.CentreType = TypeOfCentre.FamilyDayCare Then
                 currRow("TOC") = 8
-            ElseIf clsCentreDetails.CentreType = 2 Then
+            ElseIf clsCentreDetails.CentreType = TypeOfCentre.Occasional Then
                 currRow("TOC") = 5
-            ElseIf clsCentreDetails.CentreType = 3 Then
+            ElseIf clsCentreDetails.CentreType = TypeOfCentre.PreSchool Then
                 currRow("TOC") = 7
             End If
         End If
@@ -415,14 +415,14 @@ Public Class frmDataEntrySurcharges
         currRow("ChildID") = mCurrChildID
         currRow("FamilyID") = mCurrFamilyID
 
-        If clsCentreDetails.CentreType <> 1 Then
-            If clsCentreDetails.CentreType = 0 Then
+        If clsCentreDetails.CentreType <> TypeOfCentre.OSHC Then
+            If clsCentreDetails.CentreType = TypeOfCentre.LongDayCare Then
                 currRow("TOC") = 0
-            ElseIf clsCentreDetails.CentreType = 4 Then
+            ElseIf clsCentreDetails.CentreType = TypeOfCentre.FamilyDayCare Then
                 currRow("TOC") = 8
-            ElseIf clsCentreDetails.CentreType = 2 Then
+            ElseIf clsCentreDetails.CentreType = TypeOfCentre.Occasional Then
                 currRow("TOC") = 5
-            ElseIf clsCentreDetails.CentreType = 3 Then
+            ElseIf clsCentreDetails.CentreType = TypeOfCentre.PreSchool Then
                 currRow("TOC") = 7
             End If
         End If
@@ -439,14 +439,14 @@ Public Class frmDataEntrySurcharges
         currRow("ChildID") = mCurrChildID
         currRow("FamilyID") = mCurrFamilyID
 
-        If clsCentreDetails.CentreType <> 1 Then
-            If clsCentreDetails.CentreType = 0 Then
+        If clsCentreDetails.CentreType <> TypeOfCentre.OSHC Then
+            If clsCentreDetails.CentreType = TypeOfCentre.LongDayCare Then
                 currRow("TOC") = 0
-            ElseIf clsCentreDetails.CentreType = 4 Then
+            ElseIf clsCentreDetails.CentreType = TypeOfCentre.FamilyDayCare Then
                 currRow("TOC") = 8
-            ElseIf clsCentreDetails.CentreType = 2 Then
+            ElseIf clsCentreDetails.CentreType = TypeOfCentre.Occasional Then
                 currRow("TOC") = 5
-            ElseIf clsCentreDetails.CentreType = 3 Then
+            ElseIf clsCentreDetails.CentreType = TypeOfCentre.PreSchool Then
                 currRow("TOC") = 7
             End If
         End If

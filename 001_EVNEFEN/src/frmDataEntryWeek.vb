@@ -195,11 +195,11 @@ Public Class frmDataEntryWeek
                         End If
 
                         ' Nanny and FDC centres override the type chosen above.
-                        If CentreType = 5 Then
+                        If CentreType = TypeOfCentre.Nanny Then
                             GridEX1.SetValue(GridEX1.RootTable.Columns("SessionType"), "Nanny Std Hrs")
                         End If
 
-                        If CentreType = 4 Then
+                        If CentreType = TypeOfCentre.FamilyDayCare Then
                             GridEX1.SetValue(GridEX1.RootTable.Columns("SessionType"), "Std Hrs")
                         End If
                     End If
@@ -361,7 +361,7 @@ Public Class frmDataEntryWeek
         ' message is shown and editing stays open. Once uploaded, the edit and save buttons are
         ' hidden and only Cancel remains.
         If UCase(KMLoginPassword) <> "SUPPORT_PASSWORD_PLACEHOLDER" Then
-            If CentreType <> 3 Then
+            If CentreType <> TypeOfCentre.PreSchool Then
                 If Trim(mEnrolmentID) = "" Then
                     lblSessionMesssage.Text = "No Enrolment for Selected Week"
                 Else
@@ -512,26 +512,26 @@ Public Class frmDataEntryWeek
 
             ' CentreType chooses the fee relief kind: 0 is LDC, 5 NANNY, 4 FDC, 1 all three OSHC
             ' kinds whatever the type of care, and 2 OCC. Any other type creates none.
-            If CentreType = 0 Then
+            If CentreType = TypeOfCentre.LongDayCare Then
                 modCCBCalc.CreateFeeReliefTransactions(summRow, "LDC")
             End If
 
-            If CentreType = 5 Then
+            If CentreType = TypeOfCentre.Nanny Then
                 modCCBCalc.CreateFeeReliefTransactions(summRow, "NANNY")
             End If
 
-            If CentreType = 4 Then
+            If CentreType = TypeOfCentre.FamilyDayCare Then
                 modCCBCalc.CreateFeeReliefTransactions(summRow, "FDC")
             End If
 
-            If CentreType = 1 Then
+            If CentreType = TypeOfCentre.OSHC Then
                 ' Create OSHC Transactions if toc = BSC or ASC or VAC
                 modCCBCalc.CreateFeeReliefTransactions(summRow, "BSC")
                 modCCBCalc.CreateFeeReliefTransactions(summRow, "ASC")
                 modCCBCalc.CreateFeeReliefTransactions(summRow, "VAC")
             End If
 
-            If CentreType = 2 Then
+            If CentreType = TypeOfCentre.Occasional Then
                 ' Create OCC Transactions
                 modCCBCalc.CreateFeeReliefTransactions(summRow, "OCC")
             End If
@@ -632,7 +632,7 @@ Public Class frmDataEntryWeek
                     End Try
                 End If
 
-                If CentreType = 5 Then
+                If CentreType = TypeOfCentre.Nanny Then
                     dr("SessionType") = "Nanny Std Hrs"
                 End If
 
@@ -649,7 +649,7 @@ Public Class frmDataEntryWeek
                         Return False
                     End If
 
-                    If CentreType <> 5 Then
+                    If CentreType <> TypeOfCentre.Nanny Then
                         ' For every centre type except nanny, the departure time of day may not be
                         ' earlier than the arrival time of day. An equal time passes.
                         If CDate(dr("Departure")).TimeOfDay < CDate(dr("Arrival")).TimeOfDay Then
@@ -666,7 +666,7 @@ Public Class frmDataEntryWeek
 
                 ' Nanny rows subtract the full date and time, so care can run past midnight. For
                 ' example, 22:00 on one day to 06:00 the next gives 8 hours.
-                If CentreType = 5 Then
+                If CentreType = TypeOfCentre.Nanny Then
                     Dim dtstart As Date
                     Dim dtEnd As Date
                     Dim ts1 As TimeSpan
@@ -1042,7 +1042,7 @@ Public Class frmDataEntryWeek
                                         End If
 
                                         ' check session type filled in
-                                        If dbNullCheck(dt.Rows(Ctr)("SessionType")) = "" And Not CentreType = 2 Then
+                                        If dbNullCheck(dt.Rows(Ctr)("SessionType")) = "" And Not CentreType = TypeOfCentre.Occasional Then
                                             Del = True
                                         End If
 
@@ -1106,19 +1106,19 @@ Public Class frmDataEntryWeek
             modCCBCalc.CalculateCCB(summRow)
             modCCBCalc.CalculatePaymentDue(summRow)
 
-            If CentreType = 0 Then
+            If CentreType = TypeOfCentre.LongDayCare Then
                 modCCBCalc.CreateFeeReliefTransactions(summRow, "LDC")
             End If
 
-            If CentreType = 5 Then
+            If CentreType = TypeOfCentre.Nanny Then
                 modCCBCalc.CreateFeeReliefTransactions(summRow, "NANNY")
             End If
 
-            If CentreType = 4 Then
+            If CentreType = TypeOfCentre.FamilyDayCare Then
                 modCCBCalc.CreateFeeReliefTransactions(summRow, "FDC")
             End If
 
-            If CentreType = 1 Then
+            If CentreType = TypeOfCentre.OSHC Then
                 ' Create OSHC Transactions if toc = BSC or ASC or VAC
                 modCCBCalc.CreateFeeReliefTransactions(summRow, "BSC")
                 modCCBCalc.CreateFeeReliefTransactions(summRow, "ASC")

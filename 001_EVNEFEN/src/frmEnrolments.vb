@@ -68,32 +68,32 @@ Public Class frmEnrolments
 
         Select Case clsCentreDetails.CentreType
 
-            Case 0
+            Case TypeOfCentre.LongDayCare
 
                 lblTypeOfCare.Visible = False
                 cbTypeOfCare.Visible = False
 
                 FillListView()
 
-            Case 2
+            Case TypeOfCentre.Occasional
 
                 lblTypeOfCare.Visible = False
                 cbTypeOfCare.Visible = False
 
                 FillListView()
 
-            Case 1
+            Case TypeOfCentre.OSHC
 
                 lblTypeOfCare.Visible = True
                 cbTypeOfCare.Visible = True
 
-            Case 4
+            Case TypeOfCentre.FamilyDayCare
 
                 lblTypeOfCare.Visible = False
                 cbTypeOfCare.Visible = False
 
                 FillListView()
-            Case 5
+            Case TypeOfCentre.Nanny
 
                 lblTypeOfCare.Visible = False
                 cbTypeOfCare.Visible = False
@@ -123,22 +123,22 @@ Public Class frmEnrolments
 
         Select Case clsCentreDetails.CentreType
 
-            Case 0
+            Case TypeOfCentre.LongDayCare
                 cbTypeOfCare.Visible = False
                 SelectedTypeOfCare = "LDC"
                 CCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDLDC
 
-            Case 2
+            Case TypeOfCentre.Occasional
                 cbTypeOfCare.Visible = False
                 SelectedTypeOfCare = "OCC"
                 CCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDOCC
 
-            Case 4
+            Case TypeOfCentre.FamilyDayCare
                 cbTypeOfCare.Visible = False
                 SelectedTypeOfCare = "FDC"
                 CCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDFDC
 
-            Case 1
+            Case TypeOfCentre.OSHC
 
                 cbTypeOfCare.SelectedIndex = -1
                 cbTypeOfCare.Items.Clear()
@@ -158,7 +158,7 @@ Public Class frmEnrolments
                 cbTypeOfCare.Items.Add(New MTGCComboBoxItem("VAC",
                     clsCentreDetails.ServiceCCBApprovalIDVAC, "", ""))
 
-            Case 5  'Nanny Pilot
+            Case TypeOfCentre.Nanny  'Nanny Pilot
 
                 cbTypeOfCare.Visible = False
                 SelectedTypeOfCare = "Nanny Pilot"
@@ -171,19 +171,19 @@ Public Class frmEnrolments
     Private Sub FillListView(Optional selectAll As Boolean = False)
 
         Select Case clsCentreDetails.CentreType
-            Case 0
+            Case TypeOfCentre.LongDayCare
                 SelectedTypeOfCare = "LDC"
 
-            Case 2
+            Case TypeOfCentre.Occasional
                 SelectedTypeOfCare = "OCC"
 
-            Case 4
+            Case TypeOfCentre.FamilyDayCare
                 SelectedTypeOfCare = "FDC"
 
-            Case 5
+            Case TypeOfCentre.Nanny
                 SelectedTypeOfCare = "Nanny Pilot"
 
-            Case 1
+            Case TypeOfCentre.OSHC
 
                 If cbTypeOfCare.Text = "" Then
                     Exit Sub
@@ -744,11 +744,11 @@ Public Class frmEnrolments
         End If
 
         Select Case clsCentreDetails.CentreType
-            Case 0
+            Case TypeOfCentre.LongDayCare
                 SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDLDC
-            Case 2
+            Case TypeOfCentre.Occasional
                 SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDOCC
-            Case 1
+            Case TypeOfCentre.OSHC
                 Select Case cbTypeOfCare.SelectedItem.Col1.ToString
                     Case "BSC"
                         SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDBSC
@@ -757,9 +757,9 @@ Public Class frmEnrolments
                     Case "VAC"
                         SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDVAC
                 End Select
-            Case 4
+            Case TypeOfCentre.FamilyDayCare
                 SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDFDC
-            Case 5
+            Case TypeOfCentre.Nanny
                 SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDNAN
         End Select
 
@@ -1117,11 +1117,11 @@ Public Class frmEnrolments
         End If
 
         Select Case clsCentreDetails.CentreType
-            Case 0
+            Case TypeOfCentre.LongDayCare
                 SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDLDC
-            Case 2
+            Case TypeOfCentre.Occasional
                 SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDOCC
-            Case 1
+            Case TypeOfCentre.OSHC
                 Select Case cbTypeOfCare.SelectedItem.Col1.ToString
                     Case "BSC"
                         SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDBSC
@@ -1130,9 +1130,9 @@ Public Class frmEnrolments
                     Case "VAC"
                         SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDVAC
                 End Select
-            Case 4
+            Case TypeOfCentre.FamilyDayCare
                 SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDFDC
-            Case 5
+            Case TypeOfCentre.Nanny
                 SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDNAN
         End Select
 
@@ -1597,11 +1597,11 @@ Public Class frmEnrolments
         Dim syncIncomplete As Boolean = False
 
         Select Case clsCentreDetails.CentreType
-            Case 0
+            Case TypeOfCentre.LongDayCare
                 SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDLDC
-            Case 2
+            Case TypeOfCentre.Occasional
                 SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDOCC
-            Case 1
+            Case TypeOfCentre.OSHC
 
                 If cbTypeOfCare.Text = "" Then
                     MsgBox("Please Select a Valid Type of Care Before Synchronising - Thank You", vbOKOnly, "Type of Care")
@@ -1616,9 +1616,9 @@ Public Class frmEnrolments
                     Case "VAC"
                         SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDVAC
                 End Select
-            Case 4
+            Case TypeOfCentre.FamilyDayCare
                 SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDFDC
-            Case 5
+            Case TypeOfCentre.Nanny
                 SelectedCCBApprovalID = clsCentreDetails.ServiceCCBApprovalIDNAN
         End Select
 
@@ -2359,7 +2359,7 @@ Public Class frmEnrolments
                 aRow("RemittanceDescription") = dtDetail.Rows(0)("RemittanceDescription")
                 aRow("ClearingNumber") = dtDetail.Rows(0)("ClearingNumber")
 
-                If clsCentreDetails.CentreType = 1 Then
+                If clsCentreDetails.CentreType = TypeOfCentre.OSHC Then
                     If summaryRow("CCBApprovalId") = clsCentreDetails.ServiceCCBApprovalIDBSC Then
                         aRow("PaymentType") = "BSC - " & dtDetail.Rows(0)("PaymentType")
                     ElseIf summaryRow("CCBApprovalId") = clsCentreDetails.ServiceCCBApprovalIDASC Then

@@ -203,7 +203,7 @@ Public Class frmFinancialSummary
                         Select Case clsCentreDetails.CentreType
                             ' Centre type 1 adds the before, after and vacation splits. Other
                             ' types read the totals columns.
-                            Case 1
+                            Case TypeOfCentre.OSHC
                                 line.CCB = DecCheck(rd("SumCCBAmountBefore")) + DecCheck(rd("SumCCBAmountAfter")) + DecCheck(rd("SumCCBAmountVac"))
                                 line.Fees = DecCheck(rd("SumWeeklyFeeBefore")) + DecCheck(rd("SumWeeklyFeeAfter")) + DecCheck(rd("SumWeeklyFeeVac"))
                                 line.Jet = DecCheck(rd("SumJetAmountBefore")) + DecCheck(rd("SumJetAmountAfter")) + DecCheck(rd("SumJetAmountVac"))
@@ -234,7 +234,7 @@ Public Class frmFinancialSummary
                         ' In the older layout, surcharges are a single column with no credit
                         ' columns to subtract.
                         Select Case clsCentreDetails.CentreType
-                            Case 1
+                            Case TypeOfCentre.OSHC
                                 line.CCB = DecCheck(rd("SumCCBAmountBefore")) + DecCheck(rd("SumCCBAmountAfter")) + DecCheck(rd("SumCCBAmountVac"))
                                 line.Fees = DecCheck(rd("SumWeeklyFeeBefore")) + DecCheck(rd("SumWeeklyFeeAfter")) + DecCheck(rd("SumWeeklyFeeVac"))
                                 line.Jet = DecCheck(rd("SumJetAmountBefore")) + DecCheck(rd("SumJetAmountAfter")) + DecCheck(rd("SumJetAmountVac"))

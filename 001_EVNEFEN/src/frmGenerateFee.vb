@@ -62,7 +62,7 @@ Public Class frmGenerateFee
         End If
         ' This is a string comparison, which matches numeric order only for four-digit week text.
         ' Centre type 3 is exempt.
-        If txtYearWeek.Text > "1826" And clsCentreDetails.CentreType <> 3 Then
+        If txtYearWeek.Text > "1826" And clsCentreDetails.CentreType <> TypeOfCentre.PreSchool Then
             MsgBox("Fees Generated after Week 1826 need to be Generated in the new CCS system", vbOKOnly, "Week No After 1826")
             Exit Sub
         End If

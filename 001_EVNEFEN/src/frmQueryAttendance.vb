@@ -239,7 +239,7 @@ Public Class frmQueryAttendance
                 rdr = .ExecuteReader
                 Me.lvAttendanceDetails.Items.Clear()
                 Dim ProviderType As String = "LDC"
-                If clsCentreDetails.CentreType = 4 Then
+                If clsCentreDetails.CentreType = TypeOfCentre.FamilyDayCare Then
                     ProviderType = "FDC"
                 End If
                 Do While rdr.Read

@@ -55,11 +55,11 @@ Module modSingleGetRoutines
         Dim result As String
         GetEnrolmentDetailsAsSingleStr = ""
         Select Case clsCentreDetails.CentreType
-            Case 0
-            Case 1
-            Case 2
-            Case 3
-            Case 4
+            Case TypeOfCentre.LongDayCare
+            Case TypeOfCentre.OSHC
+            Case TypeOfCentre.Occasional
+            Case TypeOfCentre.PreSchool
+            Case TypeOfCentre.FamilyDayCare
         End Select
         ' An enrolment counts as active when it starts on or before inDate and either ends on or
         ' after it or has EndDate = 0, which means no end date. Cancelled and user-disabled
