@@ -364,16 +364,16 @@ Public Class frmDataEntrySurcharges
         ' Validation refuses a save without it.
         If clsCentreDetails.CentreType <> TypeOfCentre.OSHC Then
             If clsCentreDetails.CentreType = TypeOfCentre.LongDayCare Then
-                currRow("TOC") = 0
+                currRow("TOC") = CInt(TypeOfCare.LongDayCare)
                 ' ValidateData later reassigns CCBApprovalID from the row's TOC whenever that TOC
                 ' matches a listed care type.
                 currRow("CCBApprovalID") = clsCentreDetails.ServiceCCBApprovalIDASC
             ElseIf clsCentreDetails.CentreType = TypeOfCentre.FamilyDayCare Then
-                currRow("TOC") = 8
+                currRow("TOC") = CInt(TypeOfCare.FamilyDayCare)
             ElseIf clsCentreDetails.CentreType = TypeOfCentre.Occasional Then
-                currRow("TOC") = 5
+                currRow("TOC") = CInt(TypeOfCare.OccasionalCare)
             ElseIf clsCentreDetails.CentreType = TypeOfCentre.PreSchool Then
-                currRow("TOC") = 7
+                currRow("TOC") = CInt(TypeOfCare.PreSchoolCare)
             End If
         End If
 
@@ -393,13 +393,13 @@ Public Class frmDataEntrySurcharges
         currRow("FamilyID") = mCurrFamilyID
         If clsCentreDetails.CentreType <> TypeOfCentre.OSHC Then
             If clsCentreDetails.CentreType = TypeOfCentre.LongDayCare Then
-                currRow("TOC") = 0
+                currRow("TOC") = CInt(TypeOfCare.LongDayCare)
             ElseIf clsCentreDetails.CentreType = TypeOfCentre.FamilyDayCare Then
-                currRow("TOC") = 8
+                currRow("TOC") = CInt(TypeOfCare.FamilyDayCare)
             ElseIf clsCentreDetails.CentreType = TypeOfCentre.Occasional Then
-                currRow("TOC") = 5
+                currRow("TOC") = CInt(TypeOfCare.OccasionalCare)
             ElseIf clsCentreDetails.CentreType = TypeOfCentre.PreSchool Then
-                currRow("TOC") = 7
+                currRow("TOC") = CInt(TypeOfCare.PreSchoolCare)
             End If
         End If
         currRow("CCB") = False
@@ -417,13 +417,13 @@ Public Class frmDataEntrySurcharges
 
         If clsCentreDetails.CentreType <> TypeOfCentre.OSHC Then
             If clsCentreDetails.CentreType = TypeOfCentre.LongDayCare Then
-                currRow("TOC") = 0
+                currRow("TOC") = CInt(TypeOfCare.LongDayCare)
             ElseIf clsCentreDetails.CentreType = TypeOfCentre.FamilyDayCare Then
-                currRow("TOC") = 8
+                currRow("TOC") = CInt(TypeOfCare.FamilyDayCare)
             ElseIf clsCentreDetails.CentreType = TypeOfCentre.Occasional Then
-                currRow("TOC") = 5
+                currRow("TOC") = CInt(TypeOfCare.OccasionalCare)
             ElseIf clsCentreDetails.CentreType = TypeOfCentre.PreSchool Then
-                currRow("TOC") = 7
+                currRow("TOC") = CInt(TypeOfCare.PreSchoolCare)
             End If
         End If
 
@@ -441,13 +441,13 @@ Public Class frmDataEntrySurcharges
 
         If clsCentreDetails.CentreType <> TypeOfCentre.OSHC Then
             If clsCentreDetails.CentreType = TypeOfCentre.LongDayCare Then
-                currRow("TOC") = 0
+                currRow("TOC") = CInt(TypeOfCare.LongDayCare)
             ElseIf clsCentreDetails.CentreType = TypeOfCentre.FamilyDayCare Then
-                currRow("TOC") = 8
+                currRow("TOC") = CInt(TypeOfCare.FamilyDayCare)
             ElseIf clsCentreDetails.CentreType = TypeOfCentre.Occasional Then
-                currRow("TOC") = 5
+                currRow("TOC") = CInt(TypeOfCare.OccasionalCare)
             ElseIf clsCentreDetails.CentreType = TypeOfCentre.PreSchool Then
-                currRow("TOC") = 7
+                currRow("TOC") = CInt(TypeOfCare.PreSchoolCare)
             End If
         End If
 
