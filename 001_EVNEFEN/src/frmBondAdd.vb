@@ -271,11 +271,11 @@ Public Class frmBondAdd
                     Try
                         RecNo = NumCheck(Vars.gblDBConnector.GetSQLValue("Select ID as NewID From Receipt Where ReceiptGUID = '" & ReceiptGuid & "'"))
                     Catch ex As Exception
-                        MsgBox("Error - Next Receipt ID" & vbCrLf & ex.Message.ToString, MsgBoxStyle.OkOnly, "Error BondRec-21")
+                        MsgBox("Error - Next Receipt ID" & vbCrLf & ex.Message, MsgBoxStyle.OkOnly, "Error BondRec-21")
                         Exit Sub
                     End Try
                 Catch ex As Exception
-                    MsgBox("Receipt Table Not Updated" & vbCrLf & ex.Message.ToString, MsgBoxStyle.OkOnly, "Error BondRec-22")
+                    MsgBox("Receipt Table Not Updated" & vbCrLf & ex.Message, MsgBoxStyle.OkOnly, "Error BondRec-22")
                     Exit Sub
                 End Try
                 '-----------------CREATE TRANSACTION RECORDS -----------------------------
@@ -322,7 +322,7 @@ Public Class frmBondAdd
                     sw.Stop()
                     Application.DoEvents()
                 Catch ex As Exception
-                    MsgBox("Transaction Table Not Updated" & vbCrLf & ex.Message.ToString, MsgBoxStyle.OkOnly, ErrorTitle)
+                    MsgBox("Transaction Table Not Updated" & vbCrLf & ex.Message, MsgBoxStyle.OkOnly, ErrorTitle)
                     Exit Sub
                 End Try
             End Using
@@ -355,7 +355,7 @@ Public Class frmBondAdd
                                 Try
                                     SummaryDataAdapter.Update(SummaryDataSet, "AccountSummaryTable")
                                 Catch ex As Exception
-                                    MsgBox("Summary Table Not Updated - Receipts" & vbCrLf & ex.Message.ToString, MsgBoxStyle.OkOnly, ErrorTitle)
+                                    MsgBox("Summary Table Not Updated - Receipts" & vbCrLf & ex.Message, MsgBoxStyle.OkOnly, ErrorTitle)
                                 End Try
                             End Using
                         End Using
@@ -389,7 +389,7 @@ Public Class frmBondAdd
                                 Try
                                     SummaryDataAdapter.Update(SummaryDataSet, "SummaryTable")
                                 Catch ex As Exception
-                                    MsgBox("Summary Table Not Updated - Receipts" & vbCrLf & ex.Message.ToString, MsgBoxStyle.OkOnly, ErrorTitle)
+                                    MsgBox("Summary Table Not Updated - Receipts" & vbCrLf & ex.Message, MsgBoxStyle.OkOnly, ErrorTitle)
                                 End Try
                             End Using
                         End Using

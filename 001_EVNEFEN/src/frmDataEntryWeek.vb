@@ -866,7 +866,7 @@ Public Class frmDataEntryWeek
             Command.Parameters.AddWithValue("YearWeek", yw)
             Command.ExecuteNonQuery()
         Catch ex As Exception
-            MsgBox(ex.Message.ToString, , "Delete Transactions Failed")
+            MsgBox(ex.Message, , "Delete Transactions Failed")
             Exit Sub
         End Try
 
@@ -981,7 +981,7 @@ Public Class frmDataEntryWeek
             Command.Parameters.AddWithValue("YearWeek", yw)
             Command.ExecuteNonQuery()
         Catch ex As Exception
-            MsgBox(ex.Message.ToString, , "Fix Transactions Failed")
+            MsgBox(ex.Message, , "Fix Transactions Failed")
             Exit Sub
         Finally
             db.Dispose()
