@@ -52,7 +52,7 @@ Public Class frmCCSEstimator
                 & "Classifications.Name as ClassName, Classifications.Code & ' - ' & Sessions.Name As SessionDescription, Hours, Start,Finish,Cost" _
                 & " from Sessions,Classifications " _
                 & " where Classifications.ClassificationsGUID = Sessions.ClassGuid and Classifications.TypeID = " _
-                & 1 & "  " _
+                & CInt(TypeOfClassification.ClassType) & "  " _
                 & " Order By Classifications.Name, Sessions.Name ")
 
         dt.TableName = "Sessions"
