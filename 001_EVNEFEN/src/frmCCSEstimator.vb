@@ -41,8 +41,7 @@ Public Class frmCCSEstimator
             cmbFinancialYear.SelectedIndex = 0
             financialYear = cmbFinancialYear.Text
             objHourlyRate = clsCCSCalculator.CCSHourlyRateCaps.Item(financialYear)
-            Dim novar = If(IsSchoolAge, objHourlyRate.SchoolAgeCap, objHourlyRate.NonSchoolAgeCap)
-            txtGovHourlyRateCap.Text = novar
+            txtGovHourlyRateCap.Text = If(IsSchoolAge, objHourlyRate.SchoolAgeCap, objHourlyRate.NonSchoolAgeCap)
         Else
             txtGovHourlyRateCap.Text = 0
         End If
@@ -275,8 +274,7 @@ Public Class frmCCSEstimator
         End If
 
         objHourlyRate = clsCCSCalculator.CCSHourlyRateCaps.Item(financialYear)
-        Dim novar = If(IsSchoolAge, objHourlyRate.SchoolAgeCap, objHourlyRate.NonSchoolAgeCap)
-        txtGovHourlyRateCap.Text = novar
+        txtGovHourlyRateCap.Text = If(IsSchoolAge, objHourlyRate.SchoolAgeCap, objHourlyRate.NonSchoolAgeCap)
 
         CalculateCCS()
         QuickCalc()

@@ -976,13 +976,11 @@ Public Class frmDataEntrySurcharges
         ' The first and last names are joined by two spaces, then cut to 50 characters. For
         ' example, 30 + 2 + 25 = 57 characters keeps the first 50. The stamp is set after every
         ' cell edit, so the last editor's name is what gets saved.
-        Dim us As String = Mid(clsCentreDetails.KMLoginFirstName & "  " & clsCentreDetails.KMLoginLastName, 1, 50)
-        grdSurcharges.SetValue(grdSurcharges.RootTable.Columns("UserName"), us)
+        grdSurcharges.SetValue(grdSurcharges.RootTable.Columns("UserName"), Mid(clsCentreDetails.KMLoginFirstName & "  " & clsCentreDetails.KMLoginLastName, 1, 50))
     End Sub
 
     Private Sub grdCredit_CellEdited(sender As Object, e As Janus.Windows.GridEX.ColumnActionEventArgs) Handles grdCredit.CellEdited
-        Dim us As String = Mid(clsCentreDetails.KMLoginFirstName & "  " & clsCentreDetails.KMLoginLastName, 1, 50)
-        grdCredit.SetValue(grdCredit.RootTable.Columns("UserName"), us)
+        grdCredit.SetValue(grdCredit.RootTable.Columns("UserName"), Mid(clsCentreDetails.KMLoginFirstName & "  " & clsCentreDetails.KMLoginLastName, 1, 50))
 
     End Sub
 End Class

@@ -52,7 +52,6 @@ Module modSingleGetRoutines
     ''' its own connection.
     ''' </summary>
     Public Function GetEnrolmentDetailsAsSingleStr(ByVal inChildID As Long, ByVal inDate As Date) As String
-        Dim result As String
         GetEnrolmentDetailsAsSingleStr = ""
         Select Case clsCentreDetails.CentreType
             Case TypeOfCentre.LongDayCare
@@ -112,8 +111,7 @@ Module modSingleGetRoutines
             oleDbConnection.Close()
         End Try
         If GetEnrolmentDetailsAsSingleStr.Length < 1 Then GetEnrolmentDetailsAsSingleStr = "No CCMS Enrolment"
-        result = GetEnrolmentDetailsAsSingleStr
-        Return result
+        Return GetEnrolmentDetailsAsSingleStr
     End Function
     Public Function GetAccountSummaryFields() As String
         GetAccountSummaryFields = ""
