@@ -156,7 +156,7 @@ Public MustInherit Class SessionCreator
         Dim SessArray As New ArrayList
         Dim SessType As String
         Dim SessDir As Date, SessDep As Date
-        Dim Step1 As TimeSpan
+        Dim remainingDuration As TimeSpan
         Dim DayDuration As TimeSpan
         Dim FeeToCharge As Decimal
         Dim FeeToApportion As Decimal
@@ -191,8 +191,8 @@ Public MustInherit Class SessionCreator
             SessDep = New Date(CDate(reader("TransDate")).Year, CDate(reader("TransDate")).Month, CDate(reader("TransDate")).Day, CDate(reader("Departure")).Hour, CDate(reader("Departure")).Minute, 0)
         End If
 
-        Step1 = SessDep.Subtract(SessDir)
-        DayDuration = Step1
+        remainingDuration = SessDep.Subtract(SessDir)
+        DayDuration = remainingDuration
         FeeToCharge = DecCheck(reader("Amount"))
         FeeToApportion = FeeToCharge
         If Not IsDBNull(reader("AttendedHours")) Then
@@ -202,8 +202,8 @@ Public MustInherit Class SessionCreator
         End If
         SessionNum = 0
         SessStart = SessDir
-        ' The loop only ends if every cap is above zero; a zero cap leaves Step1 unchanged.
-        While Step1.TotalMinutes > 0
+        ' The loop only ends if every cap is above zero; a zero cap leaves remainingDuration unchanged.
+        While remainingDuration.TotalMinutes > 0
             SessionNum += 1
             Dim SessRow As DataRow
             Dim SessHr As TimeSpan
@@ -239,12 +239,12 @@ Public MustInherit Class SessionCreator
                 ' leave gaps.
                 SessStart = CDate(.Item("SessionEndTime"))
 
-                Step1 = Step1.Subtract(SessHr)
+                remainingDuration = remainingDuration.Subtract(SessHr)
                 ' Each session gets the fee in proportion to its minutes, rounded to cents. The
                 ' last session takes the remainder, so the total equals Amount. Example under ASC:
                 ' 14:30 to 18:30 with Amount 40 gives 14:30-18:00 at 40/240*210 = 35.00, then
                 ' 18:00-18:30 at 5.00.
-                If Step1.TotalMinutes > 0 Then
+                If remainingDuration.TotalMinutes > 0 Then
                     .Item("FeeCharged") = Math.Round(CDbl(FeeToCharge) / DayDuration.TotalMinutes * SessHr.TotalMinutes, 2)
                     FeeToApportion = FeeToApportion - .Item("FeeCharged")
                 Else

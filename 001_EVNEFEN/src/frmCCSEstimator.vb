@@ -95,12 +95,12 @@ Public Class frmCCSEstimator
 
             Dim currentRow As Janus.Windows.GridEX.GridEXRow
             currentRow = GridEXDisplay.GetRow
-            Dim g As String = GridEXDisplay.GetValue(e.Column)
+            Dim sessionGuid As String = GridEXDisplay.GetValue(e.Column)
 
 
             ' Single quotes are doubled for the DataTable filter syntax. When nothing matches, the
             ' row keeps its values but is still recalculated.
-            Dim results() As DataRow = ds.Tables("Sessions").Select("SessionsGuid  ='" & Replace(g, "'", "''") & "'")
+            Dim results() As DataRow = ds.Tables("Sessions").Select("SessionsGuid  ='" & Replace(sessionGuid, "'", "''") & "'")
             If results.Length > 0 Then
                 Dim dr As DataRow = results(0)
 

@@ -1837,13 +1837,13 @@ Public Class frmEnrolments
                     ChildGenderCode = dbNullCheck(output.ListOfEnrolments(currentIndex).ChildGender)
 
                     If Type = "Informal" Then
-                        Dim temp As String = output.ListOfEnrolments(currentIndex).ChildServiceClientId
+                        Dim serviceClientId As String = output.ListOfEnrolments(currentIndex).ChildServiceClientId
                         Dim ChildIDValue As Long
                         Dim FamilyIDValue As Long
 
-                        If InStr(temp, "KM-", CompareMethod.Text) > 0 AndAlso temp.Length < 18 Then
-                            ChildIDValue = NumCheck(Mid(temp, 4, InStr(temp, "Fam", CompareMethod.Text) - 4))
-                            FamilyIDValue = NumCheck(Mid(temp, InStr(temp, "Fam", CompareMethod.Text) + 3))
+                        If InStr(serviceClientId, "KM-", CompareMethod.Text) > 0 AndAlso serviceClientId.Length < 18 Then
+                            ChildIDValue = NumCheck(Mid(serviceClientId, 4, InStr(serviceClientId, "Fam", CompareMethod.Text) - 4))
+                            FamilyIDValue = NumCheck(Mid(serviceClientId, InStr(serviceClientId, "Fam", CompareMethod.Text) + 3))
 
                             ChildID = NumCheck(GetData("ID", "Children", "ID = " & ChildIDValue))
                             ParentGuardianID = NumCheck(GetData("ID", "Families", "ID = " & FamilyIDValue))

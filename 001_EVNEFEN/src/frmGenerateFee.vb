@@ -94,24 +94,24 @@ Public Class frmGenerateFee
         Dim dt = gblDBConnector.GetDataTable("Select Children.* from Children where Children.Visible = " & gblDBConnector.GetBool(True) & " and " _
                                          & "Exists (select ID from transactions where Children.ID = Transactions.ChildID and Transactions.YearWeek = '" & txtYearWeek.Text.Replace("'", "''") & "')")
         Dim count As Integer = 0
-        Dim b1 As String = ""
-        Dim a As Decimal = 0
+        Dim progressComment As String = ""
+        Dim feesGenerated As Decimal = 0
         Dim totalf As Decimal = 0.0
         lbxProcressComments.Items.Clear()
         ProgressBar1.Maximum = dt.Rows.Count
         For Each dr As DataRow In dt.Rows
-            b1 = ""
-            a = 0
-            fg.GenerateFeesFor(dr("ID"), dr("FamilyID"), txtYearWeek.Text, "Auto Generate", b1, RemoveFees, a)
-            If b1 > "" Then
-                lbxProcressComments.Items.Add(b1)
+            progressComment = ""
+            feesGenerated = 0
+            fg.GenerateFeesFor(dr("ID"), dr("FamilyID"), txtYearWeek.Text, "Auto Generate", progressComment, RemoveFees, feesGenerated)
+            If progressComment > "" Then
+                lbxProcressComments.Items.Add(progressComment)
             End If
             ' Value is set before count increments, so it stays below Maximum inside the loop. It
             ' is filled after the loop.
             ProgressBar1.Value = count
             count += 1
             lblNumberOfChildren.Text = "No of Children  " & count
-            totalf = totalf + a
+            totalf = totalf + feesGenerated
             lblFeesGenerated.Text = "Fees Generated  " & Format(totalf, "C2")
             Application.DoEvents()
 

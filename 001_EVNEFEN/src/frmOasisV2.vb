@@ -447,11 +447,11 @@ Public Class frmOasisV2
     Public Async Function AddDeletedRecords(localBookings As List(Of OasisBookingEntity)) As Task
 
         'Get a list of deleted bookings
-        Dim mockJSON2 As JArray = Await oasisClient.FetchWeeklyAttendance(uiDispatcher.Invoke(Of String)(Function() txtStartYW.Text))
+        Dim weeklyAttendance As JArray = Await oasisClient.FetchWeeklyAttendance(uiDispatcher.Invoke(Of String)(Function() txtStartYW.Text))
         ' Set whenever the server returns any booking for the week, whether or not any turn out
         ' deleted.
-        OasisServerHaveBookings = mockJSON2.Any()
-        For Each item As JObject In mockJSON2
+        OasisServerHaveBookings = weeklyAttendance.Any()
+        For Each item As JObject In weeklyAttendance
             ' The reference is lower-cased, so the match on tb.id below finds a local booking only
             ' when its id is lower case too.
             Dim tid As String = $"{item("software_reference")}".ToLower

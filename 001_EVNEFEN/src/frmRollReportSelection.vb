@@ -132,7 +132,7 @@ Public Class frmRollReportSelection
     Private Sub frmRollReportSelection_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The number of school classifications decides whether the school-based reports are
         ' offered.
-        Dim mTemp As Integer = gblDBConnector.GetSQLValue("Select Count(ID) as CountSchools From Classifications Where TypeID = " & CLng(TypeOfClassification.SchoolsType))
+        Dim schoolCount As Integer = gblDBConnector.GetSQLValue("Select Count(ID) as CountSchools From Classifications Where TypeID = " & CLng(TypeOfClassification.SchoolsType))
 
         ' Replaces the list set in the designer, so the runtime entries below are the ones the
         ' selection handler must match.
@@ -145,9 +145,9 @@ Public Class frmRollReportSelection
         lbClassificationType.Items.Add("Booking Report")
         lbClassificationType.Items.Add("Booking Vs Entitlements")
         lbClassificationType.Items.Add("Teachers Food Chart")
-        If mTemp > 0 Then lbClassificationType.Items.Add("Roll - School Transport")
-        If mTemp > 0 Then lbClassificationType.Items.Add("Weekly by School")
-        If mTemp > 0 Then lbClassificationType.Items.Add("Daily     by School")
+        If schoolCount > 0 Then lbClassificationType.Items.Add("Roll - School Transport")
+        If schoolCount > 0 Then lbClassificationType.Items.Add("Weekly by School")
+        If schoolCount > 0 Then lbClassificationType.Items.Add("Daily     by School")
         ' Excursion reports are listed only when at least one excursion classification exists.
         If gblDBConnector.GetSQLValue("Select Count(ID) as CountSchools From Classifications Where TypeID = " & CLng(TypeOfClassification.ExcursionType)) > 0 Then
             lbClassificationType.Items.Add("Excursion - Confirmations")
