@@ -628,17 +628,17 @@ Public Class frmEnrolments
         Dim enrolmentID As String
 
         Select Case TOC
-            Case 0
+            Case TypeOfCare.LongDayCare
                 inApprovalId = clsCentreDetails.ServiceCCBApprovalIDLDC
-            Case 1
+            Case TypeOfCare.BeforeSchoolCare
                 inApprovalId = clsCentreDetails.ServiceCCBApprovalIDBSC
-            Case 2
+            Case TypeOfCare.AfterSchoolCare
                 inApprovalId = clsCentreDetails.ServiceCCBApprovalIDASC
-            Case 3
+            Case TypeOfCare.VacationalCare
                 inApprovalId = clsCentreDetails.ServiceCCBApprovalIDVAC
-            Case 8
+            Case TypeOfCare.FamilyDayCare
                 inApprovalId = clsCentreDetails.ServiceCCBApprovalIDFDC
-            Case 9
+            Case TypeOfCare.Nanny
                 inApprovalId = clsCentreDetails.ServiceCCBApprovalIDNAN
         End Select
 
