@@ -585,9 +585,9 @@ Public Class frmEziUploadPayment
 
                         Dim prevFamily As Integer = 0
                         Dim prevTransaction As Integer = 0
-                        Dim ds As String = ""
+                        Dim settlementYearWeek As String = ""
                         If Not IsDBNull(row("SettlementDate")) Then
-                            ds = clsYearWeekDates.getYearWeekNumber(row("SettlementDate"), 0) ' 0 = sunday start..
+                            settlementYearWeek = clsYearWeekDates.getYearWeekNumber(row("SettlementDate"), 0) ' 0 = sunday start..
 
                             For Each lRow As DataRow In dt.Rows
                                 If NumCheck(lRow("ChildID")) > 0 AndAlso
@@ -600,7 +600,7 @@ Public Class frmEziUploadPayment
 
                                             'Only add transactions for payments that are a success status. 
                                             'Other statuses will set up reversals or dishonouring of fees
-                                            CreateOrUpdateTransaction(CInt(lRow("ID")), NumCheck(lRow("TransactionID")), prevTransaction, prevFamily, NumCheck(lRow("ChildID")), NumCheck(lRow("FamilyID")), ds,
+                                            CreateOrUpdateTransaction(CInt(lRow("ID")), NumCheck(lRow("TransactionID")), prevTransaction, prevFamily, NumCheck(lRow("ChildID")), NumCheck(lRow("FamilyID")), settlementYearWeek,
                                                                       CDec(lRow("EziPaymentAmount")), CStr(lRow("EziPaymentReference")),
                                                                       CDate(row("SettlementDate")))
                                         Case "D" 'dishonoured
@@ -863,19 +863,19 @@ Public Class frmEziUploadPayment
         ' Printing selected children with the specified upload amount.
         ' This is used with the upload text files on an as loaded basis.
         Dim ds As New dsEziPayments
-        Dim dt As dsEziPayments.EziCustomersReportRow
+        Dim customerRow As dsEziPayments.EziCustomersReportRow
         With FamiliesDataGridView
             ' Goes through grid rows, so the report follows the on-screen sort and the edited
             ' amounts. Ticked rows with a zero amount are included.
             For Each gRow As DataGridViewRow In .Rows
                 If Not IsDBNull(gRow.Cells("Selected").Value) AndAlso gRow.Cells("Selected").Value Then
-                    dt = ds.EziCustomersReport.NewEziCustomersReportRow
-                    dt.ChildName = gRow.Cells("ChildsName").Value
-                    dt.Balance = gRow.Cells("Balance").Value
-                    dt.GuardiansFirstName = gRow.Cells("GuardianFirstName").Value
-                    dt.GuardiansSurname = gRow.Cells("GuardianLastName").Value
-                    dt.UploadAmount = gRow.Cells("UploadAmount").Value
-                    ds.EziCustomersReport.AddEziCustomersReportRow(dt)
+                    customerRow = ds.EziCustomersReport.NewEziCustomersReportRow
+                    customerRow.ChildName = gRow.Cells("ChildsName").Value
+                    customerRow.Balance = gRow.Cells("Balance").Value
+                    customerRow.GuardiansFirstName = gRow.Cells("GuardianFirstName").Value
+                    customerRow.GuardiansSurname = gRow.Cells("GuardianLastName").Value
+                    customerRow.UploadAmount = gRow.Cells("UploadAmount").Value
+                    ds.EziCustomersReport.AddEziCustomersReportRow(customerRow)
                 End If
             Next
         End With

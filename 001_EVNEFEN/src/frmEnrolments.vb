@@ -727,8 +727,8 @@ Public Class frmEnrolments
     Private Sub UploadEnrolmentsNew()
 
         Dim ExitCode, x As Boolean
-        Dim dtStart As TimeSpan
-        Dim dtstop As DateTime = DateTime.Now
+        Dim elapsed As TimeSpan
+        Dim startTime As DateTime = DateTime.Now
         Dim selectCount As Integer
 
         selectCount = 0
@@ -1021,9 +1021,9 @@ Public Class frmEnrolments
         Next
 
         Application.DoEvents()
-        dtStart = DateTime.Now - dtstop
+        elapsed = DateTime.Now - startTime
         lblProgress.Visible = True
-        lblProgress.Text = "Time  " & dtStart.Minutes.ToString & " Minutes " & dtStart.Seconds.ToString &
+        lblProgress.Text = "Time  " & elapsed.Minutes.ToString & " Minutes " & elapsed.Seconds.ToString &
                                    " Seconds    -   Records Uploaded  " & selectCount
 
         Application.DoEvents()
@@ -1100,8 +1100,8 @@ Public Class frmEnrolments
     Private Sub UploadEnrolments()
 
         Dim ExitCode, x As Boolean
-        Dim dtStart As TimeSpan
-        Dim dtstop As DateTime = DateTime.Now
+        Dim elapsed As TimeSpan
+        Dim startTime As DateTime = DateTime.Now
         Dim selectCount As Integer
 
         selectCount = 0
@@ -1472,9 +1472,9 @@ Public Class frmEnrolments
         Next
 
         Application.DoEvents()
-        dtStart = DateTime.Now - dtstop
+        elapsed = DateTime.Now - startTime
         lblProgress.Visible = True
-        lblProgress.Text = "Time  " & dtStart.Minutes.ToString & " Minutes " & dtStart.Seconds.ToString &
+        lblProgress.Text = "Time  " & elapsed.Minutes.ToString & " Minutes " & elapsed.Seconds.ToString &
                                    " Seconds    -   Records Uploaded  " & selectCount
 
         Application.DoEvents()
@@ -1586,8 +1586,8 @@ Public Class frmEnrolments
         Dim pageNumber As Integer
         Dim lastPage As Boolean
 
-        Dim dtStart As TimeSpan
-        Dim dtstop As DateTime = DateTime.Now
+        Dim elapsed As TimeSpan
+        Dim startTime As DateTime = DateTime.Now
         Dim selectCount As Integer = 0
 
 
@@ -2287,11 +2287,11 @@ Public Class frmEnrolments
         Timer1.Stop()
 
         Application.DoEvents()
-        dtStart = DateTime.Now - dtstop
+        elapsed = DateTime.Now - startTime
         lblProgress.Visible = True
 
 
-        lblProgress.Text = "Time  " & dtStart.Minutes.ToString & " Minutes " & dtStart.Seconds.ToString &
+        lblProgress.Text = "Time  " & elapsed.Minutes.ToString & " Minutes " & elapsed.Seconds.ToString &
                            " Seconds   - Records Updated   " & selectCount
 
         Application.DoEvents()

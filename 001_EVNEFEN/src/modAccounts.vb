@@ -842,7 +842,7 @@ Module modAccounts
 
         Dim EntryAmount As Decimal = 0
 
-        Dim dbCmd2 As OleDbConnection = Nothing
+        Dim dbConnection As OleDbConnection = Nothing
 
         Try
 
@@ -982,17 +982,17 @@ Module modAccounts
                 ' The escaped slashes give a literal "/" whatever the culture's date separator.
                 ' Jet reads #...# literals as month/day/year.
                 sqlCCMSPayments = String.Format(sqlCCMSPayments, Today.ToString("yyyy\/MM\/dd"), ChildID, EOWDate.ToString("MM\/dd\/yyyy"))
-                dbCmd2 = New OleDbConnection(gblConnectionString)
-                dbCmd2.Open()
+                dbConnection = New OleDbConnection(gblConnectionString)
+                dbConnection.Open()
 
                 Dim dbCmd3 As New OleDbCommand
-                dbCmd3.Connection = dbCmd2
+                dbCmd3.Connection = dbConnection
                 dbCmd3.CommandText = sqlCCMSPayments
                 dbCmd3.Parameters.AddWithValue("@AttendanceID", If(AttendanceID, ""))
                 dbCmd3.ExecuteNonQuery()
 
-                dbCmd2.Close()
-                dbCmd2 = Nothing
+                dbConnection.Close()
+                dbConnection = Nothing
 
             Catch ex As Exception
                 MsgBox("Updating CCMSPayments", , "CCMSPayment Table")
@@ -1002,9 +1002,9 @@ Module modAccounts
         Catch ex As Exception
             If errAdded = False Then MsgBox(ex.Message)
 
-            If Not dbCmd2 Is Nothing Then
+            If Not dbConnection Is Nothing Then
                 Try
-                    dbCmd2.Close()
+                    dbConnection.Close()
                 Catch
                 End Try
             End If

@@ -68,18 +68,18 @@ Module modSingleGetRoutines
                     " From CCMSEnrolments  Where CCMSEnrolments.StartDate <= " & SqlDate(inDate) & " and (CCMSEnrolments.EndDate >= " & SqlDate(inDate) & " or CCMSEnrolments.EndDate = 0)  And CCMSEnrolments.ChildID = " & inChildID &
                     " And CCMSEnrolments.Status <> 'Cancelled'  and DisabledByUser = " & False &
                     " ORDER BY CCMSEnrolments.StartDate Desc"
-        Dim sqlConnection As New System.Data.OleDb.OleDbCommand
+        Dim sqlCommand As New System.Data.OleDb.OleDbCommand
         Dim oleDbConnection As OleDbConnection
         Dim oleDBDataReader As System.Data.OleDb.OleDbDataReader
         Dim CCBApprovalID As Object
         Dim endDate As String = ""
         Dim CentreName As String = ""
         oleDbConnection = New OleDbConnection(gblConnectionString)
-        sqlConnection.Connection = oleDbConnection
-        sqlConnection.CommandText = strSQL
+        sqlCommand.Connection = oleDbConnection
+        sqlCommand.CommandText = strSQL
         oleDbConnection.Open()
         Try
-        oleDBDataReader = sqlConnection.ExecuteReader()
+        oleDBDataReader = sqlCommand.ExecuteReader()
         While oleDBDataReader.Read()
             CCBApprovalID = oleDBDataReader.Item("CCBApprovalID")
             ' The prefix marks which service approval the enrolment belongs to, and LDC and FDC
