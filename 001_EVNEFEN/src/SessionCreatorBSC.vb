@@ -23,7 +23,7 @@ Public Class SessionCreatorBSC
         Dim SessArray As New ArrayList
         Dim SessType As String
         Dim SessDir As Date, SessDep As Date
-        Dim Step1 As TimeSpan
+        Dim remainingDuration As TimeSpan
         Dim DayDuration As TimeSpan
         Dim FeeToCharge As Decimal
         Dim FeeToApportion As Decimal
@@ -45,8 +45,8 @@ Public Class SessionCreatorBSC
 
         SessDir = New Date(CDate(reader("TransDate")).Year, CDate(reader("TransDate")).Month, CDate(reader("TransDate")).Day, CDate(reader("Arrival")).Hour, CDate(reader("Arrival")).Minute, 0)
         SessDep = New Date(CDate(reader("TransDate")).Year, CDate(reader("TransDate")).Month, CDate(reader("TransDate")).Day, CDate(reader("Departure")).Hour, CDate(reader("Departure")).Minute, 0)
-        Step1 = SessDep.Subtract(SessDir)
-        DayDuration = Step1
+        remainingDuration = SessDep.Subtract(SessDir)
+        DayDuration = remainingDuration
         FeeToCharge = reader("Amount")
         FeeToApportion = FeeToCharge
         If Not IsDBNull(reader("AttendedHours")) Then
@@ -58,7 +58,7 @@ Public Class SessionCreatorBSC
         SessStart = SessDir
         SessEnd = SessDep
 
-        While Step1.TotalMinutes > 0
+        While remainingDuration.TotalMinutes > 0
             SessionNum += 1
             Dim SessRow As DataRow
             SessRow = mAttendanceDataSet.Tables("CCMSSessions").NewRow
@@ -97,7 +97,7 @@ Public Class SessionCreatorBSC
                 ' The next, earlier session ends where this one starts.
                 SessEnd = .Item("SessionStartTime")
 
-                Step1 = Step1.Subtract(SessHr)
+                remainingDuration = remainingDuration.Subtract(SessHr)
                 If (BoolCheck(reader("JET"))) Then
                     .Item("JFASession") = "Y"
                 Else
@@ -105,7 +105,7 @@ Public Class SessionCreatorBSC
                 End If
                 ' Same fee split as the base. Example: 6:30 to 9:00 with Amount 25 gives 7:00-9:00
                 ' (normal, 2 h) at 25/150*120 = 20.00, then 6:30-7:00 at 5.00.
-                If Step1.TotalMinutes > 0 Then
+                If remainingDuration.TotalMinutes > 0 Then
                     .Item("FeeCharged") = Math.Round(CDbl(FeeToCharge) / DayDuration.TotalMinutes * SessHr.TotalMinutes, 2)
                     FeeToApportion = FeeToApportion - .Item("FeeCharged")
                 Else
