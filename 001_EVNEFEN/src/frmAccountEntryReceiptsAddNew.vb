@@ -254,7 +254,7 @@ Public Class frmAccountEntryReceiptsAddNew
             txtRefundNo.ReadOnly = True
 
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -430,7 +430,7 @@ Public Class frmAccountEntryReceiptsAddNew
                         lblSaving.Visible = False
                         btnSave.Enabled = True
                         SaveError = True
-                        MsgBox("Receipt Table Not Updated" & vbCrLf & exdb.Message.ToString, MsgBoxStyle.OkOnly, "Error Rec-22")
+                        MsgBox("Receipt Table Not Updated" & vbCrLf & exdb.Message, MsgBoxStyle.OkOnly, "Error Rec-22")
                         Exit Sub 'Abort
                     End Try
 
@@ -482,7 +482,7 @@ Public Class frmAccountEntryReceiptsAddNew
                                 lblSaving.Visible = False
                                 btnSave.Enabled = True
                                 SaveError = True
-                                MsgBox("Transaction Table Not Updated" & vbCrLf & exdb.Message.ToString, MsgBoxStyle.OkOnly, ChildName)
+                                MsgBox("Transaction Table Not Updated" & vbCrLf & exdb.Message, MsgBoxStyle.OkOnly, ChildName)
                                 Exit Sub 'Abort
                             End Try
                         End If
@@ -543,7 +543,7 @@ Public Class frmAccountEntryReceiptsAddNew
                                             ' A failed summary update is reported under the
                                             ' child's name, and the loop carries on with the next
                                             ' child.
-                                            MsgBox("Summary Table Not Updated - Receipts" & vbCrLf & ex2.Message.ToString, MsgBoxStyle.OkOnly, ChildName)
+                                            MsgBox("Summary Table Not Updated - Receipts" & vbCrLf & ex2.Message, MsgBoxStyle.OkOnly, ChildName)
                                             SaveError = True
 
                                         End Try
@@ -626,7 +626,7 @@ Public Class frmAccountEntryReceiptsAddNew
                         lblSaving.Visible = False
                         btnSave.Enabled = True
                         SaveError = True
-                        MsgBox("Refund Table Not Updated" & vbCrLf & exdb.Message.ToString, MsgBoxStyle.OkOnly, "Error Ref-22")
+                        MsgBox("Refund Table Not Updated" & vbCrLf & exdb.Message, MsgBoxStyle.OkOnly, "Error Ref-22")
                         Exit Sub 'Abort
                     End Try
 
@@ -719,7 +719,7 @@ Public Class frmAccountEntryReceiptsAddNew
                                     Catch ex2 As Exception
                                         lblSaving.Visible = False
                                         btnSave.Enabled = True
-                                        MsgBox("Summary Table Not Updated - Refunds" & vbCrLf & ex2.Message.ToString, MsgBoxStyle.OkOnly, ChildName)
+                                        MsgBox("Summary Table Not Updated - Refunds" & vbCrLf & ex2.Message, MsgBoxStyle.OkOnly, ChildName)
                                         SaveError = True
 
                                     End Try

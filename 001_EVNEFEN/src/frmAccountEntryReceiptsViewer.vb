@@ -285,7 +285,7 @@ Public Class frmAccountEntryReceiptsViewer
                     Try
                         gblDBConnector.ExecuteNonQuery(sqlC)
                     Catch ex As Exception
-                        MsgBox("Error - Receipt Not Deleted " & vbNewLine & ex.Message.ToString, vbOKOnly, childName)
+                        MsgBox("Error - Receipt Not Deleted " & vbNewLine & ex.Message, vbOKOnly, childName)
                         Exit Sub
                     End Try
 
@@ -347,7 +347,7 @@ Public Class frmAccountEntryReceiptsViewer
                     Try
                         gblDBConnector.ExecuteNonQuery(sqlC)
                     Catch ex As Exception
-                        MsgBox("Error - Refund Not Deleted " & vbNewLine & ex.Message.ToString, vbOKOnly, childName)
+                        MsgBox("Error - Refund Not Deleted " & vbNewLine & ex.Message, vbOKOnly, childName)
                         Exit Sub
                     End Try
 
@@ -459,7 +459,7 @@ Public Class frmAccountEntryReceiptsViewer
                     Application.DoEvents()
 
                 Catch ex As Exception
-                    MsgBox("Error - Transaction Not Recovered " & vbNewLine & ex.Message.ToString, vbOKOnly, "Error")
+                    MsgBox("Error - Transaction Not Recovered " & vbNewLine & ex.Message, vbOKOnly, "Error")
                     Exit Sub
                 End Try
 
@@ -522,7 +522,7 @@ Public Class frmAccountEntryReceiptsViewer
                             Application.DoEvents()
 
                         Catch ex As Exception
-                            MsgBox("Error - Receipt Not Recovered " & vbNewLine & ex.Message.ToString, vbOKOnly, "Error")
+                            MsgBox("Error - Receipt Not Recovered " & vbNewLine & ex.Message, vbOKOnly, "Error")
                             Exit Sub
                         End Try
                         gblDBConnector.ExecuteNonQuery("Update AccountTransactions Set EntryGuid = '" & receiptGuid & "' Where EntryGuid = '" & selectedGuid & "' and EntryType = 1")
@@ -572,7 +572,7 @@ Public Class frmAccountEntryReceiptsViewer
                         gblDBConnector.ExecuteNonQuery(sqlRR)
                         Application.DoEvents()
                     Catch ex As Exception
-                        MsgBox("Error - Refund Not Recovered " & vbNewLine & ex.Message.ToString, vbOKOnly, "Error")
+                        MsgBox("Error - Refund Not Recovered " & vbNewLine & ex.Message, vbOKOnly, "Error")
                         Exit Sub
                     End Try
 

@@ -209,7 +209,7 @@ Partial Public Class frmChildren
             Catch ex As Exception
                 ' An error here is shown but does not stop the transport and waiting list data
                 ' from loading.
-                MsgBox(ex.Message.ToString & vbCrLf & ex.InnerException?.ToString)
+                MsgBox(ex.Message & vbCrLf & ex.InnerException?.ToString)
             End Try
             'Transport
             LoadTransportGrid()

@@ -320,7 +320,7 @@ Public Class frmDataEntryReceiptsViewer
                     Catch ex As Exception
                         ' Leaving here skips every delete below. Log rows already written for
                         ' earlier children remain.
-                        MsgBox("Error - Receipt Not Deleted " & vbCrLf & ex.Message.ToString, , ChildName)
+                        MsgBox("Error - Receipt Not Deleted " & vbCrLf & ex.Message, , ChildName)
                         Exit Sub
                     End Try
 
@@ -402,7 +402,7 @@ Public Class frmDataEntryReceiptsViewer
                     gblDBConnector.ExecuteNonQuery(SQL)
 
                 Catch ex As Exception
-                    MsgBox("Error - Refund Not Deleted " & vbCrLf & ex.Message.ToString, , ChildName)
+                    MsgBox("Error - Refund Not Deleted " & vbCrLf & ex.Message, , ChildName)
                     ' Leaving here skips the deletes below. Rows already logged for earlier
                     ' children remain.
                     Exit Sub
@@ -489,7 +489,7 @@ Public Class frmDataEntryReceiptsViewer
             gblDBConnector.ExecuteNonQuery(SQL)
             Application.DoEvents()
         Catch ex As Exception
-            MsgBox("Error - Transaction Not Added " & vbCrLf & ex.Message.ToString)
+            MsgBox("Error - Transaction Not Added " & vbCrLf & ex.Message)
             Exit Sub
         End Try
 
@@ -541,7 +541,7 @@ Public Class frmDataEntryReceiptsViewer
                     gblDBConnector.ExecuteNonQuery(SQL)
                     Application.DoEvents()
                 Catch ex As Exception
-                    MsgBox("Error - Receipt Not Added " & vbCrLf & ex.Message.ToString)
+                    MsgBox("Error - Receipt Not Added " & vbCrLf & ex.Message)
                     Exit Sub
                 End Try
 

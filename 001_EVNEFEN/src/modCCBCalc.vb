@@ -131,7 +131,7 @@ Partial Module modCCBCalc
         Catch ex As Exception
             ' Errors are only shown in a message box and not rethrown, so callers cannot tell
             ' whether the rows were added.
-            MsgBox(ex.Message.ToString, , "Checking For Empty Receords")
+            MsgBox(ex.Message, , "Checking For Empty Receords")
         End Try
     End Sub
 
@@ -180,7 +180,7 @@ Partial Module modCCBCalc
 
             End Using
         Catch ex As Exception
-            MsgBox(ex.Message.ToString, , "Checking For Empty Receords")
+            MsgBox(ex.Message, , "Checking For Empty Receords")
         End Try
     End Function
 
