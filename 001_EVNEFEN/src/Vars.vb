@@ -170,14 +170,17 @@ Public Module Vars
 #End Region
 
 #Region "Suburb Data"
+    ''' <summary>Reads the classifications of one type into a new DataSet, as the table tableName.</summary>
+    Private Function LoadClassificationSet(ByVal typeID As TypeOfClassification, ByVal tableName As String) As DataSet
+        Dim ds As New DataSet
+        Dim dt As DataTable = gblDBConnector.GetDataTable("Select * from Classifications where TypeID=" & typeID)
+        dt.TableName = tableName
+        ds.Tables.Add(dt)
+        Return ds
+    End Function
+
     Private Sub EnsureSuburbsLoaded()
-        If dsSuburb Is Nothing Then
-            Dim ds As New DataSet
-            Dim dt As DataTable = gblDBConnector.GetDataTable("Select * from Classifications where TypeID=" & TypeOfClassification.SuburbNamesType)
-            dt.TableName = "Suburbs"
-            ds.Tables.Add(dt)
-            dsSuburb = ds
-        End If
+        If dsSuburb Is Nothing Then dsSuburb = LoadClassificationSet(TypeOfClassification.SuburbNamesType, "Suburbs")
     End Sub
 
     Public Function GetSuburbRowByName(ByVal suburb As String) As DataRow
@@ -264,13 +267,7 @@ Public Module Vars
 #Region "GuidID Data"
     '--------------------GUID----------------------
     Private Sub EnsureReligionsLoaded()
-        If dsReligion Is Nothing Then
-            Dim ds As New DataSet
-            Dim dt As DataTable = gblDBConnector.GetDataTable("Select * from Classifications where TypeID=" & TypeOfClassification.ReligionType)
-            dt.TableName = "Religions"
-            ds.Tables.Add(dt)
-            dsReligion = ds
-        End If
+        If dsReligion Is Nothing Then dsReligion = LoadClassificationSet(TypeOfClassification.ReligionType, "Religions")
     End Sub
 
     Public Function GetReligionID(ByVal religion As String) As String
