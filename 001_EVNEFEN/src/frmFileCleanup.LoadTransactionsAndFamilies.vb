@@ -14,13 +14,13 @@ Partial Public Class frmFileCleanup
     Private Sub frmFileCleanup_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
 
         butCreateDemoData.Visible = clsCentreDetails.KMLoginUserID = "1001"
-        ' The password match ignores case, so any casing of the literal shows this button.
-        btnDeleteAllThePayments.Visible = (UCase(clsCentreDetails.KMLoginPassword) = "ADMIN_PASSWORD")
+        ' Only a support (super user) login shows this button.
+        btnDeleteAllThePayments.Visible = clsCentreDetails.IsSuperUser
 
         txtRemovePaymentForYW.Text = clsCentreDetails.CentreYearWeek
 
-        ' A case-insensitive compare; any other password hides this tab for the session.
-        If String.Compare("admin_password", clsCentreDetails.KMLoginPassword, True) <> 0 Then
+        ' Any login without support rights hides this tab for the session.
+        If Not clsCentreDetails.IsSuperUser Then
             TabControl1.TabPages.Remove(tpSuperCoolTab)
         End If
 
@@ -38,7 +38,7 @@ Partial Public Class frmFileCleanup
         ' marshalled back to the controls.
         uiDispatcher = Windows.Threading.Dispatcher.CurrentDispatcher
 
-        If UCase(clsCentreDetails.KMLoginPassword) <> "ADMIN_PASSWORD" Then
+        If Not clsCentreDetails.IsSuperUser Then
             TabControl1.TabPages.Remove(TabPageCompareWithBackup)
         End If
 
