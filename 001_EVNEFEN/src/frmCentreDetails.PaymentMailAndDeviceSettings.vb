@@ -59,9 +59,8 @@ Partial Public Class frmCentreDetails
         ' UpdateEziDebitStatusMessage later uses to reach the status label.
         dispUI = Dispatcher.CurrentDispatcher
         bookManager = New KmApi.OnlineBookingsManager(Nothing)
-        ' UCase makes this comparison case-insensitive. When the password matches, the fields
-        ' below stay editable even after transactions.
-        If Not UCase(clsCentreDetails.KMLoginPassword) = "SAMSON" Then
+        ' For a support (super user) login the fields below stay editable even after transactions.
+        If Not clsCentreDetails.IsSuperUser Then
 
 
             'if ccms transactions have accurred keys cant be reassigned
