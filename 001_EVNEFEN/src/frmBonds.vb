@@ -25,8 +25,8 @@ Public Class frmBonds
         LoadChildCombo()
         LoadGrid()
 
-        ' For any other login, the entry and delete buttons show only while one child is selected.
-        If UCase(clsCentreDetails.KMLoginPassword) <> "ADMIN_PASSWORD" Then
+        ' Without support rights, the entry and delete buttons show only while one child is selected.
+        If Not clsCentreDetails.IsSuperUser Then
             butBondInvoice.Visible = (mChildGuid <> Guid.Empty)
             butBondPayment.Visible = (mChildGuid <> Guid.Empty)
             butBondCredits.Visible = (mChildGuid <> Guid.Empty)
@@ -71,7 +71,7 @@ Public Class frmBonds
             mFamilyGuid = GetData("FamilyGuid", "Children", "ChildrenGuid = '" & mChildGuid.ToString & "'")
         End If
 
-        butImport.Visible = UCase(clsCentreDetails.KMLoginPassword) = "ADMIN_PASSWORD"
+        butImport.Visible = clsCentreDetails.IsSuperUser
 
     End Sub
 
@@ -309,7 +309,7 @@ Public Class frmBonds
                                 BondPaymentNo = BondPaymentNo + 1
 
                                 gblDBConnector.ExecuteNonQuery("Insert into Bonds (ModifiedBy,ModifiedOn,ChildID, EntryType, BondsDate, Comments, FamilyID, Payments, BondPaymentNo) " _
-                                                 & " Values  ( '" & Replace(clsCentreDetails.KMLoginFullName, "'", "''") & "', '" & Date.Now.ToString() & "', " & ChildID & "," & 13 & ", #" & Format(BondsDate, "dd/MM/yyyy") & "#, 'Bond Invoice - Inv #  " & Str(BondPaymentNo) & "', " & FamilyID & ", " & netTotal & ", " & BondPaymentNo & ")")
+                                                 & " Values  ( '" & Replace(clsCentreDetails.KMLoginFullName, "'", "''") & "', '" & Date.Now.ToString() & "', " & ChildID & "," & 13 & ", #" & Format(BondsDate, "MM\/dd\/yyyy") & "#, 'Bond Invoice - Inv #  " & Str(BondPaymentNo) & "', " & FamilyID & ", " & netTotal & ", " & BondPaymentNo & ")")
 
 
                             End If
@@ -325,7 +325,7 @@ Public Class frmBonds
                                 BondPaymentNo = BondPaymentNo + 1
 
                                 gblDBConnector.ExecuteNonQuery("Insert into Bonds (ModifiedBy,ModifiedOn, ChildID, EntryType, BondsDate, Comments, FamilyID, Payments, BondRefundNo) " _
-                                                 & " Values  ( '" & Replace(clsCentreDetails.KMLoginFullName, "'", "''") & "', '" & Date.Now.ToString() & "', " & ChildID & ", " & 12 & " , #" & Format(BondsDate, "dd/MM/yyyy") & "#, 'Bond Payment - Rec# # " & Str(BondPaymentNo) & "', " & FamilyID & ", " & netTotal * -1 & ", " & BondPaymentNo & ")")
+                                                 & " Values  ( '" & Replace(clsCentreDetails.KMLoginFullName, "'", "''") & "', '" & Date.Now.ToString() & "', " & ChildID & ", " & 12 & " , #" & Format(BondsDate, "MM\/dd\/yyyy") & "#, 'Bond Payment - Rec# # " & Str(BondPaymentNo) & "', " & FamilyID & ", " & netTotal * -1 & ", " & BondPaymentNo & ")")
 
                             End If
 
