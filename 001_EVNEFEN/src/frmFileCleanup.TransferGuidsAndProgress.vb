@@ -564,7 +564,8 @@ $"Select Distinct t.*
                                         + " of " + DsT.Tables("Transactions").Rows.Count.ToString() + " " _
                                         + "(Dups=" + count.ToString() + " ) ")
 
-                            holdGuid = DRA.Item("TransactionsGuid").ToString
+                            ' The guid as read, so a third copy still matches after the second is renewed.
+                            holdGuid = DRA.Item("TransactionsGuid", DataRowVersion.Original).ToString
 
                             Application.DoEvents()
 
