@@ -31,7 +31,8 @@ Partial Public Class frmFileCleanup
 
         _centreGuid = GetCentreGuid()
 
-        ' Only the compact check is added to this list, and this method never runs the list.
+        ' Only the compact check is added to this list. The list is never run, so the compact check
+        ' is also called where it is added.
         Dim _tasks As New List(Of Func(Of Boolean))
 
         ' Checks run one after another in this fixed order. The ones that are not awaited run on
@@ -78,7 +79,7 @@ Partial Public Class frmFileCleanup
                 Me.ShowErrorMessage(ex, "Unsuccessful")
             End Try
         End If
-        If chkCompact.Checked = True Then _tasks.Add(Function() CheckCompact())
+        If chkCompact.Checked = True Then _tasks.Add(Function() CheckCompact()) : CheckCompact()
         If chkBookingsTemple.Checked = True Then
             TransferOldBookingTemplate2NewBookingTemplate()
         End If
