@@ -1,5 +1,6 @@
 Imports System.Net
 Imports System.Net.Sockets
+Imports System.Reflection
 Imports Janus.Windows.GridEX
 
 ''' <summary>
@@ -558,6 +559,38 @@ Public Class SetupFormsTests
             Answering(Sub() f.Close())
         End Try
         Assert.Equal("False", Value("Select Families From UserDetails Where Login = 'sam'"))
+    End Sub
+
+    ''' <summary>File Cleanup's duplicate check: three Transactions rows of an older database share one guid.</summary>
+    <Fact>
+    Public Sub DuplicateCheckGivesEachOfThreeSharedTransactionsGuidsItsOwn()
+        gblDBConnector.AddField("TransactionsGuid", "Transactions", ColType.Text, False, 50, False, False, False)
+        Dim sharedGuid = Guid.NewGuid().ToString()
+        For i = 1 To 3
+            gblDBConnector.ExecuteNonQuery($"Insert Into Transactions (TransactionsGuid, yearweek) Values ('{sharedGuid}', '2503')")
+        Next
+        Using f As New frmFileCleanup
+            f.Show()
+            GetType(frmFileCleanup).GetMethod("CheckForDupGuids", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, Nothing)
+        End Using
+        Dim guids = gblDBConnector.GetDataTable("Select TransactionsGuid From Transactions").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0)))
+        Assert.Equal(3, guids.Distinct().Count())
+    End Sub
+
+    ''' <summary>The bond import of an older database: a child's bond of 3 April keeps its date.</summary>
+    <Fact>
+    Public Sub BondImportKeepsTheDateOfTheOldBond()
+        For Each column In {"ChildID", "FamilyID"}
+            gblDBConnector.AddField(column, "Bonds", ColType.Long, False, 0, False, False, False)
+        Next
+        gblDBConnector.AddField("Amount", "Bonds", ColType.Currency, False, 8, False, False, False)
+        AddFamily("Reed", "Max")
+        gblDBConnector.ExecuteNonQuery("Update Children Set FamilyID = 1")
+        TestDatabase.Insert("Bonds", "ChildID", CInt(Value("Select ID From Children")), "EntryType", 1, "Amount", 500, "BondsDate", New Date(2021, 4, 3))
+        Using f As New frmBonds
+            Answering(Sub() GetType(frmBonds).GetMethod("butImport_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {f.butImport, EventArgs.Empty}))
+        End Using
+        Assert.Equal(New Date(2021, 4, 3), CDate(gblDBConnector.GetSQLValue("Select BondsDate From Bonds Where EntryType = 13")))
     End Sub
 
 End Class
