@@ -331,7 +331,12 @@ Public Module Vars
 
     Public Function IsUnique(ByVal tableName As String, ByVal fldName As String, ByVal value As String) As Boolean
         Dim dt As New DataTable
-        dt = gblDBConnector.GetDataTable(String.Format("select {0} from {1} where {0} = {2}", fldName, tableName, value))
+        Dim cmd = gblDBConnector.GetCommand()
+        cmd.CommandText = String.Format("select {0} from {1} where {0} = ?", fldName, tableName)
+        cmd.Parameters.Add(gblDBConnector.GetParameter(fldName, value))
+        Using rdr = gblDBConnector.ExecuteQuery(cmd, Nothing)
+            dt.Load(rdr)
+        End Using
         If dt Is Nothing OrElse dt.Rows.Count = 0 Then
             Return True
         End If
