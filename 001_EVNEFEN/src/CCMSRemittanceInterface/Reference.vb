@@ -38,7 +38,7 @@ Namespace CCMSRemittanceInterface
         ''' </summary>
         Public Sub New()
             MyBase.New
-            Me.Url = My.MySettings.Default.KM5_CCBApprovalInterface_FaCSIACCBApprovalInterface
+            Me.Url = My.MySettings.Default.KM5_CCMSRemittanceInterface_FaCSIARemittanceInterface
             ' Construction raises a UriFormatException if the setting does not hold an absolute
             ' URL.
             If (Me.IsLocalFileSystemWebService(Me.Url) = true) Then
