@@ -186,28 +186,28 @@ Public Class CtrlExcursionListingByClass
             ' Access reads #...# date literals as month/day/year, so this order is required
             ' whatever the display format. Ticking Monday and Wednesday gives "(#Monday's
             ' date#,#Monday's date plus two days#)".
-            dayString = dayString & "#" & weekStartDate.ToString("MM/dd/yyyy") & "#,"
+            dayString = dayString & "#" & weekStartDate.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#,"
         End If
         If bTuesdaySelected Then
-            dayString = dayString & "#" & weekStartDate.AddDays(1).ToString("MM/dd/yyyy") & "#,"
+            dayString = dayString & "#" & weekStartDate.AddDays(1).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#,"
         End If
         If bWednesdaySelected Then
-            dayString = dayString & "#" & weekStartDate.AddDays(2).ToString("MM/dd/yyyy") & "#,"
+            dayString = dayString & "#" & weekStartDate.AddDays(2).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#,"
         End If
         If bThursdaySelected Then
-            dayString = dayString & "#" & weekStartDate.AddDays(3).ToString("MM/dd/yyyy") & "#,"
+            dayString = dayString & "#" & weekStartDate.AddDays(3).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#,"
         End If
         If bFridaySelected Then
-            dayString = dayString & "#" & weekStartDate.AddDays(4).ToString("MM/dd/yyyy") & "#,"
+            dayString = dayString & "#" & weekStartDate.AddDays(4).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#,"
         End If
         If bSaturdaySelected Then
-            dayString = dayString & "#" & weekStartDate.AddDays(5).ToString("MM/dd/yyyy") & "#,"
+            dayString = dayString & "#" & weekStartDate.AddDays(5).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#,"
         End If
 
         If bSundaySelected Then
             ' The week runs Monday to Sunday, so here Sunday is the last day, offset 6. The old
             ' table numbers Sunday as 1.
-            dayString = dayString & "#" & weekStartDate.AddDays(6).ToString("MM/dd/yyyy") & "#,"
+            dayString = dayString & "#" & weekStartDate.AddDays(6).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#,"
         End If
 
         dayString = dayString.TrimEnd(",")
