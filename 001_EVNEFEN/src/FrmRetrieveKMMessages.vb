@@ -23,8 +23,8 @@ Public Class FrmRetrieveKMMessages
                         Case "All"
                             Show = True
 
-                        Case "Single" ' Displays only if category logged on is same as category selected
-                            If .Item("Category").ToString = clsCentreDetails.CCMSLoginID Then
+                        Case "Single" ' Displays only if the centre logged on is the centre the message is addressed to
+                            If .Item("CentreID").ToString = clsCentreDetails.CCMSLoginID Then
                                 Show = True
                             End If
 
