@@ -103,6 +103,13 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub IsUniqueChecksASurnameWithAnApostrophe()
+        gblDBConnector.ExecuteNonQuery("Insert Into Children (Surname) Values ('O''Brien')")
+        Assert.False(IsUnique("Children", "Surname", "O'Brien"))
+        Assert.True(IsUnique("Children", "Surname", "O'Neil"))
+    End Sub
+
+    <Fact>
     Public Sub MissingTableIsReported()
         Assert.False(gblDBConnector.TablesExists("NoSuchTable"))
         Dim ex = Assert.ThrowsAny(Of Exception)(Sub() gblDBConnector.AddField("Name", "NoSuchTable", ColType.Text, 50))

@@ -622,6 +622,23 @@ Public Class ReportFormsTests
         Assert.Equal({"M*", "W*"}, {booked("AttendedMon"), booked("AttendedWed")})
     End Sub
 
+    ''' <summary>With the Thai regional setting, whose calendar counts the years from 543 BC, the listing of a week after 1826 still lists Tom's Monday and Wednesday bookings.</summary>
+    <Fact>
+    Public Sub ExcursionListingByClassFindsTheBookingsUnderTheThaiCalendar()
+        Dim culture = Thread.CurrentThread.CurrentCulture
+        Try
+            Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("th-TH")
+            Dim control As New CtrlExcursionListingByClass("By Class")
+            Dim listed = Rows(PrintRoll(control, Sub()
+                                                   control.txtWeekNo.Text = Week
+                                                   control.lbClasses.SetSelected(0, True)
+                                               End Sub), "")
+            Assert.Equal({"Smith Tom", "Smith Tom"}, listed.Select(Function(r) r("ChildsName")))
+        Finally
+            Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
     ''' <summary>The roll selector builds the options control of the report picked and prints through it.</summary>
     <Fact>
     Public Sub RollSelectorPrintsTheTermRoll()
