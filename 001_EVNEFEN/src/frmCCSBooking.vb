@@ -214,7 +214,7 @@ Public Class frmCCSBooking
 
         Dim FamilyGuid As Guid
 
-        Guid.TryParse(GetData("FamilyID", "Children", "ChildrenGUID = '" & mCurrChildGuid.ToString & "'"), FamilyGuid)
+        Guid.TryParse(GetData("FamilyGuid", "Children", "ChildrenGUID = '" & mCurrChildGuid.ToString & "'"), FamilyGuid)
         gblFamilyGuid = FamilyGuid
 
         Dim healthcareno As String = GetData("HealthCareNo", "Families", "FamilyGUID =  '" & FamilyGuid.ToString & "'")
@@ -1232,12 +1232,13 @@ Public Class frmCCSBooking
   End Sub
 
   ''' <summary>
-  ''' Saves in the order bookings, template, notes. The first exception stops the rest, and anything
-  ''' already saved stays written.
+  ''' Saves in the order bookings, template, notes. The first exception, or a week left with
+  ''' validation errors, stops the rest and returns False, and anything already saved stays written.
   ''' </summary>
   Private Function SaveAllChanges() As Boolean
     Try
       SaveBookings()
+      If dsBookings.Tables(WEEK_DISPLAY_TABLE_NAME).HasErrors Then Return False
       SaveTemplate()
       SaveChildrenNotes()
       Return True
@@ -1321,10 +1322,10 @@ Public Class frmCCSBooking
         End If
       End If
 
-      ' The duplicate check compares each candidate only against unchanged and modified rows with
+      ' The duplicate check compares each candidate against unchanged, modified and added rows with
       ' the same session and date.
       Dim selector As String = String.Format("EntryGuid = '{0}' And TransDate = '{1}' And AccountTransactionsGUID <> '{2}'", entryGuid, transactionDate, bookingGuid)
-      If dt.Select(selector, Nothing, DataViewRowState.Unchanged Or DataViewRowState.ModifiedCurrent).Count() > 0 Then candidate.SetColumnError("EntryGuid", "Duplicate Session and Date.")
+      If dt.Select(selector, Nothing, DataViewRowState.Unchanged Or DataViewRowState.ModifiedCurrent Or DataViewRowState.Added).Count() > 0 Then candidate.SetColumnError("EntryGuid", "Duplicate Session and Date.")
 
       If iSHours > sessionHours Then
         candidate.SetColumnError("ISHours", String.Format("IS Hours should be less or equals the session hours {0}.", sessionHours))
