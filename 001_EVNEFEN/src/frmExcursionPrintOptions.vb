@@ -272,8 +272,8 @@ Public Class frmExcursionPrintOptions
                 Dim FromDate As Date = DateCheck(lblFromDate.Text)
                 Dim ToDate As Date = DateCheck(lblToDate.Text)
 
-                ' The week range comes from SelectedStartWeek and SelectedEndWeek set by the
-                ' caller, not from the week boxes checked above. BETWEEN includes both end weeks.
+                ' The week range comes from the week boxes checked above. BETWEEN includes both
+                ' end weeks.
                 ' The ordering puts each child's rows in transaction date order.
                 Dim sql As String = " Select AccountTransactions.AccountTransactionsGuid, Children.ChildrenGuid As ChildGuid, Children.Surname & ' ' & Children.FirstName AS ChildsFullName, AccountTransactions.EntryType, AccountTransactions.TransDate, AccountTransactions.BookingAllocation," _
                         & " AccountTransactions.BookingAllocationMax, AccountTransactions.ExcursionAllocationMax, AccountTransactions.ExcursionAllocation, AccountTransactions.ExcursionGuid," _
@@ -286,7 +286,7 @@ Public Class frmExcursionPrintOptions
                         & " On Children.FamilyGuid = Families.FamilyGuid) LEFT JOIN Classifications As Classifications_2" _
                         & " On Families.GuardiansSuburbGuid = Classifications_2.ClassificationsGuid) On AccountTransactions.ChildGuid = Children.ChildrenGuid " _
                         & " WHERE AccountTransactions.EntryType = " & EntryTypes.Fees _
-                        & " and AccountTransactions.YearWeek Between  '" & Replace(SelectedStartWeek, "'", "''") & "'  and '" & Replace(SelectedEndWeek, "'", "''") & "'" _
+                        & " and AccountTransactions.YearWeek Between  '" & Replace(txtFromWeekNo.Text, "'", "''") & "'  and '" & Replace(txtToWeekNo.Text, "'", "''") & "'" _
                         & " ORDER BY Families.GuardiansSurname, Families.GuardiansFirstName, Children.Surname, Children.FirstName, AccountTransactions.TransDate "
 
                 ' Holds excursion rows for every family in the range. The loop below keeps only
