@@ -33,8 +33,15 @@ Public Class frmExcursions
 
         Dim t As DataTable = ds.Tables("Classifications")
 
-        ' The new row joins the table before the name is checked, so a rejected save leaves it
-        ' there and the next Save fills in this same row.
+        ' A name of four or more characters passes; three or fewer, including an empty box, shows
+        ' the message and saves nothing.
+        If Len(txtDescription.Text) < 4 Then
+            MsgBox("Please enter a valid name greater than 4 characters")
+            Exit Sub
+        End If
+
+        ' The new row joins the table only once the name is checked, so a rejected save leaves no
+        ' row behind.
         If selectedRow Is Nothing Then
             ' Not currently editing a row, so add a new one
             selectedRow = t.NewRow
@@ -47,13 +54,6 @@ Public Class frmExcursions
 
         End If
 
-
-        ' A name of four or more characters passes; three or fewer, including an empty box, shows
-        ' the message and saves nothing.
-        If Len(txtDescription.Text) < 4 Then
-            MsgBox("Please enter a valid name greater than 4 characters")
-            Exit Sub
-        End If
 
         selectedRow("Code") = Me.txtShortCode.Text
         selectedRow("Name") = Me.txtDescription.Text
