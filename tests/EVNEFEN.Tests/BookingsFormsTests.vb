@@ -408,4 +408,110 @@ Public Class BookingsFormsTests
         Assert.True(IsDBNull(gblDBConnector.GetSQLValue($"Select WaitListDateApplied From Children Where ChildrenGuid = '{children(1)}'")))
     End Sub
 
+    ''' <summary>The bookings form: closed with a booking that fails validation and Yes to saving, it stays open.</summary>
+    <Fact>
+    Public Sub BookingFailingValidationWhenClosingKeepsTheWindowOpen()
+        BookBothChildrenOnMonday()
+        gblChildGuid = Guid.Parse(children(0))
+        Using form As New frmCCSBooking, timer As New Timer With {.Interval = 50}
+            form.Show()
+            Application.DoEvents()
+            form.btnBookingInsert.PerformClick()
+            Dim row = form.grdBooking.GetRows().Single(Function(r) IsDBNull(r.Cells("EntryGuid").Value)).Position
+            ' A second Monday morning: a duplicate session and date.
+            Pick(Cells(form.grdBooking), row, "EntryGuid", "PRE - Morning")
+            Pick(Cells(form.grdBooking), row, "TransDate", Monday.ToString("dd/MM/yyyy (ddd)"))
+            AddHandler timer.Tick, Sub() TestDatabase.AnswerMessageBoxes("Yes")
+            timer.Start()
+            form.Close()
+            Assert.True(form.Visible)
+        End Using
+    End Sub
+
+    ''' <summary>The bookings form: two new bookings of the same session and date are refused on Save, and neither is written.</summary>
+    <Fact>
+    Public Sub TwoNewBookingsOfTheSameSessionAndDateAreRefusedOnSave()
+        gblChildGuid = Guid.Parse(children(0))
+        Using form As New frmCCSBooking, timer As New Timer With {.Interval = 50}
+            form.Show()
+            Application.DoEvents()
+            For Each booking In {1, 2}
+                form.btnBookingInsert.PerformClick()
+                Dim row = form.grdBooking.GetRows().Single(Function(r) IsDBNull(r.Cells("EntryGuid").Value)).Position
+                Pick(Cells(form.grdBooking), row, "EntryGuid", "PRE - Morning")
+                Pick(Cells(form.grdBooking), row, "TransDate", Monday.ToString("dd/MM/yyyy (ddd)"))
+            Next
+            AddHandler timer.Tick, Sub() TestDatabase.AnswerMessageBoxes("OK")
+            timer.Start()
+            form.butSaveBookings.PerformClick()
+        End Using
+        Assert.Equal(0, Bookings().Rows.Count)
+    End Sub
+
+    ''' <summary>The bookings form shows the template's K funding column for a child whose family has a health care number.</summary>
+    <Fact>
+    Public Sub BookingsFormShowsKFundingForAFamilyWithAHealthCareNumber()
+        Sql($"Update Families Set HealthCareNo = 'HC-1' Where FamilyGuid = '{familyGuid}'")
+        clsCentreDetails.KFundingScheme = True
+        gblChildGuid = Guid.Parse(children(0))
+        Try
+            Using form As New frmCCSBooking
+                form.Show()
+                Application.DoEvents()
+                Assert.True(form.grdTemplate.RootTable.Columns("KFundingScheme").Visible)
+                Assert.Equal(familyGuid, gblFamilyGuid.ToString())
+            End Using
+        Finally
+            clsCentreDetails.KFundingScheme = False
+        End Try
+    End Sub
+
+    ''' <summary>The excursion print options print the weeks typed in their boxes, not the weeks they were opened with.</summary>
+    <Fact>
+    Public Sub ExcursionPrintOptionsPrintTheWeeksTypedInTheBoxes()
+        TestDatabase.CreateCentre()
+        clsCentreDetails.CentreYearWeek = Week
+        Dim nextWeek = clsYearWeekDates.AddToYW(Week, 1)
+        Sql($"Insert Into BookingsTemplate (BookingsTemplateGuid, ChildGuid, SessionGuid, DayOfWeekNo) Values ('{Guid.NewGuid()}', '{children(0)}', '{sessionGuid}', 1)")
+        Call New BookingManager().GenerateBookingsFromTemplate(children(0), familyGuid, Week, nextWeek)
+        Dim printer = Path.Combine(Path.GetTempPath(), "evnefen-tests", Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("PRINTER_FOLDER", printer)
+        Dim timer = TestDatabase.PrintingViewers()
+        Try
+            Using form As New frmExcursionPrintOptions With {.SelectedStartWeek = Week, .SelectedEndWeek = Week, .SelectedFamilyGuid = familyGuid, .SelectedChildGuid = children(0)}
+                form.Show()
+                Application.DoEvents()
+                form.txtFromWeekNo.Text = nextWeek
+                form.txtToWeekNo.Text = nextWeek
+                form.butPrint.PerformClick()
+            End Using
+            Dim printed = File.ReadAllText(Directory.GetFiles(Path.Combine(printer, "Default")).Single())
+            Assert.Contains(Format(Monday.AddDays(7), "ddd dd MMM"), printed)
+            Assert.DoesNotContain(Format(Monday, "ddd dd MMM"), printed)
+        Finally
+            timer.Dispose()
+            Environment.SetEnvironmentVariable("PRINTER_FOLDER", Nothing)
+            If Directory.Exists(printer) Then Directory.Delete(printer, True)
+        End Try
+    End Sub
+
+    ''' <summary>The excursion window: a new excursion refused on Save for its short name leaves no row in the classifications.</summary>
+    <Fact>
+    Public Sub ExcursionRefusedOnSaveForItsShortNameLeavesNoRow()
+        Dim ds As New DataSet
+        Dim table = gblDBConnector.GetDataTable("Select * From Classifications")
+        table.TableName = "Classifications"
+        ds.Tables.Add(table)
+        Dim rows = table.Rows.Count
+        Using form As New frmExcursions(ds), timer As New Timer With {.Interval = 50}
+            form.Show()
+            form.txtDescription.Text = "Zoo"
+            AddHandler timer.Tick, Sub() TestDatabase.AnswerMessageBoxes("OK")
+            timer.Start()
+            form.btnSave.PerformClick()
+            form.btnClose.PerformClick()
+        End Using
+        Assert.Equal(rows, table.Rows.Count)
+    End Sub
+
 End Class
