@@ -289,11 +289,11 @@ Partial Public Class frmChildren
 
     Public Shared Sub LoadSessionTypeCombo(toc As TypeOfCentre, column As GridEXColumn)
         Select Case toc
-            Case TypeOfCentre.FamilyDayCare : LoadSessionTypeCombo(TypeOfCentre.GroupFamilyDayCare, column)
-            Case TypeOfCentre.LongDayCare : LoadSessionTypeCombo(TypeOfCentre.LongDayCare, column)
-            Case TypeOfCentre.Occasional : LoadSessionTypeCombo(TypeOfCentre.Nanny, column)
-            Case TypeOfCentre.OSHC : LoadSessionTypeCombo(TypeOfCentre.OSHC, column)
-            Case TypeOfCentre.PreSchool : LoadSessionTypeCombo(TypeOfCentre.Kindergarten, column)
+            Case TypeOfCentre.FamilyDayCare : DataEntryGenerator.LoadSessionTypeCombo(TypeOfCentre.GroupFamilyDayCare, column)
+            Case TypeOfCentre.LongDayCare : DataEntryGenerator.LoadSessionTypeCombo(TypeOfCentre.LongDayCare, column)
+            Case TypeOfCentre.Occasional : DataEntryGenerator.LoadSessionTypeCombo(TypeOfCentre.Nanny, column)
+            Case TypeOfCentre.OSHC : DataEntryGenerator.LoadSessionTypeCombo(TypeOfCentre.OSHC, column)
+            Case TypeOfCentre.PreSchool : DataEntryGenerator.LoadSessionTypeCombo(TypeOfCentre.Kindergarten, column)
         End Select
     End Sub
 
