@@ -427,7 +427,7 @@ Partial Public Class frmChildren
         If MsgBox(str, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Delete?") = MsgBoxResult.Yes Then
             If ds.Tables.Contains("Child_immunisations") Then ' child_immunistion table exisits ?
                 Try
-                    For Each drImm As DataRow In ds.Tables("Child_immunisations").Rows
+                    For Each drImm As DataRow In ds.Tables("Child_immunisations").Select()
                         If drImm("ChildGuid") = gblChildGuid.ToString Then
                             ' This only marks cached rows as deleted. They are removed from the
                             ' database when the dataset is saved.
@@ -448,7 +448,7 @@ Partial Public Class frmChildren
 
         ' Days are ignored. For example, a DOB of 15/03/2020 with today 10/05/2024 gives 4*12 + 2
         ' = 50.
-        Return (Math.Abs((CurrentDate.Year) - tempDate.Year) * 12) + (Math.Abs(CurrentDate.Month - tempDate.Month))
+        Return (Math.Abs((CurrentDate.Year) - tempDate.Year) * 12) + (CurrentDate.Month - tempDate.Month)
 
     End Function
 
