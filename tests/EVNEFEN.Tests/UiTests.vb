@@ -120,4 +120,44 @@ Public Class UiTests
         Assert.True(CBool(gblDBConnector.GetSQLValue($"Select FeeGenerated From AccountTransactions Where AccountTransactionsGuid = '{other}'")))
         Assert.Equal(3, CInt(gblDBConnector.GetSQLValue($"Select Count(*) From AccountTransactions Where EntryGuid = '{sessionGuid}'")))
     End Sub
+
+    ''' <summary>The Children window's session types for a long day care centre are listed in the column.</summary>
+    <Fact>
+    Public Sub SessionTypesForALongDayCareCentreAreListed()
+        Dim column As New Janus.Windows.GridEX.GridEXColumn("SessionType")
+        frmChildren.LoadSessionTypeCombo(TypeOfCentre.LongDayCare, column)
+        Assert.Contains("Hrs", column.ValueList.Select(Function(i) CStr(i.Value)))
+    End Sub
+
+    ''' <summary>The Children window counts a child born 35 months ago, in a month later in the year than this one, as 35 months old.</summary>
+    <Fact>
+    Public Sub ChildBornLaterInTheYearIsCountedAsOldAsItIs()
+        Dim born = Date.Today.AddMonths(-35)
+        Using form As New frmChildren
+            Dim months = GetType(frmChildren).GetMethod("CalculatedNoOfMonths", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(form, {New Date(born.Year, born.Month, 1)})
+            Assert.Equal(35, CInt(months))
+        End Using
+    End Sub
+
+    ''' <summary>The Children window: immunisation details removed with Clear, then the child saved, leave no immunisation rows.</summary>
+    <Fact>
+    Public Sub ClearedImmunisationsAreNotSavedWithTheChild()
+        AddFamily("Bea")
+        For Each name In {"Polio", "Measles", "Tetanus"}
+            gblDBConnector.ExecuteNonQuery($"Insert Into Classifications (ClassificationsGuid, Code, Name, Text1, TypeID, Visible) Values ('{Guid.NewGuid()}', '{name}', '{name}', '2 M', {CInt(TypeOfClassification.ImmunisationType)}, True)")
+        Next
+        Dim child = CStr(gblDBConnector.GetSQLValue("Select ChildrenGuid From Children"))
+        Using form As New frmChildren, answerer As New Timer With {.Interval = 50}
+            form.Show()
+            Application.DoEvents()
+            form.DataGridView1.CurrentCell = form.DataGridView1.Rows(1).Cells(0)
+            form.TabControl1.SelectedTab = form.TabImm
+            Assert.Equal(3, form.gdxImmunisations.RowCount)
+            AddHandler answerer.Tick, Sub() TestDatabase.AnswerMessageBoxes("Yes")
+            answerer.Start()
+            form.butClearImm.PerformClick()
+            form.btnSave.PerformClick()
+        End Using
+        Assert.Equal(0, CInt(gblDBConnector.GetSQLValue($"Select Count(*) From Child_Immunisations Where ChildGuid = '{child}'")))
+    End Sub
 End Class
