@@ -79,7 +79,10 @@ Partial Public Class frmFileCleanup
                 Me.ShowErrorMessage(ex, "Unsuccessful")
             End Try
         End If
-        If chkCompact.Checked = True Then _tasks.Add(Function() CheckCompact()) : CheckCompact()
+        If chkCompact.Checked = True Then
+            _tasks.Add(Function() CheckCompact())
+            CheckCompact()
+        End If
         If chkBookingsTemple.Checked = True Then
             TransferOldBookingTemplate2NewBookingTemplate()
         End If
