@@ -332,7 +332,7 @@ Public Module Vars
     Public Function IsUnique(ByVal tableName As String, ByVal fldName As String, ByVal value As String) As Boolean
         Dim dt As New DataTable
         Dim cmd = gblDBConnector.GetCommand()
-        cmd.CommandText = String.Format("select {0} from {1} where {0} = ?", fldName, tableName)
+        cmd.CommandText = String.Format("select {0} from {1} where {0} = {2}", fldName, tableName, gblDBConnector.GetParamName(fldName))
         cmd.Parameters.Add(gblDBConnector.GetParameter(fldName, value))
         Using rdr = gblDBConnector.ExecuteQuery(cmd, Nothing)
             dt.Load(rdr)
