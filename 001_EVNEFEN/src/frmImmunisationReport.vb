@@ -416,7 +416,7 @@ Public Class frmImmunisationReport
     End Sub
 
     ''' <summary>
-    ''' Days are ignored, and months are the absolute difference of calendar months. Str puts a
+    ''' Days are ignored: the age in calendar months is split into years and months. Str puts a
     ''' leading space before positive numbers, so 2 years and months 3 to 8 give "( 2Yrs  5M)".
     ''' </summary>
     Private Function DisplayNoOfMonths(ByVal inDate As Date) As String
@@ -425,8 +425,8 @@ Public Class frmImmunisationReport
         Dim dp2 As New Date(Today.Year, Today.Month, Today.Day)
         Dim inMonths As Integer = 0
         Dim inYears As Integer = Math.Abs(dp2.Year - dp1.Year)
-        inMonths = (inYears * 12) + Math.Abs(dp2.Month - dp1.Month)
-        Return "(" & Str(inYears) & "Yrs " & Str(Math.Abs(dp2.Month - dp1.Month)) & "M)"
+        inMonths = (inYears * 12) + (dp2.Month - dp1.Month)
+        Return "(" & Str(inMonths \ 12) & "Yrs " & Str(inMonths Mod 12) & "M)"
     End Function
 
 
@@ -439,7 +439,7 @@ Public Class frmImmunisationReport
         Dim dp2 As New Date(Today.Year, Today.Month, Today.Day)
         Dim inMonths As Integer = 0
         Dim inYears As Integer = Math.Abs(dp2.Year - dp1.Year)
-        inMonths = (inYears * 12) + Math.Abs(dp2.Month - dp1.Month)
+        inMonths = (inYears * 12) + (dp2.Month - dp1.Month)
         Return inMonths
     End Function
 
