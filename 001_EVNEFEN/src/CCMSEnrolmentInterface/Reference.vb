@@ -45,7 +45,7 @@ Namespace CCMSEnrolmentInterface
         ''' </summary>
         Public Sub New()
             MyBase.New
-            Me.Url = My.MySettings.Default.KM5_CCBApprovalInterface_FaCSIACCBApprovalInterface
+            Me.Url = My.MySettings.Default.KM5_CCMSEnrolmentInterface_FaCSIAEnrolmentInterface
             If (Me.IsLocalFileSystemWebService(Me.Url) = true) Then
                 Me.UseDefaultCredentials = true
                 Me.useDefaultCredentialsSetExplicitly = false
