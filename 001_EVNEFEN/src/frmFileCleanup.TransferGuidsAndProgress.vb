@@ -398,10 +398,12 @@ $"Select Distinct t.*
 
         ' The inner query finds references used more than once by EntryType 4 payments, excluding
         ' estimated relief and the "(Do Not Estimate Fee Relief)" marker. The outer query then
-        ' returns every row carrying such a reference, whatever its EntryType.
+        ' returns the same kind of rows carrying such a reference, so no other entry is deleted.
         Dim sql As String = $"Select Id, AccountTransactionsGuid, ChildGuid, FamilyGuid, YearWeek, GeneralReference
                                         From AccountTransactions
-                                        Where GeneralReference In (
+                                        Where EntryType = 4
+                                         And IsEstimatedFeeRelief = False
+                                         And GeneralReference In (
 	                                        Select GeneralReference
 	                                        From AccountTransactions
 	                                        Where EntryType = 4

@@ -577,6 +577,21 @@ Public Class SetupFormsTests
         Assert.Equal(3, guids.Distinct().Count())
     End Sub
 
+    ''' <summary>File Cleanup's CCS payment fix: a payment entered twice whose reference a fee row also carries.</summary>
+    <Fact>
+    Public Sub CCSPaymentFixDeletesOnlyTheRepeatedPayment()
+        Dim familyGuid = AddFamily("Dunn", "Ava")
+        Dim childGuid = Value("Select ChildrenGuid From Children")
+        For Each entryType In {4, 4, 2}
+            TestDatabase.Insert("AccountTransactions", "AccountTransactionsGuid", Guid.NewGuid().ToString(), "ChildGuid", childGuid, "FamilyGuid", familyGuid, "YearWeek", "2503", "EntryType", entryType, "Amount", 50, "IsEstimatedFeeRelief", False, "GeneralReference", "PAY-77")
+        Next
+        Using f As New frmFileCleanup
+            f.Show()
+            f.FixCCSPayments()
+        End Using
+        Assert.Equal("2 4", String.Join(" ", gblDBConnector.GetDataTable("Select EntryType From AccountTransactions Order By EntryType").Rows.Cast(Of DataRow)().Select(Function(r) r(0))))
+    End Sub
+
     ''' <summary>The bond import of an older database: a child's bond of 3 April keeps its date.</summary>
     <Fact>
     Public Sub BondImportKeepsTheDateOfTheOldBond()
