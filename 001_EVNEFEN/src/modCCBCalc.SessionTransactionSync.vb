@@ -402,7 +402,7 @@ Partial Module modCCBCalc
             datFirstSessionStartTime = DailySessions(incr).Item("SessionStartTime")
             datFinalSessionEndTime = DailySessions(incr).Item("SessionEndTime")
 
-            intSessionHours += ReturnStringAsHours(DailySessions(incr).Item("SessionHours").ToString)
+            intSessionHours = ReturnStringAsHours(DailySessions(incr).Item("SessionHours").ToString)
             ' ISS rows always carry a zero Amount, whatever FeeCharged holds.
             curSessionFee = 0
 
@@ -443,13 +443,17 @@ Partial Module modCCBCalc
                                                       " Where ChildID = " & PassedIn_ChildID & _
                                                       " and TransDate = " & SqlDate(DailySessions(incr).Item("SessionDate")) & _
                                                       " And " & strISSSessionsClause)
+            ' Of those rows, only the ones that start when this session starts (compared as HH:mm,
+            ' as the regular check compares them) are this session's, so each ISS session of the
+            ' day gets a row of its own.
+            Dim drThisSessionsISSTrans() As DataRow = daExistingISSTrans.Select().Where(Function(drISSTrans) Format(drISSTrans.Item("Arrival"), "HH:mm") = Format(datFirstSessionStartTime, "HH:mm")).ToArray()
 
-            If daExistingISSTrans.Rows.Count > 0 Then
+            If drThisSessionsISSTrans.Length > 0 Then
 
                 ' The duplicate delete covers every "Checked" ISS row for the child in the whole
                 ' YearWeek, not just this date. Rows with any other Comments value are kept.
                 ' Nothing is reinserted for this session in the same pass.
-                If daExistingISSTrans.Rows.Count > 1 Then
+                If drThisSessionsISSTrans.Length > 1 Then
 
                     Vars.gblDBConnector.ExecuteNonQuery("Delete From Transactions" & _
                                                       " Where ChildID = " & PassedIn_ChildID & _

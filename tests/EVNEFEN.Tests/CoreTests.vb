@@ -86,4 +86,23 @@ Public Class CoreTests
                      rows.AsEnumerable().Select(Function(r) $"{r("EntryType")}:{CDec(r("Amount")):0.##}:{CDate(r("TransDate")):dd/MM/yyyy}:{r("CCBApprovalID")}:{r("TOC")}").ToArray())
     End Sub
 
+    ''' <summary>Two ISS sessions of a child on one day (CCMS attendance sync) each get their own account row and hours.</summary>
+    <Fact>
+    Public Sub EachIssSessionOfADayGetsItsOwnTransaction()
+        TestDatabase.Create()
+        Dim sessions As New DataTable
+        For Each column In {"SessionStartTime", "SessionEndTime", "SessionHours", "ChildsID", "FamilyID", "FaCSIAEnrolmentID", "FaCSIAAttendanceID", "CCBApprovalID",
+                            "SessionDate", "SessionType", "JFASession", "AdditionalAbsenceReason", "AttendanceStatus", "ServiceProviderSessionReference"}
+            sessions.Columns.Add(column, If(column = "SessionDate", GetType(Date), GetType(String)))
+        Next
+        sessions.Rows.Add("7/12/2026 8:00:00 AM", "7/12/2026 10:00:00 AM", "002:00", 7, 3, "E-1", "A-1", "LDC-1", #12/7/2026#, "ISS Regular Hrs", "N", "", "Processed", "S-1")
+        sessions.Rows.Add("7/12/2026 2:00:00 PM", "7/12/2026 5:30:00 PM", "003:30", 7, 3, "E-1", "A-1", "LDC-1", #12/7/2026#, "ISS Regular Hrs", "N", "", "Processed", "S-2")
+        Dim sync = GetType(modCCBCalc).GetMethod("SyncChildsAccountWithISSSessions", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+        For pass = 1 To 2
+            sync.Invoke(Nothing, {sessions.Select(), "2650", 0, "LDC", 7L})
+        Next
+        Dim rows = gblDBConnector.GetDataTable("Select Arrival, Hours From Transactions Where ChildID = 7 Order By Arrival")
+        Assert.Equal({"08:00 2", "14:00 3.5"}, rows.AsEnumerable().Select(Function(r) $"{CDate(r("Arrival")):HH:mm} {CDec(r("Hours")):0.##}").ToArray())
+    End Sub
+
 End Class
