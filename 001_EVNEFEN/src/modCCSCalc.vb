@@ -48,6 +48,7 @@ Module modCCSCalc
                         .AttendanceIDVAC = ""
                     End With
                 End If
+                mdrChildRecord.Close()
             Else
                 '''''Use Summary Record
                 With mEstimatedCCBFields
@@ -68,6 +69,8 @@ Module modCCSCalc
                     .AttendanceIDVAC = dbNullCheck(mdrSummary("AttendanceIDVAC"))
                 End With
             End If
+            mdrSummary.Close()
+            oConnection.Close()
 
         End If
         Return mEstimatedCCBFields

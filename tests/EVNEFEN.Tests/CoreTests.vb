@@ -105,4 +105,19 @@ Public Class CoreTests
         Assert.Equal({"08:00 2", "14:00 3.5"}, rows.AsEnumerable().Select(Function(r) $"{CDate(r("Arrival")):HH:mm} {CDec(r("Hours")):0.##}").ToArray())
     End Sub
 
+    <Runtime.InteropServices.DllImport("libc")>
+    Private Shared Function readlink(path As String, buffer As Byte(), size As Integer) As Integer
+    End Function
+
+    ''' <summary>The children screen's estimate of a week's account values leaves no handle open on the database.</summary>
+    <Fact>
+    Public Sub EstimatedAccountValuesLeaveNoConnectionOpen()
+        Dim database = TestDatabase.Create(), target(4095) As Byte
+        Dim openOnDatabase = Function() Directory.GetFiles("/proc/self/fd").Count(Function(fd) Text.Encoding.UTF8.GetString(target, 0, Math.Max(0, readlink(fd, target, target.Length))) = database)
+        TestDatabase.Insert("Children", "ChildrenGuid", Guid.NewGuid().ToString(), "NominatedCCBHours", 30D)
+        Dim before = openOnDatabase()
+        Assert.Equal(30D, modCCSCalc.GetEstimatedAccountValues("2650", CLng(gblDBConnector.GetSQLValue("Select Max(ID) From Children")), 0).MaxEligleHours)
+        Assert.Equal(before, openOnDatabase())
+    End Sub
+
 End Class
