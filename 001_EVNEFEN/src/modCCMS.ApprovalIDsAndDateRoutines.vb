@@ -47,6 +47,7 @@ Partial Module modCCMS
             ODT.TableName = "FindUser"
 
             ' Only IsAuthorisedPerson counts here, not IsKeyPersonnel. The last matching row wins.
+            clsCentreDetails.AuthorisedIsAuthorised = False
             For Each ODR As DataRow In ODT.Rows
                 If ODR("IsAuthorisedPerson") = True Then
                     If ODR("IsAuthorisedPerson") AndAlso ODR("AuthorisationStatus").ToString() = "Authorised" AndAlso ODR("CCBApprovalID").ToString() = inCCBApprovalID Then
@@ -61,9 +62,9 @@ Partial Module modCCMS
 
             Next
 
-            ' If rows exist but none qualify, there is no warning and the earlier clsCentreDetails
-            ' values stay.
-            If ODT.Rows.Count = 0 Then
+            ' No row, or no row that qualifies: the login's names and the warning, as for a current
+            ' row that fails the check, so no earlier approval's details stay.
+            If Not clsCentreDetails.AuthorisedIsAuthorised Then
                 clsCentreDetails.AuthorisedPersonnelFirstName = clsCentreDetails.KMLoginFirstName
                 clsCentreDetails.AuthorisedPersonnelLastName = clsCentreDetails.KMLoginLastName
                 clsCentreDetails.AuthorisedPersonnelID = clsCentreDetails.AuthorisedPersonnelID
@@ -73,7 +74,7 @@ Partial Module modCCMS
             End If
 
         End If
-        Return clsCentreDetails.AuthorisedPersonnelFirstName
+        Return AuthorisedWarning
 
 
     End Function

@@ -844,4 +844,21 @@ Public Class CcmsFormsTests
         Assert.Equal("", $"{gblDBConnector.GetSQLValue($"Select AttendanceID From CCBSummary Where ChildID = {childId} And YearWeek = '{yearWeek}'")}")
     End Sub
 
+    ''' <summary>
+    ''' The user authorised for the centre's approval and holding only a row neither current nor
+    ''' authorised for another: the other approval gives the warning, not the first one's details.
+    ''' </summary>
+    <Fact>
+    Public Sub AnApprovalTheUserIsNotAuthorisedForGivesTheWarningAfterOneTheUserIsAuthorisedFor()
+        For Each row In {(approvalId, True, "Authorised", "S1"), ("OTHER", False, "Pending", "S2")}
+            TestDatabase.Insert("Approvals_Users", "CCBApprovalID", row.Item1, "Firstname", If(clsCentreDetails.KMLoginFirstName, ""), "Lastname", If(clsCentreDetails.KMLoginLastName, ""),
+                                "IsCurrent", row.Item2, "IsAuthorisedPerson", True, "IsKeyPersonnel", False, "AuthorisationStatus", row.Item3, "SPPersonnelId", row.Item4)
+        Next
+        Dim warning As String = Nothing
+        SetAuthorisedPersonDetails(approvalId, warning)
+        Assert.Equal((True, "S1"), (clsCentreDetails.AuthorisedIsAuthorised, clsCentreDetails.AuthorisedPersonnelID))
+        Assert.Equal("Current User not Authorised Yet", SetAuthorisedPersonDetails("OTHER", warning))
+        Assert.Equal(("Current User not Authorised Yet", False), (warning, clsCentreDetails.AuthorisedIsAuthorised))
+    End Sub
+
 End Class
