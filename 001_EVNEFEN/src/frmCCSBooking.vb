@@ -285,7 +285,9 @@ Public Class frmCCSBooking
       dtSummary.TableName = "Summary"
 
       dsSummary.Tables.Add(dtSummary)
-      ' The previously selected position is reused on the new page, falling back to row 0.
+      ' The previously selected position is reused on the new page, falling back to row 0. On
+      ' another page that position holds another week, so the selection handler must load it.
+      If no <> Currpage Then mCurrSelectedSummaryIndex = -1
       Dim indx As Integer = If(grdSummary.SelectedItems.Count > 0, grdSummary.SelectedItems(0).Position, 0)
       grdSummary.DataSource = dtSummary
       grdSummary.SelectedItems.Clear()

@@ -514,4 +514,22 @@ Public Class BookingsFormsTests
         Assert.Equal(rows, table.Rows.Count)
     End Sub
 
+    ''' <summary>The bookings form: paging the summary on or back shows the week of the row selected on the new page.</summary>
+    <Fact>
+    Public Sub PagingTheSummaryShowsTheSelectedRowsWeek()
+        gblChildGuid = Guid.Parse(children(0))
+        Using form As New frmCCSBooking
+            form.Show()
+            Application.DoEvents()
+            form.grdSummary.SelectedItems.Clear()
+            form.grdSummary.SelectedItems.Add(0)
+            For Each page In {form.Button2, form.btnReverse}
+                page.PerformClick()
+                Application.DoEvents()
+                Dim selected = CStr(form.grdSummary.SelectedItems(0).GetRow().Cells("YearWeek").Value)
+                Assert.Equal($"Week No {selected}", form.grdBooking.RootTable.Caption)
+            Next
+        End Using
+    End Sub
+
 End Class
