@@ -51,9 +51,9 @@ Public Class frmCreditChecker
         End If
 
 
-        ' Upload returns False only for missing credentials or a failed batch. Families that fail
-        ' validation are skipped without making it False, so the week can still be recorded as
-        ' uploaded while some families were never sent.
+        ' Upload returns False for missing credentials, a failed batch or no family sent. Families
+        ' that fail validation are skipped without making it False, so the week can still be
+        ' recorded as uploaded while some families were never sent.
         Dim blnUploadResult As Boolean = Upload(DataGridViewFamilies.Rows)
 
         'update centre to indicate that data as been uploaded up to which week.
@@ -728,8 +728,8 @@ Public Class frmCreditChecker
         End If
 
 
-        'only continue if no errors while uploading parents.
-        If Not upload_failure Then
+        'only continue if no errors while uploading parents, and some parents were sent.
+        If Not upload_failure AndAlso index > 0 Then
             MsgBox("Upload successful.")
             Return True
         Else

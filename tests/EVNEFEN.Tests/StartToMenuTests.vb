@@ -181,4 +181,18 @@ Public Class StartToMenuTests
         End Using
     End Sub
 
+    ''' <summary>The credit checker: with no family to send, the week is not recorded as uploaded.</summary>
+    <Fact>
+    Public Sub CreditCheckerRecordsNoWeekWhenNoFamilyIsSent()
+        Dim before = clsCentreDetails.CCCALastUpdate
+        Using form As New frmCreditChecker
+            form.Show()
+            form.txtYearWeek.Text = "1810"
+            form.txtUser.Text = "sam"
+            form.txtPassword.Text = "pw"
+            form.btnUploadBalances.PerformClick()
+        End Using
+        Assert.Equal(before, clsCentreDetails.CCCALastUpdate)
+    End Sub
+
 End Class
