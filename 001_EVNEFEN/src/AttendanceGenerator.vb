@@ -430,8 +430,8 @@ Public Class AttendanceGenerator
                                 newAttendanceRow("CertifiedStandardHourlyRate") = 0
                             End If
 
-                            If DecCheck(newAttendanceRow("FeeForChargedNonStandardHours")) > 0 And DecCheck(newAttendanceRow("ChargedNonStandardHours")) > 0 Then
-                                newAttendanceRow("CertifiedNonStandardHourlyRate") = DecCheck(newAttendanceRow("FeeForChargedNonStandardHours")) / DecCheck(newAttendanceRow("ChargedNonStandardHours"))
+                            If DecCheck(newAttendanceRow("FeeForChargedNonStandardHours")) > 0 And DecCheck(newAttendanceRow("ChargedNonStandardHoursNum")) > 0 Then
+                                newAttendanceRow("CertifiedNonStandardHourlyRate") = DecCheck(newAttendanceRow("FeeForChargedNonStandardHours")) / DecCheck(newAttendanceRow("ChargedNonStandardHoursNum"))
                             Else
                                 newAttendanceRow("CertifiedNonStandardHourlyRate") = 0
                             End If

@@ -130,6 +130,24 @@ Public Class FeesFormsTests
         Assert.Equal(0D, DecCheck(Value($"Select WeeklyFee From AccountSummary Where ChildGuid = '{booked.Child}' And YearWeek = '{week}'")))
     End Sub
 
+    ''' <summary>
+    ''' A CCMS attendance of a week with a special reason certifies its non-standard hours at their
+    ''' fee per hour: $30 for 18:00 to 20:00 is $15 an hour.
+    ''' </summary>
+    <Fact>
+    Public Sub CcmsAttendanceWithASpecialReasonCertifiesTheNonStandardHourlyRate()
+        TestDatabase.Insert("Children", "ChildrenGuid", Guid.NewGuid().ToString(), "FamilyID", 1, "Surname", "Smith", "FirstName", "Tom", "Visible", True)
+        Dim child = CInt(Value("Select Max(ID) From Children"))
+        TestDatabase.Insert("Transactions", "ChildID", child, "FamilyID", 1, "YearWeek", "1810", "EntryType", CInt(EntryTypes.Fees), "TOC", 0, "EnrolmentID", "E1",
+                            "CCBApprovalID", "AP1", "TransDate", #3/5/2018#, "Arrival", #6:00:00 PM#, "Departure", #8:00:00 PM#, "Hours", 2D, "Amount", 30D,
+                            "SessionType", "Non Std Hrs", "FeeGenerated", True, "Absent", False, "Jet", False)
+        TestDatabase.Insert("CCBSummary", "ChildID", child, "FamilyID", 1, "YearWeek", "1810", "CCBSpecialReason", 1)
+        Dim generator As New AttendanceGenerator()
+        generator.GenerateAttendanceForKid("1810", "1810", child, "LDC", "AP1")
+        Dim attendance = generator.AttendanceDataSet.Tables("CCMSAttendance").Rows.Cast(Of DataRow).Single()
+        Assert.Equal({30D, 15D}, {DecCheck(attendance("FeeForChargedNonStandardHours")), DecCheck(attendance("CertifiedNonStandardHourlyRate"))})
+    End Sub
+
     <Fact>
     Public Sub EstimatedFeeReliefCountsOnlyTheHoursLeftAtTheSessionsHourlyFee()
         Dim booked = BookChild()
