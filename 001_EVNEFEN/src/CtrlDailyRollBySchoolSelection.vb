@@ -282,7 +282,7 @@ Public Class CtrlDailyRollBySchoolSelection : Implements IPrint
                 ' Two spaces separate the surname and first name. Trim drops them when one part is
                 ' empty, and DBNull formats as "".
                 ChildsFullName = Trim(String.Format("{0}", dr.Item("Surname")) & "  " & String.Format("{0}", dr.Item("FirstName")))
-                ClassMessage = dr.Item("SchoolMessage")
+                ClassMessage = dbNullCheck(dr.Item("SchoolMessage"))
                 sAbsent = dr.Item("Absent")
 
 
