@@ -379,7 +379,7 @@ Public Class FeeGenerator
             EntryID = CInt(t2("EntryID"))
             If EntryID <> LastEntry Then
                 Cost = 0
-                Dim sRows() As DataRow = Me._Data.Tables("Sessions").Select("SessionID  =" & EntryID)
+                Dim sRows() As DataRow = Me._SessionsTable.Select("SessionID  =" & EntryID)
                 If sRows.Length > 0 Then
                     With sRows(0)
                         Cost = CDec(.Item("Cost"))
