@@ -506,9 +506,10 @@ Public Class FeeGenerator
             RaiseEvent GenerateProgress(Me, pvArgs)
 
             Dim Summrow As DataRow
-            If _Data.Tables("CCBSummary").Rows.Count > 0 Then
+            Dim SummRows() As DataRow = _Data.Tables("CCBSummary").Select("ChildID = " & tr("ID") & " and YearWeek = '" & Replace(Me.Weekno, "'", "''") & "'")
+            If SummRows.Length > 0 Then
 
-                Summrow = _Data.Tables("CCBSummary").Rows(0)
+                Summrow = SummRows(0)
                 ' An existing summary row is reset to the child's defaults only while it has no
                 ' booked hours.
                 If DecCheck(Summrow("BookedHours")) <= 0 Then
