@@ -444,10 +444,10 @@ Public Class BirthdayListReport
                     i = DateDiff(DateInterval.Month, ChildDOB, SelectedMonday)
                     ' determine class for a given dob and weekday
                     Dim ClassName As String = ""
-                    ' Res(0) is the first match in table order, and the table is ordered by Name,
-                    ' not by month count. Example: with i = 30 and groups coded 24, 36 and 60,
-                    ' both 36 and 60 match, and the one whose Name sorts first is used. When no
-                    ' group's month count reaches i, the class is "DOB Blank".
+                    ' Select indexes the filtered column, so Res comes back ordered by month
+                    ' count, not by Name. Example: with i = 30 and groups coded 24, 36 and 60,
+                    ' both 36 and 60 match, and 36 is used. When no group's month count reaches
+                    ' i, the class is "DOB Blank".
                     Dim Res() As DataRow = Me.AgeGroupDataTable.Select("intNumberOfMonths >= " & i)
                     If Res.Length > 0 Then
                         ClassName = Res(0)("Name")
