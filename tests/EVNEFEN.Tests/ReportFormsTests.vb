@@ -601,9 +601,10 @@ Public Class ReportFormsTests
                                                     End Sub), "DailyRoll")
         Assert.Contains(teachersRoll, Function(r) r("ChildsFullName").Contains("Tom"))
 
-        ' Tom, the only child of his school, is on the by-school roll each day he is booked.
+        ' Tom, the only child of his school, is on the by-school roll each day he is booked, though
+        ' the school has no message for the roll.
         Dim school = Guid.NewGuid().ToString()
-        TestDatabase.Insert("Classifications", "ClassificationsGuid", school, "TypeID", CInt(TypeOfClassification.SchoolsType), "Name", "Hill School", "Text1", "Gate 2", "Visible", True)
+        TestDatabase.Insert("Classifications", "ClassificationsGuid", school, "TypeID", CInt(TypeOfClassification.SchoolsType), "Name", "Hill School", "Visible", True)
         gblDBConnector.ExecuteNonQuery("Update Children Set SchoolGuid = '" & school & "' Where ChildrenGuid = '" & tom & "'")
         Dim bySchool As New CtrlDailyRollBySchoolSelection("Daily Roll By School")
         Dim schoolDays = Rows(PrintRoll(bySchool, Sub()
@@ -620,22 +621,6 @@ Public Class ReportFormsTests
                                                   bookings.butSelectAll.PerformClick()
                                               End Sub), "WeeklyRoll").Single()
         Assert.Equal({"M*", "W*"}, {booked("AttendedMon"), booked("AttendedWed")})
-    End Sub
-
-    ''' <summary>A school with no message for the roll still has its children on the daily roll by school.</summary>
-    <Fact>
-    Public Sub DailyRollBySchoolPrintsASchoolWithNoMessage()
-        Dim school = Guid.NewGuid().ToString()
-        TestDatabase.Insert("Classifications", "ClassificationsGuid", school, "TypeID", CInt(TypeOfClassification.SchoolsType), "Name", "Hill School", "Visible", True)
-        gblDBConnector.ExecuteNonQuery("Update Children Set SchoolGuid = '" & school & "' Where ChildrenGuid = '" & tom & "'")
-        Dim bySchool As New CtrlDailyRollBySchoolSelection("Daily Roll By School")
-        Dim schoolDays = Rows(PrintRoll(bySchool, Sub()
-                                                      bySchool.txtWeekNo.Text = Week
-                                                      bySchool.chkMonday.Checked = True
-                                                      bySchool.chkWednesday.Checked = True
-                                                      bySchool.butSelectAll.PerformClick()
-                                                  End Sub), "DailyRoll").Where(Function(r) r("ChildsFullName").Contains("Tom"))
-        Assert.Equal({Monday, Monday.AddDays(2)}.Select(Function(d) "Hill School - " & Format(d, "ddd  dd/MM/yyyy") & " "), schoolDays.Select(Function(r) r("ClassName") & " " & r("ClassMessage")))
     End Sub
 
     ''' <summary>With the Thai regional setting, whose calendar counts the years from 543 BC, the listing of a week after 1826 still lists Tom's Monday and Wednesday bookings.</summary>
