@@ -806,11 +806,12 @@ Module modEziPayments
             tran.Commit()
 
         Catch ex As Exception
-            ' A failure rolls back every write in this method and is not passed back to the
-            ' caller.
+            ' A failure rolls back every write in this method and is passed back to the caller,
+            ' so a receipt ID that was rolled back is not kept.
             If tran IsNot Nothing Then
                 tran.Rollback()
             End If
+            Throw
 
         Finally
             ' The connection is closed whether the work committed or rolled back.

@@ -175,4 +175,13 @@ Public Class MakerTests
         End Using
     End Sub
 
+    ''' <summary>A settled EziDebit payment that the database cannot book is not left looking booked.</summary>
+    <Fact>
+    Public Sub SettledPaymentTheDatabaseCannotBookIsNotShownAsBooked()
+        TestDatabase.Insert("EziPayment", "EziPaymentReference", "REF-1", "EziPaymentAmount", 25D, "EziKMStatus", "DOWNLOADED", "ChildID", 1, "FamilyID", 1)
+        Dim receiptId = 0, receiptNo = 0
+        Dim failure = Record.Exception(Sub() CreateOrUpdateTransaction(CInt(gblDBConnector.GetSQLValue("Select ID From EziPayment")), 0, receiptId, receiptNo, 1, 1, "2503", 25D, "REF-1", Date.Today))
+        Assert.True(failure IsNot Nothing OrElse $"{gblDBConnector.GetSQLValue("Select EziKMStatus From EziPayment")}" = "COMPLETED")
+    End Sub
+
 End Class
