@@ -242,7 +242,7 @@ Public Class frmBonds
     Private Sub butImport_Click(sender As Object, e As EventArgs) Handles butImport.Click
 
         Dim Reply As MsgBoxResult
-        Dim netTotal As Integer
+        Dim netTotal As Decimal
         Dim BondsDate As Date
 
 

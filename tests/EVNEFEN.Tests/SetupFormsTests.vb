@@ -592,20 +592,24 @@ Public Class SetupFormsTests
         Assert.Equal("2 4", String.Join(" ", gblDBConnector.GetDataTable("Select EntryType From AccountTransactions Order By EntryType").Rows.Cast(Of DataRow)().Select(Function(r) r(0))))
     End Sub
 
-    ''' <summary>The bond import of an older database: a child's bond of 3 April keeps its date.</summary>
+    ''' <summary>The bond import of an older database: a child's bonds of 3 April, with cents, keep their date and total.</summary>
     <Fact>
-    Public Sub BondImportKeepsTheDateOfTheOldBond()
+    Public Sub BondImportKeepsTheDateAndTotalOfTheOldBonds()
         For Each column In {"ChildID", "FamilyID"}
             gblDBConnector.AddField(column, "Bonds", ColType.Long, False, 0, False, False, False)
         Next
         gblDBConnector.AddField("Amount", "Bonds", ColType.Currency, False, 8, False, False, False)
         AddFamily("Reed", "Max")
         gblDBConnector.ExecuteNonQuery("Update Children Set FamilyID = 1")
-        TestDatabase.Insert("Bonds", "ChildID", CInt(Value("Select ID From Children")), "EntryType", 1, "Amount", 500, "BondsDate", New Date(2021, 4, 3))
+        For Each amount In {250.5D, 100.25D}
+            TestDatabase.Insert("Bonds", "ChildID", CInt(Value("Select ID From Children")), "EntryType", 1, "Amount", amount, "BondsDate", New Date(2021, 4, 3))
+        Next
         Using f As New frmBonds
             Answering(Sub() GetType(frmBonds).GetMethod("butImport_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {f.butImport, EventArgs.Empty}))
         End Using
-        Assert.Equal(New Date(2021, 4, 3), CDate(gblDBConnector.GetSQLValue("Select BondsDate From Bonds Where EntryType = 13")))
+        Dim imported = gblDBConnector.GetDataTable("Select BondsDate, Payments From Bonds Where EntryType = 13").Rows(0)
+        Assert.Equal(New Date(2021, 4, 3), CDate(imported("BondsDate")))
+        Assert.Equal(350.75D, CDec(imported("Payments")))
     End Sub
 
 End Class
