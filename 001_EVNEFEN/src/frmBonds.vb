@@ -253,7 +253,7 @@ Public Class frmBonds
             ' import a second time would wipe later invoices, payments, credits and refunds.
             gblDBConnector.ExecuteNonQuery("Delete From Bonds Where EntryType > 2 ")
             Using newBondsConn As New OleDb.OleDbConnection(gblConnectionString)
-                Dim strFeeSQL As String = "SELECT Children.ID, Children.Surname, Children.FirstName, Children.FamilyID From Children ORDER BY Children.ID "
+                Dim strFeeSQL As String = "SELECT Children.ID, Children.Surname, Children.FirstName, Children.FamilyID, Children.ChildrenGuid From Children ORDER BY Children.ID "
                 Using oledbCommand As New OleDb.OleDbCommand(strFeeSQL, newBondsConn)
                     newBondsConn.Open()
                     Using drBonds = oledbCommand.ExecuteReader
@@ -308,8 +308,8 @@ Public Class frmBonds
                                 ' the lookup throws, numbering starts at 1.
                                 BondPaymentNo = BondPaymentNo + 1
 
-                                gblDBConnector.ExecuteNonQuery("Insert into Bonds (ModifiedBy,ModifiedOn,ChildID, EntryType, BondsDate, Comments, FamilyID, Payments, BondPaymentNo) " _
-                                                 & " Values  ( '" & Replace(clsCentreDetails.KMLoginFullName, "'", "''") & "', '" & Date.Now.ToString() & "', " & ChildID & "," & 13 & ", #" & Format(BondsDate, "MM\/dd\/yyyy") & "#, 'Bond Invoice - Inv #  " & Str(BondPaymentNo) & "', " & FamilyID & ", " & netTotal & ", " & BondPaymentNo & ")")
+                                gblDBConnector.ExecuteNonQuery("Insert into Bonds (ModifiedBy,ModifiedOn,ChildID, ChildGuid, EntryType, BondsDate, Comments, FamilyID, Payments, BondPaymentNo) " _
+                                                 & " Values  ( '" & Replace(clsCentreDetails.KMLoginFullName, "'", "''") & "', '" & Date.Now.ToString() & "', " & ChildID & ", '" & drBonds("ChildrenGuid").ToString & "'," & 13 & ", #" & Format(BondsDate, "MM\/dd\/yyyy") & "#, 'Bond Invoice - Inv #  " & Str(BondPaymentNo) & "', " & FamilyID & ", " & netTotal & ", " & BondPaymentNo & ")")
 
 
                             End If
@@ -324,8 +324,8 @@ Public Class frmBonds
                                 End Try
                                 BondPaymentNo = BondPaymentNo + 1
 
-                                gblDBConnector.ExecuteNonQuery("Insert into Bonds (ModifiedBy,ModifiedOn, ChildID, EntryType, BondsDate, Comments, FamilyID, Payments, BondRefundNo) " _
-                                                 & " Values  ( '" & Replace(clsCentreDetails.KMLoginFullName, "'", "''") & "', '" & Date.Now.ToString() & "', " & ChildID & ", " & 12 & " , #" & Format(BondsDate, "MM\/dd\/yyyy") & "#, 'Bond Payment - Rec# # " & Str(BondPaymentNo) & "', " & FamilyID & ", " & netTotal * -1 & ", " & BondPaymentNo & ")")
+                                gblDBConnector.ExecuteNonQuery("Insert into Bonds (ModifiedBy,ModifiedOn, ChildID, ChildGuid, EntryType, BondsDate, Comments, FamilyID, Payments, BondRefundNo) " _
+                                                 & " Values  ( '" & Replace(clsCentreDetails.KMLoginFullName, "'", "''") & "', '" & Date.Now.ToString() & "', " & ChildID & ", '" & drBonds("ChildrenGuid").ToString & "', " & 12 & " , #" & Format(BondsDate, "MM\/dd\/yyyy") & "#, 'Bond Payment - Rec# # " & Str(BondPaymentNo) & "', " & FamilyID & ", " & netTotal * -1 & ", " & BondPaymentNo & ")")
 
                             End If
 

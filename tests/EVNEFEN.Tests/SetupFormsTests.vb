@@ -592,9 +592,9 @@ Public Class SetupFormsTests
         Assert.Equal("2 4", String.Join(" ", gblDBConnector.GetDataTable("Select EntryType From AccountTransactions Order By EntryType").Rows.Cast(Of DataRow)().Select(Function(r) r(0))))
     End Sub
 
-    ''' <summary>The bond import of an older database: a child's bonds of 3 April, with cents, keep their date and total.</summary>
+    ''' <summary>The bond import of an older database: a child's bonds of 3 April, with cents, keep their date and total, and the child's bonds window shows them.</summary>
     <Fact>
-    Public Sub BondImportKeepsTheDateAndTotalOfTheOldBonds()
+    Public Sub BondImportKeepsTheDateAndTotalOfTheOldBondsAndShowsThem()
         For Each column In {"ChildID", "FamilyID"}
             gblDBConnector.AddField(column, "Bonds", ColType.Long, False, 0, False, False, False)
         Next
@@ -610,6 +610,10 @@ Public Class SetupFormsTests
         Dim imported = gblDBConnector.GetDataTable("Select BondsDate, Payments From Bonds Where EntryType = 13").Rows(0)
         Assert.Equal(New Date(2021, 4, 3), CDate(imported("BondsDate")))
         Assert.Equal(350.75D, CDec(imported("Payments")))
+        Using f As New frmBonds(Guid.Parse(Value("Select ChildrenGuid From Children")))
+            f.Show()
+            Assert.Single(f.GridEX1.GetRows())
+        End Using
     End Sub
 
 End Class
