@@ -308,8 +308,8 @@ Public Class frmBonds
                                 ' the lookup throws, numbering starts at 1.
                                 BondPaymentNo = BondPaymentNo + 1
 
-                                gblDBConnector.ExecuteNonQuery("Insert into Bonds (ModifiedBy,ModifiedOn,ChildID, ChildGuid, EntryType, BondsDate, Comments, FamilyID, Payments, BondPaymentNo) " _
-                                                 & " Values  ( '" & Replace(clsCentreDetails.KMLoginFullName, "'", "''") & "', '" & Date.Now.ToString() & "', " & ChildID & ", '" & drBonds("ChildrenGuid").ToString & "'," & 13 & ", #" & Format(BondsDate, "MM\/dd\/yyyy") & "#, 'Bond Invoice - Inv #  " & Str(BondPaymentNo) & "', " & FamilyID & ", " & netTotal & ", " & BondPaymentNo & ")")
+                                gblDBConnector.ExecuteNonQuery("Insert into Bonds (ModifiedBy,ModifiedOn,ChildID, ChildGuid, BondsGUID, EntryType, BondsDate, Comments, FamilyID, Payments, BondPaymentNo) " _
+                                                 & " Values  ( '" & Replace(clsCentreDetails.KMLoginFullName, "'", "''") & "', '" & Date.Now.ToString() & "', " & ChildID & ", '" & drBonds("ChildrenGuid").ToString & "', '" & Guid.NewGuid.ToString & "'," & 13 & ", #" & Format(BondsDate, "MM\/dd\/yyyy") & "#, 'Bond Invoice - Inv #  " & Str(BondPaymentNo) & "', " & FamilyID & ", " & netTotal & ", " & BondPaymentNo & ")")
 
 
                             End If
@@ -324,8 +324,8 @@ Public Class frmBonds
                                 End Try
                                 BondPaymentNo = BondPaymentNo + 1
 
-                                gblDBConnector.ExecuteNonQuery("Insert into Bonds (ModifiedBy,ModifiedOn, ChildID, ChildGuid, EntryType, BondsDate, Comments, FamilyID, Payments, BondRefundNo) " _
-                                                 & " Values  ( '" & Replace(clsCentreDetails.KMLoginFullName, "'", "''") & "', '" & Date.Now.ToString() & "', " & ChildID & ", '" & drBonds("ChildrenGuid").ToString & "', " & 12 & " , #" & Format(BondsDate, "MM\/dd\/yyyy") & "#, 'Bond Payment - Rec# # " & Str(BondPaymentNo) & "', " & FamilyID & ", " & netTotal * -1 & ", " & BondPaymentNo & ")")
+                                gblDBConnector.ExecuteNonQuery("Insert into Bonds (ModifiedBy,ModifiedOn, ChildID, ChildGuid, BondsGUID, EntryType, BondsDate, Comments, FamilyID, Payments, BondRefundNo) " _
+                                                 & " Values  ( '" & Replace(clsCentreDetails.KMLoginFullName, "'", "''") & "', '" & Date.Now.ToString() & "', " & ChildID & ", '" & drBonds("ChildrenGuid").ToString & "', '" & Guid.NewGuid.ToString & "', " & 12 & " , #" & Format(BondsDate, "MM\/dd\/yyyy") & "#, 'Bond Payment - Rec# # " & Str(BondPaymentNo) & "', " & FamilyID & ", " & netTotal * -1 & ", " & BondPaymentNo & ")")
 
                             End If
 

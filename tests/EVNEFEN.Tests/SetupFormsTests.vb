@@ -592,9 +592,9 @@ Public Class SetupFormsTests
         Assert.Equal("2 4", String.Join(" ", gblDBConnector.GetDataTable("Select EntryType From AccountTransactions Order By EntryType").Rows.Cast(Of DataRow)().Select(Function(r) r(0))))
     End Sub
 
-    ''' <summary>The bond import of an older database: a child's bonds of 3 April, with cents, keep their date and total, and the child's bonds window shows them.</summary>
+    ''' <summary>The bond import of an older database: a child's bonds of 3 April, with cents, keep their date and total in a bond that the child's bonds window shows and deletes.</summary>
     <Fact>
-    Public Sub BondImportKeepsTheDateAndTotalOfTheOldBondsAndShowsThem()
+    Public Sub BondImportKeepsTheDateAndTotalOfTheOldBondsInABondTheWindowShowsAndDeletes()
         For Each column In {"ChildID", "FamilyID"}
             gblDBConnector.AddField(column, "Bonds", ColType.Long, False, 0, False, False, False)
         Next
@@ -613,6 +613,12 @@ Public Class SetupFormsTests
         Using f As New frmBonds(Guid.Parse(Value("Select ChildrenGuid From Children")))
             f.Show()
             Assert.Single(f.GridEX1.GetRows())
+            Answering(Sub() f.butDelete.PerformClick(),
+                      Sub(d)
+                          DirectCast(d, frmBondAdd).txtReason.Text = "Entered twice"
+                          DirectCast(d, frmBondAdd).butSave.PerformClick()
+                      End Sub)
+            Assert.Empty(f.GridEX1.GetRows())
         End Using
     End Sub
 
