@@ -107,9 +107,9 @@ Public Class OasisBookingListProvider
             ' Formatting through "{0}" turns a missing key into an empty string rather than
             ' throwing.
             item.ClassName = String.Format("{0}", obj("classroom"))
-            ' A date that is not eight digits in yyyyMMdd form leaves Nothing here, and .Value
-            ' then throws, so one such row fails the whole week.
-            item.AttendanceDate = ParseServerDate(String.Format("{0}", obj("attendance_date"))).Value
+            ' A date that is not eight digits in yyyyMMdd form leaves Nothing here, and the row
+            ' is listed with no date (Date.MinValue) rather than failing the whole week.
+            item.AttendanceDate = ParseServerDate(String.Format("{0}", obj("attendance_date"))).GetValueOrDefault()
             ' The server sends "00:00" for no sign-in, so it is shown blank rather than as
             ' midnight.
             item.SignInTime = If(String.Format("{0}", obj("drop_time")) = "00:00", "", String.Format("{0}", obj("drop_time")))

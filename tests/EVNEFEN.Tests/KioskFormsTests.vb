@@ -197,6 +197,18 @@ Public Class KioskFormsTests
         Assert.Equal(Monday.AddHours(14).AddMinutes(55), CDate(gblDBConnector.GetSQLValue($"Select SignedTimeOut From AccountTransactions Where AccountTransactionsGuid = '{bookingGuid}'")))
     End Sub
 
+    ''' <summary>The Oasis booking list of a week in which the server holds a booking with no attendance date.</summary>
+    <Fact>
+    Public Sub OasisBookingListKeepsTheWeekWhenABookingHasNoDate()
+        clsCentreDetails.OasisDigitalKey = "test-" & Guid.NewGuid().ToString("N")
+        Using client As New HttpClient()
+            client.PostAsync(Global.EVNEFEN.My.MySettings.Default.KM_OasisApiUrl & "?x=ExportNextWeekBookingsIntoOasisV3",
+                             New StringContent($"{{""key"": ""{clsCentreDetails.OasisDigitalKey}"", ""bookings"": [{{""id"": ""{bookingGuid}"", ""yearWeek"": ""{Week}""}}]}}")).Result.EnsureSuccessStatusCode()
+        End Using
+        Dim items = TestDatabase.Pump(New OasisBookingListProvider().FetchWeek(Week))
+        Assert.Equal(bookingGuid, items.Single().Id)
+    End Sub
+
     ''' <summary>The Oasis export of the week's attendances stages the chosen class's bookings of that week and writes the workbook.</summary>
     <Fact>
     Public Sub OasisExportStagesTheWeeksBookingsOfTheClass()
