@@ -145,7 +145,7 @@ Public Class frmOasisImport
 
     ''' <summary>
     ''' Fetches Oasis changed attendances for the entered week. Returns False when the service
-    ''' reports 404 or returns Nothing, and callers then skip the Oasis overlay.
+    ''' reports 404 or returns Nothing or no rows, and callers then skip the Oasis overlay.
     ''' </summary>
     Private Function ImportOasisAttendances() As Boolean
         ' Lets pending paint messages run before the blocking service call.
@@ -154,7 +154,7 @@ Public Class frmOasisImport
         ImportForYearWeek = txtYearWeek.Text
 
         ImportedAttendances = OasisGetModifiedAttendances(ImportForYearWeek)
-        If IsNothing(ImportedAttendances) Then Return False
+        If IsNothing(ImportedAttendances) OrElse ImportedAttendances.Rows.Count = 0 Then Return False
 
         ' String columns that hold the child and session IDs parsed from software_ref in
         ' butImport_Click. They are added before the rows are read, so every row carries them.

@@ -209,6 +209,21 @@ Public Class KioskFormsTests
         Assert.Equal(bookingGuid, items.Single().Id)
     End Sub
 
+    ''' <summary>The Oasis import of a class's week that the Oasis server has no changes for.</summary>
+    <Fact>
+    Public Sub OasisImportShowsTheClassesWeekThatOasisHasNoChangesFor()
+        clsCentreDetails.OasisDigitalKey = "test-" & Guid.NewGuid().ToString("N")
+        Sql($"Update Sessions Set ClassID = {gblDBConnector.GetSQLValue("Select ID From Classifications")}")
+        Sql($"Insert Into Transactions (ChildID, EntryID, EntryType, TransDate, YearWeek, SessionType) Values ({gblDBConnector.GetSQLValue("Select ID From Children")}, {gblDBConnector.GetSQLValue("Select ID From Sessions")}, {CInt(EntryTypes.Fees)}, #{Monday:yyyy-MM-dd}#, '{Week}', 'Hrs')")
+        Using import As New frmOasisImport
+            import.Show()
+            import.txtYearWeek.Text = Week
+            import.cmbClasses.Text = "Preschool"
+            import.butImport.PerformClick()
+            Assert.Equal("Ash  Bea", import.GridEX1.GetRows().Single().Cells("ChildsName").Value)
+        End Using
+    End Sub
+
     ''' <summary>The Oasis export of the week's attendances stages the chosen class's bookings of that week and writes the workbook.</summary>
     <Fact>
     Public Sub OasisExportStagesTheWeeksBookingsOfTheClass()
