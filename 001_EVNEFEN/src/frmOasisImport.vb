@@ -11,7 +11,7 @@ Public Class frmOasisImport
     Private ImportedAttendances As DataTable = Nothing
 
     Private dsTransactionsDataSet As DataSet = Nothing
-    Private dtTransactionsDataTable As DataTable = Nothing
+    Private dtTransactionsDataTable As New DataTable
     Private dtTransactionsDataAdapter As OleDbDataAdapter = Nothing
     Private dtTransactionsCommandBuilder As OleDbCommandBuilder = Nothing
     Private mDataset As New DataSet
@@ -222,6 +222,8 @@ Public Class frmOasisImport
                                                                                     " And Transactions.YearWeek = '" & ImportForYearWeek.Replace("'", "''") & "' " &
                                                                                     " and ClassID = " & CStr(SelectedClassID) & _
                                                                                  " ORDER BY Children.Surname, Children.FirstName ")
+        ' Kept for the Compare button.
+        dtTransactionsDataTable = KMTransactionsTable
 
         Dim ChildID As Int64 = 0
         Dim ChildName As String = ""
@@ -570,7 +572,7 @@ Public Class frmOasisImport
         'Now we have the Current Children attendances from Oasis in the program variable OasisData
 
         For Each row As DataRow In dtTransactionsDataTable.Rows
-            Dim CurrentChildID As Int64 = row.Item("CurrentChildID")
+            Dim CurrentChildID As Int64 = row.Item("ChildID")
 
         Next
 

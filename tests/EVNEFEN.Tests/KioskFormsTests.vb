@@ -209,9 +209,9 @@ Public Class KioskFormsTests
         Assert.Equal(bookingGuid, items.Single().Id)
     End Sub
 
-    ''' <summary>The Oasis import of a class's week that the Oasis server has no changes for.</summary>
+    ''' <summary>The Oasis import of a class's week that the Oasis server has no changes for, then Compare on it.</summary>
     <Fact>
-    Public Sub OasisImportShowsTheClassesWeekThatOasisHasNoChangesFor()
+    Public Sub OasisImportShowsAndComparesTheClassesWeekThatOasisHasNoChangesFor()
         clsCentreDetails.OasisDigitalKey = "test-" & Guid.NewGuid().ToString("N")
         Sql($"Update Sessions Set ClassID = {gblDBConnector.GetSQLValue("Select ID From Classifications")}")
         Sql($"Insert Into Transactions (ChildID, EntryID, EntryType, TransDate, YearWeek, SessionType) Values ({gblDBConnector.GetSQLValue("Select ID From Children")}, {gblDBConnector.GetSQLValue("Select ID From Sessions")}, {CInt(EntryTypes.Fees)}, #{Monday:yyyy-MM-dd}#, '{Week}', 'Hrs')")
@@ -220,6 +220,7 @@ Public Class KioskFormsTests
             import.txtYearWeek.Text = Week
             import.cmbClasses.Text = "Preschool"
             import.butImport.PerformClick()
+            import.butCompare.PerformClick()
             Assert.Equal("Ash  Bea", import.GridEX1.GetRows().Single().Cells("ChildsName").Value)
         End Using
     End Sub
