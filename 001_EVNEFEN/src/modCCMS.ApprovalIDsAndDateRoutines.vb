@@ -336,9 +336,10 @@ Module modDateRoutines
     Function CalcAge(ByVal inDOBofChild As DateTime, ByVal inReportDate As DateTime) As String
 
         If IsDate(inDOBofChild) And IsDate(inReportDate) Then
-            ' DateDiff counts month boundaries crossed, not whole months, so 31 Jan to 1 Feb
-            ' counts as 1. For 38 months the result is "3Y 2M".
+            ' DateDiff counts month boundaries crossed, so a month not yet completed (31 Jan to 1
+            ' Feb) is taken off again. For 38 months the result is "3Y 2M".
             Dim ageMonths As Integer = CInt(DateDiff(DateInterval.Month, inDOBofChild, inReportDate))
+            If inDOBofChild.AddMonths(ageMonths) > inReportDate Then ageMonths -= 1
             Dim ageYears As Integer = CInt(Math.Floor(ageMonths / 12))
             ageMonths = ageMonths Mod 12
 

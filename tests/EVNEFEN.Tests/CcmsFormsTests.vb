@@ -861,4 +861,10 @@ Public Class CcmsFormsTests
         Assert.Equal(("Current User not Authorised Yet", False), (warning, clsCentreDetails.AuthorisedIsAuthorised))
     End Sub
 
+    ''' <summary>The age the rolls and reports show: a child six days short of three is 2Y 11M.</summary>
+    <Fact>
+    Public Sub AChildDaysShortOfThreeIsTwoYearsElevenMonthsOld()
+        Assert.Equal("2Y 11M", CalcAge(#3/20/2016#, #3/14/2019#))
+    End Sub
+
 End Class
