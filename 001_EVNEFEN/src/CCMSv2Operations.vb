@@ -285,6 +285,7 @@ Public Class CCMSv2Operations
 
 
 
+                        Do
                         For i = 0 To response.ListOfMessages.Message.Count - 1
 
                             Dim oRow As DataRow
@@ -316,6 +317,13 @@ Public Class CCMSv2Operations
                             End If
 
                         Next
+                        ' A full page may have more after it: the next is asked for from the time
+                        ' of this page's last message (those stored are skipped again), until a
+                        ' page is not full or starts no later.
+                        If response.ListOfMessages.Message.Count < request.PageSize OrElse request.StartDate = response.ListOfMessages.Message.Last().Generated Then Exit Do
+                        request.StartDate = response.ListOfMessages.Message.Last().Generated
+                        response = Await Me.ApiClient.RetrieveMessages(request)
+                        Loop While response.ReturnMessage = "OK"
                     Catch ex As Exception
                         MsgBox(ex.Message & " " & ex.Source)
                     End Try
@@ -344,8 +352,8 @@ Public Class CCMSv2Operations
     Public Async Function RetrieveMessages(TOC As String) As Task
 
 
-        ' No StartDate or EndDate is set on this request. TOC is used only as the message box
-        ' caption.
+        ' No StartDate or EndDate is set on the first request. TOC is used only as the message
+        ' box caption.
         Dim request As CCSServiceProxy.CCMS.Entities.Messages.MessagesInput
         Dim response As CCSServiceProxy.CCMS.Entities.Messages.MessagesOutput
 
@@ -387,6 +395,7 @@ Public Class CCMSv2Operations
 
                     ' Cycle through each message.
                     Try
+                        Do
                         For i = 0 To response.ListOfMessages.Message.Count - 1
 
                             Dim oRow As DataRow
@@ -416,6 +425,13 @@ Public Class CCMSv2Operations
                             End If
 
                         Next
+                        ' A full page may have more after it: the next is asked for from the time
+                        ' of this page's last message (those stored are skipped again), until a
+                        ' page is not full or starts no later.
+                        If response.ListOfMessages.Message.Count < request.PageSize OrElse request.StartDate = response.ListOfMessages.Message.Last().Generated Then Exit Do
+                        request.StartDate = response.ListOfMessages.Message.Last().Generated
+                        response = Await Me.ApiClient.RetrieveMessages(request)
+                        Loop While response.ReturnMessage = "OK"
                     Catch ex As Exception
                         MsgBox(ex.Message & " " & ex.Source)
                     End Try

@@ -769,6 +769,31 @@ Public Class CcmsFormsTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' CCMS v2 Retrieve Messages, for the last week and with no dates: the service's 31 messages,
+    ''' more than a page of 30, are all received.
+    ''' </summary>
+    <Fact>
+    Public Sub V2MessagesOfMoreThanAPageAreAllReceived()
+        For Each retrieve In {Sub(f As frmRetrieveMessagesv2) f.btnLastWeek.PerformClick(), Sub(f As frmRetrieveMessagesv2) f.butRetrieveMessages.PerformClick()}
+            clsCentreDetails.CCSServiceID = "190-" & Guid.NewGuid().ToString("N").Substring(0, 8)
+            Bootstrap.RegisterDependencyInjection()
+            For claim = 1 To 31
+                TestDatabase.Pump(New CCSServiceProxy.CCMS.CCMSApiClient(CCSServiceProxy.ServiceProvider.ServiceSettings).CreateISCaseClaim(New CCSServiceProxy.CCMS.Entities.ISCaseClaim.CreateISCaseClaimInput With {
+                    .NewISCaseClaim = New CCSServiceProxy.CCMS.Entities.ISCaseClaim.NewISCaseClaim With {.ApprovalId = clsCentreDetails.CCSServiceID, .ISCaseId = "IS1", .HoursClaimed = "001:00"}}))
+                ' The stand-in times each message to the second, so at most 20 share one.
+                Threading.Thread.Sleep(50)
+            Next
+            messages.Clear()
+            Using form As New frmRetrieveMessagesv2
+                form.Show()
+                retrieve(form)
+                TestDatabase.Pump(Function() messages.Any())
+            End Using
+            Assert.Contains("31 New Messages", Assert.Single(messages))
+        Next
+    End Sub
+
     ''' <summary>Vacancies: a week uploaded a second time keeps its seven days in the database.</summary>
     <Fact>
     Public Sub VacanciesOfAWeekUploadedTwiceKeepTheWeeksDays()
