@@ -267,9 +267,10 @@ Partial Public Class frmUsers
                         If Not objAllPersonnel.SPPersonnelId Is Nothing Then
                             dr("AuthorisedPersonId") = objAllPersonnel.SPPersonnelId
                         Else
-                            Dim strID As String = (tmpTOC & "_" & objAllPersonnel.FirstName & UCase(Mid(objAllPersonnel.LastName, 1, 1)))
+                            Dim strID As String = (tmpTOC & "_" & Array.IndexOf(objApproval.ListOfAllPersonnel, objAllPersonnel) & "_" & objAllPersonnel.FirstName & UCase(Mid(objAllPersonnel.LastName, 1, 1)))
 
                             'CCMS Limits the Authorized PersonID to 20 Characters and runs a check on the NSWIS ID so we need to ensure that the Authorised PersonnelID is Unique
+                            'The person's place in the care type's list keeps two staff of the same name apart (the Update button puts the user's ID after the care type instead)
                             If strID.Length > 16 Then
                                 strID = strID.Substring(0, 16)
                             End If
