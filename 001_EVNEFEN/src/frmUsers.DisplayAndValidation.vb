@@ -452,7 +452,8 @@ Partial Public Class frmUsers
 
         Dim myPersonnelId As String
         If Len(txtSPPersonnelId.Text) < 5 Then
-            myPersonnelId = lblDisplayTOC.Text & "_" & txtFirstname.Text & UCase(Mid(txtLastname.Text, 1, 1))
+            ' The user's ID keeps two staff of the same name apart.
+            myPersonnelId = lblDisplayTOC.Text & dr("ID").ToString & "_" & txtFirstname.Text & UCase(Mid(txtLastname.Text, 1, 1))
             If myPersonnelId.Length > 16 Then
                 myPersonnelId = myPersonnelId.Substring(0, 16)
             End If

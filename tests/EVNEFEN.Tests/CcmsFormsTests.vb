@@ -886,6 +886,30 @@ Public Class CcmsFormsTests
         Assert.Equal(("Current User not Authorised Yet", False), (warning, clsCentreDetails.AuthorisedIsAuthorised))
     End Sub
 
+    ''' <summary>
+    ''' User Profiles: two staff named Ann S., sent to CCMS with no provider personnel ID by the
+    ''' authorised user, are both kept there, as Synchronise All shows.
+    ''' </summary>
+    <Fact>
+    Public Sub TwoStaffOfOneFirstNameAndInitialSentToCcmsAreBothKept()
+        TestDatabase.Insert("Approvals_Users", "CCBApprovalID", approvalId, "Firstname", If(clsCentreDetails.KMLoginFirstName, ""), "Lastname", If(clsCentreDetails.KMLoginLastName, ""),
+                            "IsCurrent", True, "IsAuthorisedPerson", True, "IsKeyPersonnel", False, "AuthorisationStatus", "Authorised", "SPPersonnelId", "S1")
+        For Each surname In {"Smith", "Stone"}
+            TestDatabase.Insert("UserDetails", "Firstname", "Ann", "Surname", surname, "Login", surname, "Password1", "pw")
+        Next
+        Using users As New frmUsers
+            users.Show()
+            users.tabUsers.SelectedTab = users.tabCCMSDetails
+            For Each surname In {"Smith", "Stone"}
+                users.dgvUsers.Rows.Cast(Of DataGridViewRow)().Single(Function(r) $"{CType(r.DataBoundItem, DataRowView)("Surname")}" = surname).Selected = True
+                users.txtDOE.Text = "01/01/2019" : users.txtStartDate.Text = "01/01/2019"
+                users.butUpdateCCMS.PerformClick()
+            Next
+            users.butSynchronizeAll.PerformClick()
+        End Using
+        Assert.Equal(2, CInt(gblDBConnector.GetSQLValue($"Select Count(*) From Approvals_Users Where CCBApprovalID = '{approvalId}' And Firstname = 'Ann'")))
+    End Sub
+
     ''' <summary>The age the rolls and reports show: a child six days short of three is 2Y 11M.</summary>
     <Fact>
     Public Sub AChildDaysShortOfThreeIsTwoYearsElevenMonthsOld()
