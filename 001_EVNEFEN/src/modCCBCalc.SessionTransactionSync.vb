@@ -238,11 +238,11 @@ Partial Module modCCBCalc
                 Try
 
 
-                    ' Amount, Hours, Arrival and Departure come from the joined block only.
-                    ' Sessions outside the block are not added in.
+                    ' Arrival and Departure come from the joined block only. Amount and Hours
+                    ' also add in the fees and hours of the sessions outside the block.
                     cnBookingsCheckCmd.CommandText = "Update Transactions Set" & _
-                            " Amount = " & curSessionFee & ", " & _
-                            "Hours = " & intSessionHours & ", " & _
+                            " Amount = " & curSessionFee + curDailyTotalFees & ", " & _
+                            "Hours = " & intSessionHours + curDailyTotalHours & ", " & _
                             "EnrolmentID = '" & Replace(strFaCSIAEnrolmentID, "'", "''") & "', " & _
                             "AttendanceID = '" & Replace(strFaCSIAAttendanceID, "'", "''") & "', " & _
                             "SessionType = '" & Replace(strSessionType, "'", "''") & "', " & _
@@ -270,8 +270,8 @@ Partial Module modCCBCalc
 
         End If
 
-        ' Only the joined block is inserted, as a single row. Sessions outside it get no row of
-        ' their own here.
+        ' The day is inserted as a single row with the joined block's times. Sessions outside the
+        ' block get no row of their own, but their fees and hours are added to this one.
         If intTransCount = 0 _
         And DailySessions.Length > 0 Then
 
@@ -319,12 +319,12 @@ Partial Module modCCBCalc
                                         "'" & datSessionDate & "', " & _
                                         0 & "," & _
                                         2 & ", " & _
-                                        curSessionFee & ", " & _
+                                        curSessionFee + curDailyTotalFees & ", " & _
                                         "'" & Replace(strSessionType, "'", "''") & "', " & _
                                         "'" & strCheckedDescripter & "', " & _
                                         "'" & strDayOfWeek & "', " & _
                                         intDayOfWeekNo & ", " & _
-                                        intSessionHours & ", " & _
+                                        intSessionHours + curDailyTotalHours & ", " & _
                                         "'" & datFirstSessionStartTime & "', " & _
                                         "'" & datFinalSessionEndTime & "'," & _
                                         blnJFA & ", " & _

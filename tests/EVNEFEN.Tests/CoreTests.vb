@@ -105,6 +105,25 @@ Public Class CoreTests
         Assert.Equal({"08:00 2", "14:00 3.5"}, rows.AsEnumerable().Select(Function(r) $"{CDate(r("Arrival")):HH:mm} {CDec(r("Hours")):0.##}").ToArray())
     End Sub
 
+    ''' <summary>A child's morning and separate afternoon session of one day (CCMS attendance sync) are both charged on the day's row.</summary>
+    <Fact>
+    Public Sub MorningAndAfternoonSessionsOfADayAreBothCharged()
+        TestDatabase.Create()
+        Dim sessions As New DataTable
+        For Each column In {"SessionStartTime", "SessionEndTime", "SessionHours", "FeeCharged", "ChildsID", "FamilyID", "FaCSIAEnrolmentID", "FaCSIAAttendanceID", "CCBApprovalID",
+                            "SessionDate", "SessionType", "JFASession", "AdditionalAbsenceReason", "AttendanceStatus", "ServiceProviderSessionReference"}
+            sessions.Columns.Add(column, If(column = "SessionDate", GetType(Date), GetType(String)))
+        Next
+        sessions.Rows.Add("7/12/2026 8:00:00 AM", "7/12/2026 10:00:00 AM", "002:00", "50", 7, 3, "E-1", "A-1", "LDC-1", #12/7/2026#, "Standard", "N", "", "Processed", "S-1")
+        sessions.Rows.Add("7/12/2026 2:00:00 PM", "7/12/2026 5:30:00 PM", "003:30", "70", 7, 3, "E-1", "A-1", "LDC-1", #12/7/2026#, "Standard", "N", "", "Processed", "S-2")
+        Dim sync = GetType(modCCBCalc).GetMethod("SyncChildsAccountWithSessions", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+        For pass = 1 To 2
+            sync.Invoke(Nothing, {sessions.Select(), "2650", 0, "LDC", 7L})
+        Next
+        Dim rows = gblDBConnector.GetDataTable("Select Arrival, Hours, Amount From Transactions Where ChildID = 7")
+        Assert.Equal({"08:00 5.5 120"}, rows.AsEnumerable().Select(Function(r) $"{CDate(r("Arrival")):HH:mm} {CDec(r("Hours")):0.##} {CDec(r("Amount")):0.##}").ToArray())
+    End Sub
+
     <Runtime.InteropServices.DllImport("libc")>
     Private Shared Function readlink(path As String, buffer As Byte(), size As Integer) As Integer
     End Function
