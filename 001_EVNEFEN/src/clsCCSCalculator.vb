@@ -64,23 +64,23 @@ Public Class clsCCSCalculator
     End Function
 
     ''' <summary>
-    ''' Always returns two year-weeks in order: the odd calendar week first, then the even week
-    ''' after it.
+    ''' Always returns two year-weeks in order: the odd week that opens the fortnight first, then
+    ''' the even week after it.
     ''' </summary>
     Public Shared Function GetWeeksCycle(yearWeek As String) As List(Of String)
         Dim MonDate = clsYearWeekDates.GetMondayDateFromYW(yearWeek)
 
-        Dim cultureInfo = Globalization.CultureInfo.GetCultureInfo("en-AU")
-        Dim calendar = cultureInfo.Calendar
-        ' Parity comes from the calendar week of the Monday (en-AU calendar, FirstDay rule, weeks
-        ' starting Monday), not from the digits of yearWeek.
-        Dim weekOfYear As Integer = calendar.GetWeekOfYear(MonDate, Globalization.CalendarWeekRule.FirstDay, DayOfWeek.Monday)
+        ' Parity comes from the weeks counted on from the CCS start, Monday 2 July 2018 (an odd
+        ' week), so fortnights run on across year ends. Neither the digits of yearWeek nor the week
+        ' of the year can give it, as both start again at 1 each year. The count starts at
+        ' Date.MinValue, a Monday an even number of weeks before, so it is never negative.
+        Dim weekNumber As Integer = CInt((MonDate - Date.MinValue).TotalDays) \ 7 + 1
 
         Dim CycleYWs As New List(Of String)
 
         ' An odd week opens a cycle and pairs with the next week. An even week closes it and pairs
         ' with the week before.
-        Dim WeekCycleNumber = weekOfYear Mod 2
+        Dim WeekCycleNumber = weekNumber Mod 2
         If WeekCycleNumber = 1 Then
             CycleYWs.Add(yearWeek)
             CycleYWs.Add(clsYearWeekDates.AddToYearWeek(yearWeek, 1))
@@ -127,14 +127,15 @@ Public Class clsCCSCalculator
         End Select
 
         '=================================================================================================
-        Dim WeekCycleNumber_1_2 = CInt(strYearWeek) Mod 2
+        Dim WeekCycleNumber_1_2 = If(GetWeeksCycle(strYearWeek)(0) = strYearWeek, 1, 0)
 
         'if the PayCycleType is set to EARLY then we need to add 1 to the week cycle because payments are made early
 
         WeekCycleNumber_1_2 += IIf(PayCycleType = 1, 0, 1) 'late down for early (late 17) the payment comes in 17 (not 18)
 
-        ' An odd year-week sums only itself. An even one also sums the week before. Example:
-        ' "2418" covers 2417 to 2418, while "2417" covers only 2417.
+        ' A year-week that opens its fortnight (GetWeeksCycle) sums only itself. One that closes
+        ' it also sums the week before. Example: "2401" covers 2352 to 2401, while "2352" covers
+        ' only 2352.
         If WeekCycleNumber_1_2 = 1 Then '(weeks 1 and 3 are together)
 
             StartYW = strYearWeek

@@ -40,6 +40,24 @@ Public Class CoreTests
         Assert.False(clsYearWeekDates.ValidateYearWeek({"2501", "25x1"}))
     End Sub
 
+    ''' <summary>
+    ''' Fee relief fortnights run on from the CCS start (Monday 2 July 2018) across year ends: the last
+    ''' week of 2023 and the first of 2024, a year that starts on a Monday, make one fortnight, and so
+    ''' do the last week of 2024 (its 53rd) and the week before it.
+    ''' </summary>
+    <Fact>
+    Public Sub FortnightsRunOnAcrossTheYearEnd()
+        Assert.Equal({"1827", "1828"}, clsCCSCalculator.GetWeeksCycle("1827"))
+        Assert.Equal({"2352", "2401"}, clsCCSCalculator.GetWeeksCycle("2401"))
+        TestDatabase.Create()
+        Dim child = Guid.NewGuid().ToString(), hours, fees As Decimal, cycleWeek As Integer
+        For Each yw In {"2452", "2453"}
+            TestDatabase.Insert("AccountTransactions", "ChildGuid", child, "YearWeek", yw, "EntryType", 2, "FeeGenerated", True, "SessionHours", 5D, "Amount", 50D)
+        Next
+        clsCCSCalculator.GetRemainingEligible_Hours(hours, fees, "2453", child, cycleWeek)
+        Assert.Equal("10 100 0", $"{hours:0.##} {fees:0.##} {cycleWeek}")
+    End Sub
+
     <Fact>
     Public Sub PaymentDueIsFeesLessFeeReliefPerTypeOfCare()
         Dim summary As New DataTable
