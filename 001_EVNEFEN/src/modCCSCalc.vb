@@ -260,8 +260,8 @@ Module modCCSCalc
                             oDataAdapter.Fill(oDataset, "SummaryTable")
                             For Each row As DataRow In oDataset.Tables("SummaryTable").Rows
                                 ' A failing row shows a message and the loop moves on. Its totals
-                                ' may already be zeroed or partly summed, and the Update below
-                                ' still saves them.
+                                ' may already be zeroed or partly summed, so they are put back as
+                                ' they were read, and the Update below leaves the row as stored.
                                 Try
                                     ' Guid.Parse throws on a null or malformed GUID, and the
                                     ' per-row Catch handles it.
@@ -271,6 +271,7 @@ Module modCCSCalc
                                     ' AmountDue.
                                     CalculateAccountPaymentDue(row)
                                 Catch ex As Exception
+                                    row.RejectChanges()
                                     MsgBox(ex.Message)
                                 End Try
                             Next

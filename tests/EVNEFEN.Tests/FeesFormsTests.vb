@@ -180,6 +180,21 @@ Public Class FeesFormsTests
         Assert.Equal(100D, DecCheck(Value($"Select Top 1 WeeklyFee From AccountSummary Where ChildGuid = '{booked.Child}' And YearWeek = '{week}' Order By ID")))
     End Sub
 
+    ''' <summary>Refreshing a family's week keeps, as it was stored, a summary whose transactions cannot be summed (a bond invoice with no entry GUID).</summary>
+    <Fact>
+    Public Sub RefreshKeepsTheStoredSummaryOfAWeekThatFailsToSum()
+        Dim family = Guid.NewGuid().ToString(), child = Guid.NewGuid().ToString()
+        TestDatabase.Insert("AccountSummary", "ChildGuid", child, "FamilyGuid", family, "YearWeek", week, "WeeklyFee", 100D, "AmountDue", 100D)
+        TestDatabase.Insert("AccountTransactions", "ChildGuid", child, "FamilyGuid", family, "YearWeek", week, "EntryType", CInt(EntryTypes.BondInvoice), "Amount", 200D)
+        Using answerer As New System.Windows.Forms.Timer With {.Interval = 100}
+            AddHandler answerer.Tick, Sub() TestDatabase.AnswerMessageBoxes()
+            answerer.Start()
+            modCCSCalc.RefreshAccountSummaryTable(week, Guid.Parse(family))
+        End Using
+        Dim summary = gblDBConnector.GetDataTable($"Select WeeklyFee, AmountDue From AccountSummary Where ChildGuid = '{child}'").Rows(0)
+        Assert.Equal("100 100", $"{DecCheck(summary("WeeklyFee")):0.##} {DecCheck(summary("AmountDue")):0.##}")
+    End Sub
+
     <Fact>
     Public Sub AccountShowsTheWeeksFeesAndSubsidyAndReceiptsAndRefundsChangeTheBalance()
         Dim booked = GenerateFees()
