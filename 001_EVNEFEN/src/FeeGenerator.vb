@@ -283,6 +283,8 @@ Public Class FeeGenerator
                         ' Each row opens its own connection, which is closed here once the reader
                         ' has been used.
                         sefDb.Close()
+                        ' The row is saved before its changes are accepted.
+                        DatabaseUtils.UpdateTableData(tt, "Transactions", Nothing)
                         tt.AcceptChanges()
                     Next
                 End With

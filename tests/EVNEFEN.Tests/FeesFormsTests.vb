@@ -195,6 +195,18 @@ Public Class FeesFormsTests
         Assert.Equal("100 100", $"{DecCheck(summary("WeeklyFee")):0.##} {DecCheck(summary("AmountDue")):0.##}")
     End Sub
 
+    ''' <summary>Fees generated for a table of children are saved on their fee rows of the week.</summary>
+    <Fact>
+    Public Sub FeesGeneratedForATableOfChildrenAreSaved()
+        TestDatabase.Insert("Sessions", "Name", "Full Day", "Hours", 10D, "Cost", 100D)
+        TestDatabase.Insert("Transactions", "ChildID", 7, "YearWeek", week, "EntryType", CInt(EntryTypes.Fees), "TOC", 0, "EntryID", CLng(Value("Select Max(ID) From Sessions")), "FeeGenerated", False)
+        Dim children As New DataTable
+        children.Columns.Add("ID")
+        children.Rows.Add(7)
+        Call New FeeGenerator().GenerateFeesFor2(children, "0", week)
+        Assert.True(BoolCheck(Value("Select FeeGenerated From Transactions Where ChildID = 7")))
+    End Sub
+
     <Fact>
     Public Sub AccountShowsTheWeeksFeesAndSubsidyAndReceiptsAndRefundsChangeTheBalance()
         Dim booked = GenerateFees()
