@@ -261,14 +261,14 @@ Public Class FeeGenerator
                     For Each tr As DataRow In .Rows
                         tr.BeginEdit()
                         tr("FeeGenerated") = Vars.gblDBConnector.GetBool(True)
-                        ' Here EntryID is used as a Classifications ID. Amount and times are
-                        ' copied only when that classification exists.
+                        ' EntryID is the row's session ID, as in GenerateFeesFor. Amount and
+                        ' times are copied only when that session exists.
                         ClassID = NumCheck(tr("EntryID"))
                         Dim cRow As IDataReader
                         Dim sefDb As IDbConnection
                         sefDb = Vars.gblDBConnector.GetDbConnection
 
-                        cRow = Vars.gblDBConnector.GetDataReader("Select * From Classifications Where ID = " _
+                        cRow = Vars.gblDBConnector.GetDataReader("Select * From Sessions Where ID = " _
                             & ClassID, sefDb)
 
                         If cRow.Read Then

@@ -195,16 +195,18 @@ Public Class FeesFormsTests
         Assert.Equal("100 100", $"{DecCheck(summary("WeeklyFee")):0.##} {DecCheck(summary("AmountDue")):0.##}")
     End Sub
 
-    ''' <summary>Fees generated for a table of children are saved on their fee rows of the week.</summary>
+    ''' <summary>Fees generated for a table of children are priced from each fee row's session (in its room) and saved.</summary>
     <Fact>
     Public Sub FeesGeneratedForATableOfChildrenAreSaved()
-        TestDatabase.Insert("Sessions", "Name", "Full Day", "Hours", 10D, "Cost", 100D)
+        TestDatabase.Insert("Classifications", "TypeID", CInt(TypeOfClassification.ClassType), "Code", "NUR", "Name", "Nursery", "Visible", True)
+        TestDatabase.Insert("Sessions", "ClassID", CLng(Value("Select Max(ID) From Classifications")), "Name", "Full Day", "Hours", 10D, "Cost", 100D)
         TestDatabase.Insert("Transactions", "ChildID", 7, "YearWeek", week, "EntryType", CInt(EntryTypes.Fees), "TOC", 0, "EntryID", CLng(Value("Select Max(ID) From Sessions")), "FeeGenerated", False)
         Dim children As New DataTable
         children.Columns.Add("ID")
         children.Rows.Add(7)
         Call New FeeGenerator().GenerateFeesFor2(children, "0", week)
-        Assert.True(BoolCheck(Value("Select FeeGenerated From Transactions Where ChildID = 7")))
+        Dim fee = gblDBConnector.GetDataTable("Select FeeGenerated, Amount, Hours From Transactions Where ChildID = 7").Rows(0)
+        Assert.Equal("True 100 10", $"{BoolCheck(fee("FeeGenerated"))} {DecCheck(fee("Amount")):0.##} {DecCheck(fee("Hours")):0.##}")
     End Sub
 
     <Fact>
