@@ -372,7 +372,8 @@ Public Class FeeGenerator
         Dim EntryID As Integer
         Dim LastEntry As Integer
         ' Cost starts at -1 and LastEntry at 0, so nothing is copied to a row until a session
-        ' lookup has run.
+        ' lookup has found its session. A lookup that finds none sets it back to -1, so that row
+        ' keeps its own amount and times.
         Dim Cost As Decimal = -1
         Dim Start As Date = Nothing
         Dim Finish As Date = Nothing
@@ -380,7 +381,7 @@ Public Class FeeGenerator
         For Each t2 As DataRowView In _Data.Tables("Transactions").DefaultView
             EntryID = CInt(t2("EntryID"))
             If EntryID <> LastEntry Then
-                Cost = 0
+                Cost = -1
                 Dim sRows() As DataRow = Me._SessionsTable.Select("SessionID  =" & EntryID)
                 If sRows.Length > 0 Then
                     With sRows(0)

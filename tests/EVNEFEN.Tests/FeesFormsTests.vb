@@ -209,6 +209,34 @@ Public Class FeesFormsTests
         Assert.Equal("True 100 10", $"{BoolCheck(fee("FeeGenerated"))} {DecCheck(fee("Amount")):0.##} {DecCheck(fee("Hours")):0.##}")
     End Sub
 
+    ''' <summary>
+    ''' Copying session costs to a week's fee rows leaves a row whose session is not found (a deleted
+    ''' session) with its own amount and times, also after a row whose session was found.
+    ''' </summary>
+    <Fact>
+    Public Sub FeeRowWhoseSessionIsNotFoundKeepsItsOwnAmountAndTimes()
+        Dim generator As New FeeGenerator With {.Monday = True}
+        Dim sessions As New DataTable, rows As New DataTable("Transactions"), child As New DataTable
+        For Each column In {"SessionID", "Cost", "Start", "Finish", "Hours"}
+            sessions.Columns.Add(column, If(column = "Start" OrElse column = "Finish", GetType(Date), GetType(Decimal)))
+        Next
+        sessions.Rows.Add(1, 100D, #8:00:00 AM#, #6:00:00 PM#, 10D)
+        For Each column In {"EntryID", "TransDate", "FeeGenerated", "Amount", "Arrival", "Departure", "Hours", "EnrolmentID", "CCBApprovalID", "SessionType", "ISCaseID"}
+            rows.Columns.Add(column)
+        Next
+        rows.Rows.Add(1, #12/7/2026#, False)
+        rows.Rows.Add(2, #12/7/2026#, False, 80D, #9:00:00 AM#, #3:00:00 PM#, 6D)
+        child.Columns.Add("ID") : child.Columns.Add("Surname") : child.Columns.Add("Firstname")
+        child.Rows.Add(7, "Smith", "Tom")
+        Dim fields = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        GetType(FeeGenerator).GetField("_SessionsTable", fields).SetValue(generator, sessions)
+        Dim data As New DataSet
+        data.Tables.Add(rows)
+        GetType(FeeGenerator).GetField("_Data", fields).SetValue(generator, data)
+        GetType(FeeGenerator).GetMethod("CopyCostToTransactions", fields).Invoke(generator, {child.Rows(0), TypeOfCare.LongDayCare, "LDC-1"})
+        Assert.Equal({"100 10", "80 6"}, rows.AsEnumerable().Select(Function(r) $"{r("Amount")} {r("Hours")}").ToArray())
+    End Sub
+
     <Fact>
     Public Sub AccountShowsTheWeeksFeesAndSubsidyAndReceiptsAndRefundsChangeTheBalance()
         Dim booked = GenerateFees()
