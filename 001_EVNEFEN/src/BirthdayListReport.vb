@@ -438,10 +438,12 @@ Public Class BirthdayListReport
                     Dim ChildDOB As Date = DateCheck(dr.Item("DOB"))
                     Dim SelectedMonday As Date = GetMondayDateFromYW(Me.SelectedWeekNo)
                     Dim i As Integer
-                    ' DateDiff by month counts month boundaries crossed, not completed months. A
+                    ' DateDiff by month counts month boundaries crossed, so one is taken off when
+                    ' the Monday comes before the DOB's day of the month: i is completed months. A
                     ' DOB on the last day of a month and a Monday on the 1st of the next month
-                    ' gives 1.
+                    ' gives 0.
                     i = DateDiff(DateInterval.Month, ChildDOB, SelectedMonday)
+                    If ChildDOB.AddMonths(i) > SelectedMonday Then i -= 1
                     ' determine class for a given dob and weekday
                     Dim ClassName As String = ""
                     ' Select indexes the filtered column, so Res comes back ordered by month
@@ -546,6 +548,7 @@ Public Class BirthdayListReport
                 ' Example: 30 months gives "2 Y 6 M", or "(30) - 2 Y 6 M" when grouping by age
                 ' group.
                 months = DateDiff(DateInterval.Month, Dte, SelectedMonday)
+                If Dte.AddMonths(months) > SelectedMonday Then months -= 1
                 TotalMonths = months
                 years = Math.Floor(months / 12)
                 months = months Mod 12

@@ -281,6 +281,18 @@ Public Class ReportFormsTests
         Assert.Equal({"Tom", "All Children"}, {child("FirstName"), child("Class")})
     End Sub
 
+    ''' <summary>Tom turns four on the Wednesday of the week, so on its Monday he has 47 completed months.</summary>
+    <Fact>
+    Public Sub BirthdayListByAgeGroupCountsCompletedMonths()
+        TestDatabase.Insert("Classifications", "TypeID", CInt(TypeOfClassification.AgeGroupType), "Code", "47", "Name", "Kindy", "Visible", True)
+        TestDatabase.Insert("Classifications", "TypeID", CInt(TypeOfClassification.AgeGroupType), "Code", "72", "Name", "Preschool", "Visible", True)
+        Dim form = Shown(New FrmBirthdayListSelection)
+        form.rdoByAgeGroup.Checked = True
+        form.txtWeekNo.Text = Week
+        Dim child = Rows(PrintedOne(Sub() form.btnPrint.PerformClick()), "Children").Single()
+        Assert.Equal({"Tom", "Kindy", "(47) - 3 Y 11 M"}, {child("FirstName"), child("Class"), child("Age")})
+    End Sub
+
     <Fact>
     Public Sub ImmunisationNotificationLogListsTheRemindersSentInTheRange()
         TestDatabase.Insert("ImmunisationLog", "ChildrenGuid", tom, "DateTimeSent", Date.Today.AddDays(-3).AddHours(9), "EmailAddress1", "ann@smith.test", "Subject", "Tom's MMR is due")
