@@ -146,19 +146,19 @@ Public Class frmPreSchoolHours
                     strChildName = dtrow("ChildFullName") & IIf(dtrow("Visible") = True, "", " (Deleted)")
                 End If
 
-                ' A day cell keeps the hours of the last row for that day, but the total adds
-                ' every row; Monday rows of 3 and 2 give Mon 2 and a total of 5.
+                ' A day cell adds the hours of every row for that day, as the total adds every
+                ' row; Monday rows of 3 and 2 give Mon 5 and a total of 5.
                 Select Case Vars.GetDayOfWeek(dtrow("TransDate"))
                     Case "Mon"
-                        intMon = DecCheck(dtrow("PreSchoolHours"))
+                        intMon += DecCheck(dtrow("PreSchoolHours"))
                     Case "Tue"
-                        intTue = DecCheck(dtrow("PreSchoolHours"))
+                        intTue += DecCheck(dtrow("PreSchoolHours"))
                     Case "Wed"
-                        intWed = DecCheck(dtrow("PreSchoolHours"))
+                        intWed += DecCheck(dtrow("PreSchoolHours"))
                     Case "Thu"
-                        intThu = DecCheck(dtrow("PreSchoolHours"))
+                        intThu += DecCheck(dtrow("PreSchoolHours"))
                     Case "Fri"
-                        intFri = DecCheck(dtrow("PreSchoolHours"))
+                        intFri += DecCheck(dtrow("PreSchoolHours"))
                 End Select
                 intTotal += DecCheck(dtrow("PreSchoolHours"))
             Next

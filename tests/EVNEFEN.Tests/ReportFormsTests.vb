@@ -514,11 +514,14 @@ Public Class ReportFormsTests
     <Fact>
     Public Sub PreSchoolHoursTotalEachChildsWeek()
         gblDBConnector.ExecuteNonQuery("Update AccountTransactions Set PreSchoolHours = 6, PreSchoolIndicator = 'PreSchool'")
+        ' A second session on the Monday adds its hours to the Monday's.
+        TestDatabase.Insert("AccountTransactions", "AccountTransactionsGuid", Guid.NewGuid().ToString(), "ChildGuid", tom, "FamilyGuid", smith, "YearWeek", Week,
+                            "TransDate", Monday, "EntryType", CInt(EntryTypes.Fees), "EntryGuid", fullDay, "PreSchoolHours", 3D, "PreSchoolIndicator", "PreSchool")
         Dim form = Shown(New frmPreSchoolHours)
         form.txtStartYW.Text = Week
         form.txtEndYW.Text = Week
         Dim child = Rows(PrintedOne(Sub() form.btnPrint.PerformClick()), "dtPreSchoolHours").Single()
-        Assert.Equal({"SMITH Tom", "6", "6", "12"}, {"ChildName", "Mon", "Wed", "WeeklyTotal"}.Select(Function(c) child(c)))
+        Assert.Equal({"SMITH Tom", "9", "6", "15"}, {"ChildName", "Mon", "Wed", "WeeklyTotal"}.Select(Function(c) child(c)))
     End Sub
 
     ''' <summary>The state returns: the workforce census, NSW and QKFS counts show on their forms; the kindergarten bookings print.</summary>
