@@ -601,14 +601,14 @@ Public Class BirthdayListReport
     End Sub
 
     ''' <summary>
-    ''' This moves the birthday to the year that comes next on or after compareDt, judged by day of
-    ''' year. Example: DOB day-of-year 70 and Monday day-of-year 65 gives the plain year difference,
-    ''' so the birthday lands 5 days after Monday. DOB day-of-year 61 gives one year more, which
-    ''' pushes it into next year and outside the window.
+    ''' This moves the birthday to the year that comes next on or after compareDt, judged by the
+    ''' birthday's date in compareDt's year. Example: a DOB of 9 March and a Monday of 4 March gives
+    ''' the plain year difference, so the birthday lands 5 days after Monday. A DOB of 1 March gives
+    ''' one year more, which pushes it into next year and outside the window.
     ''' </summary>
     Private Function GetYears(ByVal dob As Date, ByVal compareDt As Date)
         Dim years As Object
-        If dob.DayOfYear < compareDt.DayOfYear Then
+        If dob.AddYears(compareDt.Year - dob.Year) < compareDt Then
             years = compareDt.Year - dob.Year + 1
         Else
             years = compareDt.Year - dob.Year

@@ -275,10 +275,11 @@ Public Class ReportFormsTests
         Assert.Equal("By Selected Classes  For Week 2410 - By Name", Value(lines, "txtReportSelection").Trim())
         Dim child = Rows(lines, "Children").Single()
         Assert.Equal({"Tom", "Nursery", "M", "W"}, {child("FirstName"), child("Class"), child("StrMonday"), child("StrWednesday")})
-        ' All the children, whose birthday falls in the week: Tom, not Amy.
+        ' All the children, whose birthday falls in the week: Tom, and Ben, born on the week's Monday in a year of 365 days; not Amy.
+        TestDatabase.Insert("Children", "ChildrenGuid", Guid.NewGuid().ToString(), "FamilyGuid", jones, "Surname", "Jones", "FirstName", "Ben", "DOB", #3/4/2021#, "Visible", True)
         form.rdoAllChildren.Checked = True
-        child = Rows(PrintedOne(Sub() form.btnPrint.PerformClick()), "Children").Single()
-        Assert.Equal({"Tom", "All Children"}, {child("FirstName"), child("Class")})
+        Dim children = Rows(PrintedOne(Sub() form.btnPrint.PerformClick()), "Children")
+        Assert.Equal({"Ben All Children", "Tom All Children"}, children.Select(Function(c) c("FirstName") & " " & c("Class")))
     End Sub
 
     ''' <summary>Tom turns four on the Wednesday of the week, so on its Monday he has 47 completed months.</summary>
