@@ -565,6 +565,7 @@ Partial Public Class frmChildren
             If Not drRow.DataRow Is Nothing Then
                 Dim vRow = CType(drRow.DataRow, Global.System.Data.DataRowView).Row
                 vRow.Delete()
+                FormStatus = "Changed"
             End If
         End If
     End Sub
@@ -630,11 +631,12 @@ Partial Public Class frmChildren
     End Sub
 
     ''' <summary>
-    ''' Row formatting also counts as a change, so redrawing these grids while the status is Loaded
-    ''' or Unchanged sets Changed.
+    ''' Formatting a row counts as a change only for a row added or edited since the load, such as
+    ''' a booking added with its button; redrawing the loaded rows leaves the status as it is.
     ''' </summary>
     Private Sub gdxImmunisations_FormattingRow(sender As Object, e As RowLoadEventArgs) Handles grdBookings.FormattingRow, grdEnrolments.FormattingRow
         If FormStatus = "Loading" Or FormStatus = "Changed" Or FormStatus = "Saving in Progress" Then Exit Sub
+        If CType(e.Row.DataRow, DataRowView).Row.RowState = DataRowState.Unchanged Then Exit Sub
         FormStatus = "Changed"
     End Sub
     Private Sub grid_Changes(sender As Object, e As ColumnActionEventArgs) Handles grdBookings.CellValueChanged, grdEnrolments.CellValueChanged

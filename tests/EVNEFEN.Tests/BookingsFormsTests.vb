@@ -271,6 +271,24 @@ Public Class BookingsFormsTests
         Assert.Equal(familyGuid, $"{gblDBConnector.GetSQLValue($"Select FamilyGuid From Children Where ChildrenGuid = '{children(0)}'")}")
     End Sub
 
+    ''' <summary>The Children window: a child with an enrolment, looked at and left unchanged, is not offered for saving when the next child is picked.</summary>
+    <Fact>
+    Public Sub ChildWithAnEnrolmentLeftUnchangedIsNotOfferedForSaving()
+        Sql($"Insert Into CCSEnrolments (CCSEnrolmentsGuid, childGuid, enrolmentID) Values ('{Guid.NewGuid()}', '{children(0)}', 'E1')")
+        Dim asked As New List(Of String)
+        Using timer As New Timer With {.Interval = 50}, form As New frmChildren
+            form.Show()
+            Application.DoEvents()
+            form.DataGridView1.CurrentCell = form.DataGridView1.Rows(1).Cells(0)
+            Application.DoEvents()
+            AddHandler timer.Tick, Sub() asked.AddRange(TestDatabase.AnswerMessageBoxes("No"))
+            timer.Start()
+            form.DataGridView1.CurrentCell = form.DataGridView1.Rows(2).Cells(0)
+            Assert.Empty(asked)
+            Assert.Equal("Cal", form.txtChildFirstname.Text)
+        End Using
+    End Sub
+
     ''' <summary>The Children window: a child typed into the newly opened window, without New, is saved with its family.</summary>
     <Fact>
     Public Sub ChildTypedIntoTheNewlyOpenedWindowIsSavedWithItsFamily()
