@@ -317,13 +317,8 @@ Public Class CCMSv2Operations
                             End If
 
                         Next
-                        ' A full page may have more after it: the next is asked for from the time
-                        ' of this page's last message (those stored are skipped again), until a
-                        ' page is not full or starts no later.
-                        If response.ListOfMessages.Message.Count < request.PageSize OrElse request.StartDate = response.ListOfMessages.Message.Last().Generated Then Exit Do
-                        request.StartDate = response.ListOfMessages.Message.Last().Generated
-                        response = Await Me.ApiClient.RetrieveMessages(request)
-                        Loop While response.ReturnMessage = "OK"
+                        response = Await NextMessagesPage(request, response)
+                        Loop While response IsNot Nothing AndAlso response.ReturnMessage = "OK"
                     Catch ex As Exception
                         MsgBox(ex.Message & " " & ex.Source)
                     End Try
@@ -342,6 +337,17 @@ Public Class CCMSv2Operations
             myC.Dispose()
         End Try
 
+    End Function
+
+    ''' <summary>
+    ''' A full page may have more after it: the next is asked for from the time of this page's
+    ''' last message (those stored are skipped again). Returns Nothing when the page is not full
+    ''' or the next would start no later.
+    ''' </summary>
+    Private Async Function NextMessagesPage(request As MessagesInput, response As MessagesOutput) As Task(Of MessagesOutput)
+        If response.ListOfMessages.Message.Count < request.PageSize OrElse request.StartDate = response.ListOfMessages.Message.Last().Generated Then Return Nothing
+        request.StartDate = response.ListOfMessages.Message.Last().Generated
+        Return Await Me.ApiClient.RetrieveMessages(request)
     End Function
 
     ''' <summary>
@@ -425,13 +431,8 @@ Public Class CCMSv2Operations
                             End If
 
                         Next
-                        ' A full page may have more after it: the next is asked for from the time
-                        ' of this page's last message (those stored are skipped again), until a
-                        ' page is not full or starts no later.
-                        If response.ListOfMessages.Message.Count < request.PageSize OrElse request.StartDate = response.ListOfMessages.Message.Last().Generated Then Exit Do
-                        request.StartDate = response.ListOfMessages.Message.Last().Generated
-                        response = Await Me.ApiClient.RetrieveMessages(request)
-                        Loop While response.ReturnMessage = "OK"
+                        response = Await NextMessagesPage(request, response)
+                        Loop While response IsNot Nothing AndAlso response.ReturnMessage = "OK"
                     Catch ex As Exception
                         MsgBox(ex.Message & " " & ex.Source)
                     End Try
